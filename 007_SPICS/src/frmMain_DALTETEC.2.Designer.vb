@@ -1,0 +1,50 @@
+Partial Class frmMain_DALTETEC
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents optPartsAll As System.Windows.Forms.RadioButton
+    Friend WithEvents optPartsST As System.Windows.Forms.RadioButton
+    Friend WithEvents optPartsUndlv As System.Windows.Forms.RadioButton
+    Friend WithEvents lblPartsTitle As System.Windows.Forms.Label
+    Friend WithEvents sprParts As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprParts_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents pnlCSMD As System.Windows.Forms.Panel
+    Friend WithEvents txtCSMDItem As System.Windows.Forms.TextBox
+    Friend WithEvents txtCSMDMainteCode As System.Windows.Forms.TextBox
+    Friend WithEvents lblCSMDItem As System.Windows.Forms.Label
+    Friend WithEvents lblCSMDMainteCode As System.Windows.Forms.Label
+    Friend WithEvents dtpCSMDDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblCSMDDate As System.Windows.Forms.Label
+    Friend WithEvents txtCSMDCodeInput As System.Windows.Forms.TextBox
+    Friend WithEvents btnCSMDSearch As System.Windows.Forms.Button
+    Friend WithEvents lblCSMDARW3 As System.Windows.Forms.Label
+    Friend WithEvents lblCSMDARW2 As System.Windows.Forms.Label
+    Friend WithEvents lblCSMDARW1 As System.Windows.Forms.Label
+    Friend WithEvents lblCSMDTitle As System.Windows.Forms.Label
+    Friend WithEvents btnCSMDMenu As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDPreview As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDPrint As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDComplete As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDInputQty As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDSelParts As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDSelDateMaint As System.Windows.Forms.Button
+    Friend WithEvents btnCSMDCodeInput As System.Windows.Forms.Button
+    Friend WithEvents lblCSMDSHIP As System.Windows.Forms.Label
+    Friend WithEvents pnlREQS As System.Windows.Forms.Panel
+    Friend WithEvents txtREQSDelivPort As System.Windows.Forms.TextBox
+    Friend WithEvents lblREQSMadeOn As System.Windows.Forms.Label
+    Friend WithEvents lblREQSDelivPort As System.Windows.Forms.Label
+    Friend WithEvents lblPartsDelvDate As System.Windows.Forms.Label
+    Friend WithEvents lblREQSARW3 As System.Windows.Forms.Label
+    Friend WithEvents lblREQSARW2 As System.Windows.Forms.Label
+    Friend WithEvents lblREQSARW1 As System.Windows.Forms.Label
+    Friend WithEvents lblREQSTitle As System.Windows.Forms.Label
+    Friend WithEvents btnREQSMenu As System.Windows.Forms.Button
+    Friend WithEvents btnREQSPreview As System.Windows.Forms.Button
+    Friend WithEvents btnREQSPrint As System.Windows.Forms.Button
+    Friend WithEvents btnREQSComplete As System.Windows.Forms.Button
+    Friend WithEvents btnREQSInputOrder As System.Windows.Forms.Button
+    Friend WithEvents btnREQSSelREQD As System.Windows.Forms.Button
+    Friend WithEvents btnREQSSelNo As System.Windows.Forms.Button
+    Friend WithEvents lblREQSSHIP As System.Windows.Forms.Label
+    Friend WithEvents cmbREQSCodeNo As System.Windows.Forms.ComboBox
+End Class

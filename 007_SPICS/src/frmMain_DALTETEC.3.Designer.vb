@@ -1,0 +1,57 @@
+Partial Class frmMain_DALTETEC
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtREQSRemark As System.Windows.Forms.TextBox
+    Friend WithEvents lblREQSRemark As System.Windows.Forms.Label
+    Friend WithEvents txtREQSNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblREQSNo As System.Windows.Forms.Label
+    Friend WithEvents lblREQSCodeNo As System.Windows.Forms.Label
+    Friend WithEvents optREQSRoutine As System.Windows.Forms.RadioButton
+    Friend WithEvents optREQSUrgent As System.Windows.Forms.RadioButton
+    Friend WithEvents dtpREQSDelvDateTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblPartsDelvDateSepa As System.Windows.Forms.Label
+    Friend WithEvents lblREQSAssessBy As System.Windows.Forms.Label
+    Friend WithEvents lblREQSAssessOn As System.Windows.Forms.Label
+    Friend WithEvents lblREQSMadeBy As System.Windows.Forms.Label
+    Friend WithEvents chkREQSDockUse As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlDELIV As System.Windows.Forms.Panel
+    Friend WithEvents btnDELIVComplete As System.Windows.Forms.Button
+    Friend WithEvents lblDELIVMadeBy As System.Windows.Forms.Label
+    Friend WithEvents txtDELIVPort As System.Windows.Forms.TextBox
+    Friend WithEvents lblDELIVMadeOn As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVPort As System.Windows.Forms.Label
+    Friend WithEvents dtpDELIVDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblDELIVDate As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVARW3 As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVARW2 As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVARW1 As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVTitle As System.Windows.Forms.Label
+    Friend WithEvents btnDELIVMenu As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVPreview As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVPrint As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVInputQty As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVSelParts As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVSelDate As System.Windows.Forms.Button
+    Friend WithEvents lblDELIVSHIP As System.Windows.Forms.Label
+    Friend WithEvents pnlHISTORY As System.Windows.Forms.Panel
+    Friend WithEvents lblHISTORYPeriodTo As System.Windows.Forms.Label
+    Friend WithEvents lblHISTORYPeriodFrom As System.Windows.Forms.Label
+    Friend WithEvents lblHISTORYPeriodSepa_STP As System.Windows.Forms.Label
+    Friend WithEvents btnHISTORYPeriod As System.Windows.Forms.Button
+    Friend WithEvents lblHISTORYTitle As System.Windows.Forms.Label
+    Friend WithEvents btnHISTORYMenu As System.Windows.Forms.Button
+    Friend WithEvents btnHISTORYPreview As System.Windows.Forms.Button
+    Friend WithEvents btnHISTORYPrint As System.Windows.Forms.Button
+    Friend WithEvents btnHISTORYFilter As System.Windows.Forms.Button
+    Friend WithEvents btnHISTORYSearch As System.Windows.Forms.Button
+    Friend WithEvents lblHISTORYSHIP As System.Windows.Forms.Label
+    Friend WithEvents glpHISTORYView As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlHISTORYView As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents optHISTORYCsmd As System.Windows.Forms.RadioButton
+    Friend WithEvents optHISTORYReqs As System.Windows.Forms.RadioButton
+    Friend WithEvents optHISTORYDeliv As System.Windows.Forms.RadioButton
+    Friend WithEvents txtlREQSAssessBy As System.Windows.Forms.Label
+    Friend WithEvents txtlREQSMadeBy As System.Windows.Forms.Label
+    Friend WithEvents txtlREQSAssessOn As System.Windows.Forms.Label
+    Friend WithEvents txtlREQSMadeOn As System.Windows.Forms.Label
+End Class

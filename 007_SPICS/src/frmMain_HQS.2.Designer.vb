@@ -1,0 +1,56 @@
+Partial Class frmMain_HQS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnPartsSerch As Button
+    Friend WithEvents btnPartsDetail As Button
+    Friend WithEvents btnPartsConfirm As Button
+    Friend WithEvents lblPartsConfirm As Label
+    Friend WithEvents lblPartsSHIP As Label
+    Friend WithEvents grpPartsView As GroupBox
+    Friend WithEvents pnlPartsView As FlowLayoutPanel
+    Friend WithEvents optPartsAll As RadioButton
+    Friend WithEvents optPartsST As RadioButton
+    Friend WithEvents optPartsUndlv As RadioButton
+    Friend WithEvents sprParts As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprParts_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents pnlHISTORY As Panel
+    Friend WithEvents lblHISTORYPeriodTo As Label
+    Friend WithEvents lblHISTORYPeriodFrom As Label
+    Friend WithEvents lblHISTORYPeriodSepa_STP As Label
+    Friend WithEvents btnHISTORYPeriod As Button
+    Friend WithEvents lblHISTORYTitle As Label
+    Friend WithEvents btnHISTORYMenu As Button
+    Friend WithEvents btnHISTORYPreview As Button
+    Friend WithEvents btnHISTORYPrint As Button
+    Friend WithEvents btnHISTORYFilter As Button
+    Friend WithEvents btnHISTORYSearch As Button
+    Friend WithEvents lblHISTORYSHIP As Label
+    Friend WithEvents glpHISTORYView As GroupBox
+    Friend WithEvents pnlHISTORYView As FlowLayoutPanel
+    Friend WithEvents optHISTORYCsmd As RadioButton
+    Friend WithEvents optHISTORYReqs As RadioButton
+    Friend WithEvents optHISTORYDeliv As RadioButton
+    Friend WithEvents pnlARPT As Panel
+    Friend WithEvents btnARPTDetail As Button
+    Friend WithEvents lbltARPTMadeBy As Label
+    Friend WithEvents lbltARPTMadeOn As Label
+    Friend WithEvents lblARPTMadeBy As Label
+    Friend WithEvents lblARPTMadeOn As Label
+    Friend WithEvents lblARPTPeriodTo As Label
+    Friend WithEvents lblARPTPeriodFrom As Label
+    Friend WithEvents lblARPTPeriodSepa As Label
+    Friend WithEvents btnARPTPeriod As Button
+    Friend WithEvents lblARPTTitle As Label
+    Friend WithEvents btnARPTMenu As Button
+    Friend WithEvents btnARPTPreview As Button
+    Friend WithEvents btnARPTPrint As Button
+    Friend WithEvents btnARPTFilter As Button
+    Friend WithEvents btnARPTSearch As Button
+    Friend WithEvents lblARPTSHIP As Label
+    Friend WithEvents pnlARPTGTotal As Panel
+    Friend WithEvents lblARPTGTotal As Label
+    Friend WithEvents lbltARPTGTotal As Label
+    Friend WithEvents pnlMaster As Panel
+    Friend WithEvents btnDetail As Button
+    Friend WithEvents lblMASTERTitle As Label
+End Class

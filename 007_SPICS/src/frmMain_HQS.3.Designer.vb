@@ -1,0 +1,53 @@
+Partial Class frmMain_HQS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnMasterMenu As System.Windows.Forms.Button
+    Friend WithEvents btnMasterPreview As System.Windows.Forms.Button
+    Friend WithEvents btnMasterPrint As System.Windows.Forms.Button
+    Friend WithEvents btnMasterDelete As System.Windows.Forms.Button
+    Friend WithEvents btnMasterAppend As System.Windows.Forms.Button
+    Friend WithEvents btnMasterModify As System.Windows.Forms.Button
+    Friend WithEvents lblMasterSHIP As System.Windows.Forms.Label
+    Friend WithEvents tabMasterList As System.Windows.Forms.TabControl
+    Friend WithEvents tabEquip As System.Windows.Forms.TabPage
+    Friend WithEvents sprMasterEquip As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprMasterEquip_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents tabStore As System.Windows.Forms.TabPage
+    Friend WithEvents sprMasterStore As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprMasterStore_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents TabSupplier As System.Windows.Forms.TabPage
+    Friend WithEvents pnlDELIV As System.Windows.Forms.Panel
+    Friend WithEvents dtptDELIVDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtlDELIVMadeBy As System.Windows.Forms.Label
+    Friend WithEvents txtlDELIVMadeOn As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVMadeBy As System.Windows.Forms.Label
+    Friend WithEvents txtDELIVPort As System.Windows.Forms.TextBox
+    Friend WithEvents lblDELIVMadeOn As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVPort As System.Windows.Forms.Label
+    Friend WithEvents dtpDELIVDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblDELIVDate As System.Windows.Forms.Label
+    Friend WithEvents lblDELIVTitle As System.Windows.Forms.Label
+    Friend WithEvents btnDELIVMenu As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVPreview As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVPrint As System.Windows.Forms.Button
+    Friend WithEvents btnDELIVSelDate As System.Windows.Forms.Button
+    Friend WithEvents lblDELIVSHIP As System.Windows.Forms.Label
+    Friend WithEvents sprDELIV As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprDELIV_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents sprMasterSupplier As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprMasterSupplier_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents btnHistoryDetail As Button
+    Friend WithEvents btnDELIVDetail As Button
+    Friend WithEvents OpenFileDialog As OpenFileDialog
+    Friend WithEvents SaveFileDialog As SaveFileDialog
+    Friend WithEvents txtlREQSAssessBy As Label
+    Friend WithEvents txtlREQSAssessOn As Label
+    Friend WithEvents lblREQSAssessBy As Label
+    Friend WithEvents lblREQSAssessOn As Label
+    Friend WithEvents lblDELIVRequisitionNo As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents lblHISTORYGTotal As Label
+    Friend WithEvents lbltHISTORYGTotal As Label
+    Public WithEvents btnUpload As Button
+    Friend WithEvents cmbDELIVREQSNo As System.Windows.Forms.ComboBox
+End Class

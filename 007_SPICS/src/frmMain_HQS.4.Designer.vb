@@ -1,0 +1,51 @@
+Partial Class frmMain_HQS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnORDERComplete As System.Windows.Forms.Button
+    Public WithEvents btnCSVOut As System.Windows.Forms.Button
+    Friend WithEvents lblGotoMARS As System.Windows.Forms.Label
+    Friend WithEvents FolderBrowserDialog As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents lblSHIPView As System.Windows.Forms.Label
+    Friend WithEvents rbtnSHIPdisp1 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnSHIPdisp2 As System.Windows.Forms.RadioButton
+    Friend WithEvents btnSHIPSERV As System.Windows.Forms.Button
+    Friend WithEvents btnMasterExcel As System.Windows.Forms.Button
+    Friend WithEvents btnExcel As System.Windows.Forms.Button
+    Friend WithEvents btnHISTORYExcel As System.Windows.Forms.Button
+    Friend WithEvents btnAddTemp As System.Windows.Forms.Button
+    Friend WithEvents btnMasterSelect As System.Windows.Forms.Button
+    Friend WithEvents lblAddOParts As System.Windows.Forms.Label
+    Friend WithEvents btnPartsDelete As System.Windows.Forms.Button
+    Friend WithEvents btnPartsAppend As System.Windows.Forms.Button
+    Friend WithEvents chkHQSAdding As System.Windows.Forms.CheckBox
+    Friend WithEvents tabIHM As System.Windows.Forms.TabPage
+    Friend WithEvents pnlIHM As System.Windows.Forms.Panel
+    Friend WithEvents btnIHMFilter As System.Windows.Forms.Button
+    Friend WithEvents lblIHMSHIP As System.Windows.Forms.Label
+    Friend WithEvents lblIHMtitle As System.Windows.Forms.Label
+    Friend WithEvents btnIHMDPD As System.Windows.Forms.Button
+    Friend WithEvents optIHMPartⅢ_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optIHMPartⅠ_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optIHMPartⅡ_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optIHMPartⅢ_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optIHMPartⅢ_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optIHMPartⅢ_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents lblIHMPartⅠ As System.Windows.Forms.Label
+    Friend WithEvents lblIHMPartⅡ As System.Windows.Forms.Label
+    Friend WithEvents lblIHMPartⅢ As System.Windows.Forms.Label
+    Friend WithEvents btnIHMExcel As System.Windows.Forms.Button
+    Friend WithEvents btnIHMMenu As System.Windows.Forms.Button
+    Friend WithEvents btnIHMPreview As System.Windows.Forms.Button
+    Friend WithEvents btnIHMPrint As System.Windows.Forms.Button
+    Friend WithEvents optIHMPartⅠ_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optIHMPartⅠ_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents sprIHM As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprIHM_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents txtOrderNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblOrderNo As System.Windows.Forms.Label
+    Friend WithEvents cmbDELIVOrderNo As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDELIVOrderNo As System.Windows.Forms.Label
+    Friend WithEvents sprORDERQuotation As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprORDERQuotation_Sheet1 As FarPoint.Win.Spread.SheetView
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmPartsDetail
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblDBSIZE As System.Windows.Forms.Label
+    Friend WithEvents sprHistory As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents sprHistory_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents pnlBot As System.Windows.Forms.Panel
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnAppend As System.Windows.Forms.Button
+    Friend WithEvents btnModify As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnPrevious As System.Windows.Forms.Button
+    Friend WithEvents pnlDetail As System.Windows.Forms.Panel
+    Friend WithEvents lblAppFlag As System.Windows.Forms.Label
+    Friend WithEvents txtAppFlag As System.Windows.Forms.TextBox
+    Friend WithEvents lblCurrency As System.Windows.Forms.Label
+    Friend WithEvents txtRemarks As System.Windows.Forms.TextBox
+    Friend WithEvents lblRemarks As System.Windows.Forms.Label
+    Friend WithEvents txtUnitPrice As System.Windows.Forms.TextBox
+    Friend WithEvents lblUnitPrice As System.Windows.Forms.Label
+    Friend WithEvents lbltStore As System.Windows.Forms.Label
+    Friend WithEvents txtStoreCode2 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbStore As System.Windows.Forms.ComboBox
+    Friend WithEvents lblStore As System.Windows.Forms.Label
+    Friend WithEvents txtREQD As System.Windows.Forms.TextBox
+    Friend WithEvents lblREQD As System.Windows.Forms.Label
+    Friend WithEvents txtONODR As System.Windows.Forms.TextBox
+    Friend WithEvents lblONODR As System.Windows.Forms.Label
+    Friend WithEvents txtONHND As System.Windows.Forms.TextBox
+    Friend WithEvents lblONHND As System.Windows.Forms.Label
+    Friend WithEvents txtSTD As System.Windows.Forms.TextBox
+    Friend WithEvents lblSTD As System.Windows.Forms.Label
+    Friend WithEvents txtWork As System.Windows.Forms.TextBox
+    Friend WithEvents lblWork As System.Windows.Forms.Label
+    Friend WithEvents txtItemCode As System.Windows.Forms.TextBox
+    Friend WithEvents lblItemCode As System.Windows.Forms.Label
+    Friend WithEvents cmbTMSA3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTMSA2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTMSA1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTMSA As System.Windows.Forms.Label
+    Friend WithEvents lblUnit As System.Windows.Forms.Label
+    Friend WithEvents txtDrawingNo2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDrawingNo1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblDrawingNo As System.Windows.Forms.Label
+    Friend WithEvents txtMFGCode As System.Windows.Forms.TextBox
+End Class
