@@ -1,0 +1,2 @@
+// The test projects reach the parts' internal classes.
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SPICS.Tests.CS")]

@@ -1,0 +1,2 @@
+' The test projects reach the parts' Friend modules and classes.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SPICS.Tests.VB")>
