@@ -1,0 +1,28 @@
+#!/usr/bin/env bash
+# Starts one program under Mono: launcher | dbconv | hqs | ship (see README.md).
+set -euo pipefail
+cd "$(dirname "$0")"
+root=$(pwd)
+[ -f 007_SPICS/src/bin/Release/SPICS.exe ] || bash build.sh >/dev/null
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  export DISPLAY=:99; sleep 1
+fi
+export MONO_IOMAP=all
+case "${1:-}" in
+  launcher)
+    cd 001_LauncherSPICS/src/bin/Release && exec mono Launcher_SPICS.exe ;;
+  dbconv)
+    inst=${2:-$root/run/install}; mkdir -p "$inst"
+    cp -n 007_SPICS/db/DALTETEC/SPICSC.ini "$inst/" 2>/dev/null || true
+    cd 003_DBConvSPICS/src/bin/Release && exec mono DBConvSPICS.exe "\"$inst\",\"$(pwd)\"" ;;
+  hqs)
+    sh 007_SPICS/db/setup-mariadb.sh >/dev/null
+    cd 007_SPICS/src/bin/Release && cp "$root/007_SPICS/db/HQS/SPICSC.ini" . && exec mono SPICS.exe ;;
+  ship)
+    sh stubs/SampleCompany/load-sqlite.sh /var/lib/spics/DALTETEC >/dev/null
+    mkdir -p run/ship && cp -r 007_SPICS/src/bin/Release/. run/ship/
+    cp 007_SPICS/db/DALTETEC/SPICSC.ini run/ship/
+    cd run/ship && exec mono SPICS.exe ;;
+  *) echo "usage: bash run.sh launcher|dbconv|hqs|ship" >&2; exit 2 ;;
+esac
