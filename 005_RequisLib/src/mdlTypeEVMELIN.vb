@@ -461,6 +461,8 @@ Case3At3:
                             ' After a full page of 20 items tIdx is 16 + 20 * 2 = 56. Adding 4
                             ' lands on 60 (MaxRcnt), the first row of the next page.
                             tIdx += 4 ' The Word Data Only(Not Export)
+                            ' Steps back so that the continuation page starts with this item.
+                            f_req_h -= 1
                             t_Case = 1
                         Case Else
                             t_Case = 6
@@ -517,7 +519,6 @@ L1:
                     t_CountH += 1
                     w_NotCnt += 1
                     If t_CountH >= MaxPcnt Then
-                        f_req_h += 1
                         t_Case = 5
                         Exit While
                     End If

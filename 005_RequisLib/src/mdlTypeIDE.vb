@@ -920,7 +920,7 @@ Module mdlTypeIDE
         '　　１日　元日                改正後　毎年１月１日
         '　　第２月曜日　成人の日      改正後　毎年１月第２月曜日
         Dim ivCntDayP1 As Short = HappyMonday(base, 2)
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = 1 Then
           '日曜日対応確認
           ivCntSun = 2
@@ -934,7 +934,7 @@ Module mdlTypeIDE
         End If
       Case 2 '２月
         '　　１１日　建国記念の日      改正後　毎年２月１１日
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = 11 Then
           '日曜日対応確認
           ivCntSun = 2
@@ -945,7 +945,7 @@ Module mdlTypeIDE
       Case 3 '３月
         '　　２０日 or ２１日　春分の日　制定時期　１９４８年
         Dim ivCntDayP1 As Integer = Int(20.834 + 0.242194 * (Year(base) - 1980)) - Int((Year(base) - 1980) / 4)
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = ivCntDayP1 Then
           ivCntSun = 2
         ElseIf chk = ivCntDayP1 + 1 Then
@@ -954,7 +954,7 @@ Module mdlTypeIDE
         End If
       Case 4 '４月
         '　　２９日　昭和の日          2007年～
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = 29 Then
           ivCntSun = 2
         ElseIf chk = 30 Then
@@ -965,7 +965,7 @@ Module mdlTypeIDE
         '　　４日　みどりの日national holiday       制定時期　１９８９年
         '　　５日　こどもの日national holiday       制定時期　１９４８年
         '　　６日　振替休日             制定時期　１９７３年
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = 3 Or chk = 5 Then
           ivCntSun = 2
         ElseIf chk = 4 Then
@@ -981,7 +981,7 @@ Module mdlTypeIDE
       Case 7 '7月
         '第3月曜日　　海の日          改正後　毎年7月第3月曜日
         Dim ivCntDayP As Short = HappyMonday(base, 3)
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = ivCntDayP Then
           '日曜日対応確認
           ivCntSun = 2
@@ -993,7 +993,7 @@ Module mdlTypeIDE
       Case 8 '8月
         '　　11日　山の日                      改正後　毎年8月11日　制定時期　2016年
         If Year(base) >= 2016 Then
-          chk = Day(base)
+          chk = DateAndTime.Day(base)
           If chk = 11 Then
             '日曜日対応確認
             ivCntSun = 2
@@ -1008,7 +1008,7 @@ Module mdlTypeIDE
         ' gives September 22.
         Dim ivCntDayP1 As Integer = Int(23.2488 + 0.242194 * (Year(base) - 1980)) - Int((Year(base) - 1980) / 4)
         Dim ivCntDayP As Short = HappyMonday(base, 3)
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
 
         If chk = ivCntDayP Then
           ivCntSun = 2
@@ -1027,7 +1027,7 @@ Module mdlTypeIDE
       Case 10 '10月
         '　　第2月曜日　体育の日      改正後　毎年10月第2月曜日
         Dim ivCntDayP As Short = HappyMonday(base, 2)
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = ivCntDayP Then
           ivCntSun = 2
           '月曜対応あり
@@ -1038,7 +1038,7 @@ Module mdlTypeIDE
         '　　4日　振替休日            制定時期　1973年
         '　　23日　勤労感謝の日      制定時期　1948年
         '　　24日　振替休日          制定時期　1973年
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = 3 Then
           ivCntSun = 2
         ElseIf chk = 4 Then
@@ -1051,7 +1051,7 @@ Module mdlTypeIDE
       Case 12
         '　　23日　天皇誕生日        制定時期　1948年
         '　　24日　振替休日            制定時期　1973年
-        chk = Day(base)
+        chk = DateAndTime.Day(base)
         If chk = 23 Then
           ivCntSun = 2
         ElseIf chk = 24 Then
