@@ -24,7 +24,7 @@ namespace FarPoint.Win.Spread
         }
         public bool OpenExcel(Stream stream) => OpenExcel(stream, ExcelOpenFlags.NoFlagsSet);
 
-        /// <summary>Reads every sheet of the workbook: values, formulas, widths, heights, hidden rows/columns, merged cells, fonts, alignment, locks.</summary>
+        /// <summary>Reads every sheet of the workbook: values, formulas, widths, heights, hidden rows/columns, merged cells, fonts, alignment, locks, text ("@") format.</summary>
         public bool OpenExcel(Stream stream, ExcelOpenFlags flags)
         {
             IWorkbook wb;
@@ -95,6 +95,7 @@ namespace FarPoint.Win.Spread
                         d.VAlign = st.VerticalAlignment == VerticalAlignment.Center ? CellVerticalAlignment.Center
                                  : st.VerticalAlignment == VerticalAlignment.Top ? CellVerticalAlignment.Top : (CellVerticalAlignment?)null;
                         if (xs.Protect) d.Locked = st.IsLocked;
+                        if (st.GetDataFormatString() == "@") d.CellType = new FarPoint.Win.Spread.CellType.TextCellType();   // Excel's text format
                     }
                 }
             }
@@ -133,7 +134,7 @@ namespace FarPoint.Win.Spread
             {
                 bool xlsx = stream is FileStream f && f.Name.EndsWith(".xlsx", StringComparison.OrdinalIgnoreCase);
                 var wb = book ?? (xlsx ? (IWorkbook)new XSSFWorkbook() : new HSSFWorkbook());
-                var styles = new HashSet<ICellStyle>();
+                var styles = new HashSet<ICellStyle>(SameStyle.Instance);   // NPOI's styles compare by value: a template's copy must not pass
                 for (short i = 0; i < wb.NumCellStyles; i++) styles.Add(wb.GetCellStyleAt(i));
                 while (wb.NumberOfSheets > Sheets.Count) wb.RemoveSheetAt(wb.NumberOfSheets - 1);
                 for (int i = 0; i < Sheets.Count; i++)
@@ -152,6 +153,13 @@ namespace FarPoint.Win.Spread
                 System.Diagnostics.Trace.WriteLine("SaveExcel: " + ex);
                 return false;
             }
+        }
+
+        sealed class SameStyle : IEqualityComparer<ICellStyle>
+        {
+            public static readonly SameStyle Instance = new SameStyle();
+            public bool Equals(ICellStyle a, ICellStyle b) => ReferenceEquals(a, b);
+            public int GetHashCode(ICellStyle st) => System.Runtime.CompilerServices.RuntimeHelpers.GetHashCode(st);
         }
 
         static string SafeName(string n, int i)

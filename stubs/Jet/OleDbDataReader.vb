@@ -1,6 +1,8 @@
 ' Stand-in for the Jet engine (Access .mdb through OleDb): a .mdb file is an SQLite database (Mono.Data.Sqlite).
 ' OleDbDataReader reads SQLite rows as Jet gives them: by the column's Jet type (LONG/COUNTER as Integer, YESNO as
 ' Boolean, DATETIME as Date from the stored text, MEMO/TEXT as String), columns found by name without case.
+' All rows are read when the command runs and the SQLite statement is let go at once: an open SQLite read keeps
+' a snapshot that stops its connection writing after another connection has committed (WAL), which Jet allows.
 Imports System.Data.Common
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -10,30 +12,88 @@ Namespace Global.System.Data.OleDb
     Friend NotInheritable Class OleDbDataReader
         Inherits DbDataReader
 
-        Private ReadOnly _inner As DbDataReader
+        ''' <summary>One result of the statement: column names, declared types, field types and rows as SQLite gave them.</summary>
+        Private NotInheritable Class Result
+            Friend Names, Declared, Kinds As String()
+            Friend Types As Type()
+            Friend ReadOnly Rows As New List(Of Object())
+        End Class
+
+        Private ReadOnly _results As New List(Of Result)
+        Private _set As Integer
+        Private _row As Integer = -1
+        Private _closed As Boolean
+        Private _records As Integer
         Private ReadOnly _closeConn As OleDbConnection
-        Private ReadOnly _command As IDisposable
         Private ReadOnly _owner As OleDbConnection
-        Private _kinds As String()
         Private Shared ReadOnly StoredDate As New Regex("^\d{4}/\d{2}/\d{2} \d{2}:\d{2}:\d{2}$")
 
         Friend Sub New(ByVal inner As DbDataReader, ByVal closeConn As OleDbConnection, Optional ByVal command As IDisposable = Nothing, Optional ByVal owner As OleDbConnection = Nothing)
-            _inner = inner
             _closeConn = closeConn
-            _command = command
             _owner = owner
+            Try
+                Do
+                    _results.Add(Load(inner))
+                Loop While inner.NextResult()
+                _records = inner.RecordsAffected
+            Finally
+                inner.Close()
+                If command IsNot Nothing Then command.Dispose()
+            End Try
             If owner IsNot Nothing Then owner.OpenReaders.Add(Me)
         End Sub
 
+        Private Shared Function Load(ByVal inner As DbDataReader) As Result
+            Dim n = inner.FieldCount
+            Dim res As New Result With {.Names = New String(n - 1) {}, .Declared = New String(n - 1) {}, .Kinds = New String(n - 1) {}, .Types = New Type(n - 1) {}}
+            For c = 0 To n - 1
+                res.Names(c) = inner.GetName(c)
+                res.Declared(c) = inner.GetDataTypeName(c)
+                res.Kinds(c) = If(TypeOf inner Is SqliteDataReader, KindOf(res.Declared(c)), "")
+            Next
+            Dim first = True
+            Do
+                Dim more = n > 0 AndAlso inner.Read()
+                If first Then
+                    ' SQLite gives an undeclared column the type of the first row's value
+                    For c = 0 To n - 1 : res.Types(c) = inner.GetFieldType(c) : Next
+                    first = False
+                End If
+                If Not more Then Exit Do
+                Dim row(n - 1) As Object
+                For c = 0 To n - 1
+                    If inner.IsDBNull(c) Then
+                        row(c) = DBNull.Value
+                    ElseIf res.Kinds(c) = "D" Then
+                        Try
+                            row(c) = inner.GetString(c)
+                        Catch ex As InvalidCastException
+                            row(c) = inner.GetValue(c)
+                        End Try
+                    Else
+                        row(c) = inner.GetValue(c)
+                    End If
+                Next
+                res.Rows.Add(row)
+            Loop
+            Return res
+        End Function
+
+        Private ReadOnly Property Current As Result
+            Get
+                Return _results(_set)
+            End Get
+        End Property
+
+        ''' <summary>The stored value of the current row's column.</summary>
+        Private Function Raw(ByVal i As Integer) As Object
+            If _closed OrElse _row < 0 OrElse _row >= Current.Rows.Count Then Throw New InvalidOperationException("No data exists for the row/column.")
+            Return Current.Rows(_row)(i)
+        End Function
+
         ''' <summary>I=Integer S=Short Y=Byte B=Boolean D=Date F=Double R=Single M=Decimal T=String, ""=no Jet type.</summary>
         Private Function Kind(ByVal i As Integer) As String
-            If _kinds Is Nothing Then
-                ReDim _kinds(_inner.FieldCount - 1)
-                For c = 0 To _kinds.Length - 1
-                    _kinds(c) = If(TypeOf _inner Is SqliteDataReader, KindOf(_inner.GetDataTypeName(c)), "")
-                Next
-            End If
-            Return _kinds(i)
+            Return Current.Kinds(i)
         End Function
 
         Friend Shared Function KindOf(ByVal declared As String) As String
@@ -61,26 +121,20 @@ Namespace Global.System.Data.OleDb
         Public Overrides Function GetFieldType(ByVal ordinal As Integer) As Type
             Dim k = Kind(ordinal)
             If k <> "" Then Return KindTypes(k)
-            Dim t = _inner.GetFieldType(ordinal)
+            Dim t = Current.Types(ordinal)
             Return If(t Is GetType(Long), GetType(Integer), t)
         End Function
 
         Public Overrides Function GetValue(ByVal ordinal As Integer) As Object
-            If _inner.IsDBNull(ordinal) Then Return DBNull.Value
+            Dim v = Raw(ordinal)
+            If TypeOf v Is DBNull Then Return DBNull.Value
             Dim k = Kind(ordinal)
-            Dim v As Object
             If k = "D" Then
-                Try
-                    v = _inner.GetString(ordinal)
-                Catch ex As InvalidCastException
-                    v = _inner.GetValue(ordinal)
-                End Try
                 Dim d As DateTime
                 If TypeOf v Is String AndAlso JetSql.ParseDate(CStr(v), d) Then Return d
                 If TypeOf v Is String AndAlso CStr(v).Trim() = "" Then Return DBNull.Value
                 Return v
             End If
-            v = _inner.GetValue(ordinal)
             Try
                 Select Case k
                     Case "I" : Return Convert.ToInt32(v)
@@ -112,10 +166,10 @@ Namespace Global.System.Data.OleDb
 
         Public Overrides Function GetOrdinal(ByVal name As String) As Integer
             For i = 0 To FieldCount - 1
-                If _inner.GetName(i) = name Then Return i
+                If Current.Names(i) = name Then Return i
             Next
             For i = 0 To FieldCount - 1
-                If String.Equals(_inner.GetName(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
+                If String.Equals(Current.Names(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
             Next
             Throw New IndexOutOfRangeException(name)
         End Function
@@ -133,15 +187,15 @@ Namespace Global.System.Data.OleDb
         End Property
 
         Public Overrides Function GetName(ByVal ordinal As Integer) As String
-            Return _inner.GetName(ordinal)
+            Return Current.Names(ordinal)
         End Function
 
         Public Overrides Function GetDataTypeName(ByVal ordinal As Integer) As String
-            Return _inner.GetDataTypeName(ordinal)
+            Return Current.Declared(ordinal)
         End Function
 
         Public Overrides Function IsDBNull(ByVal ordinal As Integer) As Boolean
-            Return _inner.IsDBNull(ordinal)
+            Return TypeOf Raw(ordinal) Is DBNull
         End Function
 
         Public Overrides Function GetBoolean(ByVal ordinal As Integer) As Boolean
@@ -153,7 +207,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Overrides Function GetBytes(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer As Byte(), ByVal bufferOffset As Integer, ByVal length As Integer) As Long
-            Return _inner.GetBytes(ordinal, dataOffset, buffer, bufferOffset, length)
+            Return Copy(CType(Raw(ordinal), Byte()), dataOffset, buffer, bufferOffset, length)
         End Function
 
         Public Overrides Function GetChar(ByVal ordinal As Integer) As Char
@@ -161,7 +215,14 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Overrides Function GetChars(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer As Char(), ByVal bufferOffset As Integer, ByVal length As Integer) As Long
-            Return _inner.GetChars(ordinal, dataOffset, buffer, bufferOffset, length)
+            Return Copy(GetString(ordinal).ToCharArray(), dataOffset, buffer, bufferOffset, length)
+        End Function
+
+        Private Shared Function Copy(Of T)(ByVal data As T(), ByVal dataOffset As Long, ByVal buffer As T(), ByVal bufferOffset As Integer, ByVal length As Integer) As Long
+            If buffer Is Nothing Then Return data.Length
+            Dim n = CInt(Math.Max(0, Math.Min(length, data.Length - dataOffset)))
+            If n > 0 Then Array.Copy(data, dataOffset, buffer, bufferOffset, n)
+            Return n
         End Function
 
         Public Overrides Function GetDateTime(ByVal ordinal As Integer) As DateTime
@@ -181,7 +242,9 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Overrides Function GetGuid(ByVal ordinal As Integer) As Guid
-            Return _inner.GetGuid(ordinal)
+            Dim v = Raw(ordinal)
+            If TypeOf v Is Guid Then Return CType(v, Guid)
+            Return If(TypeOf v Is Byte(), New Guid(CType(v, Byte())), New Guid(CStr(v)))
         End Function
 
         Public Overrides Function GetInt16(ByVal ordinal As Integer) As Short
@@ -202,54 +265,62 @@ Namespace Global.System.Data.OleDb
 
         Public Overrides ReadOnly Property FieldCount As Integer
             Get
-                Return _inner.FieldCount
+                Return Current.Names.Length
             End Get
         End Property
 
         Public Overrides ReadOnly Property HasRows As Boolean
             Get
-                Return _inner.HasRows
+                Return Current.Rows.Count > 0
             End Get
         End Property
 
         Public Overrides ReadOnly Property IsClosed As Boolean
             Get
-                Return _inner.IsClosed
+                Return _closed
             End Get
         End Property
 
         Public Overrides ReadOnly Property RecordsAffected As Integer
             Get
-                Return _inner.RecordsAffected
+                Return _records
             End Get
         End Property
 
         Public Overrides ReadOnly Property Depth As Integer
             Get
-                Return _inner.Depth
+                Return 0
             End Get
         End Property
 
         Public Overrides Function Read() As Boolean
-            Return _inner.Read()
+            If _closed OrElse _row >= Current.Rows.Count Then Return False
+            _row += 1
+            Return _row < Current.Rows.Count
         End Function
 
         Public Overrides Function NextResult() As Boolean
-            _kinds = Nothing
-            Return _inner.NextResult()
+            If _closed OrElse _set + 1 >= _results.Count Then Return False
+            _set += 1
+            _row = -1
+            Return True
         End Function
 
         Public Overrides Sub Close()
-            If _inner.IsClosed Then Return
-            _inner.Close()
-            ' the SQLite statement is let go with the reader, so that closing the connection frees the file
-            If _command IsNot Nothing Then _command.Dispose()
+            If _closed Then Return
+            _closed = True
             If _owner IsNot Nothing Then _owner.OpenReaders.Remove(Me)
             If _closeConn IsNot Nothing Then _closeConn.Close()
         End Sub
 
         Public Overrides Function GetSchemaTable() As DataTable
-            Return _inner.GetSchemaTable()
+            Dim dt As New DataTable("SchemaTable")
+            dt.Columns.Add("ColumnName", GetType(String))
+            dt.Columns.Add("ColumnOrdinal", GetType(Integer))
+            dt.Columns.Add("DataType", GetType(Type))
+            dt.Columns.Add("AllowDBNull", GetType(Boolean))
+            For i = 0 To FieldCount - 1 : dt.Rows.Add(GetName(i), i, GetFieldType(i), True) : Next
+            Return dt
         End Function
 
         Public Overrides Function GetEnumerator() As IEnumerator
