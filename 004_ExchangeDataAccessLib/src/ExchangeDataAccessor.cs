@@ -28,6 +28,10 @@ namespace ExchangeDataAccessLib
         private string     mImportSuccessStorePath = null;
         private string     mImportFailStorePath = null;
         private const string CMAXS_MAILDB_NAME = "CmaxsMail.db";
+        /// <summary>
+        /// メールDBのパスワード(本社・本船の両方が同じ値で開く。空は暗号化なし)
+        /// </summary>
+        private const string CMAXS_MAILDB_PWD = "";
         #endregion
 
         #region プライベートメソッド
@@ -36,7 +40,8 @@ namespace ExchangeDataAccessLib
         /// </summary>
         private string _MakeConnectionString()
         {
-            return "Filename=" + mDBPath + System.IO.Path.DirectorySeparatorChar + ExchangeDataAccessor.CMAXS_MAILDB_NAME + ";Connection=shared;Password=" + "<DB_PASSWORD>";
+            return "Filename=" + mDBPath + System.IO.Path.DirectorySeparatorChar + ExchangeDataAccessor.CMAXS_MAILDB_NAME + ";Connection=shared" +
+                   (ExchangeDataAccessor.CMAXS_MAILDB_PWD.Length == 0 ? "" : ";Password=" + ExchangeDataAccessor.CMAXS_MAILDB_PWD);
         }
 
         /// <summary>
@@ -1929,8 +1934,9 @@ namespace ExchangeDataAccessLib
                 }
                 col.EnsureIndex(x => x.ID, true);
 
-                // 保存
-                Boolean ret = col.Upsert(aData);
+                // 保存 (Upsert は新規なら true・更新なら false を返すので、結果は保存できたかどうか)
+                col.Upsert(aData);
+                Boolean ret = true;
 
                 _logger.Debug("[TRACE] END : " + MethodBase.GetCurrentMethod().Name);
                 return ret;
