@@ -7,6 +7,16 @@
 -- DEPT_CODE: 'D' deck, 'E' engine. Quantities are DOUBLE, flags BIT.
 -- Same plain form as admax_db.sql (make-templates.sh reads both).
 
+-- Purchase order codes as older versions kept them in the ship database; CreatePO_Master (frmSplash)
+-- counts and moves them into the common database's PO_Master.
+CREATE TABLE IF NOT EXISTS PO_Master (
+  PO_ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  COMPANY_ID INT NOT NULL DEFAULT 1,
+  PO_Master_ID INT NOT NULL DEFAULT 0,
+  PO_Code INT NOT NULL DEFAULT 0,
+  PO_Name VARCHAR(50) NOT NULL DEFAULT ''
+) CHARSET=cp932;
+
 -- Spare parts of each ship and department; ONHND1..ONHND12 hold the stock of the annual reports (Annual_List_No).
 CREATE TABLE IF NOT EXISTS PARTS_Master (
   PARTS_ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

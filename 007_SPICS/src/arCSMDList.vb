@@ -29,7 +29,7 @@ Public Class arCSMDList
         InitializeComponent()
         '
         '日本語対応
-        If glbAppInfo.LANG = E_LANG.JP Then
+        If glbAppInfo.LANG = eLANG.JP Then
             Call setJText(lblCSMDDate, "消費日", True, 0)
             Call setJText(lblMainte, "保守情報", True, 0)
             Call setJText(lblCode, "保守コード", True, 0)
@@ -95,7 +95,7 @@ Public Class arCSMDList
         Me.PageSettings.Margins.Bottom = DataDynamics.ActiveReports.ActiveReport.CmToInch(0.5)
 
         lblPrintDate.Text = "Date : " & DECODE_Date(Now, DTFORMAT.YYYY_MM_DD3)
-        If glbAppInfo.LANG = E_LANG.JP Then
+        If glbAppInfo.LANG = eLANG.JP Then
             lblPrintDate.Text = "日付 : " & DECODE_Date(Now, DTFORMAT.YYYY_MM_DD3)
             Call setJText(lblHeader, "消費リスト", True, 0)
         Else
@@ -141,7 +141,7 @@ Public Class arCSMDList
         Dim spObj As FarPoint.Win.Spread.SheetView = Nothing
         Dim iRow As Long
 
-        If glbAppInfo.SYSMODE = E_SYSMODE.NORMAL Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             spObj = frmCSMDList.sprCSMDList.Sheets(0)
         End If
         arFCnt = 0

@@ -137,7 +137,7 @@ Public Class arImpExpHistory
         Dim objSht As FarPoint.Win.Spread.SheetView = Nothing
         ' Rows are read from the grid on whichever main form matches the system mode, in the order
         ' the grid shows them.
-        If glbAppInfo.SYSMODE = E_SYSMODE.Ship Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             'SBSの場合
             objSht = frmMain_DALTETEC.sprIMPEXPH.Sheets(0)
         Else

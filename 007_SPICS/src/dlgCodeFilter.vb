@@ -174,7 +174,7 @@ Public Class dlgCodeFilter
         strSQL &= "ORDER BY EQUIP_CODE, EQUIP_ID;"
 
         ' This Replace depends on "='E'" appearing only in the DEPT_CODE condition.
-        If (glbAppInfo.INIT_DEPT = eINITDEPT.EQUIP) Then
+        If (glbAppInfo.INIT_DEPT = DepartCode.Dept_D) Then
             strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
         ' コマンドオブジェクトへのSQL設定

@@ -291,7 +291,7 @@ Partial Public Class dlgFilter
 
     Private Sub btnCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCode.Click
 
-
+        dlgCF = New dlgCodeFilter
         dlgCF.ShowDialog(Me)
 
 

@@ -3,7 +3,7 @@ Imports log4net
 Partial Public Class dlgFilter
     Inherits System.Windows.Forms.Form
 
-    Private Shared ReadOnly log As ILog
+    Private Shared ReadOnly log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
     ''' <summary>
     ''' glbSkipEvnt is tested first so that filling the boxes from code leaves the tick boxes as

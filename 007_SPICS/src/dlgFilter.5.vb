@@ -197,7 +197,7 @@ Partial Public Class dlgFilter
         End If
         If chkIHMPart.Checked Then
             If Me.cmbIHMPart.Text <> "" Then
-                If glbAppInfo.SYSMODE = SHIP.SYSTEM_MODE.DALTETEC Then
+                If glbAppInfo.SYSMODE = SystemMode.SP Then
                     selectedTab = frmMain_DALTETEC.tabMain.SelectedTab.Name
                     'もしIHMタブ時だったら専用の変数に
                     If selectedTab = S_Tab.IHM Then
@@ -217,7 +217,7 @@ Partial Public Class dlgFilter
                     End If
                 End If
             Else
-                If glbAppInfo.SYSMODE = SHIP.SYSTEM_MODE.DALTETEC Then
+                If glbAppInfo.SYSMODE = SystemMode.SP Then
                     selectedTab = frmMain_DALTETEC.tabMain.SelectedTab.Name
                     '全件の変数に
                     If selectedTab = S_Tab.IHM Then
@@ -325,7 +325,7 @@ Partial Public Class dlgFilter
         If glbFilter.StrWhere <> "" Then glbFilter.StrWhere = glbFilter.StrWhere.Substring(5)
 
         '期間内消費数量を求めるときはクエリにparts_master.をつけたSQL文を作りFILTER文に渡す
-        If (glbAppInfo.SYSMODE = SHIP.SYSTEM_MODE.DALTETEC AndAlso frmMain_DALTETEC.tabMain.SelectedTab.Name = S_Tab.REQS AndAlso frmMain_DALTETEC.optREQSCSMD.Checked = True) Then
+        If (glbAppInfo.SYSMODE = SystemMode.SP AndAlso frmMain_DALTETEC.tabMain.SelectedTab.Name = S_Tab.REQS AndAlso frmMain_DALTETEC.optREQSCSMD.Checked = True) Then
             ' On the requisition tab with the consumed option selected, the placeholder becomes
             ' Parts_Master. instead of being dropped. Columns written without %. stay unqualified.
             glbFilter.StrWhere = Replace(glbFilter.StrWhere, "%.", "Parts_Master.")

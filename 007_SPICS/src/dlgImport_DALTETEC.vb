@@ -8,7 +8,7 @@ Partial Public Class dlgImport_DALTETEC
     ''' log4net Logger
     ''' </summary>
     ''' <remarks></remarks>
-    Private Shared ReadOnly log As log4net.ILog
+    Private Shared ReadOnly log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
     ''' <summary>
     ''' Returns True only when the import file has orders, order history and assessed orders for the

@@ -7,7 +7,7 @@ Imports FarPoint.Win.Spread.CellType
 Partial Public Class dlgImport_HQS
     Inherits System.Windows.Forms.Form
 
-    Private Shared ReadOnly log As log4net.ILog
+    Private Shared ReadOnly log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
 #Region " Private Functions and Subs "
 

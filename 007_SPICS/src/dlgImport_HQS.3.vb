@@ -52,7 +52,7 @@ Partial Public Class dlgImport_HQS
                                     l_sSQL &= "NULL"
                                 Else
                                     ' MSAccessンハイれる
-                                    If glbAppInfo.DB_TYPE = DB_TYPE.ACCESS Then
+                                    If glbAppInfo.DB_TYPE = DB_TYPEs.ACCESS Then
                                         l_sSQL &= "#" & Format(p_drS.GetValue(l_iCNT), "yyyy/MM/dd HH:mm:ss") & "#"
                                     Else
                                         l_sSQL &= "'" & Format(p_drS.GetValue(l_iCNT), "yyyy/MM/dd HH:mm:ss") & "'"
@@ -88,7 +88,7 @@ Partial Public Class dlgImport_HQS
                                             l_sSQL &= "NULL"
                                         Else
                                             ' MSAccessンハイれる
-                                            If glbAppInfo.DB_TYPE = DB_TYPE.ACCESS Then
+                                            If glbAppInfo.DB_TYPE = DB_TYPEs.ACCESS Then
                                                 l_sSQL &= "#" & Format(p_drS.GetValue(l_iCNT), "yyyy/MM/dd HH:mm:ss") & "#"
                                             Else
                                                 l_sSQL &= "'" & Format(p_drS.GetValue(l_iCNT), "yyyy/MM/dd HH:mm:ss") & "'"

@@ -26,7 +26,7 @@ Partial Public Class dlgImport_HQS
                             "CBOX_01", "CBOX_02", "CBOX_03", "CBOX_04", "CBOX_05", "CBOX_06", "CBOX_07", "CBOX_08", "CBOX_09", "CBOX_10"
                         Continue For
                     Case "MIN"
-                        If glbAppInfo.DB_TYPE() = 0 Then
+                        If glbAppInfo.DB_TYPE = 0 Then
                             v = v & "[" & iFld & "]"
                         Else
                             v = v & iFld
@@ -82,7 +82,7 @@ Partial Public Class dlgImport_HQS
                         Continue For
                     Case Else
                         If iFld.ToUpper() = "MIN" Then
-                            If glbAppInfo.DB_TYPE() = 0 Then
+                            If glbAppInfo.DB_TYPE = 0 Then
                                 v = v & "[" & iFld & "]="
                             Else
                                 v = v & iFld & "="
@@ -110,7 +110,7 @@ Partial Public Class dlgImport_HQS
             v = v.Substring(0, v.Length - 2)
             v = v & " WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E'"
             v = v & " AND " & p_idxF & "=" & p_drS.Item(p_idxF) & ";"
-            If glbAppInfo.INIT_DEPT() = 0 Then
+            If glbAppInfo.INIT_DEPT = 0 Then
                 v = Replace(v, "='E'", "<>'E'")
             End If
         End If

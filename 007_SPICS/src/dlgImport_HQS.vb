@@ -474,7 +474,7 @@ PartsMaster_Import:
                     rdCMN = setDataReader(cmCMN)
 
                     '                    システムで更新されていれば、このレコードのインポートは行わない
-                    Datasql = makeExecuteSQLForPARTS(rdMDB, rdCMN, "PARTS_Master", "PARTS_ID", "PARTS_Master_ID", True)
+                    Datasql = mekeExecuteSQL(rdMDB, rdCMN, "PARTS_Master", "PARTS_ID", "PARTS_Master_ID", True)
 
                     closeDataReader(rdCMN)
 

@@ -125,7 +125,7 @@ Public Class dlgOption
         End Select
 
         'Order Notification
-        If glbAppInfo.SYSMODE = NASHIPS Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             Me.grpOrderNotification.Visible = False
         Else
             ' A blank key is written as "0" before it is read, so CInt always gets a number. The
@@ -139,7 +139,7 @@ Public Class dlgOption
 
 
         'Currency
-        If glbAppInfo.SYSMODE = NASHIPS Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             Me.GrpCurrency.Visible = False
         Else
             Me.txtCurrency.Text = GetCurrencyCode()
@@ -155,7 +155,7 @@ Public Class dlgOption
         'Email function
         Me.grpEmail.Visible = False
 
-        If glbAppInfo.SYSMODE = NASHIPS AndAlso getOptionValue("OPTION_FLAG9") = "1" Then
+        If glbAppInfo.SYSMODE = SystemMode.SP AndAlso getOptionValue("OPTION_FLAG9") = "1" Then
             Me.grpEmail.Visible = True
             If GetINIValue("EMAIL", "CID", "") = "" Then
                 Call SetINIValue("EMAIL", "CID", "1", "")
@@ -215,11 +215,11 @@ Public Class dlgOption
             Me.grpTNInfo.Visible = False
         End If
 
-        ' The import/export type group is handled only in NASHIPS and SHIPS mode, and only when
+        ' The import/export type group is handled in both system modes (ship and HQS), and only when
         ' OPTION_FLAG15 is "1".
         Select Case glbAppInfo.SYSMODE
 
-            Case NASHIPS, SHIPS
+            Case SystemMode.SP, SystemMode.HQ
 
                 If getOptionValue("OPTION_FLAG15") = "1" Then
                     Me.grpImpExpType.Visible = True
@@ -274,7 +274,7 @@ Public Class dlgOption
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         'Currency
-        If glbAppInfo.SYSMODE = SHIPS AndAlso Me.txtCurrency.Text.Length <> 3 Then
+        If glbAppInfo.SYSMODE = SystemMode.HQ AndAlso Me.txtCurrency.Text.Length <> 3 Then
             glbMSG = setIfLangText("Please input currency by three characters.",
                                    "通貨単位は3文字で入力してください。")
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
@@ -324,12 +324,12 @@ Public Class dlgOption
         End If
 
         'Order Notification
-        If glbAppInfo.SYSMODE <> NASHIPS Then
+        If glbAppInfo.SYSMODE <> SystemMode.SP Then
             Call SetINIValue("CONTROL", "UNORDER_NOTIFICATION", Me.numUnorderNotification.Value, "")
         End If
 
         'カレンシー情報追加
-        If glbAppInfo.SYSMODE = SHIPS Then
+        If glbAppInfo.SYSMODE = SystemMode.HQ Then
             SetCurrencyData()
         End If
 

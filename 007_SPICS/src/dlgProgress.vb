@@ -24,7 +24,7 @@ Public Class dlgProgress
         InitializeComponent()
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
         '言語対応
-        If glbAppInfo.LANG = gc_nLANG_JPN Then
+        If glbAppInfo.LANG = eLANG.JP Then
             setJText(Me, "", True, 0.0F)
             setJText(Me.lblWait, "", True, 0.0F)
         End If

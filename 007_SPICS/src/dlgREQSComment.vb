@@ -54,7 +54,7 @@ Public Class dlgREQSComment
                 strSQL = "SELECT * FROM ORDER_History "
                 strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                 strSQL = strSQL & "AND ORDER_History_ID=" & glbCommentID & ";"
-                If glbAppInfo.INIT_DEPT = MODE_DEPT.HQ Then
+                If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                     strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
 
@@ -76,7 +76,7 @@ Public Class dlgREQSComment
                 End If
 
                 Dim strMadeOn As String
-                If glbAppInfo.SYSMODE = MODE_SHIPSEL.DALTETEC Then
+                If glbAppInfo.SYSMODE = SystemMode.SP Then
                     strMadeOn = frmMain_DALTETEC.txtlREQSMadeOn.Text
                 Else
                     strMadeOn = frmMain_HQS.txtlREQSMadeOn.Text
@@ -98,7 +98,7 @@ Public Class dlgREQSComment
                 strSQL = "SELECT * FROM DELIV_History "
                 strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                 strSQL = strSQL & "AND DELIV_History_ID=" & glbCommentID & ";"
-                If glbAppInfo.INIT_DEPT = MODE_DEPT.HQ Then
+                If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                     strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
 
@@ -110,7 +110,7 @@ Public Class dlgREQSComment
                 End If
 
                 Dim strMadeOn As String
-                If glbAppInfo.SYSMODE = MODE_SHIPSEL.DALTETEC Then
+                If glbAppInfo.SYSMODE = SystemMode.SP Then
                     strMadeOn = frmMain_DALTETEC.txtlDELIVMadeOn.Text
                 Else
                     strMadeOn = frmMain_HQS.txtlDELIVMadeOn.Text
@@ -167,7 +167,7 @@ Public Class dlgREQSComment
 
             End Select
 
-            If glbAppInfo.INIT_DEPT = MODE_DEPT.HQ Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
 

@@ -36,9 +36,9 @@ Public Class dlgReportViewer
         InitializeComponent()
 
         '言語設定
-        If glbAppInfo.LANG = gc_nLANG_JPN Then
+        If glbAppInfo.LANG = eLANG.JP Then
             setJText(Me, "印刷プレビュー", True, 0.0F)
-        ElseIf glbLCL = "Japan" AndAlso glbAppInfo.LANG = gc_nLANG_ENG Then
+        ElseIf glbLCL = "Japan" AndAlso glbAppInfo.LANG = eLANG.ENG Then
             '' Since it's hard-to-read for us Japanese, Japanese use English UI for display and printing reports while Localiazation program language is set "Japan".
             With arReportView.Toolbar
                 ' Tools are addressed by position, so these indexes rely on the viewer's default
@@ -134,7 +134,7 @@ Public Class dlgReportViewer
                     'Closeボタン
                     Dim tClose As New DataDynamics.ActiveReports.Toolbar.Button
 
-                    If glbAppInfo.LANG = gc_nLANG_ENG Then
+                    If glbAppInfo.LANG = eLANG.ENG Then
                         tClose.Caption = "Close(&X)"
                         tClose.ToolTip = "Close"
                     Else

@@ -81,7 +81,7 @@ Partial Public Class frmMain_DALTETEC
             ' The filter button turns green while a filter is active and uses the normal text
             ' color otherwise.
             btnCSMDFilter.ForeColor = CType(IIf(glbFilter.Enable, Color.Green, Color.FromKnownColor(KnownColor.ControlText)), Color)
-            glbCallFromWorkFlow = WORKFLOW.START  ' SGSDRW用に画面遷移元を示す定数をセットする
+            glbCallFromWorkFlow = UiCntrl.RelUICall.START  ' SGSDRW用に画面遷移元を示す定数をセットする
             prv_Ret = setCSMDDisp()
         End If
     End Sub
@@ -105,7 +105,7 @@ Partial Public Class frmMain_DALTETEC
             If sprCSMD.Sheets(0).RowCount = 0 Then
                 Exit Sub
             End If
-            glbCallFromWorkFlow = WORKFLOW.COMMIT
+            glbCallFromWorkFlow = UiCntrl.RelUICall.COMMIT
             prv_Ret = setCSMDDisp()
             ' Editing starts only after setCSMDDisp has rebuilt the sheet for COMMIT.
             sprCSMD.StartCellEditing(e, False)
@@ -179,9 +179,9 @@ Partial Public Class frmMain_DALTETEC
         End If
         ' This is reached only when the CSV option is off or the export did not return 1 or 2.
         updateCSMDList(1)
-        glbCallFromWorkFlow = WORKFLOW.COMPLETE
+        glbCallFromWorkFlow = UiCntrl.RelUICall.COMPLETE
         prv_Ret = setCSMDDisp()
-        glbBrinkMode = BRINK_MODE.BK_DELAY
+        glbBrinkMode = UiCntrl.BlinkMode.BK_DELAY
         ' Timer1 counts down 20 ticks. At the one-second interval the existing note assumes, the
         ' blink lasts about 20 seconds.
         glbTimerCnt = 20            ' *****秒間表示（1秒間隔）
@@ -556,7 +556,7 @@ Partial Public Class frmMain_DALTETEC
                     ElseIf (e.RowHeader) Then  '[Row]
                         setColumnWidth(1, 1, True)
                     End If
-                Case CSMD_LIST.SCODE
+                Case CSMDClm.Category
                     If (e.ColumnHeader) Then
                         ' Only a click on the SCODE column header opens dlgTMSA. Cell clicks in
                         ' that column do nothing.
@@ -630,9 +630,9 @@ Partial Public Class frmMain_DALTETEC
 
         ' 数量入力中の列選択変更処理
         If sprCSMD.EditModePermanent Then
-            If (e.NewColumn <> CSMD_LIST.INPUT) Then
+            If (e.NewColumn <> CSMDClm.CSMD) Then
                 ' Reassigning NewColumn redirects the move rather than cancelling it.
-                e.NewColumn = CSMD_LIST.INPUT      'FOCUS移動を封じ込め
+                e.NewColumn = CSMDClm.CSMD      'FOCUS移動を封じ込め
             End If
         End If
 
@@ -653,7 +653,7 @@ Partial Public Class frmMain_DALTETEC
 
         ' * 列の正当性チェック
         If glbSkipEvnt Then Exit Sub
-        If e.Column <> CSMD_LIST.INPUT Then Exit Sub
+        If e.Column <> CSMDClm.CSMD Then Exit Sub
 
         ' * 読取専用列の場合処理終了
         If CType(thisSheet.Columns(e.Column).CellType, GeneralCellType).ReadOnly Then Exit Sub
@@ -724,7 +724,7 @@ Partial Public Class frmMain_DALTETEC
             If sprREQS.Sheets(0).RowCount = 0 Then
                 Exit Sub
             End If
-            glbCallFromWorkFlow = WORKFLOW.REORDER
+            glbCallFromWorkFlow = UiCntrl.RelUICall.REORDER
             setREQSParts()
             ' Editing starts only after setREQSParts has run for REORDER.
             sprREQS.StartCellEditing(e, False)

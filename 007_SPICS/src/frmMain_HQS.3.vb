@@ -10,7 +10,7 @@ Partial Public Class frmMain_HQS
     ''' Cancels editing of a checkbox cell depending on the header of the next column. The column
     ''' comes from the sheet's ActiveColumnIndex, not from the event arguments.
     ''' </summary>
-    Private Sub sprORDERQuotation_EditModeStarting(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EditModeStartingEventArgs)
+    Private Sub sprORDERQuotation_EditModeStarting(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EditModeStartingEventArgs) Handles sprORDERQuotation.EditModeStarting
 
         Dim vwSheet As FpSpread = sender
         Dim iNowColumn As Integer = vwSheet.Sheets(0).ActiveColumnIndex
@@ -608,7 +608,7 @@ Partial Public Class frmMain_HQS
 
     End Sub
 
-    Private Sub sprHISTORY_CellClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs)
+    Private Sub sprHISTORY_CellClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles sprHISTORY.CellClick
         ' A corner-cell click resets column widths and skips the column check. Otherwise only the
         ' header of column 4 opens dlgTMSA.
         If e.ColumnHeader = True And e.RowHeader = True Then
@@ -766,7 +766,7 @@ Partial Public Class frmMain_HQS
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks>20190719追加</remarks>
-    Private Sub sprAnnualRep_CellClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs)
+    Private Sub sprAnnualRep_CellClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles sprAnnualRep.CellClick
         If e.ColumnHeader = True And e.RowHeader = True Then
             setColumnWidth(7, 1, True) 'format V1.25 Change
             Exit Sub

@@ -7,7 +7,7 @@ Imports System.Drawing
 Partial Public Class frmMain_HQS
 	Inherits System.Windows.Forms.Form
 
-	Private Shared ReadOnly log As ILog
+	Private Shared ReadOnly log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
 	''' <summary>
 	''' Opens the code search dialog only when the current tab's grid has at least one row. Tabs

@@ -17,7 +17,7 @@ Partial Public Class frmPartsDetail
         Dim colE As Long = 1            ' グリッドで使用するインデックス
         Dim colP As Long = 3
 
-        If glbAppInfo.SYSMODE = SysMode.DALTETEC Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             '****************************************
             ' グリッドによってカラムが異なる場合、以下に追加する
             '****************************************
@@ -77,7 +77,7 @@ Partial Public Class frmPartsDetail
         strSQL = strSQL & "AND Equip_Code='" & Replace(pEcode, "'", "''") & "' ORDER BY Parts_Code DESC;"
 
         '自船以外で設備表示があったとき
-        If glbAppInfo.INIT_DEPT = DEPT_B Then
+        If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
             ' Users outside the engine department get every department except 'E' instead of only
             ' 'E'.
             strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -150,7 +150,7 @@ Partial Public Class frmPartsDetail
         strSQL = strSQL & "AND Equip_Code='" & Replace(pEcode, "'", "''") & "' ORDER BY Parts_Code DESC;"
 
         ' 自船以外で設備表示があったとき
-        If glbAppInfo.INIT_DEPT = DEPT_B Then
+        If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
             strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
 
@@ -302,7 +302,7 @@ Partial Public Class frmPartsDetail
         If clbAttachFile.SelectedItems.Count > 0 Then
             Try
                 Dim kyochiku As String = ""
-                If glbAppInfo.INIT_DEPT = DEPT_B Then
+                If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                     kyochiku = "Deck"
                 Else
                     kyochiku = "Engine"

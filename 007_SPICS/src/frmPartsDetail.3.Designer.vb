@@ -20,6 +20,7 @@ Partial Class frmPartsDetail
     Friend WithEvents btnAttachAdd As System.Windows.Forms.Button
     Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents clbAttachFile As System.Windows.Forms.ListView
+    Friend WithEvents pictPartsImage As System.Windows.Forms.PictureBox
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents txtFinishedPlan As System.Windows.Forms.TextBox
     Friend WithEvents lblFinishedPlan As System.Windows.Forms.Label

@@ -62,7 +62,7 @@ Partial Public Class frmPartsDetail
         ElseIf sender.Equals(cmbTMSA2) Then
             cmbTMSA3.Focus()
         Else
-            If glbAppInfo.SYSMODE = E_SysMode.SHIP Then
+            If glbAppInfo.SYSMODE = SystemMode.SP Then
                 txtWork.Focus()
             Else
                 If txtSTD.ReadOnly = False Then
@@ -111,7 +111,7 @@ Partial Public Class frmPartsDetail
                     If sender.Equals(txtSTD) Then
                         ' Outside ship mode Enter jumps to the first TMSA combo, and focus stays
                         ' put if that combo is disabled.
-                        If glbAppInfo.SYSMODE = E_SysMode.SHIP Then
+                        If glbAppInfo.SYSMODE = SystemMode.SP Then
                             SendKeys.Send("{TAB}")
                         Else
                             If cmbTMSA1.Enabled Then
@@ -194,8 +194,15 @@ Partial Public Class frmPartsDetail
 
     End Sub
 
-    Private Sub pictPartsImage_MouseClick(sender As Object, e As MouseEventArgs)
-
+    Private Sub pictPartsImage_MouseClick(sender As Object, e As MouseEventArgs) Handles pictPartsImage.MouseClick
+        ' 修正・追加中は画像の追加/変更/削除、参照中は画像の表示
+        If cmnPartsEditMode = EditMode.MODE_EDIT Or cmnPartsEditMode = EditMode.MODE_ADD Then
+            Call editPartsImage()
+        ElseIf m_ImageFile <> "" Then
+            Dim dlg As New dlgImageViewer
+            dlg.p_File = m_ImageFile
+            dlg.ShowDialog(Me)
+        End If
     End Sub
 
 #Region "出荷履歴"

@@ -33,7 +33,7 @@ Partial Public Class frmPartsDetail
 
         Dim Idx As Integer
 
-        If glbAppInfo.SYSMODE = SYSTEM_MODE.DALTETEC Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             Select Case frmMain_DALTETEC.tabMain.SelectedTab.Name
                 Case S_Tab.Parts
                     sprParts = frmMain_DALTETEC.sprParts
@@ -79,7 +79,7 @@ Partial Public Class frmPartsDetail
 
         ' A negative active row means no row is selected.
         If sprParts.Sheets(0).ActiveRowIndex < 0 Then
-            If glbPartsOpenMode = PARTS_OPEN_MODE.Append_Mode Then
+            If glbPartsOpenMode = EIHMOpenmode.APPEND Then
                 setPartsDetail_Append()
                 log.DebugFormat("[TRACE] Return {0} : {1}", 1, MethodBase.GetCurrentMethod().Name)
                 Return True     '新規登録はTRUEで返す
@@ -192,7 +192,7 @@ Partial Public Class frmPartsDetail
             Dim getItem As Hashtable = ReadHashTable(strPath & "\" & glbAttachFileList)
             Dim ret As Integer = cmnPartsEditMode
 
-            cmnPartsEditMode = EDIT_MODE.Other_Mode
+            cmnPartsEditMode = EditMode.Other_Mode
 
             For Each newItem As String In getItem.Keys
                 Dim P_Item As ListViewItem = Me.clbAttachFile.Items.Add("Auto")
@@ -249,6 +249,9 @@ Partial Public Class frmPartsDetail
 
         '履歴情報表示
         Call SetPartsHistory(cmnSerial)
+
+        '部品画像表示
+        Call showPartsImage()
 
         log.DebugFormat("[TRACE] END : {0}", MethodBase.GetCurrentMethod().Name)
 

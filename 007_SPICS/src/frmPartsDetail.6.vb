@@ -249,7 +249,7 @@ Partial Public Class frmPartsDetail
 
         With sprHistory
             ' The grid switches to row selection and the first row is selected after the sort.
-            setOperationMode(.Sheets(0), FpSpreadOperationMode.RowMode)
+            setOperationMode(.Sheets(0), FarPoint.Win.Spread.OperationMode.RowMode)
             sprHistory.Sheets(0).AddSelection(0, 0, 1, 1)
         End With
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)

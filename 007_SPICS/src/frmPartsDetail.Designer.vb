@@ -63,6 +63,7 @@ Partial Class frmPartsDetail
         Me.txtFinishedPlan = New System.Windows.Forms.TextBox
         Me.lblFinishedPlan = New System.Windows.Forms.Label
         Me.clbAttachFile = New System.Windows.Forms.ListView
+        Me.pictPartsImage = New System.Windows.Forms.PictureBox
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader
         Me.btnAttachDel = New System.Windows.Forms.Button
@@ -499,6 +500,7 @@ Partial Class frmPartsDetail
         'pnlDetail
         '
         Me.pnlDetail.BackColor = System.Drawing.SystemColors.Control
+        Me.pnlDetail.Controls.Add(Me.pictPartsImage)
         Me.pnlDetail.Controls.Add(Me.chkSDoc)
         Me.pnlDetail.Controls.Add(Me.chkMD)
         Me.pnlDetail.Controls.Add(Me.chkSMD)
@@ -717,6 +719,16 @@ Partial Class frmPartsDetail
         Me.lblFinishedPlan.TabIndex = 110
         Me.lblFinishedPlan.Text = "Finished Plan"
         Me.lblFinishedPlan.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'pictPartsImage
+        '
+        Me.pictPartsImage.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pictPartsImage.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pictPartsImage.Location = New System.Drawing.Point(810, 234)
+        Me.pictPartsImage.Name = "pictPartsImage"
+        Me.pictPartsImage.Size = New System.Drawing.Size(226, 145)
+        Me.pictPartsImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.pictPartsImage.TabStop = False
         '
         'clbAttachFile
         '

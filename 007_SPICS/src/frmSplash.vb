@@ -390,9 +390,9 @@ Public NotInheritable Class frmSplash
                     glbAppInfo.PASS = glbPmsToSpics.password
                     glbAppInfo.INIT_DEPT = CInt(glbPmsToSpics.department)
                     getUser()
-                    Me.Dispose()
-
+                    ' The guide is shown before this form disposes itself, so the program lives on.
                     frmGuide.Show()
+                    Me.Dispose()
                 Else
                     glbPmsToSpics.Mode = 0
                     glbPmsToSpics.initial = 0
@@ -522,9 +522,9 @@ Public NotInheritable Class frmSplash
                 Return
             End If
             glbAppInfo.PASS = txtPassword.Text
-            Me.Dispose()
-
+            ' The guide is shown before this form disposes itself, so the program lives on.
             frmGuide.Show()
+            Me.Dispose()
         End If
 
     End Sub

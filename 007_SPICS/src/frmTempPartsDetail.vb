@@ -386,7 +386,7 @@ Public Class frmTempPartsDetail
 
     End Select
 
-    If glbAppInfo.DB_TYPE = DATA_BASE.MYSQL Then
+    If glbAppInfo.DB_TYPE = DB_TYPEs.MYSQL Then
       strSQL = Replace(strSQL, "[", "`")
       strSQL = Replace(strSQL, "]", "`")
     End If

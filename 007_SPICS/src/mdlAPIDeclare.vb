@@ -14,7 +14,7 @@ Module mdlAPIDeclare
     ''' </summary>
     Public Declare Function GetLocaleInfo Lib "kernel32" Alias "GetLocaleInfoA" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpReturnedString As System.Text.StringBuilder, ByVal cchData As Integer) As Integer
     Public Declare Auto Function GetPrivateProfileString Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As UInt32, ByVal lpFileName As String) As UInt32
-    Public Declare Auto Function WritePrivateProfileString Lib "kernel32" (ByRef lpApplicationName As String, ByRef lpKeyName As String, ByRef lpString As String, ByRef lpFileName As String) As UInt32
+    Public Declare Auto Function WritePrivateProfileString Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As UInt32
 
     ''' <summary>
     ''' SetLastError lets Marshal.GetLastWin32Error report why a False result failed.
@@ -22,7 +22,7 @@ Module mdlAPIDeclare
     <DllImportAttribute("user32.dll", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
     Public Function HideCaret(ByVal hwnd As System.IntPtr) As Boolean
     End Function
-    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByRef lpClassName As String, ByRef lpWindowName As String) As Integer
+    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
 
     ''' <summary>メインウィンドウを前面に表示するAPI関数</summary>
     ''' <param name="hwnd">前面に表示するウィンドウのハンドル</param>

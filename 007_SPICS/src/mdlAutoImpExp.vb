@@ -600,7 +600,7 @@ Module mdlAutoImpExp
         ' Returns an empty list, never Nothing, when the mail DB gives no entries or none are
         ' Ready.
         If IsNothing(lst) = False Then
-            For Each data In lst
+            For Each data As ExchangeDataAccessLib.OrderExchangeData In lst
                 If data.STATUS = ExchangeDataAccessLib.DataStatus.Ready Then
                     retDatas.Add(data)
                 End If

@@ -176,7 +176,7 @@ Module mdlCSMDTab
     '   [戻り値] 
     '       : 
     '
-    Public Sub setCSMDDisp()
+    Public Function setCSMDDisp() As Boolean
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
@@ -346,7 +346,8 @@ Module mdlCSMDTab
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-    End Sub
+        Return True
+    End Function
 
     '**********************************************************************
     '消耗品リストのデータを表示する
@@ -1937,9 +1938,9 @@ Module mdlCSMDTab
     '   [引数]
     '       pFlag       : 1 -> status    2 -> consumed date / maintenance
     '   [戻り値] 
-    '       : void
+    '       : True（更新の完了）
     '
-    Public Sub updateCSMDList(ByVal pFlag As Integer)
+    Public Function updateCSMDList(ByVal pFlag As Integer) As Boolean
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
@@ -2003,7 +2004,8 @@ Module mdlCSMDTab
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-    End Sub
+        Return True
+    End Function
 
     '---------------------------------------------------------------------
     'CSMD_Historyにパーツデータがあるかチェックする。

@@ -80,6 +80,11 @@ Module mdlCommonTable
         QUOTATION_EXPORTED = 30
         QUOTATION_IMPORTED = 31
         ORDER_EXPORTED = 40
+        ' SPICS 内で進める発注（仕入先との自動連携なし）の段階
+        SpicsAsses = 22
+        SpicsQotation = 32
+        SpicsOrder = 41
+        SpicsInvoice = 50
     End Enum
     '画像ファイルの拡張子を定義
 

@@ -124,7 +124,7 @@ Module mdlDBCtl
     ''' 作成  2013/05/24
     ''' 更新  2014/06/23 :LocalDB対応
     ''' </remarks>
-    Sub setCommandObj(ByRef p_cmd As Object, p_conn As Object, p_cmdText As String)
+    Sub setCommandObj(ByRef p_cmd As Object, Optional p_conn As Object = Nothing, Optional p_cmdText As String = "")
         Try
             If (glbAppInfo.DB_TYPE = 0) Then
                 setCommandObjOLEDB(p_cmd, p_conn, p_cmdText)

@@ -4,7 +4,7 @@ Imports System.Reflection
 
 Partial Module mdlDELIVTab
     ' ロガー
-    Private ReadOnly log As ILog
+    Private ReadOnly log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
 #Region "Deliv Sheet"
     Private cmnDELIVHistoryGet As Boolean
@@ -42,7 +42,7 @@ Partial Module mdlDELIVTab
         strItem_Code = ""
         strBudget_Code = ""
 
-        If glbAppInfo.SYSMODE = MODE_SHIP Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             frm = frmMain_DALTETEC
             lblTitle = frmMain_DALTETEC.lblDELIVTitle
         Else
@@ -61,7 +61,7 @@ Partial Module mdlDELIVTab
 
         End Select
 
-        If glbAppInfo.SYSMODE = MODE_SHIP Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             spr = frmMain_DALTETEC.sprDELIV
             spr.SuspendLayout()
             tmpSheet = spr.Sheets(0)
@@ -296,7 +296,7 @@ Partial Module mdlDELIVTab
         Dim lblDBSIZE As System.Windows.Forms.ToolStripStatusLabel
         lblDBSIZE = Nothing
 
-        If glbAppInfo.SYSMODE = MODE_SHIP Then
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
             lblDBSIZE = frmMain_DALTETEC.stsDBSIZE
         Else
             lblDBSIZE = frmMain_HQS.stsDBSIZE

@@ -371,7 +371,7 @@ Partial Module mdlExcelFunction
                     Else
                         strColName = shtData.GetValue(3, lngLoopCtrl + 2)
                         If IsDate(Dt1.Rows(0)(strColName)) Then
-                            shtData.SetValue(4, lngLoopCtrl + 2, convStrDate(DECODE_Date(Dt1.Rows(0)(strColName), DATE_FORMAT.YYYYMMDD)))
+                            shtData.SetValue(4, lngLoopCtrl + 2, convStrDate(DECODE_Date(Dt1.Rows(0)(strColName), DTFORMAT.YYYY_MM_DD3)))
                         Else
                             shtData.SetValue(4, lngLoopCtrl + 2, Dt1.Rows(0)(strColName))
                         End If
@@ -475,7 +475,7 @@ Partial Module mdlExcelFunction
                                 ' Date values are written in YYYYMMDD form. Unlike the list row,
                                 ' they are not passed through convStrDate.
                                 If (IsDate(Dt2.Rows(lngLoopCtrl)(strTempName))) Then
-                                    shtData.SetValue(7 + intLoopCtrl2, 2 + intLoopCtrl, DECODE_Date(Dt2.Rows(lngLoopCtrl)(strTempName), DATE_FORMAT.YYYYMMDD))
+                                    shtData.SetValue(7 + intLoopCtrl2, 2 + intLoopCtrl, DECODE_Date(Dt2.Rows(lngLoopCtrl)(strTempName), DTFORMAT.YYYY_MM_DD3))
                                 ElseIf (strTempName.IndexOf("Unit_Price_") = -1) And (strTempName.IndexOf("Discount_Rate_") = -1) Then
                                     shtData.SetValue(7 + intLoopCtrl2, 2 + intLoopCtrl, Dt2.Rows(lngLoopCtrl)(strTempName))
                                 Else

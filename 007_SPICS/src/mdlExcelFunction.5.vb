@@ -170,7 +170,7 @@ Partial Module mdlExcelFunction
             .InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
             .AddExtension = True
             '---s15.11.10
-            If glbAppInfo.INIT_DEPT = DeptKbn.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 ' With title Parts and ship code S1, this suggests Parts_S1_Deck_ followed by
                 ' today's date as yyyy-MM-dd, then .xls.
                 .FileName = aTitleName + "_" + glbAppInfo.SHIP_CODE + "_Deck_" + Format(Now, "yyyy-MM-dd") + ".xls"
@@ -228,7 +228,7 @@ Partial Module mdlExcelFunction
             .InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
             .AddExtension = True
             '---s15.11.10
-            If glbAppInfo.INIT_DEPT = DeptKbn.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 ' These file names follow the same pattern as in ExportParts. Keep the three
                 ' export subs in step when the pattern changes.
                 .FileName = aTitleName + "_" + glbAppInfo.SHIP_CODE + "_Deck_" + Format(Now, "yyyy-MM-dd") + ".xls"
@@ -283,7 +283,7 @@ Partial Module mdlExcelFunction
             .InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
             .AddExtension = True
             '---s15.11.10
-            If glbAppInfo.INIT_DEPT = DeptKbn.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 .FileName = aTitleName + "_" + glbAppInfo.SHIP_CODE + "_Deck_" + Format(Now, "yyyy-MM-dd") + ".xls"
             Else
                 .FileName = aTitleName + "_" + glbAppInfo.SHIP_CODE + "_Engine_" + Format(Now, "yyyy-MM-dd") + ".xls"

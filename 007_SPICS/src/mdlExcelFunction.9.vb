@@ -47,7 +47,7 @@ Partial Module mdlExcelFunction
         SQLtxt = SQLtxt & "WHERE COMPANY_ID=" & glbCompanyID & " And SHIP_ID=" & glbAppInfo.SHIP_ID & " And DEPT_CODE='E' "
         SQLtxt = SQLtxt & "AND (Parts_Master.APPLICATION_FLAG<>'D' Or Parts_Master.APPLICATION_FLAG Is NULL);"
 
-        If glbAppInfo.INIT_DEPT = DeptType.None Then
+        If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
             SQLtxt = Replace(SQLtxt, "='E'", "<>'E'")
         End If
 

@@ -704,4 +704,217 @@ Module mdlExpImpFunc
         getPartsMasterID = NULLToZERO(p_cmd.ExecuteScalar)
     End Function
 
+    '2026 交換ファイル作成（本船→本社：dlgExport_DALTETEC、本社→本船：ExportFunctionHQS）  Start ------------------
+
+    ''' <summary>
+    ''' 本社から本船へのエクスポート（本社 発注メニューの[データのエクスポート]）。選択中の船・部門の
+    ''' 発注(ORDER_List/ORDER_History)、部品(PARTS_Master)、カテゴリ、船情報、コード変換と DBVER_SPICS を
+    ''' 交換用DB(Template\SPICSC_DB_xxx.mdb)に写し、export.info と共に SPICSC_HQS_&lt;船&gt;_&lt;Deck|Engine&gt;_&lt;日時&gt;.cmx
+    ''' に圧縮する。自動エクスポートはメール連携DBへ登録、手動は保存先を選ぶ。戻値：True = 成功
+    ''' </summary>
+    Public Function ExportFunctionHQS(ByVal p_Owner As Form) As Boolean
+        log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
+
+        Dim zipFile As String = selectExportFile(p_Owner, "SPICSC_HQS_")
+        If zipFile = "" Then Return False
+
+        Dim expDir As String = glbINIPATH & "\Export\"
+        Dim expMdb As String = makeExportMDB(expDir)
+        Dim cnEXP As Object = Nothing
+        Dim cnSHP As Object = Nothing
+        Dim cnCMN As Object = Nothing
+        Dim dept As String = IIf(glbAppInfo.INIT_DEPT = 0, "<>", "=") & "'E'"
+        Try
+            cnEXP = openDatabaseOLEDB("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & expMdb & ";")
+            cnSHP = openDatabase(glbCNN_SHPDB)
+            cnCMN = openDatabase(glbCNN_CMNDB)
+
+            copyExportTable(cnSHP, expMdb, cnEXP, "DBVER_SPICS", "")
+            For Each tbl As String In New String() {"ORDER_List", "ORDER_History", "PARTS_Master", "CODE_CONV"}
+                copyExportTable(cnSHP, expMdb, cnEXP, tbl, "WHERE COMPANY_ID=? AND SHIP_ID=? AND DEPT_CODE" & dept, glbCompanyID, glbAppInfo.SHIP_ID)
+            Next
+            copyExportTable(cnCMN, expMdb, cnEXP, "M_EQUIP_CONV", "WHERE COMPANY_ID=? AND SHIP_ID=? AND DEPT_CODE" & dept, glbCompanyID, glbAppInfo.SHIP_ID)
+            copyExportTable(cnCMN, expMdb, cnEXP, "M_CATEGORY", "WHERE COMPANY_ID=?", glbCompanyID)
+            copyExportTable(cnCMN, expMdb, cnEXP, "M_SHIP", "WHERE COMPANY_ID=? AND SHIP_ID=?", glbCompanyID, glbAppInfo.SHIP_ID)
+            copyExportTable(cnCMN, expMdb, cnEXP, "M_SHIP2", "WHERE COMPANY_ID=? AND SHIP_CODE=?", glbCompanyID, glbAppInfo.SHIP_CODE)
+            closeDatabaseOLEDB(cnEXP)
+            cnEXP = Nothing
+            closeDatabase(cnCMN)
+            cnCMN = Nothing
+
+            finishExport(cnSHP, expDir, zipFile, SystemMode.HQ)
+            closeDatabase(cnSHP)
+            cnSHP = Nothing
+
+            glbMSG = setIfLangText("Data export has been completed.", "エクスポート処理は正常に終了しました。")
+            log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.None, CType(-1, MessageBoxDefaultButton))
+            log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
+            Return True
+        Catch ex As Exception
+            log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
+            log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
+            Call WriteTraceLog("ExportFunctionHQS()", ex)
+            If cnEXP IsNot Nothing Then closeDatabaseOLEDB(cnEXP)
+            If cnSHP IsNot Nothing Then closeDatabase(cnSHP)
+            If cnCMN IsNot Nothing Then closeDatabase(cnCMN)
+            glbMSG = setIfLangText("System error on Exportfunction : " & ex.Message, "システムエラー：エクスポート処理でエラーが発生しました。 : " & ex.Message)
+            log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error, CType(-1, MessageBoxDefaultButton))
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' エクスポートファイル名の決定。自動エクスポートは INI フォルダの一時ファイル、手動は保存先を選ぶ
+    ''' （[PATH] EXP に記録）。p_Prefix は SPICSC_DALTETEC_（本船）または SPICSC_HQS_（本社）。キャンセルは ""。
+    ''' </summary>
+    Public Function selectExportFile(ByVal p_Owner As Form, ByVal p_Prefix As String) As String
+        Dim zipName As String = p_Prefix & glbAppInfo.SHIP_CODE & "_" & IIf(glbAppInfo.INIT_DEPT = 0, "Deck", "Engine") & "_" & Format(Now, "yyyyMMddHHmmss") & ".cmx"
+        If glbAutoExpFlg Then Return glbINIPATH & "\" & zipName
+
+        Using sfd As New SaveFileDialog
+            sfd.Filter = "CMAXS Archive Files (*.cmx)|*.cmx"
+            sfd.InitialDirectory = GetINIValue("PATH", "EXP", "")
+            If sfd.InitialDirectory = "" Then sfd.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
+            sfd.FileName = zipName
+            If sfd.ShowDialog(p_Owner) <> DialogResult.OK Then Return ""
+            SetINIValue("PATH", "EXP", System.IO.Path.GetDirectoryName(sfd.FileName), "")
+            Return sfd.FileName
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' 交換用DBの作成：Export フォルダを空にしてテンプレートを SPICSC_DB_&lt;船&gt;.mdb として置き、
+    ''' 交換用の表に整える（Alter_Table_ImportExportDB）。戻値：作成したファイル
+    ''' </summary>
+    Public Function makeExportMDB(ByVal p_ExpDir As String) As String
+        Dim expMdb As String = p_ExpDir & "SPICSC_DB_" & glbAppInfo.SHIP_CODE & ".mdb"
+        If Not System.IO.Directory.Exists(p_ExpDir) Then System.IO.Directory.CreateDirectory(p_ExpDir)
+        subDeleteFile(p_ExpDir, "*.*")
+        System.IO.File.Copy(Application.StartupPath & "\Template\SPICSC_DB_xxx.mdb", expMdb, True)
+        Alter_Table_ImportExportDB(expMdb)
+        Return expMdb
+    End Function
+
+    ''' <summary>
+    ''' エクスポートの仕上げ：export.info を書き、履歴(ImpExp_History)を登録して圧縮する。
+    ''' 自動エクスポートはメール連携DBへ登録（ExportNotice）して一時ファイルを消す。手動は Export フォルダを空にする。
+    ''' </summary>
+    Public Sub finishExport(ByVal p_ShipConn As Object, ByVal p_ExpDir As String, ByVal p_ZipFile As String, ByVal p_SystemMode As Byte)
+        Dim sendID As String = SetExportInfo(Now, Nothing, Nothing)
+        Dim cmd As Object = Nothing
+        prepareCommand(cmd, p_ShipConn, "INSERT INTO ImpExp_History (COMPANY_ID, SHIP_ID, DEPT_CODE, Import, ImpExp_Date) VALUES (?, ?, ?, ?, ?)",
+                       glbCompanyID, glbAppInfo.SHIP_ID, IIf(glbAppInfo.INIT_DEPT = 0, "D", "E"), False, Now)
+        log.InfoFormat("[DB] SQL Write Command : {0}", cmd.CommandText)
+        cmd.ExecuteNonQuery()
+        subDispose(cmd)
+
+        If mdlZIP.CreateZip(p_ExpDir, p_ZipFile, 1) = False Then Throw New System.IO.IOException("CreateZip : " & p_ZipFile)
+        If glbAutoExpFlg Then
+            ExportNotice(p_ZipFile, sendID, p_ExpDir, p_SystemMode)
+            System.IO.File.Delete(p_ZipFile)
+        Else
+            subDeleteFile(p_ExpDir, "*.*")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 表の行を交換用DB(Jet)へ写す。元に表が無ければ何もしない。写し先に表が無ければ元の列で作る。
+    ''' 両方にある列だけを写す。p_Where の ? に p_Values を順に渡す。
+    ''' </summary>
+    Public Sub copyExportTable(ByVal p_Src As Object, ByVal p_DstFile As String, ByVal p_Dst As Object, ByVal p_Table As String,
+                               ByVal p_Where As String, ByVal ParamArray p_Values() As Object)
+        If isExistsTable(p_Src, p_Table) = False Then Exit Sub
+
+        Dim cmS As Object = Nothing
+        Dim cmD As Object = Nothing
+        Dim rd As Object = Nothing
+        Try
+            prepareCommand(cmS, p_Src, "SELECT * FROM " & p_Table & " " & p_Where, p_Values)
+            rd = setDataReader(cmS)
+            setCommandObjOLEDB(cmD, p_Dst, "")
+
+            If MDBTableExists(p_DstFile, p_Table) = False Then
+                Dim ddl As New List(Of String)
+                For i As Integer = 0 To rd.FieldCount - 1
+                    ddl.Add("[" & rd.GetName(i) & "] " & jetColumnType(rd.GetFieldType(i)))
+                Next
+                setCommandObjOLEDB(cmD, Nothing, "CREATE TABLE " & p_Table & " (" & String.Join(", ", ddl.ToArray()) & ");")
+                log.InfoFormat("[DB] SQL Write Command : {0}", cmD.CommandText)
+                cmD.ExecuteNonQuery()
+            End If
+
+            '写し先の列
+            Dim dstCols As New List(Of String)
+            setCommandObjOLEDB(cmD, Nothing, "SELECT * FROM " & p_Table & " WHERE 1=0;")
+            Dim rdD As Object = setDataReaderOLEDB(cmD)
+            For i As Integer = 0 To rdD.FieldCount - 1
+                dstCols.Add(rdD.GetName(i).ToUpper())
+            Next
+            closeDataReaderOLEDB(rdD)
+
+            Dim cols As New List(Of String)
+            For i As Integer = 0 To rd.FieldCount - 1
+                If dstCols.Contains(rd.GetName(i).ToUpper()) Then cols.Add(rd.GetName(i))
+            Next
+            Dim ins As String = "INSERT INTO " & p_Table & " ([" & String.Join("], [", cols.ToArray()) & "]) VALUES (" &
+                                String.Join(", ", Enumerable.Repeat("?", cols.Count).ToArray()) & ");"
+            While rd.Read()
+                Dim vals As New List(Of Object)
+                For Each c As String In cols
+                    vals.Add(rd.Item(c))
+                Next
+                Dim cmI As Object = Nothing
+                setCommandObjOLEDB(cmI, p_Dst, ins)
+                For i As Integer = 0 To vals.Count - 1
+                    cmI.Parameters.AddWithValue("p" & i, vals(i))
+                Next
+                cmI.ExecuteNonQuery()
+                subDispose(cmI)
+            End While
+        Finally
+            If rd IsNot Nothing Then rd.Close()
+            subDispose(cmS)
+            subDispose(cmD)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 主DBのコマンドを作る（? の値はパラメータ。MySQL では @p0, @p1 ... に置き換える）
+    ''' </summary>
+    Private Sub prepareCommand(ByRef p_Cmd As Object, ByVal p_Conn As Object, ByVal p_Sql As String, ByVal ParamArray p_Values() As Object)
+        Dim sql As String = p_Sql
+        If TypeOf p_Conn Is System.Data.OleDb.OleDbConnection Then
+            setCommandObjOLEDB(p_Cmd, p_Conn, sql)
+            For i As Integer = 0 To p_Values.Length - 1
+                p_Cmd.Parameters.AddWithValue("p" & i, p_Values(i))
+            Next
+        Else
+            For i As Integer = 0 To p_Values.Length - 1
+                Dim pos As Integer = sql.IndexOf("?")
+                sql = sql.Substring(0, pos) & "@p" & i & sql.Substring(pos + 1)
+            Next
+            setCommandObj(p_Cmd, p_Conn, sql)
+            For i As Integer = 0 To p_Values.Length - 1
+                p_Cmd.Parameters.AddWithValue("@p" & i, p_Values(i))
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 交換用DBに表を作るときの列の型
+    ''' </summary>
+    Private Function jetColumnType(ByVal p_Type As Type) As String
+        Select Case Type.GetTypeCode(p_Type)
+            Case TypeCode.Boolean : Return "BIT"
+            Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32, TypeCode.Int64, TypeCode.UInt64 : Return "LONG"
+            Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal : Return "DOUBLE"
+            Case TypeCode.DateTime : Return "DATETIME"
+            Case Else : Return "TEXT(255)"
+        End Select
+    End Function
+
+    '2026 交換ファイル作成  End ------------------
+
 End Module

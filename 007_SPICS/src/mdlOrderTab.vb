@@ -1833,7 +1833,7 @@ ENDLINE:
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 
-    Function getUnorders(ByVal aDays As Integer) As List(Of String)
+    Function getUnorders(ByVal aDays As Integer) As List(Of commonClassLibrary.HistoryObject)
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
@@ -1842,7 +1842,7 @@ ENDLINE:
 
         Dim cn As Object = openDatabase(glbCNN_SHPDB)
 
-        Dim retVal As New List(Of String)
+        Dim retVal As New List(Of commonClassLibrary.HistoryObject)
 
         Dim chkDate As DateTime = Now
         chkDate.AddDays(aDays)
@@ -1877,7 +1877,7 @@ ENDLINE:
                         strSumSQL = Replace(strSumSQL, "='E'", "='D'")
                     End If
                     Call setCommandObj(obj, cns, strSumSQL)
-                    If obj.ExecuteScalar > 0 Then retVal.Add(reqsNo)
+                    If obj.ExecuteScalar > 0 Then retVal.Add(New commonClassLibrary.HistoryObject(reqsNo, madeOn, listId))
                     Call closeDatabase(cns)
                     Call subDispose(obj)
                 End If

@@ -9,7 +9,7 @@ Partial Module mdlPatch
     '************************************************************************************************
     Private Const DB_VER As String = "1300g"
 
-    Private ReadOnly log As ILog
+    Private ReadOnly log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
 #Region " 発注先マスタテーブル "
 
@@ -33,7 +33,7 @@ Partial Module mdlPatch
         Call mdlDBCtl.setCommandObj(objCmnCmd, objCmnCon, "")
         '管理データベースに対しては行なわない
 
-        If glbAppInfo.SYSMODE = SysMode.robust_Sys_Mode Then
+        If glbAppInfo.SYSMODE = SystemMode.HQ Then
             ' DB_TYPE 0 selects the Access path; any other value selects MySQL.
             If glbAppInfo.DB_TYPE = 0 Then
                 If mdlDBCtl.MDBTableExists(glbCNN_CMNDB, "DBVER_SPICS") = False Then

@@ -12,7 +12,7 @@ Partial Module mdlREQSTab
     Private g_dtORDERHistory As DataTable
 
     '20150817 
-    Private ReadOnly log As ILog
+    Private ReadOnly log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().DeclaringType)
 
     '''@<summary>
     ''' ORDER Detailボタンのクリックイベント処理

@@ -34,9 +34,9 @@ Partial Module mdlREQSTab
                 ' rows below also get ASSES.
                 If getOptionValue("OPTION_FLAG14") = "1" Then  '  SHV019 REQS履歴の承認者表示追加
                     w_SqlStr = w_SqlStr & "Asses=True, "
-                    w_SqlStr = w_SqlStr & "ORDER_STATUS=" & ORDER_STATUS.Assessed & ","
+                    w_SqlStr = w_SqlStr & "ORDER_STATUS=" & OrderStatus.ASSESSED & ","
                 Else
-                    w_SqlStr = w_SqlStr & "ORDER_STATUS=" & ORDER_STATUS.Made & ","
+                    w_SqlStr = w_SqlStr & "ORDER_STATUS=" & OrderStatus.MADE & ","
                 End If
                 ' Status=True marks the list as made. getOrderHistoryONODRCnt counts only such
                 ' lists.

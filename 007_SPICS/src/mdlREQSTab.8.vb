@@ -27,7 +27,7 @@ Partial Module mdlREQSTab
         sSQL = sSQL & "AND Parts_Master_ID=" & p_PID & ";"
         ' Deck switches the filter to any code other than 'E'. Every query here repeats this
         ' Replace so that it matches the 'D' written on insert.
-        If glbAppInfo.INIT_DEPT = enumDepartment.Deck Then
+        If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
             sSQL = Replace(sSQL, "='E'", "<>'E'")
         End If
         setCommandObj(objCmd, objCN, sSQL)
@@ -41,11 +41,11 @@ Partial Module mdlREQSTab
             sSQL = sSQL & "(COMPANY_ID, SHIP_ID, DEPT_CODE, ORDER_List_ID, Budget_Code, Equip_Code, Equip_Name, Equip_Model, Maker_Name, Parts_Master_ID, "
             sSQL = sSQL & glbPartsCodeFieldName & ", Parts_Name, Mfg_Code, FinishedPlan, Dwg_No1, Dwg_No2, Category_ID, Category_ID2, Category_ID3, "
             ' MIN is bracketed only for SQL Server; other engines get the bare name.
-            sSQL = sSQL & "Item_Code, Unit, STD, " & IIf(glbAppInfo.DB_TYPE = enumDBType.MSSQL, "[MIN]", "MIN") & ", ONHND, ONODR, REQD, ORDR, Asses, HQS_ADD,working, Remarks, Unit_Price, Attachment) " 'PARTS_NO
+            sSQL = sSQL & "Item_Code, Unit, STD, " & IIf(glbAppInfo.DB_TYPE = DB_TYPEs.ACCESS, "[MIN]", "MIN") & ", ONHND, ONODR, REQD, ORDR, Asses, HQS_ADD,working, Remarks, Unit_Price, Attachment) " 'PARTS_NO
             sSQL = sSQL & "VALUES ("
             sSQL = sSQL & glbCompanyID & ","
             sSQL = sSQL & glbAppInfo.SHIP_ID & ","
-            sSQL = sSQL & IIf(glbAppInfo.INIT_DEPT = enumDepartment.Deck, "'D'", "'E'") & ","
+            sSQL = sSQL & IIf(glbAppInfo.INIT_DEPT = DepartCode.Dept_D, "'D'", "'E'") & ","
             sSQL = sSQL & glbORDERListId & ","
             sSQL = sSQL & "'" & DECODE_Str(objRec2("Budget_Code")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Equip_Code")) & "',"
@@ -71,7 +71,7 @@ Partial Module mdlREQSTab
             sSQL = sSQL & NULLToZERO(objRec2("REQD")) & ","
             ' The columns run REQD, ORDR, Asses, HQS_ADD. Head mode puts the quantity in ORDR and
             ' sets HQS_ADD False; other modes put it in Asses and set it True.
-            If glbAppInfo.SYSMODE = enumSysMode.Head Then
+            If glbAppInfo.SYSMODE = SystemMode.HQ Then
                 ' A null or zero REQD is ordered as 1, so an empty REQD gives 1.
                 sSQL = sSQL & IIf(NULLToZERO(objRec2("REQD")) = 0, 1, NULLToZERO(objRec2("REQD"))) & ","
                 sSQL = sSQL & "0,"
@@ -93,7 +93,7 @@ Partial Module mdlREQSTab
             sSQL = sSQL & objRec2("Unit_Price") & "," 'PARTS_NO
             'Insert ORDER_History on File Server
             Dim sFn As String = ""
-            If glbAppInfo.INIT_DEPT = enumDepartment.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 sFn = "Deck"
             Else
                 sFn = "Engine"
@@ -150,7 +150,7 @@ Partial Module mdlREQSTab
             sSQL = "SELECT ORDER_H_ID FROM ORDER_History "
             sSQL = sSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
             sSQL = sSQL & "AND ORDER_List_ID=" & glbORDERListId & " And Parts_Master_ID=" & p_PID & ";"
-            If glbAppInfo.INIT_DEPT = enumDepartment.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 sSQL = Replace(sSQL, "='E'", "<>'E'")
             End If
             setCommandObj(objCmd, Nothing, sSQL)
@@ -160,7 +160,7 @@ Partial Module mdlREQSTab
             sSQL = "SELECT Count(*) FROM ORDER_History "
             sSQL = sSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
             sSQL = sSQL & "AND ORDER_List_ID=" & glbORDERListId & " And Parts_Master_ID=" & p_PID & ";"
-            If glbAppInfo.INIT_DEPT = enumDepartment.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 sSQL = Replace(sSQL, "='E'", "<>'E'")
             End If
             setCommandObj(objCmd, Nothing, sSQL)
@@ -170,7 +170,7 @@ Partial Module mdlREQSTab
             If NULLToZERO(objCmd.ExecuteScalar) > 0 Then
                 sSQL = "SELECT MAX(ORDER_History_ID) FROM ORDER_History "
                 sSQL = sSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"
-                If glbAppInfo.INIT_DEPT = enumDepartment.Deck Then
+                If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                     sSQL = Replace(sSQL, "='E'", "<>'E'")
                 End If
                 setCommandObj(objCmd, Nothing, sSQL)
@@ -182,7 +182,7 @@ Partial Module mdlREQSTab
             sSQL = "UPDATE ORDER_History SET ORDER_History_ID=" & nID & " "
             sSQL = sSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
             sSQL = sSQL & "AND ORDER_List_ID=" & glbORDERListId & " AND PARTS_Master_ID=" & p_PID & ";"
-            If glbAppInfo.INIT_DEPT = enumDepartment.Deck Then
+            If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
                 sSQL = Replace(sSQL, "='E'", "<>'E'")
             End If
             setCommandObj(objCmd2, Nothing, sSQL)

@@ -68,7 +68,7 @@ Module mdlZIP
             glbMSG = ex.ToString & vbCrLf
             glbMSG &= setIfLangText("Failed in making the data compressed file.", "圧縮ファイルの作成に失敗しました。")
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
-            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, eMB_DEFBUTTON.DEFBUTTON1)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 #If DEBUG Then
             log.DebugFormat("[TRACE] Return {0} : {1}", eFRET.ERR, System.Reflection.MethodBase.GetCurrentMethod().Name)
 #End If
@@ -104,7 +104,7 @@ Module mdlZIP
         Try
             ' Must use the same encoding as CreateZip so the Japanese entry names decode back to
             ' the same file names.
-            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(ZipFile, System.Text.Encoding.GetEncoding("shift_jis"))
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(ZipFile, New Ionic.Zip.ReadOptions With {.Encoding = System.Text.Encoding.GetEncoding("shift_jis")})
                 '進捗時のイベントハンドラを追加
                 AddHandler zip.ExtractProgress, AddressOf zip_ExtractProgress
 
@@ -120,7 +120,7 @@ Module mdlZIP
             glbMSG = ex.ToString & vbCrLf
             glbMSG &= setIfLangText("Failed in the decompression in the data compressed file.", "圧縮ファイルの解凍に失敗しました。")
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
-            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, eMB_DEFBUTTON.DEFBUTTON1)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 #If DEBUG Then
             log.DebugFormat("[TRACE] Return {0} : {1}", eFRET.ERR, System.Reflection.MethodBase.GetCurrentMethod().Name)
 #End If

@@ -1,0 +1,168 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class dlgExport_DALTETEC
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.lblGuide = New System.Windows.Forms.Label()
+        Me.chkREQS = New System.Windows.Forms.CheckBox()
+        Me.chkDELIV = New System.Windows.Forms.CheckBox()
+        Me.chkARPT = New System.Windows.Forms.CheckBox()
+        Me.chkCSMD = New System.Windows.Forms.CheckBox()
+        Me.chkMaster = New System.Windows.Forms.CheckBox()
+        Me.chkIHMData = New System.Windows.Forms.CheckBox()
+        Me.ProgBar = New System.Windows.Forms.ProgressBar()
+        Me.btnOK = New System.Windows.Forms.Button()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'lblGuide
+        '
+        Me.lblGuide.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lblGuide.Location = New System.Drawing.Point(12, 12)
+        Me.lblGuide.Name = "lblGuide"
+        Me.lblGuide.Size = New System.Drawing.Size(330, 18)
+        Me.lblGuide.TabIndex = 0
+        Me.lblGuide.Text = "Select the data to export to the Headquarters System."
+        Me.lblGuide.ForeColor = System.Drawing.Color.Navy
+        '
+        'chkREQS
+        '
+        Me.chkREQS.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.chkREQS.Location = New System.Drawing.Point(24, 40)
+        Me.chkREQS.Name = "chkREQS"
+        Me.chkREQS.Size = New System.Drawing.Size(300, 20)
+        Me.chkREQS.TabIndex = 1
+        Me.chkREQS.Text = "Requisition"
+        '
+        'chkDELIV
+        '
+        Me.chkDELIV.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.chkDELIV.Location = New System.Drawing.Point(24, 62)
+        Me.chkDELIV.Name = "chkDELIV"
+        Me.chkDELIV.Size = New System.Drawing.Size(300, 20)
+        Me.chkDELIV.TabIndex = 2
+        Me.chkDELIV.Text = "Delivery"
+        '
+        'chkARPT
+        '
+        Me.chkARPT.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.chkARPT.Location = New System.Drawing.Point(24, 84)
+        Me.chkARPT.Name = "chkARPT"
+        Me.chkARPT.Size = New System.Drawing.Size(300, 20)
+        Me.chkARPT.TabIndex = 3
+        Me.chkARPT.Text = "Annual report"
+        '
+        'chkCSMD
+        '
+        Me.chkCSMD.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.chkCSMD.Location = New System.Drawing.Point(24, 106)
+        Me.chkCSMD.Name = "chkCSMD"
+        Me.chkCSMD.Size = New System.Drawing.Size(300, 20)
+        Me.chkCSMD.TabIndex = 4
+        Me.chkCSMD.Text = "Consumption"
+        '
+        'chkMaster
+        '
+        Me.chkMaster.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.chkMaster.Location = New System.Drawing.Point(24, 128)
+        Me.chkMaster.Name = "chkMaster"
+        Me.chkMaster.Size = New System.Drawing.Size(300, 20)
+        Me.chkMaster.TabIndex = 5
+        Me.chkMaster.Text = "Master data (Parts / Stores / Equipment)"
+        '
+        'chkIHMData
+        '
+        Me.chkIHMData.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.chkIHMData.Location = New System.Drawing.Point(24, 150)
+        Me.chkIHMData.Name = "chkIHMData"
+        Me.chkIHMData.Size = New System.Drawing.Size(300, 20)
+        Me.chkIHMData.TabIndex = 6
+        Me.chkIHMData.Text = "IHM data"
+        '
+        'ProgBar
+        '
+        Me.ProgBar.Location = New System.Drawing.Point(12, 180)
+        Me.ProgBar.Name = "ProgBar"
+        Me.ProgBar.Size = New System.Drawing.Size(332, 16)
+        Me.ProgBar.TabIndex = 7
+        Me.ProgBar.Visible = False
+        '
+        'btnOK
+        '
+        Me.btnOK.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.btnOK.Location = New System.Drawing.Point(170, 210)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(84, 28)
+        Me.btnOK.TabIndex = 8
+        Me.btnOK.Text = "Export"
+        Me.btnOK.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.btnCancel.Location = New System.Drawing.Point(260, 210)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(84, 28)
+        Me.btnCancel.TabIndex = 9
+        Me.btnCancel.Text = "Close"
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'dlgExport_DALTETEC
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.ClientSize = New System.Drawing.Size(360, 250)
+        Me.Controls.Add(Me.lblGuide)
+        Me.Controls.Add(Me.chkREQS)
+        Me.Controls.Add(Me.chkDELIV)
+        Me.Controls.Add(Me.chkARPT)
+        Me.Controls.Add(Me.chkCSMD)
+        Me.Controls.Add(Me.chkMaster)
+        Me.Controls.Add(Me.chkIHMData)
+        Me.Controls.Add(Me.ProgBar)
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Font = New System.Drawing.Font("Arial", 9.0!)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.Name = "dlgExport_DALTETEC"
+        Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Export"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents lblGuide As System.Windows.Forms.Label
+    Friend WithEvents chkREQS As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDELIV As System.Windows.Forms.CheckBox
+    Friend WithEvents chkARPT As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCSMD As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMaster As System.Windows.Forms.CheckBox
+    Friend WithEvents chkIHMData As System.Windows.Forms.CheckBox
+    Friend WithEvents ProgBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,81 @@
+Imports System.IO
+
+''' <summary>
+''' 部品画像（詳細画面右下の pictPartsImage）
+''' Shows the part's picture: its picture file (glbImagePATH\&lt;equipment&gt;&lt;part&gt;.*) or else the first
+''' picture among its attachments. Clicking it opens dlgImageViewer, or while modifying/adding
+''' dlgImageAddDel, whose change or delete is applied to the picture file (the next opening files it
+''' under the attachments).
+''' </summary>
+Partial Public Class frmPartsDetail
+
+    Private Shared ReadOnly m_ImageExts As String() = {".jpg", ".jpeg", ".bmp", ".tif", ".gif", ".png"}
+
+    ''' <summary>表示中の画像ファイル（無ければ ""）</summary>
+    Private m_ImageFile As String = ""
+
+    ''' <summary>
+    ''' 画像ファイルを探して表示する
+    ''' </summary>
+    Private Sub showPartsImage()
+        m_ImageFile = ""
+        If pictPartsImage.Image IsNot Nothing Then
+            pictPartsImage.Image.Dispose()
+            pictPartsImage.Image = Nothing
+        End If
+        If orgEquipCode = "" And orgPartsCode = "" Then Exit Sub
+
+        Dim kyochiku As String = IIf(glbAppInfo.INIT_DEPT = DepartCode.Dept_D, "Deck", "Engine")
+        Dim files As New List(Of String)
+        If Directory.Exists(glbImagePATH) Then files.AddRange(Directory.GetFiles(glbImagePATH, orgEquipCode & orgPartsCode & ".*"))
+        Dim tpath As String = glbImagePATH & "\" & orgEquipCode & orgPartsCode & kyochiku
+        If Directory.Exists(tpath) Then
+            Dim att As String() = Directory.GetFiles(tpath)
+            Array.Sort(att)
+            files.AddRange(att)
+        End If
+
+        For Each f As String In files
+            If Array.IndexOf(m_ImageExts, Path.GetExtension(f).ToLower) >= 0 Then
+                Try
+                    ' ファイルを開いたままにしない
+                    Using fs As New FileStream(f, FileMode.Open, FileAccess.Read)
+                        pictPartsImage.Image = New Bitmap(Image.FromStream(fs))
+                    End Using
+                    m_ImageFile = f
+                    Exit For
+                Catch ex As Exception
+                    log.WarnFormat("[IMAGE] {0} : {1}", f, ex.Message)
+                End Try
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 画像の追加・変更・削除（dlgImageAddDel の結果を画像ファイルに反映）
+    ''' </summary>
+    Private Sub editPartsImage()
+        Dim dlg As New dlgImageAddDel
+        dlg.ShowDialog(Me)
+
+        Dim orgE As String = "", orgP As String = ""
+        Call GetOrgCode(CStr(cmbEquipCode.SelectedValue), txtPartsCode.Text, orgE, orgP)
+        Dim target As String = glbImagePATH & "\" & orgE & orgP
+
+        Select Case dlg.lblDEL.Text
+            Case "CHANGE"
+                For Each f As String In Directory.GetFiles(glbImagePATH, orgE & orgP & ".*")
+                    File.Delete(f)
+                Next
+                dlg.imageAfter.Image.Save(target & "." & glbImageExt)
+            Case "DELETE"
+                For Each f As String In Directory.GetFiles(glbImagePATH, orgE & orgP & ".*")
+                    File.Delete(f)
+                Next
+        End Select
+        If Not dlg.IsDisposed Then dlg.Dispose()
+
+        Call showPartsImage()
+    End Sub
+
+End Class
