@@ -11,11 +11,14 @@ fi
 export MONO_IOMAP=all
 case "${1:-}" in
   launcher)
-    cd 001_LauncherSPICS/src/bin/Release && exec mono Launcher_SPICS.exe ;;
+    # the installation media: launcher, Setup stand-in, Program\ (SPICS), DBConvSPICS, Template\, Database\
+    sh stubs/Setup/make-media.sh "$root/run/media" >/dev/null
+    cd run/media && exec mono Launcher_SPICS.exe ;;
   dbconv)
+    sh stubs/Setup/make-media.sh "$root/run/media" >/dev/null
     inst=${2:-$root/run/install}; mkdir -p "$inst"
     cp -n 007_SPICS/db/DALTETEC/SPICSC.ini "$inst/" 2>/dev/null || true
-    cd 003_DBConvSPICS/src/bin/Release && exec mono DBConvSPICS.exe "\"$inst\",\"$(pwd)\"" ;;
+    cd run/media && exec mono DBConvSPICS.exe "\"$inst\",\"$(pwd)\"" ;;
   hqs)
     sh 007_SPICS/db/setup-mariadb.sh >/dev/null
     cd 007_SPICS/src/bin/Release && cp "$root/007_SPICS/db/HQS/SPICSC.ini" . && exec mono SPICS.exe ;;

@@ -109,7 +109,7 @@ internal partial class frmMain
         // Execute SPICS Database Conversion
         var ProcessEXEC = new Process();
 
-        ProcessEXEC.StartInfo.FileName = My.MyProject.Application.Info.DirectoryPath + @"\DBConvSPICS.exe";
+        ProcessEXEC.StartInfo.FileName = Path.Combine(My.MyProject.Application.Info.DirectoryPath, "DBConvSPICS.exe");
 
         // Pass parameters
         ProcessEXEC.StartInfo.Arguments = "\"" + _iniPath + "\",\"" + My.MyProject.Application.Info.DirectoryPath + "\"";

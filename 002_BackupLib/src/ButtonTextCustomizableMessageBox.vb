@@ -66,6 +66,11 @@ Friend Class ButtonTextCustomizableMessageBox
 
             frm.Controls.Add(pnlText)
             frm.Controls.Add(pnlButton)
+            ' Mono の AutoSize はドックしたパネルの大きさを数えないため、パネルの推奨サイズから大きさを決める
+            Dim szText As Size = pnlText.GetPreferredSize(Size.Empty)
+            Dim szButton As Size = pnlButton.GetPreferredSize(Size.Empty)
+            frm.AutoSize = False
+            frm.ClientSize = New Size(Math.Max(szText.Width, szButton.Width) + frm.Padding.Horizontal, szText.Height + szButton.Height + frm.Padding.Vertical)
             If CInt(defaultButton) = -1 Then frm.ActiveControl = Nothing
             frm.ShowDialog()
             If frm.DialogResult = DialogResult.None Then Return DialogResult.Cancel

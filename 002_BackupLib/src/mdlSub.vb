@@ -7,6 +7,10 @@ Imports System.Text
 Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography
 
+' SPICS はパスワードの暗号化に Password_Func を使う（一つの実装）
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SPICS")>
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("EmailLib")>
+
 Module mdlSub
 
     ' ******************************************************************

@@ -121,7 +121,7 @@ Module mdlZIP
 
     Function GetZip(ByVal ZipFile As String, ByVal targetFolderFile As String) As Boolean
         Try
-            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(ZipFile, System.Text.Encoding.GetEncoding("shift_jis"))
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(ZipFile, New Ionic.Zip.ReadOptions With {.Encoding = System.Text.Encoding.GetEncoding("shift_jis")})
                 'ファイル解凍または圧縮の実行状況の変化の時に発生するイベントを追加
                 AddHandler zip.ExtractProgress, AddressOf zip_ExtractProgress
 

@@ -79,7 +79,7 @@ Partial Public Class clsDBConv
                             If IsDBNull(p_dr.GetValue(i)) = True Then
                                 ret = ret + "NULL"   'char型じゃないデータはヌル
                             Else
-                                ret = ret + "'" + Format(p_dr.GetValue(i), "yyyy/MM/dd HH:mm:ss") + "'"
+                                ret = ret + "'" + Strings.Format(p_dr.GetValue(i), "yyyy/MM/dd HH:mm:ss") + "'"
                             End If
                         Case Else
                             If IsDBNull(p_dr.GetValue(i)) = True Then

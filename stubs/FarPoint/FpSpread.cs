@@ -30,11 +30,12 @@ namespace FarPoint.Win.Spread
     public class SheetViewCollection : IEnumerable
     {
         readonly FpSpread owner; readonly List<SheetView> list = new List<SheetView>();
-        internal SheetViewCollection(FpSpread o) { owner = o; }
+        SheetView initial; // the sheet a new spread starts with; the designer's AddRange takes its place
+        internal SheetViewCollection(FpSpread o) { owner = o; initial = new SheetView("Sheet1") { Parent = o }; list.Add(initial); }
         public SheetView this[int index] => list[index];
         public int Count { get => list.Count; set { while (list.Count > value) list.RemoveAt(list.Count - 1); while (list.Count < value) Add(new SheetView("Sheet" + (list.Count + 1))); owner.SheetsChanged(); } }
         internal void Add(SheetView sheet) { sheet.Parent = owner; list.Add(sheet); owner.SheetsChanged(); }
-        public void AddRange(SheetView[] sheets) { foreach (var s in sheets) Add(s); }
+        public void AddRange(SheetView[] sheets) { if (list.Count == 1 && list[0] == initial) list.Clear(); initial = null; foreach (var s in sheets) Add(s); }
         public void RemoveAt(int index) { list.RemoveAt(index); owner.SheetsChanged(); }
         internal void Clear() { list.Clear(); owner.SheetsChanged(); }
         public IEnumerator GetEnumerator() => list.GetEnumerator();

@@ -1,7 +1,8 @@
 // Stand-in for the SPICS installer (EN\Setup.exe / JP\Setup.exe on the installation media), which
 // can't be had. The launcher starts it, waits for it, then polls the log it leaves. This one takes
 // the install folder as its first argument or asks for it, copies the media's Program folder (the
-// built SPICS) there, and writes the folder into <temp>\SPICSC_SetupS.log (media SPICSC.ini
+// built SPICS) there, the program file SPICS.exe under its installed name SPICSC.EXE (the name the
+// launcher looks for), and writes the folder into <temp>\SPICSC_SetupS.log (media SPICSC.ini
 // [SYSTEM] MODE=0) or SPICSC_SetupH.log (any other MODE), in the temp folder the launcher reads.
 using System;
 using System.IO;
@@ -13,7 +14,7 @@ static class Setup
     static int Main(string[] args)
     {
         // The media folder holds EN\ and JP\ (this program), Program\ and SPICSC.ini.
-        string media = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetFullPath(Application.ExecutablePath)));
+        string media = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetFullPath(Application.ExecutablePath.Replace('\\', '/'))));
         string source = args.Length > 1 ? args[1] : Path.Combine(media, "Program");
         string target = args.Length > 0 ? args[0] : AskFolder(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "SPICS"));
         if (string.IsNullOrEmpty(target)) return 1;
@@ -46,7 +47,11 @@ static class Setup
     {
         Directory.CreateDirectory(to);
         foreach (string f in Directory.GetFiles(from))
-            File.Copy(f, Path.Combine(to, Path.GetFileName(f)), true);
+        {
+            string name = Path.GetFileName(f);
+            if (name.StartsWith("SPICS.exe", StringComparison.Ordinal)) name = "SPICSC.EXE" + name.Substring(9);
+            File.Copy(f, Path.Combine(to, name), true);
+        }
         foreach (string d in Directory.GetDirectories(from))
             CopyTree(d, Path.Combine(to, Path.GetFileName(d)));
     }

@@ -1,0 +1,92 @@
+Imports System.IO
+Imports Xunit
+
+Namespace BackupLibTests
+
+    ''' <summary>
+    ''' Backup and restore of SPICS through BackupLib: the globals come from clsBackupLib (as SPICS
+    ''' sets them), the backup runs through dlgBackupRestore's own button handler, the restore through
+    ''' the functions below the dialog (the dialog itself restarts the program when it is done).
+    ''' Needs sqlite3 (sample databases), Xvfb (the dialog is a form) and, for MySQL mode, MariaDB set
+    ''' up by 007_SPICS/db/setup-mariadb.sh.
+    ''' </summary>
+    <Collection("BackupLib globals")>
+    Public Class BackupRestoreTests
+
+        <Fact>
+        Public Sub JetBackupThenRestoreBringsBackAChangedRow()
+            Using site As New BackupSite(0)
+                Directory.CreateDirectory(site.DbPath & "SMPL/SMP1/Image")
+                File.WriteAllText(site.DbPath & "SMPL/SMP1/Image/pump.jpg", "jpg")
+                Dim zip As String = site.Backup()
+                Assert.Matches("SPICSC_DALTETEC_SMP1_BACKUP_\d{12}\.zip$", zip)
+                Assert.Contains("SPICSC_DB_SMP1.mdb", BackupSite.ZipEntries(zip))
+                Assert.Contains("ADMAXC_DB.mdb", BackupSite.ZipEntries(zip))
+                Assert.Contains("SMPL/SMP1/Image/pump.jpg", BackupSite.ZipEntries(zip))
+
+                site.Sqlite(site.DbPath & "SPICSC_DB_SMP1.mdb", "UPDATE PARTS_Master SET Parts_Name='CHANGED' WHERE PARTS_ID=1;")
+                site.Sqlite(site.DbPath & "ADMAXC_DB.mdb", "UPDATE SUPPLIER_Master SET SUPPLIER_NAME='CHANGED';")
+
+                Dim temp As String = site.IniPath & "\Temp"
+                Assert.True(site.Quietly(Function() BackupLib.GetZip(zip, temp)))
+                Assert.True(site.Quietly(Function() BackupLib.restore_ADMAXC_DB_SPICS(temp & "\")))
+                site.Quietly(Function()
+                                 BackupLib.restore_SPICSC_DB_SPICS(temp & "\")
+                                 Return True
+                             End Function)
+                Assert.Equal({"Database backup has completed."}, site.Messages)
+
+                Assert.Equal("Fuel Injection Valve", site.Sqlite(site.DbPath & "SPICSC_DB_SMP1.mdb", "SELECT Parts_Name FROM PARTS_Master WHERE PARTS_ID=1;"))
+                Assert.DoesNotContain("CHANGED", site.Sqlite(site.DbPath & "ADMAXC_DB.mdb", "SELECT SUPPLIER_NAME FROM SUPPLIER_Master;"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub MySqlBackupThenRestoreBringsBackAChangedRow()
+            Using site As New BackupSite(1)
+                Dim zip As String = site.Backup()
+                Assert.Matches("SPICSC_HQS_BACKUP_\d{12}\.zip$", zip)
+                Assert.Contains("Backup_info.txt", BackupSite.ZipEntries(zip))
+                Assert.Contains("SPICSC_DB_BKT1.mdb", BackupSite.ZipEntries(zip))
+
+                site.MariaDb("UPDATE spics_db.PARTS_Master SET Parts_Name='CHANGED' WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;")
+
+                Dim temp As String = site.IniPath & "\Temp"
+                Assert.True(site.Quietly(Function() BackupLib.GetZip(zip, temp)))
+                Assert.True(site.Quietly(Function() BackupLib.restore_ADMAXC_DB_SPICS(temp & "\")))
+                Assert.True(site.Quietly(Function() BackupLib.restoreMySQL_SPICSC_DB_SPICS(temp & "\")))
+                Assert.Equal({"Database backup has completed."}, site.Messages)
+
+                Assert.Equal("Fuel Injection Valve", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub RestoreRefusesTheZipOfAnotherCompany()
+            Using site As New BackupSite(1)
+                Dim zip As String = site.Backup()
+                site.MariaDb("UPDATE spics_db.PARTS_Master SET Parts_Name='CHANGED' WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;")
+
+                ' The same zip restored by another company's SPICS is dropped without a change.
+                site.Caller.pCompanyCODE = "OTHER"
+                site.Restore(zip)
+
+                Assert.Equal("CHANGED", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;"))
+                Assert.Empty(Directory.GetFiles(site.IniPath & "\Temp"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub BackupRefusesAFolderThatDoesNotExist()
+            Using site As New BackupSite(0)
+                Dim zip As String = site.Backup(site.Root & "/missing")
+
+                Assert.Null(zip)
+                Assert.Equal({"Please select the folder correctly the backup ahead."}, site.Messages)
+                Assert.False(Directory.Exists(site.Root & "/missing"))
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace

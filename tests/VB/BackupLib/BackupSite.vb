@@ -1,0 +1,163 @@
+Imports System.IO
+Imports System.Reflection
+
+Namespace BackupLibTests
+
+    ''' <summary>
+    ''' One SPICS installation in a temp folder for the BackupLib tests: App\Template (the templates of
+    ''' 007_SPICS/db/make-templates.sh), Ini\SPICSC.ini ([SYSTEM] MODE and [DB] TYPE of the mode),
+    ''' Db\ (Jet mode: the sample company of stubs/SampleCompany/load-sqlite.sh), Backup\.
+    ''' MySQL mode uses its own company (BKT, COMPANY_ID 90) in MariaDB's admax_db/spics_db, made anew.
+    ''' </summary>
+    Friend Class BackupSite
+        Implements IDisposable
+
+        Public Const TestCompanyID As Integer = 90
+        Public ReadOnly Root As String
+        Public ReadOnly Caller As BackupLib.clsBackupLib
+        ''' <summary>The texts of the message boxes shown (and answered) in Backup, Restore and Quietly.</summary>
+        Public ReadOnly Messages As New List(Of String)
+
+        Private ReadOnly mySql As Boolean
+
+        Public Sub New(ByVal dbType As Integer)
+            mySql = (dbType = 1)
+            Root = Path.Combine(Path.GetTempPath(), "spics-bk-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(Root & "/Ini")
+            Directory.CreateDirectory(Root & "/Backup")
+            Directory.CreateDirectory(Root & "/Db")
+            Run("sh", Quote(RepoRoot() & "/007_SPICS/db/make-templates.sh") & " " & Quote(Root & "/App/Template"))
+            Sqlite(Root & "/App/Template/SPICSC_DB_xxx.mdb", IhmMasterSql)
+            File.WriteAllText(Root & "/Ini/SPICSC.ini", String.Join(vbLf, {
+                "[SYSTEM]", "MODE=" & dbType, "[DB]", "TYPE=" & dbType, "PATH=" & DbPath,
+                "DATASOURCE=127.0.0.1", "USERID=spics", "PWD=daZTdUS", ""}))
+
+            Caller = New BackupLib.clsBackupLib With {
+                .pSysType = 2, .pLANG = 0, .pApptitle = "SPICS", .pAppPath = Root & "/App",
+                .pINIPath = IniPath, .pDBPath = Root & "/Db\"}
+            If dbType = 0 Then
+                Run("sh", Quote(RepoRoot() & "/stubs/SampleCompany/load-sqlite.sh") & " " & Quote(Root & "/Db"))
+                ' The tables SPICS adds at its start (BackupLib's own patches)
+                BackupLib.AlterTableADMAXCDB(DbPath & "ADMAXC_DB.mdb")
+                For Each ship As String In {"SMP1", "SMP2"}
+                    BackupLib.AlterTableSPICSCDB(DbPath & "SPICSC_DB_" & ship & ".mdb")
+                    Sqlite(DbPath & "SPICSC_DB_" & ship & ".mdb", IhmMasterSql)
+                Next
+                Caller.pCompanyID = 1 : Caller.pCompanyCODE = "SMPL" : Caller.pShipCode = "SMP1"
+            Else
+                MariaDb(TestCompanySql())
+                Caller.pCompanyID = TestCompanyID : Caller.pCompanyCODE = "BKT" : Caller.pShipCode = ""
+            End If
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If mySql Then MariaDb("DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & TestCompanyID & "; DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & TestCompanyID & ";")
+            If Environment.GetEnvironmentVariable("SPICS_KEEP") Is Nothing Then Directory.Delete(Root, True)
+        End Sub
+
+        Public ReadOnly Property IniPath As String
+            Get
+                Return Root & "/Ini"
+            End Get
+        End Property
+
+        Public ReadOnly Property DbPath As String
+            Get
+                Return Root & "/Db/"
+            End Get
+        End Property
+
+        ''' <summary>Backs up through the dialog's Start button into folder; returns the zip, or Nothing.</summary>
+        Public Function Backup(Optional ByVal folder As String = Nothing) As String
+            If folder Is Nothing Then folder = Root & "/Backup"
+            Dim dlg As BackupLib.dlgBackupRestore = NewDialog()
+            dlg.txtBackupPath.Text = folder
+            Click(dlg, "btnStartB_Click")
+            If Not Directory.Exists(folder) Then Return Nothing
+            Dim zips() As String = Directory.GetFiles(folder, "*.zip")
+            Return If(zips.Length = 1, zips(0), Nothing)
+        End Function
+
+        ''' <summary>Restores zip through the dialog's Start button (only for paths that end before the restart).</summary>
+        Public Sub Restore(ByVal zip As String)
+            Dim dlg As BackupLib.dlgBackupRestore = NewDialog()
+            dlg.txtRestorePath.Text = Path.GetDirectoryName(zip)
+            dlg.txtRestoreFile.Text = Path.GetFileName(zip)
+            Click(dlg, "btnStartR_Click")
+        End Sub
+
+        Private Function NewDialog() As BackupLib.dlgBackupRestore
+            Caller.setGlobals()
+            BackupLib.glbDlg = New BackupLib.dlgBackupRestore
+            Return BackupLib.glbDlg
+        End Function
+
+        ' Runs a button handler of the dialog.
+        Private Sub Click(ByVal dlg As Form, ByVal handler As String)
+            Quietly(Function() dlg.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty}))
+        End Sub
+
+        ''' <summary>Runs f; the message boxes it shows are read into Messages and answered.</summary>
+        Public Function Quietly(Of T)(ByVal f As Func(Of T)) As T
+            Return Dialogs.Answering(Messages, f)
+        End Function
+
+        Public Shared Function ZipEntries(ByVal zip As String) As List(Of String)
+            Using z As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zip)
+                Return z.EntryFileNames.ToList()
+            End Using
+        End Function
+
+        Public Function Sqlite(ByVal db As String, ByVal sql As String) As String
+            Return Run("sqlite3", Quote(db) & " " & Quote(sql))
+        End Function
+
+        Public Function MariaDb(ByVal sql As String) As String
+            Return Run("mariadb", "-N -h 127.0.0.1 -u spics -pspicsdb -e " & Quote(sql))
+        End Function
+
+        ' IHM_Master, which SPICS's start patch makes (007 mdlPatch) and BackupLib copies with the ship's tables.
+        Private Const IhmMasterSql As String = "CREATE TABLE IF NOT EXISTS IHM_Master (COMPANY_ID INT NOT NULL DEFAULT 1, Ship_ID INT NOT NULL DEFAULT 1, " &
+            "DEPT_CODE VARCHAR(1) DEFAULT 'D', IHM_PARTS_Idx INTEGER PRIMARY KEY AUTOINCREMENT, IHM_PARTS_Master_ID VARCHAR(128) NOT NULL DEFAULT '', PARTS_NAME VARCHAR(255) DEFAULT '');"
+
+        ' The test company BKT: one ship BKT1 with one part, anew in MariaDB (and M_EQUIP_CONV,
+        ' which SPICS makes at its start in MySQL mode).
+        Private Shared Function TestCompanySql() As String
+            Dim id As String = TestCompanyID.ToString()
+            Return "CREATE TABLE IF NOT EXISTS admax_db.M_EQUIP_CONV (COMPANY_ID INT NOT NULL DEFAULT 1, SHIP_ID INT NOT NULL DEFAULT 1, " &
+                   "DEPT_CODE VARCHAR(1) NOT NULL DEFAULT '', CONV_ID INT AUTO_INCREMENT NOT NULL PRIMARY KEY, Equip_Code VARCHAR(8) NOT NULL DEFAULT '', " &
+                   "CUSTOM_Equip_Code VARCHAR(8) NOT NULL DEFAULT '', PMS_USE bit(1) DEFAULT 0, SPICS_USE bit(1) DEFAULT 0, APPLICATION_FLAG VARCHAR(2) DEFAULT '') CHARSET=cp932;" &
+                   "DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & id & ";" &
+                   "DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & id & ";" &
+                   "DELETE FROM spics_db.PARTS_Master WHERE COMPANY_ID=" & id & ";" &
+                   "INSERT INTO admax_db.M_COMPANY (COMPANY_ID, COMPANY_CODE, COMPANY_NAME) VALUES (" & id & ", 'BKT', 'Backup Test Co.');" &
+                   "INSERT INTO admax_db.M_SHIP (SHIP_ID, COMPANY_ID, SHIP_CODE, SHIP_NAME, SYSTEM_FLAG2) VALUES (" & id & ", " & id & ", 'BKT1', 'BACKUP MARU', TRUE);" &
+                   "INSERT INTO spics_db.PARTS_Master (COMPANY_ID, SHIP_ID, DEPT_CODE, Parts_Master_ID, Equip_Code, Parts_Name) VALUES (" & id & ", " & id & ", 'E', 1, 'ME000001', 'Fuel Injection Valve');"
+        End Function
+
+        Private Shared Function Quote(ByVal s As String) As String
+            Return """" & s.Replace("\", "\\").Replace("""", "\""") & """"
+        End Function
+
+        Private Shared Function Run(ByVal exe As String, ByVal args As String) As String
+            Dim psi As New ProcessStartInfo(exe, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+            Using p As Process = Process.Start(psi)
+                Dim out As String = p.StandardOutput.ReadToEnd()
+                Dim err As String = p.StandardError.ReadToEnd()
+                p.WaitForExit()
+                If p.ExitCode <> 0 Then Throw New InvalidOperationException(exe & " " & args & ": " & err)
+                Return out.Trim()
+            End Using
+        End Function
+
+        Friend Shared Function RepoRoot() As String
+            Dim dir As New DirectoryInfo(Path.GetDirectoryName(GetType(BackupSite).Assembly.Location))
+            Do Until dir Is Nothing OrElse Directory.Exists(Path.Combine(dir.FullName, "stubs", "SampleCompany"))
+                dir = dir.Parent
+            Loop
+            Return dir.FullName
+        End Function
+
+    End Class
+
+End Namespace
