@@ -465,7 +465,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlMenu2
         '
         Me.pnlMenu2.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlMenu2.Size = New System.Drawing.Size(200, 58)
+        Me.pnlMenu2.Size = New System.Drawing.Size(200, 64)
         Me.pnlMenu2.Name = "pnlMenu2"
         '
         'tabMenu
@@ -563,7 +563,7 @@ Partial Public Class frmMain_DALTETEC
         'grpMenu6
         '
         Me.grpMenu6.Location = New System.Drawing.Point(6, 350)
-        Me.grpMenu6.Size = New System.Drawing.Size(455, 90)
+        Me.grpMenu6.Size = New System.Drawing.Size(455, 124)
         Me.grpMenu6.Name = "grpMenu6"
         Me.grpMenu6.Text = "Auxiliary functions"
         '
@@ -667,58 +667,58 @@ Partial Public Class frmMain_DALTETEC
         'btnPrINTOutParts
         '
         Me.btnPrINTOutParts.Location = New System.Drawing.Point(8, 18)
-        Me.btnPrINTOutParts.Size = New System.Drawing.Size(130, 28)
+        Me.btnPrINTOutParts.Size = New System.Drawing.Size(180, 28)
         Me.btnPrINTOutParts.Name = "btnPrINTOutParts"
         Me.btnPrINTOutParts.Text = "Print parts list"
         Me.btnPrINTOutParts.UseVisualStyleBackColor = True
         '
         'pictMenu4
         '
-        Me.pictMenu4.Location = New System.Drawing.Point(144, 18)
+        Me.pictMenu4.Location = New System.Drawing.Point(194, 18)
         Me.pictMenu4.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu4.Name = "pictMenu4"
         Me.pictMenu4.TabStop = False
         '
         'lblMenuONHND
         '
-        Me.lblMenuONHND.Location = New System.Drawing.Point(174, 18)
-        Me.lblMenuONHND.Size = New System.Drawing.Size(130, 28)
+        Me.lblMenuONHND.Location = New System.Drawing.Point(224, 18)
+        Me.lblMenuONHND.Size = New System.Drawing.Size(180, 28)
         Me.lblMenuONHND.Name = "lblMenuONHND"
         Me.lblMenuONHND.Text = "Check on-hand quantity"
         '
-        'pictMenu5
-        '
-        Me.pictMenu5.Location = New System.Drawing.Point(310, 18)
-        Me.pictMenu5.Size = New System.Drawing.Size(24, 24)
-        Me.pictMenu5.Name = "pictMenu5"
-        Me.pictMenu5.TabStop = False
-        '
         'btnMakeARPR
         '
-        Me.btnMakeARPR.Location = New System.Drawing.Point(340, 18)
-        Me.btnMakeARPR.Size = New System.Drawing.Size(130, 28)
+        Me.btnMakeARPR.Location = New System.Drawing.Point(8, 52)
+        Me.btnMakeARPR.Size = New System.Drawing.Size(180, 28)
         Me.btnMakeARPR.Name = "btnMakeARPR"
         Me.btnMakeARPR.Text = "Make annual report"
         Me.btnMakeARPR.UseVisualStyleBackColor = True
         '
-        'pictMenu6
+        'pictMenu5
         '
-        Me.pictMenu6.Location = New System.Drawing.Point(476, 18)
-        Me.pictMenu6.Size = New System.Drawing.Size(24, 24)
-        Me.pictMenu6.Name = "pictMenu6"
-        Me.pictMenu6.TabStop = False
+        Me.pictMenu5.Location = New System.Drawing.Point(194, 52)
+        Me.pictMenu5.Size = New System.Drawing.Size(24, 24)
+        Me.pictMenu5.Name = "pictMenu5"
+        Me.pictMenu5.TabStop = False
         '
         'btnExportARPT
         '
-        Me.btnExportARPT.Location = New System.Drawing.Point(506, 18)
-        Me.btnExportARPT.Size = New System.Drawing.Size(130, 28)
+        Me.btnExportARPT.Location = New System.Drawing.Point(224, 52)
+        Me.btnExportARPT.Size = New System.Drawing.Size(180, 28)
         Me.btnExportARPT.Name = "btnExportARPT"
         Me.btnExportARPT.Text = "Export data"
         Me.btnExportARPT.UseVisualStyleBackColor = True
         '
+        'pictMenu6
+        '
+        Me.pictMenu6.Location = New System.Drawing.Point(410, 52)
+        Me.pictMenu6.Size = New System.Drawing.Size(24, 24)
+        Me.pictMenu6.Name = "pictMenu6"
+        Me.pictMenu6.TabStop = False
+        '
         'grpMenu5
         '
-        Me.grpMenu5.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnPrINTOutParts, Me.pictMenu4, Me.lblMenuONHND, Me.pictMenu5, Me.btnMakeARPR, Me.pictMenu6, Me.btnExportARPT})
+        Me.grpMenu5.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnPrINTOutParts, Me.pictMenu4, Me.lblMenuONHND, Me.btnMakeARPR, Me.pictMenu5, Me.btnExportARPT, Me.pictMenu6})
         '
         'btnUpdateParts
         '
@@ -746,7 +746,7 @@ Partial Public Class frmMain_DALTETEC
         '
         'btnPASSWD
         '
-        Me.btnPASSWD.Location = New System.Drawing.Point(446, 18)
+        Me.btnPASSWD.Location = New System.Drawing.Point(8, 52)
         Me.btnPASSWD.Size = New System.Drawing.Size(140, 28)
         Me.btnPASSWD.Name = "btnPASSWD"
         Me.btnPASSWD.Text = "Change password"
@@ -754,7 +754,7 @@ Partial Public Class frmMain_DALTETEC
         '
         'btnCTRL
         '
-        Me.btnCTRL.Location = New System.Drawing.Point(592, 18)
+        Me.btnCTRL.Location = New System.Drawing.Point(154, 52)
         Me.btnCTRL.Size = New System.Drawing.Size(140, 28)
         Me.btnCTRL.Name = "btnCTRL"
         Me.btnCTRL.Text = "Change settings"
@@ -762,7 +762,7 @@ Partial Public Class frmMain_DALTETEC
         '
         'btnBackupRestore
         '
-        Me.btnBackupRestore.Location = New System.Drawing.Point(738, 18)
+        Me.btnBackupRestore.Location = New System.Drawing.Point(300, 52)
         Me.btnBackupRestore.Size = New System.Drawing.Size(140, 28)
         Me.btnBackupRestore.Name = "btnBackupRestore"
         Me.btnBackupRestore.Text = "Backup and restore"
@@ -781,7 +781,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlMenu4
         '
         Me.pnlMenu4.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlMenu4.Size = New System.Drawing.Size(200, 34)
+        Me.pnlMenu4.Size = New System.Drawing.Size(200, 42)
         Me.pnlMenu4.Name = "pnlMenu4"
         '
         'sprSHIP
@@ -796,6 +796,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprSHIP_Sheet1.ColumnCount = 10
         Me.sprSHIP_Sheet1.ColumnHeader.RowCount = 1
         Me.sprSHIP_Sheet1.RowCount = 0
+        Me.sprSHIP_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 9
             Me.sprSHIP_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -861,6 +862,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprIMPEXPH_Sheet1.ColumnCount = 8
         Me.sprIMPEXPH_Sheet1.ColumnHeader.RowCount = 2
         Me.sprIMPEXPH_Sheet1.RowCount = 0
+        Me.sprIMPEXPH_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 7
             Me.sprIMPEXPH_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -905,6 +907,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprParts_Sheet1.ColumnCount = 31
         Me.sprParts_Sheet1.ColumnHeader.RowCount = 1
         Me.sprParts_Sheet1.RowCount = 0
+        Me.sprParts_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 30
             Me.sprParts_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -946,7 +949,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlPARTS
         '
         Me.pnlPARTS.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlPARTS.Size = New System.Drawing.Size(200, 100)
+        Me.pnlPARTS.Size = New System.Drawing.Size(200, 152)
         Me.pnlPARTS.Name = "pnlPARTS"
         '
         'tabParts
@@ -1102,6 +1105,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprCSMD_Sheet1.ColumnCount = 27
         Me.sprCSMD_Sheet1.ColumnHeader.RowCount = 1
         Me.sprCSMD_Sheet1.RowCount = 0
+        Me.sprCSMD_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 26
             Me.sprCSMD_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -1138,7 +1142,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlCSMD
         '
         Me.pnlCSMD.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlCSMD.Size = New System.Drawing.Size(200, 150)
+        Me.pnlCSMD.Size = New System.Drawing.Size(200, 224)
         Me.pnlCSMD.Name = "pnlCSMD"
         '
         'tabCSMD
@@ -1386,6 +1390,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprREQS_Sheet1.ColumnCount = 31
         Me.sprREQS_Sheet1.ColumnHeader.RowCount = 1
         Me.sprREQS_Sheet1.RowCount = 0
+        Me.sprREQS_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 30
             Me.sprREQS_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -1426,7 +1431,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlREQS
         '
         Me.pnlREQS.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlREQS.Size = New System.Drawing.Size(200, 190)
+        Me.pnlREQS.Size = New System.Drawing.Size(200, 304)
         Me.pnlREQS.Name = "pnlREQS"
         '
         'tabREQS
@@ -1826,6 +1831,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprDELIV_Sheet1.ColumnCount = 29
         Me.sprDELIV_Sheet1.ColumnHeader.RowCount = 2
         Me.sprDELIV_Sheet1.RowCount = 0
+        Me.sprDELIV_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 28
             Me.sprDELIV_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -1894,7 +1900,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlDELIV
         '
         Me.pnlDELIV.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlDELIV.Size = New System.Drawing.Size(200, 130)
+        Me.pnlDELIV.Size = New System.Drawing.Size(200, 158)
         Me.pnlDELIV.Name = "pnlDELIV"
         '
         'tabDELIV
@@ -2088,17 +2094,18 @@ Partial Public Class frmMain_DALTETEC
         Me.sprHISTORY_Sheet1.ColumnCount = 32
         Me.sprHISTORY_Sheet1.ColumnHeader.RowCount = 1
         Me.sprHISTORY_Sheet1.RowCount = 0
+        Me.sprHISTORY_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 31
             Me.sprHISTORY_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
-        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 6).CellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 4).CellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
         Me.sprHISTORY_Sheet1.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
         Me.sprHISTORY_Sheet1.ReferenceStyle = FarPoint.Win.Spread.Model.ReferenceStyle.R1C1
         '
         'pnlHISTORY
         '
         Me.pnlHISTORY.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlHISTORY.Size = New System.Drawing.Size(200, 100)
+        Me.pnlHISTORY.Size = New System.Drawing.Size(200, 144)
         Me.pnlHISTORY.Name = "pnlHISTORY"
         '
         'tabHistory
@@ -2249,6 +2256,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprAnnualRep_Sheet1.ColumnCount = 30
         Me.sprAnnualRep_Sheet1.ColumnHeader.RowCount = 1
         Me.sprAnnualRep_Sheet1.RowCount = 0
+        Me.sprAnnualRep_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 29
             Me.sprAnnualRep_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -2290,13 +2298,13 @@ Partial Public Class frmMain_DALTETEC
         'pnlARPTGTotal
         '
         Me.pnlARPTGTotal.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.pnlARPTGTotal.Size = New System.Drawing.Size(200, 28)
+        Me.pnlARPTGTotal.Size = New System.Drawing.Size(200, 34)
         Me.pnlARPTGTotal.Name = "pnlARPTGTotal"
         '
         'pnlARPT
         '
         Me.pnlARPT.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlARPT.Size = New System.Drawing.Size(200, 130)
+        Me.pnlARPT.Size = New System.Drawing.Size(200, 136)
         Me.pnlARPT.Name = "pnlARPT"
         '
         'tabARPT
@@ -2603,6 +2611,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprMasterEquip_Sheet1.ColumnCount = 6
         Me.sprMasterEquip_Sheet1.ColumnHeader.RowCount = 1
         Me.sprMasterEquip_Sheet1.RowCount = 0
+        Me.sprMasterEquip_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 5
             Me.sprMasterEquip_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -2630,6 +2639,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprMasterStore_Sheet1.ColumnCount = 3
         Me.sprMasterStore_Sheet1.ColumnHeader.RowCount = 1
         Me.sprMasterStore_Sheet1.RowCount = 0
+        Me.sprMasterStore_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 2
             Me.sprMasterStore_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -2654,6 +2664,7 @@ Partial Public Class frmMain_DALTETEC
         Me.sprIHM_Sheet1.ColumnCount = 24
         Me.sprIHM_Sheet1.ColumnHeader.RowCount = 1
         Me.sprIHM_Sheet1.RowCount = 0
+        Me.sprIHM_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
         For i As Integer = 0 To 23
             Me.sprIHM_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
@@ -2689,7 +2700,7 @@ Partial Public Class frmMain_DALTETEC
         'pnlIHM
         '
         Me.pnlIHM.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlIHM.Size = New System.Drawing.Size(200, 130)
+        Me.pnlIHM.Size = New System.Drawing.Size(200, 158)
         Me.pnlIHM.Name = "pnlIHM"
         '
         'tabIHM

@@ -42,7 +42,8 @@ Partial Public Class frmPartsDetail
                     Using fs As New FileStream(f, FileMode.Open, FileAccess.Read)
                         pictPartsImage.Image = New Bitmap(Image.FromStream(fs))
                     End Using
-                    m_ImageFile = f
+                    ' 画像表示(dlgImageViewer の Image.FromFile)へはこの OS の区切り文字で渡す
+                    m_ImageFile = f.Replace("\"c, Path.DirectorySeparatorChar)
                     Exit For
                 Catch ex As Exception
                     log.WarnFormat("[IMAGE] {0} : {1}", f, ex.Message)

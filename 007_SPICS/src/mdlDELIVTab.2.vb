@@ -87,7 +87,7 @@ Partial Module mdlDELIVTab
                         If (.sprDELIV.Sheets(0).RowCount > 0) Then
                             .sprDELIV.Sheets(0).Cells(0, 15, .sprDELIV.Sheets(0).RowCount - 1, 15).BackColor = .sprDELIV.Sheets(0).Columns(15).BackColor
                         End If
-                        CType(frmMain_HQS.sprDELIV.Sheets(0).Columns(15).CellType, FarPoint.Win.Spread.CellType.GeneralCellType).ReadOnly = True
+                        CType(frmMain_DALTETEC.sprDELIV.Sheets(0).Columns(15).CellType, FarPoint.Win.Spread.CellType.GeneralCellType).ReadOnly = True
                         If (pMode = 0) Then
                             .sprDELIV.Sheets(0).SetActiveCell(0, 5)
                         Else
@@ -125,7 +125,7 @@ Partial Module mdlDELIVTab
                         If (.sprDELIV.Sheets(0).RowCount > 0) Then
                             .sprDELIV.Sheets(0).Cells(0, 15, .sprDELIV.Sheets(0).RowCount - 1, 15).BackColor = .sprDELIV.Sheets(0).Columns(15).BackColor
                         End If
-                        CType(frmMain_HQS.sprDELIV.Sheets(0).Columns(15).CellType, FarPoint.Win.Spread.CellType.GeneralCellType).ReadOnly = True
+                        CType(frmMain_DALTETEC.sprDELIV.Sheets(0).Columns(15).CellType, FarPoint.Win.Spread.CellType.GeneralCellType).ReadOnly = True
                         .sprDELIV.Sheets(0).SetActiveCell(0, 5)
                         .sprDELIV.ShowActiveCell(FarPoint.Win.Spread.VerticalPosition.Top, FarPoint.Win.Spread.HorizontalPosition.Left)
                         .sprDELIV.Sheets(0).SetActiveCell(0, 0)

@@ -111,14 +111,6 @@ Partial Module mdlDELIVTab
         Dim cmd As Object = Nothing
         Dim rs As Object = Nothing
         Dim strSQL As String
-        Dim frm As Object
-
-        If glbAppInfo.SYSMODE = SystemMode.SP Then
-            frm = frmMain_DALTETEC
-        Else
-            frm = frmMain_HQS
-        End If
-
         '入力欄のクリア
         getMainCtl("dtptDELIVDate").Text = ""
         getMainCtl("txtDELIVPort").Text = ""

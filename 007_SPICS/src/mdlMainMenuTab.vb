@@ -57,11 +57,10 @@ Module mdlMainMenuTab
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim frm As Form = If(glbAppInfo.SYSMODE = SystemMode.SP, CType(frmMain_DALTETEC, Form), CType(frmMain_HQS, Form))
-        Dim strMark As String = getMainCtl("Controls").Find("lblCMark", True)(0).Text
+        Dim strMark As String = getMainCtl("lblCMark").Text
         Dim blnData As Boolean
 
-        With CType(getMainCtl("Controls").Find("sprSHIP", True)(0), FarPoint.Win.Spread.FpSpread).Sheets(0)
+        With CType(getMainCtl("sprSHIP"), FarPoint.Win.Spread.FpSpread).Sheets(0)
             For row As Integer = 0 To .RowCount - 1
                 blnData = glbAutoImpFlg AndAlso checkImportDataNoMsg(DECODE_Str(.GetValue(row, 2)))
                 .SetValue(row, 5, IIf(blnData, strMark, ""))
@@ -168,6 +167,31 @@ Module mdlMainMenuTab
         Dim prm As Object = p_cmd.CreateParameter()
         prm.Value = p_Value
         p_cmd.Parameters.Add(prm)
+    End Sub
+
+    '---------------------------------------------------------------------
+    '   現在のメイン画面（本船：frmMain_DALTETEC／本社：frmMain_HQS）
+    '   両画面のコントロールは Friend のため、名前で取得して共通に扱う
+    '---------------------------------------------------------------------
+    Friend Function getMainForm() As Form
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
+            Return frmMain_DALTETEC
+        Else
+            Return frmMain_HQS
+        End If
+    End Function
+
+    Friend Function getMainCtl(ByVal p_Name As String) As Object
+        Return getMainForm().Controls.Find(p_Name, True)(0)
+    End Function
+
+    ' ステータスバーの件数表示（stsDBSIZE）
+    Friend Sub setMainStatus(ByVal p_Text As String)
+        If glbAppInfo.SYSMODE = SystemMode.SP Then
+            frmMain_DALTETEC.stsDBSIZE.Text = p_Text
+        Else
+            frmMain_HQS.stsDBSIZE.Text = p_Text
+        End If
     End Sub
 
 End Module

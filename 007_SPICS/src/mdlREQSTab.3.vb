@@ -11,7 +11,7 @@ Partial Module mdlREQSTab
     '########################################################################################
 
     Public poComboDT As DataTable
-    Public poCombohaba() As SizeF
+    Public poCombohaba(2) As SizeF
 
 #End Region
 

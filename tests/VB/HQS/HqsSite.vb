@@ -1,0 +1,128 @@
+Imports System.IO
+Imports System.Reflection
+Imports Mono.Data.Sqlite
+
+Namespace HQS
+
+    ''' <summary>
+    ''' The head office window (frmMain_HQS) of SPICS as the HQS tests drive it: the sample company in
+    ''' the Jet stand-in (stubs/SampleCompany/load-sqlite.sh: ADMAXC_DB.mdb and one SPICSC_DB_&lt;code&gt;.mdb
+    ''' a ship), SPICSC.ini in a folder of its own, SYSMODE 1 (head office). The SPICS modules are Friend,
+    ''' so their globals, functions and the form's controls are reached by name.
+    ''' </summary>
+    Friend NotInheritable Class HqsSite
+
+        Public Shared ReadOnly Asm As Assembly = Assembly.Load("SPICS")
+        Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "spics-hqs-" & Guid.NewGuid().ToString("N"))
+        Public ReadOnly Db As String
+
+        Public Sub New()
+            Db = Path.Combine(Root, "Db") & "/"
+            Directory.CreateDirectory(Root)
+            Using p As Process = Process.Start(New ProcessStartInfo("sh", """" & RepoRoot() & "/stubs/SampleCompany/load-sqlite.sh"" """ & Db & """") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True})
+                p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+            End Using
+            File.WriteAllText(Path.Combine(Root, "SPICSC.ini"),
+                "[SYSTEM]" & vbLf & "MODE=1" & vbLf & "INIT_DEPT=1" & vbLf & "SHIPNO=1" & vbLf &
+                "[CONTROL]" & vbLf & "DATEFORMAT=YYYY/MM/DD" & vbLf & "SORTTYPE=0" & vbLf &
+                "[TEMPORARY]" & vbLf & "EQUIPCODE=TEMPITEM" & vbLf & "PARTSCODE=9999" & vbLf)
+            SetGlobal("glbINIPATH", Root)
+            SetGlobal("glbCompanyID", 1)
+            SetGlobal("glbCompanyCODE", "SMPL")
+            SetGlobal("glbCNN_CMNDB", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Db & "ADMAXC_DB.mdb;")
+            SetGlobal("glbCNN_SHPDB", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Db & "SPICSC_DB_SMP1.mdb;")
+            FindField("gclsMessageBox").SetValue(Nothing, Activator.CreateInstance(Asm.GetType("SPICS.ButtonTextCustomizableMessageBox", True), True))
+            SetAppInfo("DB_TYPE", 0)
+            SetAppInfo("DB_PATH", Db)
+            SetAppInfo("SYSMODE", 1)
+            SetAppInfo("LANG", 0)
+            SetAppInfo("AUTHOR", 2)
+            SetAppInfo("USER", "Admin User")
+            SetAppInfo("TITLE", "SPICS")
+            SetAppInfo("SHIP_ID", 1)
+            SetAppInfo("SHIP_CODE", "SMP1")
+            SetAppInfo("SHIP_DB", Db & "SPICSC_DB_SMP1.mdb")
+            SetAppInfo("INIT_DEPT", 1)
+            ' as the start does (frmSplash, frmGuide): the database patches (M_SHIP2 ...) and the options
+            [Call]("mdlPatch", "Alter_Table_CMNDB")
+            [Call]("mdlPatch", "Alter_Table")
+            [Call]("mdlCommon", "getControlOption")
+        End Sub
+
+        Public Shared Function FindField(ByVal name As String) As FieldInfo
+            For Each t As Type In Asm.GetTypes()
+                If t.Namespace = "SPICS" AndAlso t.Name.StartsWith("mdl") Then
+                    Dim f As FieldInfo = t.GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic)
+                    If f IsNot Nothing Then Return f
+                End If
+            Next
+            Throw New MissingFieldException("SPICS", name)
+        End Function
+
+        Public Shared Sub SetGlobal(ByVal name As String, ByVal value As Object)
+            Dim f As FieldInfo = FindField(name)
+            f.SetValue(Nothing, Convert.ChangeType(value, f.FieldType))
+        End Sub
+
+        Public Shared Function GetGlobal(ByVal name As String) As Object
+            Return FindField(name).GetValue(Nothing)
+        End Function
+
+        Public Shared Sub SetAppInfo(ByVal name As String, ByVal value As Object)
+            Dim f As FieldInfo = FindField("glbAppInfo")
+            Dim info As ValueType = CType(f.GetValue(Nothing), ValueType)
+            Dim m As FieldInfo = info.GetType().GetField(name)
+            m.SetValue(info, Convert.ChangeType(value, m.FieldType))
+            f.SetValue(Nothing, info)
+        End Sub
+
+        Public Shared Function AppInfo(ByVal name As String) As Object
+            Dim info As Object = FindField("glbAppInfo").GetValue(Nothing)
+            Return info.GetType().GetField(name).GetValue(info)
+        End Function
+
+        ''' <summary>Calls a function of a SPICS module (e.g. "mdlOrderTab", "setOrderTab").</summary>
+        Public Shared Function [Call](ByVal moduleName As String, ByVal name As String, ParamArray args As Object()) As Object
+            Dim m As MethodInfo = Asm.GetType("SPICS." & moduleName, True).GetMethod(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic)
+            Return m.Invoke(Nothing, args)
+        End Function
+
+        ''' <summary>The default instance of the head office window (the one the modules fill).</summary>
+        Public Shared Function Window() As Form
+            Dim myForms As Object = Asm.GetType("SPICS.My.MyProject", True).GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+            Return CType(myForms.GetType().GetProperty("frmMain_HQS").GetValue(myForms), Form)
+        End Function
+
+        ''' <summary>A control of the window (WithEvents fields are properties).</summary>
+        Public Shared Function Ctl(ByVal frm As Form, ByVal name As String) As Object
+            Return frm.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(frm)
+        End Function
+
+        ''' <summary>Calls a handler or other non-public method of the window.</summary>
+        Public Shared Function Invoke(ByVal frm As Form, ByVal name As String, ParamArray args As Object()) As Object
+            Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frm, args)
+        End Function
+
+        ''' <summary>Runs SQL on a database of the site (ADMAXC_DB or SPICSC_DB_SMP1); returns the first value.</summary>
+        Public Function Sql(ByVal dbFile As String, ByVal text As String) As Object
+            Using cn As New SqliteConnection("Data Source=" & Db & dbFile)
+                cn.Open()
+                Using cmd As New SqliteCommand(text, cn)
+                    Return cmd.ExecuteScalar()
+                End Using
+            End Using
+        End Function
+
+        Public Shared Function RepoRoot() As String
+            Dim dir As New DirectoryInfo(Path.GetDirectoryName(GetType(HqsSite).Assembly.Location))
+            Do Until dir Is Nothing OrElse Directory.Exists(Path.Combine(dir.FullName, "stubs", "SampleCompany"))
+                dir = dir.Parent
+            Loop
+            Return dir.FullName
+        End Function
+
+    End Class
+
+End Namespace

@@ -1,0 +1,137 @@
+Imports System.IO
+Imports FarPoint.Win.Spread
+Imports Xunit
+
+Namespace RequisLib
+
+    ''' <summary>
+    ''' clsRequisCtrl as SPICS drives it (mdlExcelFunction.2/.3): the supplier's template is opened into a
+    ''' spread, sheet 0 gets the E/L/H work rows, Export writes the requisition file, and Import reads a
+    ''' returned file back into sheet 0 of a fresh copy of the template.
+    ''' </summary>
+    Public Class RequisCtrlTests
+
+        Private Const DateFmt As String = "yyyy/MM/dd"
+
+        Private Shared Function TemplatePath(ByVal name As String) As String
+            Return Path.Combine(Path.GetDirectoryName(GetType(RequisCtrlTests).Assembly.Location), "Template", name)
+        End Function
+
+        Private Shared Function OpenTemplate(ByVal name As String) As FpSpread
+            Dim book As New FpSpread
+            Using fs As New FileStream(TemplatePath(name), FileMode.Open, FileAccess.Read)
+                Assert.True(book.OpenExcel(fs, FarPoint.Excel.ExcelOpenFlags.NoFlagsSet))
+            End Using
+            Return book
+        End Function
+
+        ''' <summary>Work rows as mdlExcelFunction.2 writes them: E header (rows 0-1), L list (3-4), H items (6-).</summary>
+        Private Shared Sub FillWorkSheet(ByVal sheet As SheetView, ByVal items As Integer)
+            sheet.SetValue(0, 0, "E") : sheet.SetValue(0, 1, "0")
+            sheet.SetValue(1, 0, "E") : sheet.SetValue(1, 1, "1")
+            sheet.SetValue(1, 3, 7)                 ' Ship_Id
+            sheet.SetValue(1, 4, "MV SAMPLE")       ' SHIP_NAME
+            sheet.SetValue(1, 11, "Engine")         ' Deck or Engine
+            sheet.SetValue(1, 12, "Office User")
+            sheet.SetValue(1, 13, "Supplier User")
+            sheet.SetValue(1, 14, "SMP")            ' SHIP_CODE
+            sheet.SetValue(1, 15, "01")             ' supplier number (last two digits)
+            sheet.SetValue(3, 0, "L") : sheet.SetValue(3, 1, "0")
+            sheet.SetValue(4, 0, "L") : sheet.SetValue(4, 1, "1")
+            sheet.SetValue(4, 2, 42)                ' ORDER_List_ID
+            sheet.SetValue(4, 3, 7)                 ' Ship_ID
+            sheet.SetValue(4, 4, "R-0042")          ' Requisition_No
+            sheet.SetValue(4, 5, New Date(2026, 1, 5))
+            sheet.SetValue(4, 6, New Date(2026, 1, 20))
+            sheet.SetValue(4, 7, "KOBE")            ' Port
+            sheet.SetValue(4, 8, New Date(2026, 1, 2))
+            sheet.SetValue(4, 16, False) : sheet.SetValue(4, 17, False)
+            sheet.SetValue(6, 0, "H") : sheet.SetValue(6, 1, "0")
+            For i As Integer = 0 To items - 1
+                Dim r As Integer = 7 + i
+                sheet.SetValue(r, 0, "H") : sheet.SetValue(r, 1, "1")
+                sheet.SetValue(r, 2, 1000 + i)                          ' ORDER_History_ID
+                sheet.SetValue(r, 6, If(i < items \ 2, "E01", "E02"))   ' Equip_Code
+                sheet.SetValue(r, 7, "EQUIPMENT " & If(i < items \ 2, "1", "2"))
+                sheet.SetValue(r, 10, 100 + i)                          ' Parts_Code
+                sheet.SetValue(r, 11, "PART " & i)
+                sheet.SetValue(r, 12, "MFG-" & i)
+                sheet.SetValue(r, 19, "PCS")
+                sheet.SetValue(r, 23, 2)                                ' ONHND
+                sheet.SetValue(r, 26, i + 1)                            ' ORDR
+                sheet.SetValue(r, 27, i + 1)                            ' ASSES
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Each supplier layout writes a requisition of more items than one page holds, and its Import
+        ''' reads every item of the written file back (history ID, equipment code, parts code). On the
+        ''' ship (system type 0) the file is numbered; layout 9 is read back in its office (HQS, 1) form.
+        ''' </summary>
+        <Theory>
+        <InlineData("ExportTemplate1.xls", 0)>
+        <InlineData("ExportTemplate_UNIX.xls", 0)>
+        <InlineData("ExportTemplate3.xls", 0)>
+        <InlineData("ExportTemplate4.xls", 0)>
+        <InlineData("ExportTemplate5.xls", 0)>
+        <InlineData("ExportTemplate6.xls", 0)>
+        <InlineData("ExportTemplate7.xls", 0)>
+        <InlineData("ExportTemplate8.xls", 0)>
+        <InlineData("ExportTemplate10.xls", 1)>
+        Public Sub ExportedRequisitionIsImportedBack(ByVal template As String, ByVal sysType As Short)
+            Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(dir)
+            Dim file As String = TemplateFile(template)
+            Const items As Integer = 75
+
+            Dim ctrl As New Global.RequisLib.clsRequisCtrl
+            ctrl.p_Systype = sysType
+            ctrl.p_Company = "SAMPLE SHIPPING"
+            ctrl.p_AttachPath = dir
+            ctrl.setType(template)
+            Dim book As FpSpread = OpenTemplate(file)
+            FillWorkSheet(book.Sheets(0), items)
+            Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
+
+            Dim written As String = Path.Combine(dir, If(sysType = 0, "R-0042-1.xls", "R-0042.xls"))
+            Assert.True(System.IO.File.Exists(written), String.Join(",", Directory.GetFiles(dir)))
+            Dim back As FpSpread = OpenTemplate(file)
+            Assert.True(ctrl.Import(back, written, DateFmt))
+
+            Dim sheet As SheetView = back.Sheets(0)
+            For i As Integer = 0 To items - 1
+                Dim r As Integer = 7 + i
+                Assert.Equal("H", CStr(sheet.GetValue(r, 0)))
+                Assert.Equal(CStr(1000 + i), CStr(sheet.GetValue(r, 2)))
+                Assert.Equal(If(i < items \ 2, "E01", "E02"), CStr(sheet.GetValue(r, 6)))
+                Assert.Equal(CStr(100 + i), CStr(sheet.GetValue(r, 10)))
+            Next
+            Assert.Null(sheet.GetValue(7 + items, 0))
+        End Sub
+
+        ''' <summary>The numbered file SPICS falls back on when the named template is missing.</summary>
+        Private Shared Function TemplateFile(ByVal template As String) As String
+            If template = "ExportTemplate_UNIX.xls" Then Return "ExportTemplate2.xls"
+            Return template
+        End Function
+
+        ''' <summary>
+        ''' setType matches the bare file name only: a name with its folder selects no layout, and Export
+        ''' then writes nothing and reports success.
+        ''' </summary>
+        <Fact>
+        Public Sub TemplateNameWithFolderSelectsNoLayout()
+            Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(dir)
+            Dim ctrl As New Global.RequisLib.clsRequisCtrl
+            ctrl.setType(TemplatePath("ExportTemplate1.xls"))
+            Dim book As FpSpread = OpenTemplate("ExportTemplate1.xls")
+            FillWorkSheet(book.Sheets(0), 3)
+
+            Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
+            Assert.Empty(Directory.GetFiles(dir))
+        End Sub
+
+    End Class
+
+End Namespace
