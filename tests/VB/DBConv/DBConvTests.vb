@@ -122,7 +122,8 @@ Namespace DBConvTests
         ''' <summary>Convert (clsDBConv) takes Template\ and DBConvINST.ini from beside its program.</summary>
         Public Sub PrepareProgramFolder()
             Dim prog As String = Application.StartupPath
-            If Not File.Exists(prog & "/Template/SPICSC_DB_xxx.mdb") Then Shell(BackupLibTests.BackupSite.RepoRoot() & "/007_SPICS/db/make-templates.sh", prog & "/Template")
+            ' Made afresh each time: other tests leave a lone SPICSC_DB_xxx.mdb there, and a template of an older schema may stay.
+            Shell(BackupLibTests.BackupSite.RepoRoot() & "/007_SPICS/db/make-templates.sh", prog & "/Template")
             File.WriteAllText(prog & "/DBConvINST.ini", "[COMPANY]" & vbLf & "CODE=SMPL" & vbLf)
         End Sub
 
