@@ -434,7 +434,7 @@ After selecting [Complete] button, data can not be corrected.",
 
     End Sub
 
-    Private Sub sprAnnualRep_CellClick(sender As Object, e As CellClickEventArgs)
+    Private Sub sprAnnualRep_CellClick(sender As Object, e As CellClickEventArgs) Handles sprAnnualRep.CellClick
         Select Case e.Column
             Case 0
                 If e.ColumnHeader And e.RowHeader Then setColumnWidth(7, 1, True)   ' Enable to change column width('03.11.05)'

@@ -372,11 +372,13 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.pnlMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlMain.Name = "pnlMain"
+        Me.pnlMain.TabIndex = 0
         '
         'StatusStrip1
         '
         Me.StatusStrip1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.TabIndex = 1
         '
         'Me
         '
@@ -387,6 +389,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.tabMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tabMain.Name = "tabMain"
+        Me.tabMain.TabIndex = 0
         '
         'pnlMain
         '
@@ -455,18 +458,21 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.pnlMenu3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlMenu3.Name = "pnlMenu3"
+        Me.pnlMenu3.TabIndex = 0
         '
         'pnlMenu1
         '
         Me.pnlMenu1.Dock = System.Windows.Forms.DockStyle.Left
         Me.pnlMenu1.Size = New System.Drawing.Size(470, 100)
         Me.pnlMenu1.Name = "pnlMenu1"
+        Me.pnlMenu1.TabIndex = 1
         '
         'pnlMenu2
         '
         Me.pnlMenu2.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlMenu2.Size = New System.Drawing.Size(200, 64)
         Me.pnlMenu2.Name = "pnlMenu2"
+        Me.pnlMenu2.TabIndex = 2
         '
         'tabMenu
         '
@@ -477,6 +483,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpDEPT.Location = New System.Drawing.Point(6, 6)
         Me.grpDEPT.Size = New System.Drawing.Size(200, 50)
         Me.grpDEPT.Name = "grpDEPT"
+        Me.grpDEPT.TabIndex = 0
         Me.grpDEPT.Text = "Department"
         '
         'btnMenuPrv
@@ -484,6 +491,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMenuPrv.Location = New System.Drawing.Point(212, 6)
         Me.btnMenuPrv.Size = New System.Drawing.Size(120, 28)
         Me.btnMenuPrv.Name = "btnMenuPrv"
+        Me.btnMenuPrv.TabIndex = 1
         Me.btnMenuPrv.Text = "Preview"
         Me.btnMenuPrv.UseVisualStyleBackColor = True
         '
@@ -492,6 +500,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMenuPRT.Location = New System.Drawing.Point(338, 6)
         Me.btnMenuPRT.Size = New System.Drawing.Size(120, 28)
         Me.btnMenuPRT.Name = "btnMenuPRT"
+        Me.btnMenuPRT.TabIndex = 2
         Me.btnMenuPRT.Text = "Print"
         Me.btnMenuPRT.UseVisualStyleBackColor = True
         '
@@ -500,6 +509,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnEnd.Location = New System.Drawing.Point(464, 6)
         Me.btnEnd.Size = New System.Drawing.Size(120, 28)
         Me.btnEnd.Name = "btnEnd"
+        Me.btnEnd.TabIndex = 3
         Me.btnEnd.Text = "End"
         Me.btnEnd.UseVisualStyleBackColor = True
         '
@@ -512,6 +522,7 @@ Partial Public Class frmMain_DALTETEC
         Me.optDeptDECK.Location = New System.Drawing.Point(8, 18)
         Me.optDeptDECK.Size = New System.Drawing.Size(90, 22)
         Me.optDeptDECK.Name = "optDeptDECK"
+        Me.optDeptDECK.TabIndex = 0
         Me.optDeptDECK.Text = "Deck"
         '
         'optDeptENG
@@ -519,6 +530,7 @@ Partial Public Class frmMain_DALTETEC
         Me.optDeptENG.Location = New System.Drawing.Point(104, 18)
         Me.optDeptENG.Size = New System.Drawing.Size(90, 22)
         Me.optDeptENG.Name = "optDeptENG"
+        Me.optDeptENG.TabIndex = 1
         Me.optDeptENG.Text = "Engine"
         '
         'grpDEPT
@@ -530,6 +542,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpMenu1.Location = New System.Drawing.Point(6, 6)
         Me.grpMenu1.Size = New System.Drawing.Size(455, 56)
         Me.grpMenu1.Name = "grpMenu1"
+        Me.grpMenu1.TabIndex = 0
         Me.grpMenu1.Text = "When parts are consumed"
         '
         'grpMenu2
@@ -537,6 +550,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpMenu2.Location = New System.Drawing.Point(6, 68)
         Me.grpMenu2.Size = New System.Drawing.Size(455, 56)
         Me.grpMenu2.Name = "grpMenu2"
+        Me.grpMenu2.TabIndex = 1
         Me.grpMenu2.Text = "Requisition of parts"
         '
         'grpMenu3
@@ -544,6 +558,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpMenu3.Location = New System.Drawing.Point(6, 130)
         Me.grpMenu3.Size = New System.Drawing.Size(455, 56)
         Me.grpMenu3.Name = "grpMenu3"
+        Me.grpMenu3.TabIndex = 2
         Me.grpMenu3.Text = "When data is received from HQ"
         '
         'grpMenu4
@@ -551,6 +566,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpMenu4.Location = New System.Drawing.Point(6, 192)
         Me.grpMenu4.Size = New System.Drawing.Size(455, 56)
         Me.grpMenu4.Name = "grpMenu4"
+        Me.grpMenu4.TabIndex = 3
         Me.grpMenu4.Text = "When parts are delivered"
         '
         'grpMenu5
@@ -558,6 +574,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpMenu5.Location = New System.Drawing.Point(6, 254)
         Me.grpMenu5.Size = New System.Drawing.Size(455, 90)
         Me.grpMenu5.Name = "grpMenu5"
+        Me.grpMenu5.TabIndex = 4
         Me.grpMenu5.Text = "At the end of every year"
         '
         'grpMenu6
@@ -565,6 +582,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpMenu6.Location = New System.Drawing.Point(6, 350)
         Me.grpMenu6.Size = New System.Drawing.Size(455, 124)
         Me.grpMenu6.Name = "grpMenu6"
+        Me.grpMenu6.TabIndex = 5
         Me.grpMenu6.Text = "Auxiliary functions"
         '
         'pnlMenu1
@@ -576,6 +594,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnInputCSMDPartsQTY.Location = New System.Drawing.Point(8, 18)
         Me.btnInputCSMDPartsQTY.Size = New System.Drawing.Size(260, 28)
         Me.btnInputCSMDPartsQTY.Name = "btnInputCSMDPartsQTY"
+        Me.btnInputCSMDPartsQTY.TabIndex = 0
         Me.btnInputCSMDPartsQTY.Text = "Input consumed parts and quantity"
         Me.btnInputCSMDPartsQTY.UseVisualStyleBackColor = True
         '
@@ -588,6 +607,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMakeRequisition.Location = New System.Drawing.Point(8, 18)
         Me.btnMakeRequisition.Size = New System.Drawing.Size(200, 28)
         Me.btnMakeRequisition.Name = "btnMakeRequisition"
+        Me.btnMakeRequisition.TabIndex = 0
         Me.btnMakeRequisition.Text = "Make requisition sheet"
         Me.btnMakeRequisition.UseVisualStyleBackColor = True
         '
@@ -596,6 +616,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenu1.Location = New System.Drawing.Point(214, 18)
         Me.pictMenu1.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu1.Name = "pictMenu1"
+        Me.pictMenu1.TabIndex = 1
         Me.pictMenu1.TabStop = False
         '
         'btnExportRQS
@@ -603,6 +624,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnExportRQS.Location = New System.Drawing.Point(244, 18)
         Me.btnExportRQS.Size = New System.Drawing.Size(200, 28)
         Me.btnExportRQS.Name = "btnExportRQS"
+        Me.btnExportRQS.TabIndex = 2
         Me.btnExportRQS.Text = "Export data"
         Me.btnExportRQS.UseVisualStyleBackColor = True
         '
@@ -615,6 +637,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnImportRQS.Location = New System.Drawing.Point(8, 18)
         Me.btnImportRQS.Size = New System.Drawing.Size(200, 28)
         Me.btnImportRQS.Name = "btnImportRQS"
+        Me.btnImportRQS.TabIndex = 0
         Me.btnImportRQS.Text = "Import data"
         Me.btnImportRQS.UseVisualStyleBackColor = True
         '
@@ -623,6 +646,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenu2.Location = New System.Drawing.Point(214, 18)
         Me.pictMenu2.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu2.Name = "pictMenu2"
+        Me.pictMenu2.TabIndex = 1
         Me.pictMenu2.TabStop = False
         '
         'btnChkAssess
@@ -630,6 +654,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnChkAssess.Location = New System.Drawing.Point(244, 18)
         Me.btnChkAssess.Size = New System.Drawing.Size(200, 28)
         Me.btnChkAssess.Name = "btnChkAssess"
+        Me.btnChkAssess.TabIndex = 2
         Me.btnChkAssess.Text = "Check assessed result"
         Me.btnChkAssess.UseVisualStyleBackColor = True
         '
@@ -642,6 +667,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnInputDLV.Location = New System.Drawing.Point(8, 18)
         Me.btnInputDLV.Size = New System.Drawing.Size(200, 28)
         Me.btnInputDLV.Name = "btnInputDLV"
+        Me.btnInputDLV.TabIndex = 0
         Me.btnInputDLV.Text = "Input delivered quantity"
         Me.btnInputDLV.UseVisualStyleBackColor = True
         '
@@ -650,6 +676,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenu3.Location = New System.Drawing.Point(214, 18)
         Me.pictMenu3.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu3.Name = "pictMenu3"
+        Me.pictMenu3.TabIndex = 1
         Me.pictMenu3.TabStop = False
         '
         'btnExportDLV
@@ -657,6 +684,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnExportDLV.Location = New System.Drawing.Point(244, 18)
         Me.btnExportDLV.Size = New System.Drawing.Size(200, 28)
         Me.btnExportDLV.Name = "btnExportDLV"
+        Me.btnExportDLV.TabIndex = 2
         Me.btnExportDLV.Text = "Export data"
         Me.btnExportDLV.UseVisualStyleBackColor = True
         '
@@ -669,6 +697,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPrINTOutParts.Location = New System.Drawing.Point(8, 18)
         Me.btnPrINTOutParts.Size = New System.Drawing.Size(180, 28)
         Me.btnPrINTOutParts.Name = "btnPrINTOutParts"
+        Me.btnPrINTOutParts.TabIndex = 0
         Me.btnPrINTOutParts.Text = "Print parts list"
         Me.btnPrINTOutParts.UseVisualStyleBackColor = True
         '
@@ -677,6 +706,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenu4.Location = New System.Drawing.Point(194, 18)
         Me.pictMenu4.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu4.Name = "pictMenu4"
+        Me.pictMenu4.TabIndex = 1
         Me.pictMenu4.TabStop = False
         '
         'lblMenuONHND
@@ -684,6 +714,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblMenuONHND.Location = New System.Drawing.Point(224, 18)
         Me.lblMenuONHND.Size = New System.Drawing.Size(180, 28)
         Me.lblMenuONHND.Name = "lblMenuONHND"
+        Me.lblMenuONHND.TabIndex = 2
         Me.lblMenuONHND.Text = "Check on-hand quantity"
         '
         'btnMakeARPR
@@ -691,6 +722,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMakeARPR.Location = New System.Drawing.Point(8, 52)
         Me.btnMakeARPR.Size = New System.Drawing.Size(180, 28)
         Me.btnMakeARPR.Name = "btnMakeARPR"
+        Me.btnMakeARPR.TabIndex = 3
         Me.btnMakeARPR.Text = "Make annual report"
         Me.btnMakeARPR.UseVisualStyleBackColor = True
         '
@@ -699,6 +731,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenu5.Location = New System.Drawing.Point(194, 52)
         Me.pictMenu5.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu5.Name = "pictMenu5"
+        Me.pictMenu5.TabIndex = 4
         Me.pictMenu5.TabStop = False
         '
         'btnExportARPT
@@ -706,6 +739,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnExportARPT.Location = New System.Drawing.Point(224, 52)
         Me.btnExportARPT.Size = New System.Drawing.Size(180, 28)
         Me.btnExportARPT.Name = "btnExportARPT"
+        Me.btnExportARPT.TabIndex = 5
         Me.btnExportARPT.Text = "Export data"
         Me.btnExportARPT.UseVisualStyleBackColor = True
         '
@@ -714,6 +748,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenu6.Location = New System.Drawing.Point(410, 52)
         Me.pictMenu6.Size = New System.Drawing.Size(24, 24)
         Me.pictMenu6.Name = "pictMenu6"
+        Me.pictMenu6.TabIndex = 6
         Me.pictMenu6.TabStop = False
         '
         'grpMenu5
@@ -725,6 +760,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnUpdateParts.Location = New System.Drawing.Point(8, 18)
         Me.btnUpdateParts.Size = New System.Drawing.Size(140, 28)
         Me.btnUpdateParts.Name = "btnUpdateParts"
+        Me.btnUpdateParts.TabIndex = 0
         Me.btnUpdateParts.Text = "Update parts list"
         Me.btnUpdateParts.UseVisualStyleBackColor = True
         '
@@ -733,6 +769,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnUpdateMaster.Location = New System.Drawing.Point(154, 18)
         Me.btnUpdateMaster.Size = New System.Drawing.Size(140, 28)
         Me.btnUpdateMaster.Name = "btnUpdateMaster"
+        Me.btnUpdateMaster.TabIndex = 1
         Me.btnUpdateMaster.Text = "Update master data"
         Me.btnUpdateMaster.UseVisualStyleBackColor = True
         '
@@ -741,6 +778,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnReviewHistory.Location = New System.Drawing.Point(300, 18)
         Me.btnReviewHistory.Size = New System.Drawing.Size(140, 28)
         Me.btnReviewHistory.Name = "btnReviewHistory"
+        Me.btnReviewHistory.TabIndex = 2
         Me.btnReviewHistory.Text = "Review history"
         Me.btnReviewHistory.UseVisualStyleBackColor = True
         '
@@ -749,6 +787,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPASSWD.Location = New System.Drawing.Point(8, 52)
         Me.btnPASSWD.Size = New System.Drawing.Size(140, 28)
         Me.btnPASSWD.Name = "btnPASSWD"
+        Me.btnPASSWD.TabIndex = 3
         Me.btnPASSWD.Text = "Change password"
         Me.btnPASSWD.UseVisualStyleBackColor = True
         '
@@ -757,6 +796,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCTRL.Location = New System.Drawing.Point(154, 52)
         Me.btnCTRL.Size = New System.Drawing.Size(140, 28)
         Me.btnCTRL.Name = "btnCTRL"
+        Me.btnCTRL.TabIndex = 4
         Me.btnCTRL.Text = "Change settings"
         Me.btnCTRL.UseVisualStyleBackColor = True
         '
@@ -765,6 +805,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnBackupRestore.Location = New System.Drawing.Point(300, 52)
         Me.btnBackupRestore.Size = New System.Drawing.Size(140, 28)
         Me.btnBackupRestore.Name = "btnBackupRestore"
+        Me.btnBackupRestore.TabIndex = 5
         Me.btnBackupRestore.Text = "Backup and restore"
         Me.btnBackupRestore.UseVisualStyleBackColor = True
         '
@@ -776,6 +817,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.grpIMPEXPH.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grpIMPEXPH.Name = "grpIMPEXPH"
+        Me.grpIMPEXPH.TabIndex = 0
         Me.grpIMPEXPH.Text = "History of import and export"
         '
         'pnlMenu4
@@ -783,12 +825,14 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlMenu4.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlMenu4.Size = New System.Drawing.Size(200, 42)
         Me.pnlMenu4.Name = "pnlMenu4"
+        Me.pnlMenu4.TabIndex = 1
         '
         'sprSHIP
         '
         Me.sprSHIP.Dock = System.Windows.Forms.DockStyle.Top
         Me.sprSHIP.Size = New System.Drawing.Size(200, 150)
         Me.sprSHIP.Name = "sprSHIP"
+        Me.sprSHIP.TabIndex = 2
         Me.sprSHIP.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprSHIP_Sheet1})
         Me.sprSHIP.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprSHIP_Sheet1.Reset()
@@ -822,6 +866,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pictMenuNote.Location = New System.Drawing.Point(6, 6)
         Me.pictMenuNote.Size = New System.Drawing.Size(24, 24)
         Me.pictMenuNote.Name = "pictMenuNote"
+        Me.pictMenuNote.TabIndex = 0
         Me.pictMenuNote.TabStop = False
         '
         'lblCMark
@@ -829,6 +874,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCMark.Location = New System.Drawing.Point(36, 6)
         Me.lblCMark.Size = New System.Drawing.Size(20, 20)
         Me.lblCMark.Name = "lblCMark"
+        Me.lblCMark.TabIndex = 1
         Me.lblCMark.Text = "*"
         '
         'lblMenuNote
@@ -836,6 +882,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblMenuNote.Location = New System.Drawing.Point(62, 6)
         Me.lblMenuNote.Size = New System.Drawing.Size(560, 28)
         Me.lblMenuNote.Name = "lblMenuNote"
+        Me.lblMenuNote.TabIndex = 2
         Me.lblMenuNote.Text = "     : if this mark is in the column, click it to show the parts list of critical equipment that is short."
         '
         'pnlMenu4
@@ -846,6 +893,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.pnlIMPEXPH.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlIMPEXPH.Name = "pnlIMPEXPH"
+        Me.pnlIMPEXPH.TabIndex = 0
         '
         'grpIMPEXPH
         '
@@ -855,6 +903,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprIMPEXPH.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprIMPEXPH.Name = "sprIMPEXPH"
+        Me.sprIMPEXPH.TabIndex = 0
         Me.sprIMPEXPH.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprIMPEXPH_Sheet1})
         Me.sprIMPEXPH.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprIMPEXPH_Sheet1.Reset()
@@ -890,6 +939,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblIEHReccnt.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.lblIEHReccnt.Size = New System.Drawing.Size(200, 20)
         Me.lblIEHReccnt.Name = "lblIEHReccnt"
+        Me.lblIEHReccnt.TabIndex = 1
         Me.lblIEHReccnt.Text = "0 / 0"
         '
         'pnlIMPEXPH
@@ -900,6 +950,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprParts.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprParts.Name = "sprParts"
+        Me.sprParts.TabIndex = 0
         Me.sprParts.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprParts_Sheet1})
         Me.sprParts.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprParts_Sheet1.Reset()
@@ -951,6 +1002,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlPARTS.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlPARTS.Size = New System.Drawing.Size(200, 152)
         Me.pnlPARTS.Name = "pnlPARTS"
+        Me.pnlPARTS.TabIndex = 1
         '
         'tabParts
         '
@@ -961,12 +1013,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblPartsSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblPartsSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblPartsSHIP.Name = "lblPartsSHIP"
+        Me.lblPartsSHIP.TabIndex = 0
         '
         'lblPartsTitle
         '
         Me.lblPartsTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblPartsTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblPartsTitle.Name = "lblPartsTitle"
+        Me.lblPartsTitle.TabIndex = 1
         Me.lblPartsTitle.Text = "- Parts List -"
         '
         'grpPartsView
@@ -974,6 +1028,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpPartsView.Location = New System.Drawing.Point(6, 32)
         Me.grpPartsView.Size = New System.Drawing.Size(390, 44)
         Me.grpPartsView.Name = "grpPartsView"
+        Me.grpPartsView.TabIndex = 2
         Me.grpPartsView.Text = "View"
         '
         'btnPartsMenu
@@ -981,6 +1036,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsMenu.Location = New System.Drawing.Point(6, 82)
         Me.btnPartsMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsMenu.Name = "btnPartsMenu"
+        Me.btnPartsMenu.TabIndex = 3
         Me.btnPartsMenu.Text = "Menu"
         Me.btnPartsMenu.UseVisualStyleBackColor = True
         '
@@ -989,6 +1045,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsPreview.Location = New System.Drawing.Point(132, 82)
         Me.btnPartsPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsPreview.Name = "btnPartsPreview"
+        Me.btnPartsPreview.TabIndex = 4
         Me.btnPartsPreview.Text = "Preview"
         Me.btnPartsPreview.UseVisualStyleBackColor = True
         '
@@ -997,6 +1054,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsPrint.Location = New System.Drawing.Point(258, 82)
         Me.btnPartsPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsPrint.Name = "btnPartsPrint"
+        Me.btnPartsPrint.TabIndex = 5
         Me.btnPartsPrint.Text = "Print"
         Me.btnPartsPrint.UseVisualStyleBackColor = True
         '
@@ -1005,6 +1063,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnExcel.Location = New System.Drawing.Point(384, 82)
         Me.btnExcel.Size = New System.Drawing.Size(120, 28)
         Me.btnExcel.Name = "btnExcel"
+        Me.btnExcel.TabIndex = 6
         Me.btnExcel.Text = "Excel"
         Me.btnExcel.UseVisualStyleBackColor = True
         '
@@ -1013,6 +1072,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsSerch.Location = New System.Drawing.Point(510, 82)
         Me.btnPartsSerch.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsSerch.Name = "btnPartsSerch"
+        Me.btnPartsSerch.TabIndex = 7
         Me.btnPartsSerch.Text = "Code Search"
         Me.btnPartsSerch.UseVisualStyleBackColor = True
         '
@@ -1021,6 +1081,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsFilter.Location = New System.Drawing.Point(636, 82)
         Me.btnPartsFilter.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsFilter.Name = "btnPartsFilter"
+        Me.btnPartsFilter.TabIndex = 8
         Me.btnPartsFilter.Text = "Filter"
         Me.btnPartsFilter.UseVisualStyleBackColor = True
         '
@@ -1029,6 +1090,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsDetail.Location = New System.Drawing.Point(762, 82)
         Me.btnPartsDetail.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsDetail.Name = "btnPartsDetail"
+        Me.btnPartsDetail.TabIndex = 9
         Me.btnPartsDetail.Text = "Parts Detail"
         Me.btnPartsDetail.UseVisualStyleBackColor = True
         '
@@ -1037,6 +1099,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsModify.Location = New System.Drawing.Point(6, 116)
         Me.btnPartsModify.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsModify.Name = "btnPartsModify"
+        Me.btnPartsModify.TabIndex = 10
         Me.btnPartsModify.Text = "Modify"
         Me.btnPartsModify.UseVisualStyleBackColor = True
         '
@@ -1045,6 +1108,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsAppend.Location = New System.Drawing.Point(132, 116)
         Me.btnPartsAppend.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsAppend.Name = "btnPartsAppend"
+        Me.btnPartsAppend.TabIndex = 11
         Me.btnPartsAppend.Text = "Append"
         Me.btnPartsAppend.UseVisualStyleBackColor = True
         '
@@ -1053,6 +1117,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPartsDelete.Location = New System.Drawing.Point(258, 116)
         Me.btnPartsDelete.Size = New System.Drawing.Size(120, 28)
         Me.btnPartsDelete.Name = "btnPartsDelete"
+        Me.btnPartsDelete.TabIndex = 12
         Me.btnPartsDelete.Text = "Delete"
         Me.btnPartsDelete.UseVisualStyleBackColor = True
         '
@@ -1064,6 +1129,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.pnlPartsView.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlPartsView.Name = "pnlPartsView"
+        Me.pnlPartsView.TabIndex = 0
         '
         'grpPartsView
         '
@@ -1074,13 +1140,16 @@ Partial Public Class frmMain_DALTETEC
         Me.optPartsAll.Location = New System.Drawing.Point(6, 6)
         Me.optPartsAll.Size = New System.Drawing.Size(120, 22)
         Me.optPartsAll.Name = "optPartsAll"
+        Me.optPartsAll.TabIndex = 0
         Me.optPartsAll.Text = "All"
+        Me.optPartsAll.Checked = True
         '
         'optPartsST
         '
         Me.optPartsST.Location = New System.Drawing.Point(132, 6)
         Me.optPartsST.Size = New System.Drawing.Size(120, 22)
         Me.optPartsST.Name = "optPartsST"
+        Me.optPartsST.TabIndex = 1
         Me.optPartsST.Text = "Shortage"
         '
         'optPartsUndlv
@@ -1088,6 +1157,7 @@ Partial Public Class frmMain_DALTETEC
         Me.optPartsUndlv.Location = New System.Drawing.Point(258, 6)
         Me.optPartsUndlv.Size = New System.Drawing.Size(120, 22)
         Me.optPartsUndlv.Name = "optPartsUndlv"
+        Me.optPartsUndlv.TabIndex = 2
         Me.optPartsUndlv.Text = "Undelivered"
         '
         'pnlPartsView
@@ -1098,6 +1168,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprCSMD.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprCSMD.Name = "sprCSMD"
+        Me.sprCSMD.TabIndex = 0
         Me.sprCSMD.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprCSMD_Sheet1})
         Me.sprCSMD.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprCSMD_Sheet1.Reset()
@@ -1144,6 +1215,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlCSMD.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlCSMD.Size = New System.Drawing.Size(200, 224)
         Me.pnlCSMD.Name = "pnlCSMD"
+        Me.pnlCSMD.TabIndex = 1
         '
         'tabCSMD
         '
@@ -1154,12 +1226,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblCSMDSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblCSMDSHIP.Name = "lblCSMDSHIP"
+        Me.lblCSMDSHIP.TabIndex = 0
         '
         'lblCSMDTitle
         '
         Me.lblCSMDTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblCSMDTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblCSMDTitle.Name = "lblCSMDTitle"
+        Me.lblCSMDTitle.TabIndex = 1
         Me.lblCSMDTitle.Text = "- Consumed Parts List -"
         '
         'btnCSMDMenu
@@ -1167,6 +1241,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDMenu.Location = New System.Drawing.Point(6, 32)
         Me.btnCSMDMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDMenu.Name = "btnCSMDMenu"
+        Me.btnCSMDMenu.TabIndex = 2
         Me.btnCSMDMenu.Text = "Menu"
         Me.btnCSMDMenu.UseVisualStyleBackColor = True
         '
@@ -1175,6 +1250,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDPreview.Location = New System.Drawing.Point(132, 32)
         Me.btnCSMDPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDPreview.Name = "btnCSMDPreview"
+        Me.btnCSMDPreview.TabIndex = 3
         Me.btnCSMDPreview.Text = "Preview"
         Me.btnCSMDPreview.UseVisualStyleBackColor = True
         '
@@ -1183,6 +1259,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDPrint.Location = New System.Drawing.Point(258, 32)
         Me.btnCSMDPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDPrint.Name = "btnCSMDPrint"
+        Me.btnCSMDPrint.TabIndex = 4
         Me.btnCSMDPrint.Text = "Print"
         Me.btnCSMDPrint.UseVisualStyleBackColor = True
         '
@@ -1191,6 +1268,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDSelDateMaint.Location = New System.Drawing.Point(384, 32)
         Me.btnCSMDSelDateMaint.Size = New System.Drawing.Size(200, 28)
         Me.btnCSMDSelDateMaint.Name = "btnCSMDSelDateMaint"
+        Me.btnCSMDSelDateMaint.TabIndex = 5
         Me.btnCSMDSelDateMaint.Text = "Select consumed data (date/maint.)"
         Me.btnCSMDSelDateMaint.UseVisualStyleBackColor = True
         '
@@ -1199,6 +1277,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDARW1.Location = New System.Drawing.Point(590, 32)
         Me.lblCSMDARW1.Size = New System.Drawing.Size(20, 20)
         Me.lblCSMDARW1.Name = "lblCSMDARW1"
+        Me.lblCSMDARW1.TabIndex = 6
         Me.lblCSMDARW1.Text = ">"
         '
         'btnCSMDSelParts
@@ -1206,6 +1285,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDSelParts.Location = New System.Drawing.Point(616, 32)
         Me.btnCSMDSelParts.Size = New System.Drawing.Size(150, 28)
         Me.btnCSMDSelParts.Name = "btnCSMDSelParts"
+        Me.btnCSMDSelParts.TabIndex = 7
         Me.btnCSMDSelParts.Text = "Select consumed parts"
         Me.btnCSMDSelParts.UseVisualStyleBackColor = True
         '
@@ -1214,6 +1294,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDARW2.Location = New System.Drawing.Point(772, 32)
         Me.lblCSMDARW2.Size = New System.Drawing.Size(20, 20)
         Me.lblCSMDARW2.Name = "lblCSMDARW2"
+        Me.lblCSMDARW2.TabIndex = 8
         Me.lblCSMDARW2.Text = ">"
         '
         'btnCSMDInputQty
@@ -1221,6 +1302,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDInputQty.Location = New System.Drawing.Point(798, 32)
         Me.btnCSMDInputQty.Size = New System.Drawing.Size(150, 28)
         Me.btnCSMDInputQty.Name = "btnCSMDInputQty"
+        Me.btnCSMDInputQty.TabIndex = 9
         Me.btnCSMDInputQty.Text = "Input consumed qty"
         Me.btnCSMDInputQty.UseVisualStyleBackColor = True
         '
@@ -1229,6 +1311,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDARW3.Location = New System.Drawing.Point(954, 32)
         Me.lblCSMDARW3.Size = New System.Drawing.Size(20, 20)
         Me.lblCSMDARW3.Name = "lblCSMDARW3"
+        Me.lblCSMDARW3.TabIndex = 10
         Me.lblCSMDARW3.Text = ">"
         '
         'btnCSMDComplete
@@ -1236,6 +1319,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDComplete.Location = New System.Drawing.Point(6, 66)
         Me.btnCSMDComplete.Size = New System.Drawing.Size(90, 28)
         Me.btnCSMDComplete.Name = "btnCSMDComplete"
+        Me.btnCSMDComplete.TabIndex = 11
         Me.btnCSMDComplete.Text = "Complete"
         Me.btnCSMDComplete.UseVisualStyleBackColor = True
         '
@@ -1244,6 +1328,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDDate.Location = New System.Drawing.Point(6, 100)
         Me.lblCSMDDate.Size = New System.Drawing.Size(90, 20)
         Me.lblCSMDDate.Name = "lblCSMDDate"
+        Me.lblCSMDDate.TabIndex = 12
         Me.lblCSMDDate.Text = "Consumed on"
         '
         'dtptCSMDDate
@@ -1251,12 +1336,14 @@ Partial Public Class frmMain_DALTETEC
         Me.dtptCSMDDate.Location = New System.Drawing.Point(102, 100)
         Me.dtptCSMDDate.Size = New System.Drawing.Size(90, 22)
         Me.dtptCSMDDate.Name = "dtptCSMDDate"
+        Me.dtptCSMDDate.TabIndex = 13
         '
         'dtpCSMDDate
         '
         Me.dtpCSMDDate.Location = New System.Drawing.Point(198, 100)
         Me.dtpCSMDDate.Size = New System.Drawing.Size(20, 22)
         Me.dtpCSMDDate.Name = "dtpCSMDDate"
+        Me.dtpCSMDDate.TabIndex = 14
         Me.dtpCSMDDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         '
         'lblCSMDMainteCode
@@ -1264,6 +1351,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDMainteCode.Location = New System.Drawing.Point(224, 100)
         Me.lblCSMDMainteCode.Size = New System.Drawing.Size(110, 20)
         Me.lblCSMDMainteCode.Name = "lblCSMDMainteCode"
+        Me.lblCSMDMainteCode.TabIndex = 15
         Me.lblCSMDMainteCode.Text = "Maintenance code"
         '
         'txtCSMDMainteCode
@@ -1271,12 +1359,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtCSMDMainteCode.Location = New System.Drawing.Point(340, 100)
         Me.txtCSMDMainteCode.Size = New System.Drawing.Size(130, 22)
         Me.txtCSMDMainteCode.Name = "txtCSMDMainteCode"
+        Me.txtCSMDMainteCode.TabIndex = 16
         '
         'lblCSMDItem
         '
         Me.lblCSMDItem.Location = New System.Drawing.Point(476, 100)
         Me.lblCSMDItem.Size = New System.Drawing.Size(90, 20)
         Me.lblCSMDItem.Name = "lblCSMDItem"
+        Me.lblCSMDItem.TabIndex = 17
         Me.lblCSMDItem.Text = "Maintenance"
         '
         'txtCSMDItem
@@ -1284,12 +1374,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtCSMDItem.Location = New System.Drawing.Point(572, 100)
         Me.txtCSMDItem.Size = New System.Drawing.Size(200, 22)
         Me.txtCSMDItem.Name = "txtCSMDItem"
+        Me.txtCSMDItem.TabIndex = 18
         '
         'lblCSMDMadeOn
         '
         Me.lblCSMDMadeOn.Location = New System.Drawing.Point(778, 100)
         Me.lblCSMDMadeOn.Size = New System.Drawing.Size(70, 20)
         Me.lblCSMDMadeOn.Name = "lblCSMDMadeOn"
+        Me.lblCSMDMadeOn.TabIndex = 19
         Me.lblCSMDMadeOn.Text = "Made on"
         '
         'txtlCSMDMadeOn
@@ -1297,6 +1389,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlCSMDMadeOn.Location = New System.Drawing.Point(854, 100)
         Me.txtlCSMDMadeOn.Size = New System.Drawing.Size(90, 20)
         Me.txtlCSMDMadeOn.Name = "txtlCSMDMadeOn"
+        Me.txtlCSMDMadeOn.TabIndex = 20
         Me.txtlCSMDMadeOn.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblCSMDMadeBy
@@ -1304,6 +1397,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblCSMDMadeBy.Location = New System.Drawing.Point(6, 128)
         Me.lblCSMDMadeBy.Size = New System.Drawing.Size(70, 20)
         Me.lblCSMDMadeBy.Name = "lblCSMDMadeBy"
+        Me.lblCSMDMadeBy.TabIndex = 21
         Me.lblCSMDMadeBy.Text = "Made by"
         '
         'txtlCSMDMadeBy
@@ -1311,6 +1405,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlCSMDMadeBy.Location = New System.Drawing.Point(82, 128)
         Me.txtlCSMDMadeBy.Size = New System.Drawing.Size(90, 20)
         Me.txtlCSMDMadeBy.Name = "txtlCSMDMadeBy"
+        Me.txtlCSMDMadeBy.TabIndex = 22
         Me.txtlCSMDMadeBy.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'txtCSMDCodeInput
@@ -1318,12 +1413,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtCSMDCodeInput.Location = New System.Drawing.Point(6, 154)
         Me.txtCSMDCodeInput.Size = New System.Drawing.Size(130, 22)
         Me.txtCSMDCodeInput.Name = "txtCSMDCodeInput"
+        Me.txtCSMDCodeInput.TabIndex = 23
         '
         'btnCSMDCodeInput
         '
         Me.btnCSMDCodeInput.Location = New System.Drawing.Point(142, 154)
         Me.btnCSMDCodeInput.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDCodeInput.Name = "btnCSMDCodeInput"
+        Me.btnCSMDCodeInput.TabIndex = 24
         Me.btnCSMDCodeInput.Text = "Code Input"
         Me.btnCSMDCodeInput.UseVisualStyleBackColor = True
         '
@@ -1332,6 +1429,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDSearch.Location = New System.Drawing.Point(268, 154)
         Me.btnCSMDSearch.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDSearch.Name = "btnCSMDSearch"
+        Me.btnCSMDSearch.TabIndex = 25
         Me.btnCSMDSearch.Text = "Code Search"
         Me.btnCSMDSearch.UseVisualStyleBackColor = True
         '
@@ -1340,6 +1438,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDFilter.Location = New System.Drawing.Point(394, 154)
         Me.btnCSMDFilter.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDFilter.Name = "btnCSMDFilter"
+        Me.btnCSMDFilter.TabIndex = 26
         Me.btnCSMDFilter.Text = "Filter"
         Me.btnCSMDFilter.UseVisualStyleBackColor = True
         '
@@ -1348,6 +1447,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDDetail.Location = New System.Drawing.Point(520, 154)
         Me.btnCSMDDetail.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDDetail.Name = "btnCSMDDetail"
+        Me.btnCSMDDetail.TabIndex = 27
         Me.btnCSMDDetail.Text = "Parts Detail"
         Me.btnCSMDDetail.UseVisualStyleBackColor = True
         '
@@ -1356,6 +1456,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDModify.Location = New System.Drawing.Point(646, 154)
         Me.btnCSMDModify.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDModify.Name = "btnCSMDModify"
+        Me.btnCSMDModify.TabIndex = 28
         Me.btnCSMDModify.Text = "Modify"
         Me.btnCSMDModify.UseVisualStyleBackColor = True
         '
@@ -1364,6 +1465,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDAppend.Location = New System.Drawing.Point(772, 154)
         Me.btnCSMDAppend.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDAppend.Name = "btnCSMDAppend"
+        Me.btnCSMDAppend.TabIndex = 29
         Me.btnCSMDAppend.Text = "Append"
         Me.btnCSMDAppend.UseVisualStyleBackColor = True
         '
@@ -1372,6 +1474,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnCSMDDelete.Location = New System.Drawing.Point(6, 188)
         Me.btnCSMDDelete.Size = New System.Drawing.Size(120, 28)
         Me.btnCSMDDelete.Name = "btnCSMDDelete"
+        Me.btnCSMDDelete.TabIndex = 30
         Me.btnCSMDDelete.Text = "Delete"
         Me.btnCSMDDelete.UseVisualStyleBackColor = True
         '
@@ -1383,6 +1486,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprREQS.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprREQS.Name = "sprREQS"
+        Me.sprREQS.TabIndex = 0
         Me.sprREQS.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprREQS_Sheet1})
         Me.sprREQS.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprREQS_Sheet1.Reset()
@@ -1433,6 +1537,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlREQS.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlREQS.Size = New System.Drawing.Size(200, 304)
         Me.pnlREQS.Name = "pnlREQS"
+        Me.pnlREQS.TabIndex = 1
         '
         'tabREQS
         '
@@ -1443,12 +1548,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblREQSSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblREQSSHIP.Name = "lblREQSSHIP"
+        Me.lblREQSSHIP.TabIndex = 0
         '
         'lblREQSTitle
         '
         Me.lblREQSTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblREQSTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblREQSTitle.Name = "lblREQSTitle"
+        Me.lblREQSTitle.TabIndex = 1
         Me.lblREQSTitle.Text = "- Requisition Parts List -"
         '
         'btnREQSMenu
@@ -1456,6 +1563,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSMenu.Location = New System.Drawing.Point(6, 32)
         Me.btnREQSMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSMenu.Name = "btnREQSMenu"
+        Me.btnREQSMenu.TabIndex = 2
         Me.btnREQSMenu.Text = "Menu"
         Me.btnREQSMenu.UseVisualStyleBackColor = True
         '
@@ -1464,6 +1572,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSPreview.Location = New System.Drawing.Point(132, 32)
         Me.btnREQSPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSPreview.Name = "btnREQSPreview"
+        Me.btnREQSPreview.TabIndex = 3
         Me.btnREQSPreview.Text = "Preview"
         Me.btnREQSPreview.UseVisualStyleBackColor = True
         '
@@ -1472,6 +1581,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSPrint.Location = New System.Drawing.Point(258, 32)
         Me.btnREQSPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSPrint.Name = "btnREQSPrint"
+        Me.btnREQSPrint.TabIndex = 4
         Me.btnREQSPrint.Text = "Print"
         Me.btnREQSPrint.UseVisualStyleBackColor = True
         '
@@ -1480,6 +1590,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSSelNo.Location = New System.Drawing.Point(384, 32)
         Me.btnREQSSelNo.Size = New System.Drawing.Size(150, 28)
         Me.btnREQSSelNo.Name = "btnREQSSelNo"
+        Me.btnREQSSelNo.TabIndex = 5
         Me.btnREQSSelNo.Text = "Select Requisition No."
         Me.btnREQSSelNo.UseVisualStyleBackColor = True
         '
@@ -1488,6 +1599,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSARW1.Location = New System.Drawing.Point(540, 32)
         Me.lblREQSARW1.Size = New System.Drawing.Size(20, 20)
         Me.lblREQSARW1.Name = "lblREQSARW1"
+        Me.lblREQSARW1.TabIndex = 6
         Me.lblREQSARW1.Text = ">"
         '
         'btnREQSSelREQD
@@ -1495,6 +1607,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSSelREQD.Location = New System.Drawing.Point(566, 32)
         Me.btnREQSSelREQD.Size = New System.Drawing.Size(150, 28)
         Me.btnREQSSelREQD.Name = "btnREQSSelREQD"
+        Me.btnREQSSelREQD.TabIndex = 7
         Me.btnREQSSelREQD.Text = "Select requisition parts"
         Me.btnREQSSelREQD.UseVisualStyleBackColor = True
         '
@@ -1503,6 +1616,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSARW2.Location = New System.Drawing.Point(722, 32)
         Me.lblREQSARW2.Size = New System.Drawing.Size(20, 20)
         Me.lblREQSARW2.Name = "lblREQSARW2"
+        Me.lblREQSARW2.TabIndex = 8
         Me.lblREQSARW2.Text = ">"
         '
         'btnREQSInputOrder
@@ -1510,6 +1624,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSInputOrder.Location = New System.Drawing.Point(748, 32)
         Me.btnREQSInputOrder.Size = New System.Drawing.Size(150, 28)
         Me.btnREQSInputOrder.Name = "btnREQSInputOrder"
+        Me.btnREQSInputOrder.TabIndex = 9
         Me.btnREQSInputOrder.Text = "Input requisition qty"
         Me.btnREQSInputOrder.UseVisualStyleBackColor = True
         '
@@ -1518,6 +1633,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSARW3.Location = New System.Drawing.Point(904, 32)
         Me.lblREQSARW3.Size = New System.Drawing.Size(20, 20)
         Me.lblREQSARW3.Name = "lblREQSARW3"
+        Me.lblREQSARW3.TabIndex = 10
         Me.lblREQSARW3.Text = ">"
         '
         'btnREQSComplete
@@ -1525,6 +1641,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSComplete.Location = New System.Drawing.Point(6, 66)
         Me.btnREQSComplete.Size = New System.Drawing.Size(90, 28)
         Me.btnREQSComplete.Name = "btnREQSComplete"
+        Me.btnREQSComplete.TabIndex = 11
         Me.btnREQSComplete.Text = "Complete"
         Me.btnREQSComplete.UseVisualStyleBackColor = True
         '
@@ -1533,6 +1650,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSCodeNo.Location = New System.Drawing.Point(6, 100)
         Me.lblREQSCodeNo.Size = New System.Drawing.Size(70, 20)
         Me.lblREQSCodeNo.Name = "lblREQSCodeNo"
+        Me.lblREQSCodeNo.TabIndex = 12
         Me.lblREQSCodeNo.Text = "Code No."
         '
         'cmbREQSCodeNo
@@ -1540,12 +1658,14 @@ Partial Public Class frmMain_DALTETEC
         Me.cmbREQSCodeNo.Location = New System.Drawing.Point(82, 100)
         Me.cmbREQSCodeNo.Size = New System.Drawing.Size(150, 22)
         Me.cmbREQSCodeNo.Name = "cmbREQSCodeNo"
+        Me.cmbREQSCodeNo.TabIndex = 13
         '
         'lblREQSNo
         '
         Me.lblREQSNo.Location = New System.Drawing.Point(238, 100)
         Me.lblREQSNo.Size = New System.Drawing.Size(100, 20)
         Me.lblREQSNo.Name = "lblREQSNo"
+        Me.lblREQSNo.TabIndex = 14
         Me.lblREQSNo.Text = "Requisition No."
         '
         'txtREQSNo
@@ -1553,12 +1673,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtREQSNo.Location = New System.Drawing.Point(344, 100)
         Me.txtREQSNo.Size = New System.Drawing.Size(130, 22)
         Me.txtREQSNo.Name = "txtREQSNo"
+        Me.txtREQSNo.TabIndex = 15
         '
         'optREQSUrgent
         '
         Me.optREQSUrgent.Location = New System.Drawing.Point(480, 100)
         Me.optREQSUrgent.Size = New System.Drawing.Size(80, 22)
         Me.optREQSUrgent.Name = "optREQSUrgent"
+        Me.optREQSUrgent.TabIndex = 16
         Me.optREQSUrgent.Text = "Urgent"
         '
         'optREQSRoutine
@@ -1566,6 +1688,7 @@ Partial Public Class frmMain_DALTETEC
         Me.optREQSRoutine.Location = New System.Drawing.Point(566, 100)
         Me.optREQSRoutine.Size = New System.Drawing.Size(80, 22)
         Me.optREQSRoutine.Name = "optREQSRoutine"
+        Me.optREQSRoutine.TabIndex = 17
         Me.optREQSRoutine.Text = "Routine"
         '
         'chkREQSDockUse
@@ -1573,6 +1696,7 @@ Partial Public Class frmMain_DALTETEC
         Me.chkREQSDockUse.Location = New System.Drawing.Point(652, 100)
         Me.chkREQSDockUse.Size = New System.Drawing.Size(90, 22)
         Me.chkREQSDockUse.Name = "chkREQSDockUse"
+        Me.chkREQSDockUse.TabIndex = 18
         Me.chkREQSDockUse.Text = "Dock use"
         '
         'lblREQSRemark
@@ -1580,6 +1704,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSRemark.Location = New System.Drawing.Point(748, 100)
         Me.lblREQSRemark.Size = New System.Drawing.Size(60, 20)
         Me.lblREQSRemark.Name = "lblREQSRemark"
+        Me.lblREQSRemark.TabIndex = 19
         Me.lblREQSRemark.Text = "Remark"
         '
         'txtREQSRemark
@@ -1587,12 +1712,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtREQSRemark.Location = New System.Drawing.Point(6, 128)
         Me.txtREQSRemark.Size = New System.Drawing.Size(200, 22)
         Me.txtREQSRemark.Name = "txtREQSRemark"
+        Me.txtREQSRemark.TabIndex = 20
         '
         'lblPartsDelvDate
         '
         Me.lblPartsDelvDate.Location = New System.Drawing.Point(6, 156)
         Me.lblPartsDelvDate.Size = New System.Drawing.Size(100, 20)
         Me.lblPartsDelvDate.Name = "lblPartsDelvDate"
+        Me.lblPartsDelvDate.TabIndex = 21
         Me.lblPartsDelvDate.Text = "Delivery date"
         '
         'dtptREQSDelvDateFrom
@@ -1600,12 +1727,14 @@ Partial Public Class frmMain_DALTETEC
         Me.dtptREQSDelvDateFrom.Location = New System.Drawing.Point(112, 156)
         Me.dtptREQSDelvDateFrom.Size = New System.Drawing.Size(90, 22)
         Me.dtptREQSDelvDateFrom.Name = "dtptREQSDelvDateFrom"
+        Me.dtptREQSDelvDateFrom.TabIndex = 22
         '
         'dtpREQSDelvDateFrom
         '
         Me.dtpREQSDelvDateFrom.Location = New System.Drawing.Point(208, 156)
         Me.dtpREQSDelvDateFrom.Size = New System.Drawing.Size(20, 22)
         Me.dtpREQSDelvDateFrom.Name = "dtpREQSDelvDateFrom"
+        Me.dtpREQSDelvDateFrom.TabIndex = 23
         Me.dtpREQSDelvDateFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         '
         'lblPartsDelvDateSepa
@@ -1613,6 +1742,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblPartsDelvDateSepa.Location = New System.Drawing.Point(234, 156)
         Me.lblPartsDelvDateSepa.Size = New System.Drawing.Size(16, 20)
         Me.lblPartsDelvDateSepa.Name = "lblPartsDelvDateSepa"
+        Me.lblPartsDelvDateSepa.TabIndex = 24
         Me.lblPartsDelvDateSepa.Text = "~"
         '
         'dtptREQSDelvDateTo
@@ -1620,12 +1750,14 @@ Partial Public Class frmMain_DALTETEC
         Me.dtptREQSDelvDateTo.Location = New System.Drawing.Point(256, 156)
         Me.dtptREQSDelvDateTo.Size = New System.Drawing.Size(90, 22)
         Me.dtptREQSDelvDateTo.Name = "dtptREQSDelvDateTo"
+        Me.dtptREQSDelvDateTo.TabIndex = 25
         '
         'dtpREQSDelvDateTo
         '
         Me.dtpREQSDelvDateTo.Location = New System.Drawing.Point(352, 156)
         Me.dtpREQSDelvDateTo.Size = New System.Drawing.Size(20, 22)
         Me.dtpREQSDelvDateTo.Name = "dtpREQSDelvDateTo"
+        Me.dtpREQSDelvDateTo.TabIndex = 26
         Me.dtpREQSDelvDateTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         '
         'lblREQSDelivPort
@@ -1633,6 +1765,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSDelivPort.Location = New System.Drawing.Point(378, 156)
         Me.lblREQSDelivPort.Size = New System.Drawing.Size(90, 20)
         Me.lblREQSDelivPort.Name = "lblREQSDelivPort"
+        Me.lblREQSDelivPort.TabIndex = 27
         Me.lblREQSDelivPort.Text = "Delivery port"
         '
         'txtREQSDelivPort
@@ -1640,12 +1773,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtREQSDelivPort.Location = New System.Drawing.Point(474, 156)
         Me.txtREQSDelivPort.Size = New System.Drawing.Size(130, 22)
         Me.txtREQSDelivPort.Name = "txtREQSDelivPort"
+        Me.txtREQSDelivPort.TabIndex = 28
         '
         'lblREQSMadeOn
         '
         Me.lblREQSMadeOn.Location = New System.Drawing.Point(610, 156)
         Me.lblREQSMadeOn.Size = New System.Drawing.Size(60, 20)
         Me.lblREQSMadeOn.Name = "lblREQSMadeOn"
+        Me.lblREQSMadeOn.TabIndex = 29
         Me.lblREQSMadeOn.Text = "Made on"
         '
         'txtlREQSMadeOn
@@ -1653,6 +1788,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlREQSMadeOn.Location = New System.Drawing.Point(676, 156)
         Me.txtlREQSMadeOn.Size = New System.Drawing.Size(80, 20)
         Me.txtlREQSMadeOn.Name = "txtlREQSMadeOn"
+        Me.txtlREQSMadeOn.TabIndex = 30
         Me.txtlREQSMadeOn.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblREQSMadeBy
@@ -1660,6 +1796,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSMadeBy.Location = New System.Drawing.Point(762, 156)
         Me.lblREQSMadeBy.Size = New System.Drawing.Size(60, 20)
         Me.lblREQSMadeBy.Name = "lblREQSMadeBy"
+        Me.lblREQSMadeBy.TabIndex = 31
         Me.lblREQSMadeBy.Text = "Made by"
         '
         'txtlREQSMadeBy
@@ -1667,6 +1804,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlREQSMadeBy.Location = New System.Drawing.Point(828, 156)
         Me.txtlREQSMadeBy.Size = New System.Drawing.Size(80, 20)
         Me.txtlREQSMadeBy.Name = "txtlREQSMadeBy"
+        Me.txtlREQSMadeBy.TabIndex = 32
         Me.txtlREQSMadeBy.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblREQSAssessOn
@@ -1674,6 +1812,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSAssessOn.Location = New System.Drawing.Point(6, 184)
         Me.lblREQSAssessOn.Size = New System.Drawing.Size(70, 20)
         Me.lblREQSAssessOn.Name = "lblREQSAssessOn"
+        Me.lblREQSAssessOn.TabIndex = 33
         Me.lblREQSAssessOn.Text = "Assessed on"
         '
         'txtlREQSAssessOn
@@ -1681,6 +1820,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlREQSAssessOn.Location = New System.Drawing.Point(82, 184)
         Me.txtlREQSAssessOn.Size = New System.Drawing.Size(80, 20)
         Me.txtlREQSAssessOn.Name = "txtlREQSAssessOn"
+        Me.txtlREQSAssessOn.TabIndex = 34
         Me.txtlREQSAssessOn.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblREQSAssessBy
@@ -1688,6 +1828,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblREQSAssessBy.Location = New System.Drawing.Point(168, 184)
         Me.lblREQSAssessBy.Size = New System.Drawing.Size(70, 20)
         Me.lblREQSAssessBy.Name = "lblREQSAssessBy"
+        Me.lblREQSAssessBy.TabIndex = 35
         Me.lblREQSAssessBy.Text = "Assessed by"
         '
         'txtlREQSAssessBy
@@ -1695,6 +1836,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlREQSAssessBy.Location = New System.Drawing.Point(244, 184)
         Me.txtlREQSAssessBy.Size = New System.Drawing.Size(80, 20)
         Me.txtlREQSAssessBy.Name = "txtlREQSAssessBy"
+        Me.txtlREQSAssessBy.TabIndex = 36
         Me.txtlREQSAssessBy.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblSREQSARW
@@ -1702,6 +1844,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblSREQSARW.Location = New System.Drawing.Point(330, 184)
         Me.lblSREQSARW.Size = New System.Drawing.Size(20, 20)
         Me.lblSREQSARW.Name = "lblSREQSARW"
+        Me.lblSREQSARW.TabIndex = 37
         Me.lblSREQSARW.Text = ">"
         '
         'btnREQSShipsR_P
@@ -1709,6 +1852,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSShipsR_P.Location = New System.Drawing.Point(356, 184)
         Me.btnREQSShipsR_P.Size = New System.Drawing.Size(150, 28)
         Me.btnREQSShipsR_P.Name = "btnREQSShipsR_P"
+        Me.btnREQSShipsR_P.TabIndex = 38
         Me.btnREQSShipsR_P.Text = "Ship's Req. Preview"
         Me.btnREQSShipsR_P.UseVisualStyleBackColor = True
         '
@@ -1717,6 +1861,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSShipsR_E.Location = New System.Drawing.Point(512, 184)
         Me.btnREQSShipsR_E.Size = New System.Drawing.Size(150, 28)
         Me.btnREQSShipsR_E.Name = "btnREQSShipsR_E"
+        Me.btnREQSShipsR_E.TabIndex = 39
         Me.btnREQSShipsR_E.Text = "Ship's Req. Export"
         Me.btnREQSShipsR_E.UseVisualStyleBackColor = True
         '
@@ -1725,6 +1870,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSSheet.Location = New System.Drawing.Point(668, 184)
         Me.btnREQSSheet.Size = New System.Drawing.Size(150, 28)
         Me.btnREQSSheet.Name = "btnREQSSheet"
+        Me.btnREQSSheet.TabIndex = 40
         Me.btnREQSSheet.Text = "Requisition sheet"
         Me.btnREQSSheet.UseVisualStyleBackColor = True
         '
@@ -1733,6 +1879,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnPMT.Location = New System.Drawing.Point(824, 184)
         Me.btnPMT.Size = New System.Drawing.Size(80, 28)
         Me.btnPMT.Name = "btnPMT"
+        Me.btnPMT.TabIndex = 41
         Me.btnPMT.Text = "PMT"
         Me.btnPMT.UseVisualStyleBackColor = True
         '
@@ -1741,6 +1888,7 @@ Partial Public Class frmMain_DALTETEC
         Me.grpREQSView.Location = New System.Drawing.Point(6, 218)
         Me.grpREQSView.Size = New System.Drawing.Size(330, 44)
         Me.grpREQSView.Name = "grpREQSView"
+        Me.grpREQSView.TabIndex = 42
         Me.grpREQSView.Text = "View"
         '
         'btnREQSSearch
@@ -1748,6 +1896,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSSearch.Location = New System.Drawing.Point(342, 218)
         Me.btnREQSSearch.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSSearch.Name = "btnREQSSearch"
+        Me.btnREQSSearch.TabIndex = 43
         Me.btnREQSSearch.Text = "Code Search"
         Me.btnREQSSearch.UseVisualStyleBackColor = True
         '
@@ -1756,6 +1905,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSFilter.Location = New System.Drawing.Point(468, 218)
         Me.btnREQSFilter.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSFilter.Name = "btnREQSFilter"
+        Me.btnREQSFilter.TabIndex = 44
         Me.btnREQSFilter.Text = "Filter"
         Me.btnREQSFilter.UseVisualStyleBackColor = True
         '
@@ -1764,6 +1914,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSDetail.Location = New System.Drawing.Point(594, 218)
         Me.btnREQSDetail.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSDetail.Name = "btnREQSDetail"
+        Me.btnREQSDetail.TabIndex = 45
         Me.btnREQSDetail.Text = "Parts Detail"
         Me.btnREQSDetail.UseVisualStyleBackColor = True
         '
@@ -1772,6 +1923,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSModify.Location = New System.Drawing.Point(720, 218)
         Me.btnREQSModify.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSModify.Name = "btnREQSModify"
+        Me.btnREQSModify.TabIndex = 46
         Me.btnREQSModify.Text = "Modify"
         Me.btnREQSModify.UseVisualStyleBackColor = True
         '
@@ -1780,6 +1932,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSAppend.Location = New System.Drawing.Point(846, 218)
         Me.btnREQSAppend.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSAppend.Name = "btnREQSAppend"
+        Me.btnREQSAppend.TabIndex = 47
         Me.btnREQSAppend.Text = "Append"
         Me.btnREQSAppend.UseVisualStyleBackColor = True
         '
@@ -1788,6 +1941,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnREQSDelete.Location = New System.Drawing.Point(6, 268)
         Me.btnREQSDelete.Size = New System.Drawing.Size(120, 28)
         Me.btnREQSDelete.Name = "btnREQSDelete"
+        Me.btnREQSDelete.TabIndex = 48
         Me.btnREQSDelete.Text = "Delete"
         Me.btnREQSDelete.UseVisualStyleBackColor = True
         '
@@ -1800,13 +1954,16 @@ Partial Public Class frmMain_DALTETEC
         Me.optREQSAll.Location = New System.Drawing.Point(8, 18)
         Me.optREQSAll.Size = New System.Drawing.Size(100, 22)
         Me.optREQSAll.Name = "optREQSAll"
+        Me.optREQSAll.TabIndex = 0
         Me.optREQSAll.Text = "All"
+        Me.optREQSAll.Checked = True
         '
         'optREQSST
         '
         Me.optREQSST.Location = New System.Drawing.Point(114, 18)
         Me.optREQSST.Size = New System.Drawing.Size(100, 22)
         Me.optREQSST.Name = "optREQSST"
+        Me.optREQSST.TabIndex = 1
         Me.optREQSST.Text = "Shortage"
         '
         'optREQSCSMD
@@ -1814,6 +1971,7 @@ Partial Public Class frmMain_DALTETEC
         Me.optREQSCSMD.Location = New System.Drawing.Point(220, 18)
         Me.optREQSCSMD.Size = New System.Drawing.Size(100, 22)
         Me.optREQSCSMD.Name = "optREQSCSMD"
+        Me.optREQSCSMD.TabIndex = 2
         Me.optREQSCSMD.Text = "Consumed"
         '
         'grpREQSView
@@ -1824,6 +1982,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprDELIV.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprDELIV.Name = "sprDELIV"
+        Me.sprDELIV.TabIndex = 0
         Me.sprDELIV.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprDELIV_Sheet1})
         Me.sprDELIV.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprDELIV_Sheet1.Reset()
@@ -1884,6 +2043,7 @@ Partial Public Class frmMain_DALTETEC
         CType(Me.sprDELIV_Sheet1.ColumnHeader.Cells.Get(0, 6).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text = "Category"
         Me.sprDELIV_Sheet1.ColumnHeader.Cells.Get(0, 14).CellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
         CType(Me.sprDELIV_Sheet1.ColumnHeader.Cells.Get(0, 14).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text = "Assessed"
+        Me.sprDELIV_Sheet1.ColumnHeader.Cells.Get(1, 0).CellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType()
         Me.sprDELIV_Sheet1.Columns.Get(16).Visible = False
         Me.sprDELIV_Sheet1.Columns.Get(20).Visible = False
         Me.sprDELIV_Sheet1.Columns.Get(21).Visible = False
@@ -1902,6 +2062,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlDELIV.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlDELIV.Size = New System.Drawing.Size(200, 158)
         Me.pnlDELIV.Name = "pnlDELIV"
+        Me.pnlDELIV.TabIndex = 1
         '
         'tabDELIV
         '
@@ -1912,12 +2073,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblDELIVSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblDELIVSHIP.Name = "lblDELIVSHIP"
+        Me.lblDELIVSHIP.TabIndex = 0
         '
         'lblDELIVTitle
         '
         Me.lblDELIVTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblDELIVTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblDELIVTitle.Name = "lblDELIVTitle"
+        Me.lblDELIVTitle.TabIndex = 1
         Me.lblDELIVTitle.Text = "- Parts List -"
         '
         'btnDELIVMenu
@@ -1925,6 +2088,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVMenu.Location = New System.Drawing.Point(6, 32)
         Me.btnDELIVMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnDELIVMenu.Name = "btnDELIVMenu"
+        Me.btnDELIVMenu.TabIndex = 2
         Me.btnDELIVMenu.Text = "Menu"
         Me.btnDELIVMenu.UseVisualStyleBackColor = True
         '
@@ -1933,6 +2097,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVPreview.Location = New System.Drawing.Point(132, 32)
         Me.btnDELIVPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnDELIVPreview.Name = "btnDELIVPreview"
+        Me.btnDELIVPreview.TabIndex = 3
         Me.btnDELIVPreview.Text = "Preview"
         Me.btnDELIVPreview.UseVisualStyleBackColor = True
         '
@@ -1941,6 +2106,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVPrint.Location = New System.Drawing.Point(258, 32)
         Me.btnDELIVPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnDELIVPrint.Name = "btnDELIVPrint"
+        Me.btnDELIVPrint.TabIndex = 4
         Me.btnDELIVPrint.Text = "Print"
         Me.btnDELIVPrint.UseVisualStyleBackColor = True
         '
@@ -1949,6 +2115,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVSelDate.Location = New System.Drawing.Point(384, 32)
         Me.btnDELIVSelDate.Size = New System.Drawing.Size(150, 28)
         Me.btnDELIVSelDate.Name = "btnDELIVSelDate"
+        Me.btnDELIVSelDate.TabIndex = 5
         Me.btnDELIVSelDate.Text = "Select delivery data"
         Me.btnDELIVSelDate.UseVisualStyleBackColor = True
         '
@@ -1957,6 +2124,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVARW1.Location = New System.Drawing.Point(540, 32)
         Me.lblDELIVARW1.Size = New System.Drawing.Size(20, 20)
         Me.lblDELIVARW1.Name = "lblDELIVARW1"
+        Me.lblDELIVARW1.TabIndex = 6
         Me.lblDELIVARW1.Text = ">"
         '
         'btnDELIVSelParts
@@ -1964,6 +2132,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVSelParts.Location = New System.Drawing.Point(566, 32)
         Me.btnDELIVSelParts.Size = New System.Drawing.Size(150, 28)
         Me.btnDELIVSelParts.Name = "btnDELIVSelParts"
+        Me.btnDELIVSelParts.TabIndex = 7
         Me.btnDELIVSelParts.Text = "Select delivered parts"
         Me.btnDELIVSelParts.UseVisualStyleBackColor = True
         '
@@ -1972,6 +2141,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVARW2.Location = New System.Drawing.Point(722, 32)
         Me.lblDELIVARW2.Size = New System.Drawing.Size(20, 20)
         Me.lblDELIVARW2.Name = "lblDELIVARW2"
+        Me.lblDELIVARW2.TabIndex = 8
         Me.lblDELIVARW2.Text = ">"
         '
         'btnDELIVInputQty
@@ -1979,6 +2149,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVInputQty.Location = New System.Drawing.Point(748, 32)
         Me.btnDELIVInputQty.Size = New System.Drawing.Size(150, 28)
         Me.btnDELIVInputQty.Name = "btnDELIVInputQty"
+        Me.btnDELIVInputQty.TabIndex = 9
         Me.btnDELIVInputQty.Text = "Input delivered qty"
         Me.btnDELIVInputQty.UseVisualStyleBackColor = True
         '
@@ -1987,6 +2158,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVARW3.Location = New System.Drawing.Point(904, 32)
         Me.lblDELIVARW3.Size = New System.Drawing.Size(20, 20)
         Me.lblDELIVARW3.Name = "lblDELIVARW3"
+        Me.lblDELIVARW3.TabIndex = 10
         Me.lblDELIVARW3.Text = ">"
         '
         'btnDELIVComplete
@@ -1994,6 +2166,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDELIVComplete.Location = New System.Drawing.Point(6, 66)
         Me.btnDELIVComplete.Size = New System.Drawing.Size(90, 28)
         Me.btnDELIVComplete.Name = "btnDELIVComplete"
+        Me.btnDELIVComplete.TabIndex = 11
         Me.btnDELIVComplete.Text = "Complete"
         Me.btnDELIVComplete.UseVisualStyleBackColor = True
         '
@@ -2002,6 +2175,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVREQS.Location = New System.Drawing.Point(6, 100)
         Me.lblDELIVREQS.Size = New System.Drawing.Size(100, 20)
         Me.lblDELIVREQS.Name = "lblDELIVREQS"
+        Me.lblDELIVREQS.TabIndex = 12
         Me.lblDELIVREQS.Text = "Requisition No."
         '
         'txtDELIVREQSNo
@@ -2009,12 +2183,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtDELIVREQSNo.Location = New System.Drawing.Point(112, 100)
         Me.txtDELIVREQSNo.Size = New System.Drawing.Size(130, 22)
         Me.txtDELIVREQSNo.Name = "txtDELIVREQSNo"
+        Me.txtDELIVREQSNo.TabIndex = 13
         '
         'btnDELIVREQSNo
         '
         Me.btnDELIVREQSNo.Location = New System.Drawing.Point(248, 100)
         Me.btnDELIVREQSNo.Size = New System.Drawing.Size(30, 24)
         Me.btnDELIVREQSNo.Name = "btnDELIVREQSNo"
+        Me.btnDELIVREQSNo.TabIndex = 14
         Me.btnDELIVREQSNo.Text = "..."
         Me.btnDELIVREQSNo.UseVisualStyleBackColor = True
         '
@@ -2023,6 +2199,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVDate.Location = New System.Drawing.Point(284, 100)
         Me.lblDELIVDate.Size = New System.Drawing.Size(90, 20)
         Me.lblDELIVDate.Name = "lblDELIVDate"
+        Me.lblDELIVDate.TabIndex = 15
         Me.lblDELIVDate.Text = "Delivered on"
         '
         'dtptDELIVDate
@@ -2030,12 +2207,14 @@ Partial Public Class frmMain_DALTETEC
         Me.dtptDELIVDate.Location = New System.Drawing.Point(380, 100)
         Me.dtptDELIVDate.Size = New System.Drawing.Size(90, 22)
         Me.dtptDELIVDate.Name = "dtptDELIVDate"
+        Me.dtptDELIVDate.TabIndex = 16
         '
         'dtpDELIVDate
         '
         Me.dtpDELIVDate.Location = New System.Drawing.Point(476, 100)
         Me.dtpDELIVDate.Size = New System.Drawing.Size(20, 22)
         Me.dtpDELIVDate.Name = "dtpDELIVDate"
+        Me.dtpDELIVDate.TabIndex = 17
         Me.dtpDELIVDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         '
         'lblDELIVPort
@@ -2043,6 +2222,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVPort.Location = New System.Drawing.Point(502, 100)
         Me.lblDELIVPort.Size = New System.Drawing.Size(90, 20)
         Me.lblDELIVPort.Name = "lblDELIVPort"
+        Me.lblDELIVPort.TabIndex = 18
         Me.lblDELIVPort.Text = "Delivery port"
         '
         'txtDELIVPort
@@ -2050,12 +2230,14 @@ Partial Public Class frmMain_DALTETEC
         Me.txtDELIVPort.Location = New System.Drawing.Point(598, 100)
         Me.txtDELIVPort.Size = New System.Drawing.Size(130, 22)
         Me.txtDELIVPort.Name = "txtDELIVPort"
+        Me.txtDELIVPort.TabIndex = 19
         '
         'lblDELIVMadeOn
         '
         Me.lblDELIVMadeOn.Location = New System.Drawing.Point(734, 100)
         Me.lblDELIVMadeOn.Size = New System.Drawing.Size(60, 20)
         Me.lblDELIVMadeOn.Name = "lblDELIVMadeOn"
+        Me.lblDELIVMadeOn.TabIndex = 20
         Me.lblDELIVMadeOn.Text = "Made on"
         '
         'txtlDELIVMadeOn
@@ -2063,6 +2245,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlDELIVMadeOn.Location = New System.Drawing.Point(800, 100)
         Me.txtlDELIVMadeOn.Size = New System.Drawing.Size(80, 20)
         Me.txtlDELIVMadeOn.Name = "txtlDELIVMadeOn"
+        Me.txtlDELIVMadeOn.TabIndex = 21
         Me.txtlDELIVMadeOn.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblDELIVMadeBy
@@ -2070,6 +2253,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblDELIVMadeBy.Location = New System.Drawing.Point(886, 100)
         Me.lblDELIVMadeBy.Size = New System.Drawing.Size(60, 20)
         Me.lblDELIVMadeBy.Name = "lblDELIVMadeBy"
+        Me.lblDELIVMadeBy.TabIndex = 22
         Me.lblDELIVMadeBy.Text = "Made by"
         '
         'txtlDELIVMadeBy
@@ -2077,6 +2261,7 @@ Partial Public Class frmMain_DALTETEC
         Me.txtlDELIVMadeBy.Location = New System.Drawing.Point(6, 130)
         Me.txtlDELIVMadeBy.Size = New System.Drawing.Size(80, 20)
         Me.txtlDELIVMadeBy.Name = "txtlDELIVMadeBy"
+        Me.txtlDELIVMadeBy.TabIndex = 23
         Me.txtlDELIVMadeBy.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'pnlDELIV
@@ -2087,6 +2272,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprHISTORY.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprHISTORY.Name = "sprHISTORY"
+        Me.sprHISTORY.TabIndex = 0
         Me.sprHISTORY.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprHISTORY_Sheet1})
         Me.sprHISTORY.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprHISTORY_Sheet1.Reset()
@@ -2098,7 +2284,40 @@ Partial Public Class frmMain_DALTETEC
         For i As Integer = 0 To 31
             Me.sprHISTORY_Sheet1.Columns.Get(i).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Next
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 0).Value = "Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 1).Value = "Parts Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 2).Value = "Equipment Name"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 3).Value = "Parts Name"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 4).Value = "Category"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 5).Value = "Maker Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 6).Value = "Finished Plan"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 7).Value = "DWG No."
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 8).Value = "Genuine"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 9).Value = "Unit"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 10).Value = "Working"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 11).Value = "Standard" & vbCrLf & "Stock"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 12).Value = "Date"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 13).Value = "Consumed"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 14).Value = "Requisition"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 15).Value = "Delivered"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 16).Value = "Maint." & vbCrLf & "Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 17).Value = "Maintenance"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 18).Value = "Requisition No."
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 19).Value = "Supplier"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 20).Value = "Unit Price"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 21).Value = "Amount"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 22).Value = "Item Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 23).Value = "Budget" & vbCrLf & "Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 24).Value = "Price"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 25).Value = "Stores"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 26).Value = "Stores Code"
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 27).Value = "Remarks"
         Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 4).CellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
+        CType(Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 4).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text = "Category"
+        Me.sprHISTORY_Sheet1.Columns.Get(28).Visible = False
+        Me.sprHISTORY_Sheet1.Columns.Get(29).Visible = False
+        Me.sprHISTORY_Sheet1.Columns.Get(30).Visible = False
+        Me.sprHISTORY_Sheet1.Columns.Get(31).Visible = False
         Me.sprHISTORY_Sheet1.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
         Me.sprHISTORY_Sheet1.ReferenceStyle = FarPoint.Win.Spread.Model.ReferenceStyle.R1C1
         '
@@ -2107,6 +2326,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlHISTORY.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlHISTORY.Size = New System.Drawing.Size(200, 144)
         Me.pnlHISTORY.Name = "pnlHISTORY"
+        Me.pnlHISTORY.TabIndex = 1
         '
         'tabHistory
         '
@@ -2117,12 +2337,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblHISTORYSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblHISTORYSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblHISTORYSHIP.Name = "lblHISTORYSHIP"
+        Me.lblHISTORYSHIP.TabIndex = 0
         '
         'lblHISTORYTitle
         '
         Me.lblHISTORYTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblHISTORYTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblHISTORYTitle.Name = "lblHISTORYTitle"
+        Me.lblHISTORYTitle.TabIndex = 1
         Me.lblHISTORYTitle.Text = "- History -"
         '
         'glpHISTORYView
@@ -2130,6 +2352,7 @@ Partial Public Class frmMain_DALTETEC
         Me.glpHISTORYView.Location = New System.Drawing.Point(6, 32)
         Me.glpHISTORYView.Size = New System.Drawing.Size(390, 44)
         Me.glpHISTORYView.Name = "glpHISTORYView"
+        Me.glpHISTORYView.TabIndex = 2
         Me.glpHISTORYView.Text = "View"
         '
         'btnHISTORYMenu
@@ -2137,6 +2360,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYMenu.Location = New System.Drawing.Point(6, 82)
         Me.btnHISTORYMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnHISTORYMenu.Name = "btnHISTORYMenu"
+        Me.btnHISTORYMenu.TabIndex = 3
         Me.btnHISTORYMenu.Text = "Menu"
         Me.btnHISTORYMenu.UseVisualStyleBackColor = True
         '
@@ -2145,6 +2369,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYPreview.Location = New System.Drawing.Point(132, 82)
         Me.btnHISTORYPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnHISTORYPreview.Name = "btnHISTORYPreview"
+        Me.btnHISTORYPreview.TabIndex = 4
         Me.btnHISTORYPreview.Text = "Preview"
         Me.btnHISTORYPreview.UseVisualStyleBackColor = True
         '
@@ -2153,6 +2378,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYPrint.Location = New System.Drawing.Point(258, 82)
         Me.btnHISTORYPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnHISTORYPrint.Name = "btnHISTORYPrint"
+        Me.btnHISTORYPrint.TabIndex = 5
         Me.btnHISTORYPrint.Text = "Print"
         Me.btnHISTORYPrint.UseVisualStyleBackColor = True
         '
@@ -2161,6 +2387,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYExcel.Location = New System.Drawing.Point(384, 82)
         Me.btnHISTORYExcel.Size = New System.Drawing.Size(120, 28)
         Me.btnHISTORYExcel.Name = "btnHISTORYExcel"
+        Me.btnHISTORYExcel.TabIndex = 6
         Me.btnHISTORYExcel.Text = "Excel"
         Me.btnHISTORYExcel.UseVisualStyleBackColor = True
         '
@@ -2169,6 +2396,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYSearch.Location = New System.Drawing.Point(510, 82)
         Me.btnHISTORYSearch.Size = New System.Drawing.Size(120, 28)
         Me.btnHISTORYSearch.Name = "btnHISTORYSearch"
+        Me.btnHISTORYSearch.TabIndex = 7
         Me.btnHISTORYSearch.Text = "Code Search"
         Me.btnHISTORYSearch.UseVisualStyleBackColor = True
         '
@@ -2177,6 +2405,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYFilter.Location = New System.Drawing.Point(636, 82)
         Me.btnHISTORYFilter.Size = New System.Drawing.Size(120, 28)
         Me.btnHISTORYFilter.Name = "btnHISTORYFilter"
+        Me.btnHISTORYFilter.TabIndex = 8
         Me.btnHISTORYFilter.Text = "Filter"
         Me.btnHISTORYFilter.UseVisualStyleBackColor = True
         '
@@ -2185,6 +2414,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnHISTORYPeriod.Location = New System.Drawing.Point(762, 82)
         Me.btnHISTORYPeriod.Size = New System.Drawing.Size(90, 28)
         Me.btnHISTORYPeriod.Name = "btnHISTORYPeriod"
+        Me.btnHISTORYPeriod.TabIndex = 9
         Me.btnHISTORYPeriod.Text = "Period"
         Me.btnHISTORYPeriod.UseVisualStyleBackColor = True
         '
@@ -2193,12 +2423,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblHISTORYPeriodFrom.Location = New System.Drawing.Point(858, 82)
         Me.lblHISTORYPeriodFrom.Size = New System.Drawing.Size(90, 20)
         Me.lblHISTORYPeriodFrom.Name = "lblHISTORYPeriodFrom"
+        Me.lblHISTORYPeriodFrom.TabIndex = 10
         '
         'lblHISTORYPeriodSepa_STP
         '
         Me.lblHISTORYPeriodSepa_STP.Location = New System.Drawing.Point(954, 82)
         Me.lblHISTORYPeriodSepa_STP.Size = New System.Drawing.Size(16, 20)
         Me.lblHISTORYPeriodSepa_STP.Name = "lblHISTORYPeriodSepa_STP"
+        Me.lblHISTORYPeriodSepa_STP.TabIndex = 11
         Me.lblHISTORYPeriodSepa_STP.Text = "~"
         '
         'lblHISTORYPeriodTo
@@ -2206,6 +2438,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblHISTORYPeriodTo.Location = New System.Drawing.Point(6, 116)
         Me.lblHISTORYPeriodTo.Size = New System.Drawing.Size(90, 20)
         Me.lblHISTORYPeriodTo.Name = "lblHISTORYPeriodTo"
+        Me.lblHISTORYPeriodTo.TabIndex = 12
         '
         'pnlHISTORY
         '
@@ -2215,6 +2448,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.pnlHISTORYView.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlHISTORYView.Name = "pnlHISTORYView"
+        Me.pnlHISTORYView.TabIndex = 0
         '
         'glpHISTORYView
         '
@@ -2225,13 +2459,16 @@ Partial Public Class frmMain_DALTETEC
         Me.optHISTORYCsmd.Location = New System.Drawing.Point(6, 6)
         Me.optHISTORYCsmd.Size = New System.Drawing.Size(120, 22)
         Me.optHISTORYCsmd.Name = "optHISTORYCsmd"
+        Me.optHISTORYCsmd.TabIndex = 0
         Me.optHISTORYCsmd.Text = "Consumed"
+        Me.optHISTORYCsmd.Checked = True
         '
         'optHISTORYReqs
         '
         Me.optHISTORYReqs.Location = New System.Drawing.Point(132, 6)
         Me.optHISTORYReqs.Size = New System.Drawing.Size(120, 22)
         Me.optHISTORYReqs.Name = "optHISTORYReqs"
+        Me.optHISTORYReqs.TabIndex = 1
         Me.optHISTORYReqs.Text = "Requisition"
         '
         'optHISTORYDeliv
@@ -2239,6 +2476,7 @@ Partial Public Class frmMain_DALTETEC
         Me.optHISTORYDeliv.Location = New System.Drawing.Point(258, 6)
         Me.optHISTORYDeliv.Size = New System.Drawing.Size(120, 22)
         Me.optHISTORYDeliv.Name = "optHISTORYDeliv"
+        Me.optHISTORYDeliv.TabIndex = 2
         Me.optHISTORYDeliv.Text = "Delivered"
         '
         'pnlHISTORYView
@@ -2249,6 +2487,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprAnnualRep.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprAnnualRep.Name = "sprAnnualRep"
+        Me.sprAnnualRep.TabIndex = 0
         Me.sprAnnualRep.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprAnnualRep_Sheet1})
         Me.sprAnnualRep.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprAnnualRep_Sheet1.Reset()
@@ -2300,12 +2539,14 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlARPTGTotal.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.pnlARPTGTotal.Size = New System.Drawing.Size(200, 34)
         Me.pnlARPTGTotal.Name = "pnlARPTGTotal"
+        Me.pnlARPTGTotal.TabIndex = 1
         '
         'pnlARPT
         '
         Me.pnlARPT.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlARPT.Size = New System.Drawing.Size(200, 136)
         Me.pnlARPT.Name = "pnlARPT"
+        Me.pnlARPT.TabIndex = 2
         '
         'tabARPT
         '
@@ -2316,6 +2557,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTGTotal.Location = New System.Drawing.Point(6, 6)
         Me.lblARPTGTotal.Size = New System.Drawing.Size(150, 20)
         Me.lblARPTGTotal.Name = "lblARPTGTotal"
+        Me.lblARPTGTotal.TabIndex = 0
         Me.lblARPTGTotal.Text = "Grand Total (US $)"
         '
         'lbltARPTGTotal
@@ -2323,6 +2565,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lbltARPTGTotal.Location = New System.Drawing.Point(162, 6)
         Me.lbltARPTGTotal.Size = New System.Drawing.Size(150, 20)
         Me.lbltARPTGTotal.Name = "lbltARPTGTotal"
+        Me.lbltARPTGTotal.TabIndex = 1
         Me.lbltARPTGTotal.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'pnlARPTGTotal
@@ -2334,12 +2577,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblARPTSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblARPTSHIP.Name = "lblARPTSHIP"
+        Me.lblARPTSHIP.TabIndex = 0
         '
         'lblARPTTitle
         '
         Me.lblARPTTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblARPTTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblARPTTitle.Name = "lblARPTTitle"
+        Me.lblARPTTitle.TabIndex = 1
         Me.lblARPTTitle.Text = "- Annual Report -"
         '
         'btnARPTMenu
@@ -2347,6 +2592,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTMenu.Location = New System.Drawing.Point(6, 32)
         Me.btnARPTMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTMenu.Name = "btnARPTMenu"
+        Me.btnARPTMenu.TabIndex = 2
         Me.btnARPTMenu.Text = "Menu"
         Me.btnARPTMenu.UseVisualStyleBackColor = True
         '
@@ -2355,6 +2601,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTPreview.Location = New System.Drawing.Point(132, 32)
         Me.btnARPTPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTPreview.Name = "btnARPTPreview"
+        Me.btnARPTPreview.TabIndex = 3
         Me.btnARPTPreview.Text = "Preview"
         Me.btnARPTPreview.UseVisualStyleBackColor = True
         '
@@ -2363,6 +2610,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTPrint.Location = New System.Drawing.Point(258, 32)
         Me.btnARPTPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTPrint.Name = "btnARPTPrint"
+        Me.btnARPTPrint.TabIndex = 4
         Me.btnARPTPrint.Text = "Print"
         Me.btnARPTPrint.UseVisualStyleBackColor = True
         '
@@ -2371,6 +2619,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTPeriod.Location = New System.Drawing.Point(384, 32)
         Me.btnARPTPeriod.Size = New System.Drawing.Size(90, 28)
         Me.btnARPTPeriod.Name = "btnARPTPeriod"
+        Me.btnARPTPeriod.TabIndex = 5
         Me.btnARPTPeriod.Text = "Period"
         Me.btnARPTPeriod.UseVisualStyleBackColor = True
         '
@@ -2379,12 +2628,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTPeriodFrom.Location = New System.Drawing.Point(480, 32)
         Me.lblARPTPeriodFrom.Size = New System.Drawing.Size(90, 20)
         Me.lblARPTPeriodFrom.Name = "lblARPTPeriodFrom"
+        Me.lblARPTPeriodFrom.TabIndex = 6
         '
         'lblARPTPeriodSepa
         '
         Me.lblARPTPeriodSepa.Location = New System.Drawing.Point(576, 32)
         Me.lblARPTPeriodSepa.Size = New System.Drawing.Size(16, 20)
         Me.lblARPTPeriodSepa.Name = "lblARPTPeriodSepa"
+        Me.lblARPTPeriodSepa.TabIndex = 7
         Me.lblARPTPeriodSepa.Text = "~"
         '
         'lblARPTPeriodTo
@@ -2392,12 +2643,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTPeriodTo.Location = New System.Drawing.Point(598, 32)
         Me.lblARPTPeriodTo.Size = New System.Drawing.Size(90, 20)
         Me.lblARPTPeriodTo.Name = "lblARPTPeriodTo"
+        Me.lblARPTPeriodTo.TabIndex = 8
         '
         'lblARPTMadeOn
         '
         Me.lblARPTMadeOn.Location = New System.Drawing.Point(694, 32)
         Me.lblARPTMadeOn.Size = New System.Drawing.Size(60, 20)
         Me.lblARPTMadeOn.Name = "lblARPTMadeOn"
+        Me.lblARPTMadeOn.TabIndex = 9
         Me.lblARPTMadeOn.Text = "Made on"
         '
         'lbltARPTMadeOn
@@ -2405,6 +2658,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lbltARPTMadeOn.Location = New System.Drawing.Point(760, 32)
         Me.lbltARPTMadeOn.Size = New System.Drawing.Size(80, 20)
         Me.lbltARPTMadeOn.Name = "lbltARPTMadeOn"
+        Me.lbltARPTMadeOn.TabIndex = 10
         Me.lbltARPTMadeOn.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'lblARPTMadeBy
@@ -2412,6 +2666,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTMadeBy.Location = New System.Drawing.Point(846, 32)
         Me.lblARPTMadeBy.Size = New System.Drawing.Size(60, 20)
         Me.lblARPTMadeBy.Name = "lblARPTMadeBy"
+        Me.lblARPTMadeBy.TabIndex = 11
         Me.lblARPTMadeBy.Text = "Made by"
         '
         'lbltARPTMadeBy
@@ -2419,6 +2674,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lbltARPTMadeBy.Location = New System.Drawing.Point(912, 32)
         Me.lbltARPTMadeBy.Size = New System.Drawing.Size(80, 20)
         Me.lbltARPTMadeBy.Name = "lbltARPTMadeBy"
+        Me.lbltARPTMadeBy.TabIndex = 12
         Me.lbltARPTMadeBy.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         '
         'btnARPTSearch
@@ -2426,6 +2682,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTSearch.Location = New System.Drawing.Point(6, 66)
         Me.btnARPTSearch.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTSearch.Name = "btnARPTSearch"
+        Me.btnARPTSearch.TabIndex = 13
         Me.btnARPTSearch.Text = "Code Search"
         Me.btnARPTSearch.UseVisualStyleBackColor = True
         '
@@ -2434,6 +2691,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTFilter.Location = New System.Drawing.Point(132, 66)
         Me.btnARPTFilter.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTFilter.Name = "btnARPTFilter"
+        Me.btnARPTFilter.TabIndex = 14
         Me.btnARPTFilter.Text = "Filter"
         Me.btnARPTFilter.UseVisualStyleBackColor = True
         '
@@ -2442,6 +2700,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTDetail.Location = New System.Drawing.Point(258, 66)
         Me.btnARPTDetail.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTDetail.Name = "btnARPTDetail"
+        Me.btnARPTDetail.TabIndex = 15
         Me.btnARPTDetail.Text = "Parts Detail"
         Me.btnARPTDetail.UseVisualStyleBackColor = True
         '
@@ -2450,6 +2709,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTModify.Location = New System.Drawing.Point(384, 66)
         Me.btnARPTModify.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTModify.Name = "btnARPTModify"
+        Me.btnARPTModify.TabIndex = 16
         Me.btnARPTModify.Text = "Modify"
         Me.btnARPTModify.UseVisualStyleBackColor = True
         '
@@ -2458,6 +2718,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTAppend.Location = New System.Drawing.Point(510, 66)
         Me.btnARPTAppend.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTAppend.Name = "btnARPTAppend"
+        Me.btnARPTAppend.TabIndex = 17
         Me.btnARPTAppend.Text = "Append"
         Me.btnARPTAppend.UseVisualStyleBackColor = True
         '
@@ -2466,6 +2727,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTDelete.Location = New System.Drawing.Point(636, 66)
         Me.btnARPTDelete.Size = New System.Drawing.Size(120, 28)
         Me.btnARPTDelete.Name = "btnARPTDelete"
+        Me.btnARPTDelete.TabIndex = 18
         Me.btnARPTDelete.Text = "Delete"
         Me.btnARPTDelete.UseVisualStyleBackColor = True
         '
@@ -2474,6 +2736,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTComment.Location = New System.Drawing.Point(6, 100)
         Me.lblARPTComment.Size = New System.Drawing.Size(280, 20)
         Me.lblARPTComment.Name = "lblARPTComment"
+        Me.lblARPTComment.TabIndex = 19
         Me.lblARPTComment.Text = "Modify parts data in the detail screen if necessary"
         '
         'lblARPTArrow
@@ -2481,6 +2744,7 @@ Partial Public Class frmMain_DALTETEC
         Me.lblARPTArrow.Location = New System.Drawing.Point(292, 100)
         Me.lblARPTArrow.Size = New System.Drawing.Size(20, 20)
         Me.lblARPTArrow.Name = "lblARPTArrow"
+        Me.lblARPTArrow.TabIndex = 20
         Me.lblARPTArrow.Text = ">"
         '
         'btnARPTComplete
@@ -2488,6 +2752,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnARPTComplete.Location = New System.Drawing.Point(318, 100)
         Me.btnARPTComplete.Size = New System.Drawing.Size(90, 28)
         Me.btnARPTComplete.Name = "btnARPTComplete"
+        Me.btnARPTComplete.TabIndex = 21
         Me.btnARPTComplete.Text = "Complete"
         Me.btnARPTComplete.UseVisualStyleBackColor = True
         '
@@ -2499,12 +2764,14 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.tabMasterList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tabMasterList.Name = "tabMasterList"
+        Me.tabMasterList.TabIndex = 0
         '
         'pnlMaster
         '
         Me.pnlMaster.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlMaster.Size = New System.Drawing.Size(200, 70)
         Me.pnlMaster.Name = "pnlMaster"
+        Me.pnlMaster.TabIndex = 1
         '
         'tabMaster
         '
@@ -2515,12 +2782,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblMasterSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblMasterSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblMasterSHIP.Name = "lblMasterSHIP"
+        Me.lblMasterSHIP.TabIndex = 0
         '
         'lblMASTERTitle
         '
         Me.lblMASTERTitle.Location = New System.Drawing.Point(312, 6)
         Me.lblMASTERTitle.Size = New System.Drawing.Size(300, 20)
         Me.lblMASTERTitle.Name = "lblMASTERTitle"
+        Me.lblMASTERTitle.TabIndex = 1
         Me.lblMASTERTitle.Text = "- Master -"
         '
         'btnMasterMenu
@@ -2528,6 +2797,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMasterMenu.Location = New System.Drawing.Point(6, 32)
         Me.btnMasterMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnMasterMenu.Name = "btnMasterMenu"
+        Me.btnMasterMenu.TabIndex = 2
         Me.btnMasterMenu.Text = "Menu"
         Me.btnMasterMenu.UseVisualStyleBackColor = True
         '
@@ -2536,6 +2806,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMasterPreview.Location = New System.Drawing.Point(132, 32)
         Me.btnMasterPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnMasterPreview.Name = "btnMasterPreview"
+        Me.btnMasterPreview.TabIndex = 3
         Me.btnMasterPreview.Text = "Preview"
         Me.btnMasterPreview.UseVisualStyleBackColor = True
         '
@@ -2544,6 +2815,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMasterPrint.Location = New System.Drawing.Point(258, 32)
         Me.btnMasterPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnMasterPrint.Name = "btnMasterPrint"
+        Me.btnMasterPrint.TabIndex = 4
         Me.btnMasterPrint.Text = "Print"
         Me.btnMasterPrint.UseVisualStyleBackColor = True
         '
@@ -2552,6 +2824,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnDetail.Location = New System.Drawing.Point(384, 32)
         Me.btnDetail.Size = New System.Drawing.Size(120, 28)
         Me.btnDetail.Name = "btnDetail"
+        Me.btnDetail.TabIndex = 5
         Me.btnDetail.Text = "Detail"
         Me.btnDetail.UseVisualStyleBackColor = True
         '
@@ -2560,6 +2833,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMasterModify.Location = New System.Drawing.Point(510, 32)
         Me.btnMasterModify.Size = New System.Drawing.Size(120, 28)
         Me.btnMasterModify.Name = "btnMasterModify"
+        Me.btnMasterModify.TabIndex = 6
         Me.btnMasterModify.Text = "Modify"
         Me.btnMasterModify.UseVisualStyleBackColor = True
         '
@@ -2568,6 +2842,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMasterAppend.Location = New System.Drawing.Point(636, 32)
         Me.btnMasterAppend.Size = New System.Drawing.Size(120, 28)
         Me.btnMasterAppend.Name = "btnMasterAppend"
+        Me.btnMasterAppend.TabIndex = 7
         Me.btnMasterAppend.Text = "Append"
         Me.btnMasterAppend.UseVisualStyleBackColor = True
         '
@@ -2576,6 +2851,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnMasterDelete.Location = New System.Drawing.Point(762, 32)
         Me.btnMasterDelete.Size = New System.Drawing.Size(120, 28)
         Me.btnMasterDelete.Name = "btnMasterDelete"
+        Me.btnMasterDelete.TabIndex = 8
         Me.btnMasterDelete.Text = "Delete"
         Me.btnMasterDelete.UseVisualStyleBackColor = True
         '
@@ -2604,6 +2880,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprMasterEquip.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprMasterEquip.Name = "sprMasterEquip"
+        Me.sprMasterEquip.TabIndex = 0
         Me.sprMasterEquip.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprMasterEquip_Sheet1})
         Me.sprMasterEquip.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprMasterEquip_Sheet1.Reset()
@@ -2632,6 +2909,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprMasterStore.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprMasterStore.Name = "sprMasterStore"
+        Me.sprMasterStore.TabIndex = 0
         Me.sprMasterStore.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprMasterStore_Sheet1})
         Me.sprMasterStore.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprMasterStore_Sheet1.Reset()
@@ -2657,6 +2935,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.sprIHM.Dock = System.Windows.Forms.DockStyle.Fill
         Me.sprIHM.Name = "sprIHM"
+        Me.sprIHM.TabIndex = 0
         Me.sprIHM.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.sprIHM_Sheet1})
         Me.sprIHM.TabStripPolicy = FarPoint.Win.Spread.TabStripPolicy.Never
         Me.sprIHM_Sheet1.Reset()
@@ -2702,6 +2981,7 @@ Partial Public Class frmMain_DALTETEC
         Me.pnlIHM.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlIHM.Size = New System.Drawing.Size(200, 158)
         Me.pnlIHM.Name = "pnlIHM"
+        Me.pnlIHM.TabIndex = 1
         '
         'tabIHM
         '
@@ -2712,12 +2992,14 @@ Partial Public Class frmMain_DALTETEC
         Me.lblIHMSHIP.Location = New System.Drawing.Point(6, 6)
         Me.lblIHMSHIP.Size = New System.Drawing.Size(300, 20)
         Me.lblIHMSHIP.Name = "lblIHMSHIP"
+        Me.lblIHMSHIP.TabIndex = 0
         '
         'lblIHMtitle
         '
         Me.lblIHMtitle.Location = New System.Drawing.Point(312, 6)
         Me.lblIHMtitle.Size = New System.Drawing.Size(300, 20)
         Me.lblIHMtitle.Name = "lblIHMtitle"
+        Me.lblIHMtitle.TabIndex = 1
         Me.lblIHMtitle.Text = "- IHM Parts List -"
         '
         'btnIHMMenu
@@ -2725,6 +3007,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMMenu.Location = New System.Drawing.Point(6, 32)
         Me.btnIHMMenu.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMMenu.Name = "btnIHMMenu"
+        Me.btnIHMMenu.TabIndex = 2
         Me.btnIHMMenu.Text = "Menu"
         Me.btnIHMMenu.UseVisualStyleBackColor = True
         '
@@ -2733,6 +3016,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMPreview.Location = New System.Drawing.Point(132, 32)
         Me.btnIHMPreview.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMPreview.Name = "btnIHMPreview"
+        Me.btnIHMPreview.TabIndex = 3
         Me.btnIHMPreview.Text = "Preview"
         Me.btnIHMPreview.UseVisualStyleBackColor = True
         '
@@ -2741,6 +3025,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMPrint.Location = New System.Drawing.Point(258, 32)
         Me.btnIHMPrint.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMPrint.Name = "btnIHMPrint"
+        Me.btnIHMPrint.TabIndex = 4
         Me.btnIHMPrint.Text = "Print"
         Me.btnIHMPrint.UseVisualStyleBackColor = True
         '
@@ -2749,6 +3034,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMExcel.Location = New System.Drawing.Point(384, 32)
         Me.btnIHMExcel.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMExcel.Name = "btnIHMExcel"
+        Me.btnIHMExcel.TabIndex = 5
         Me.btnIHMExcel.Text = "Excel"
         Me.btnIHMExcel.UseVisualStyleBackColor = True
         '
@@ -2757,6 +3043,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMFilter.Location = New System.Drawing.Point(510, 32)
         Me.btnIHMFilter.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMFilter.Name = "btnIHMFilter"
+        Me.btnIHMFilter.TabIndex = 6
         Me.btnIHMFilter.Text = "Filter"
         Me.btnIHMFilter.UseVisualStyleBackColor = True
         '
@@ -2765,6 +3052,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMDPD.Location = New System.Drawing.Point(636, 32)
         Me.btnIHMDPD.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMDPD.Name = "btnIHMDPD"
+        Me.btnIHMDPD.TabIndex = 7
         Me.btnIHMDPD.Text = "Parts Detail"
         Me.btnIHMDPD.UseVisualStyleBackColor = True
         '
@@ -2773,6 +3061,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMModify.Location = New System.Drawing.Point(762, 32)
         Me.btnIHMModify.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMModify.Name = "btnIHMModify"
+        Me.btnIHMModify.TabIndex = 8
         Me.btnIHMModify.Text = "Modify"
         Me.btnIHMModify.UseVisualStyleBackColor = True
         '
@@ -2781,6 +3070,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMAppend.Location = New System.Drawing.Point(6, 66)
         Me.btnIHMAppend.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMAppend.Name = "btnIHMAppend"
+        Me.btnIHMAppend.TabIndex = 9
         Me.btnIHMAppend.Text = "Append"
         Me.btnIHMAppend.UseVisualStyleBackColor = True
         '
@@ -2789,6 +3079,7 @@ Partial Public Class frmMain_DALTETEC
         Me.btnIHMDelete.Location = New System.Drawing.Point(132, 66)
         Me.btnIHMDelete.Size = New System.Drawing.Size(120, 28)
         Me.btnIHMDelete.Name = "btnIHMDelete"
+        Me.btnIHMDelete.TabIndex = 10
         Me.btnIHMDelete.Text = "Delete"
         Me.btnIHMDelete.UseVisualStyleBackColor = True
         '
@@ -2797,66 +3088,88 @@ Partial Public Class frmMain_DALTETEC
         Me.lblIHMPartⅠ.Location = New System.Drawing.Point(6, 100)
         Me.lblIHMPartⅠ.Size = New System.Drawing.Size(60, 20)
         Me.lblIHMPartⅠ.Name = "lblIHMPartⅠ"
+        Me.lblIHMPartⅠ.TabIndex = 11
+        Me.lblIHMPartⅠ.Text = "Part I"
         '
         'optIHMPartⅠ_1
         '
         Me.optIHMPartⅠ_1.Location = New System.Drawing.Point(72, 100)
         Me.optIHMPartⅠ_1.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅠ_1.Name = "optIHMPartⅠ_1"
+        Me.optIHMPartⅠ_1.TabIndex = 12
+        Me.optIHMPartⅠ_1.Text = "(1) Structure"
         '
         'optIHMPartⅠ_2
         '
         Me.optIHMPartⅠ_2.Location = New System.Drawing.Point(188, 100)
         Me.optIHMPartⅠ_2.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅠ_2.Name = "optIHMPartⅠ_2"
+        Me.optIHMPartⅠ_2.TabIndex = 13
+        Me.optIHMPartⅠ_2.Text = "(2) Machinery"
         '
         'optIHMPartⅠ_3
         '
         Me.optIHMPartⅠ_3.Location = New System.Drawing.Point(304, 100)
         Me.optIHMPartⅠ_3.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅠ_3.Name = "optIHMPartⅠ_3"
+        Me.optIHMPartⅠ_3.TabIndex = 14
+        Me.optIHMPartⅠ_3.Text = "(3) Equipment"
         '
         'lblIHMPartⅡ
         '
         Me.lblIHMPartⅡ.Location = New System.Drawing.Point(420, 100)
         Me.lblIHMPartⅡ.Size = New System.Drawing.Size(60, 20)
         Me.lblIHMPartⅡ.Name = "lblIHMPartⅡ"
+        Me.lblIHMPartⅡ.TabIndex = 15
+        Me.lblIHMPartⅡ.Text = "Part II"
         '
         'optIHMPartⅡ_1
         '
         Me.optIHMPartⅡ_1.Location = New System.Drawing.Point(486, 100)
         Me.optIHMPartⅡ_1.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅡ_1.Name = "optIHMPartⅡ_1"
+        Me.optIHMPartⅡ_1.TabIndex = 16
+        Me.optIHMPartⅡ_1.Text = "(1) Waste"
         '
         'lblIHMPartⅢ
         '
         Me.lblIHMPartⅢ.Location = New System.Drawing.Point(6, 128)
         Me.lblIHMPartⅢ.Size = New System.Drawing.Size(60, 20)
         Me.lblIHMPartⅢ.Name = "lblIHMPartⅢ"
+        Me.lblIHMPartⅢ.TabIndex = 17
+        Me.lblIHMPartⅢ.Text = "Part III"
         '
         'optIHMPartⅢ_1
         '
         Me.optIHMPartⅢ_1.Location = New System.Drawing.Point(72, 128)
         Me.optIHMPartⅢ_1.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅢ_1.Name = "optIHMPartⅢ_1"
+        Me.optIHMPartⅢ_1.TabIndex = 18
+        Me.optIHMPartⅢ_1.Text = "(1) Stores"
         '
         'optIHMPartⅢ_2
         '
         Me.optIHMPartⅢ_2.Location = New System.Drawing.Point(188, 128)
         Me.optIHMPartⅢ_2.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅢ_2.Name = "optIHMPartⅢ_2"
+        Me.optIHMPartⅢ_2.TabIndex = 19
+        Me.optIHMPartⅢ_2.Text = "(2) Liquids"
         '
         'optIHMPartⅢ_3
         '
         Me.optIHMPartⅢ_3.Location = New System.Drawing.Point(304, 128)
         Me.optIHMPartⅢ_3.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅢ_3.Name = "optIHMPartⅢ_3"
+        Me.optIHMPartⅢ_3.TabIndex = 20
+        Me.optIHMPartⅢ_3.Text = "(3) Gases"
         '
         'optIHMPartⅢ_4
         '
         Me.optIHMPartⅢ_4.Location = New System.Drawing.Point(420, 128)
         Me.optIHMPartⅢ_4.Size = New System.Drawing.Size(110, 22)
         Me.optIHMPartⅢ_4.Name = "optIHMPartⅢ_4"
+        Me.optIHMPartⅢ_4.TabIndex = 21
+        Me.optIHMPartⅢ_4.Text = "(4) Stores (other)"
         '
         'pnlIHM
         '
@@ -2880,6 +3193,7 @@ Partial Public Class frmMain_DALTETEC
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoValidate = System.Windows.Forms.AutoValidate.EnableAllowFocusChange
         Me.ClientSize = New System.Drawing.Size(1016, 720)
         Me.Name = "frmMain_DALTETEC"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

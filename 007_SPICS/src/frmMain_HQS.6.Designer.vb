@@ -1649,6 +1649,8 @@ Partial Public Class frmMain_HQS
         Me.sprDELIV_Sheet1.ColumnHeader.Cells.Get(0, 19).Value = "Remarks"
         Dim ButtonCellType2 As FarPoint.Win.Spread.CellType.ButtonCellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
         Me.sprDELIV_Sheet1.ColumnHeader.Cells.Get(0, 14).CellType = ButtonCellType2
+        Dim GeneralCellType61 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
+        Me.sprDELIV_Sheet1.Columns.Get(15).CellType = GeneralCellType61
         Me.sprDELIV_Sheet1.Columns.Get(20).Visible = False
         Me.sprDELIV_Sheet1.Columns.Get(21).Visible = False
         Me.sprDELIV_Sheet1.Columns.Get(22).Visible = False
@@ -1853,16 +1855,19 @@ Partial Public Class frmMain_HQS
         Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 4).Value = "Parts Name"
         Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 6).Value = "Category"
         Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 7).Value = "Maker Code"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 8).Value = "DWG No."
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 9).Value = "Unit"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 10).Value = "Working"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 11).Value = "Standard" & vbCrLf & "Stock"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 12).Value = "On Hand"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 13).Value = "On Order"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 14).Value = "Required"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 15).Value = "Item Code"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 16).Value = "Budget" & vbCrLf & "Code"
-        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 17).Value = "Remarks"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 8).Value = "Finished Plan"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 9).Value = "DWG No."
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 10).Value = "Unit"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 11).Value = "Working"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 12).Value = "Standard" & vbCrLf & "Stock"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 13).Value = "On Hand"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 14).Value = "On Order"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 15).Value = "Required"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 16).Value = "Item Code"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 17).Value = "Budget" & vbCrLf & "Code"
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 18).Value = "Remarks"
+        Dim ButtonCellType3 As FarPoint.Win.Spread.CellType.ButtonCellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
+        Me.sprParts_Sheet1.ColumnHeader.Cells.Get(0, 6).CellType = ButtonCellType3
         Me.sprParts_Sheet1.Columns.Get(18).Visible = False
         Me.sprParts_Sheet1.Columns.Get(19).Visible = False
         Me.sprParts_Sheet1.Columns.Get(20).Visible = False
@@ -2069,12 +2074,14 @@ Partial Public Class frmMain_HQS
         Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 13).Value = "Qty"
         Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 22).Value = "Item Code"
         Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 23).Value = "Budget" & vbCrLf & "Code"
-        Dim GeneralCellType61 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
-        Me.sprHISTORY_Sheet1.Columns.Get(12).CellType = GeneralCellType61
+        Dim ButtonCellType4 As FarPoint.Win.Spread.CellType.ButtonCellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
+        Me.sprHISTORY_Sheet1.ColumnHeader.Cells.Get(0, 4).CellType = ButtonCellType4
         Dim GeneralCellType62 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
-        Me.sprHISTORY_Sheet1.Columns.Get(19).CellType = GeneralCellType62
+        Me.sprHISTORY_Sheet1.Columns.Get(12).CellType = GeneralCellType62
         Dim GeneralCellType63 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
-        Me.sprHISTORY_Sheet1.Columns.Get(21).CellType = GeneralCellType63
+        Me.sprHISTORY_Sheet1.Columns.Get(19).CellType = GeneralCellType63
+        Dim GeneralCellType64 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
+        Me.sprHISTORY_Sheet1.Columns.Get(21).CellType = GeneralCellType64
         Me.sprHISTORY_Sheet1.Columns.Get(24).Visible = False
         Me.sprHISTORY_Sheet1.Columns.Get(25).Visible = False
         Me.sprHISTORY_Sheet1.Columns.Get(26).Visible = False
@@ -2257,7 +2264,7 @@ Partial Public Class frmMain_HQS
         '
         Me.sprAnnualRep_Sheet1.Reset()
         Me.sprAnnualRep_Sheet1.SheetName = "Sheet1"
-        Me.sprAnnualRep_Sheet1.ColumnCount = 30
+        Me.sprAnnualRep_Sheet1.ColumnCount = 31
         Me.sprAnnualRep_Sheet1.ColumnHeader.RowCount = 1
         Me.sprAnnualRep_Sheet1.RowCount = 0
         Me.sprAnnualRep_Sheet1.ColumnHeader.AutoText = FarPoint.Win.Spread.HeaderAutoText.Blank
@@ -2303,6 +2310,10 @@ Partial Public Class frmMain_HQS
         Me.sprAnnualRep_Sheet1.ColumnHeader.Cells.Get(0, 18).Value = "Delivered"
         Me.sprAnnualRep_Sheet1.ColumnHeader.Cells.Get(0, 19).Value = "Item Code"
         Me.sprAnnualRep_Sheet1.ColumnHeader.Cells.Get(0, 20).Value = "Budget" & vbCrLf & "Code"
+        Dim ButtonCellType5 As FarPoint.Win.Spread.CellType.ButtonCellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
+        Me.sprAnnualRep_Sheet1.ColumnHeader.Cells.Get(0, 4).CellType = ButtonCellType5
+        Dim GeneralCellType65 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
+        Me.sprAnnualRep_Sheet1.Columns.Get(26).CellType = GeneralCellType65
         Me.sprAnnualRep_Sheet1.Columns.Get(21).Visible = False
         Me.sprAnnualRep_Sheet1.Columns.Get(22).Visible = False
         Me.sprAnnualRep_Sheet1.Columns.Get(23).Visible = False
@@ -2312,6 +2323,7 @@ Partial Public Class frmMain_HQS
         Me.sprAnnualRep_Sheet1.Columns.Get(27).Visible = False
         Me.sprAnnualRep_Sheet1.Columns.Get(28).Visible = False
         Me.sprAnnualRep_Sheet1.Columns.Get(29).Visible = False
+        Me.sprAnnualRep_Sheet1.Columns.Get(30).Visible = False
         Me.sprAnnualRep_Sheet1.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
         Me.sprAnnualRep_Sheet1.ReferenceStyle = FarPoint.Win.Spread.Model.ReferenceStyle.R1C1
         '

@@ -347,9 +347,8 @@ Partial Public Class frmMain_HQS
     Private Sub btnExportREQS_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExportREQS.Click
         '書出可？
         If chkServerInfo(glbAutoExpFlg, 1) = False Then Return
-        glbExportMode = 1
-        dlgExport_DALTETEC.ShowDialog(Me)
-        Call setImpExpHistory()
+        '査定済みの発注データとマスターを本船向けの書出ファイルにする
+        If ExportFunctionHQS(Me) Then Call setImpExpHistory()
     End Sub
 
     Private Sub btnInpuAssessQty_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInpuAssessQty.Click
@@ -609,7 +608,8 @@ Partial Public Class frmMain_HQS
     End Sub
 
     Private Sub dtptREQSDelvDate_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dtptREQSDelvDateFrom.Validating, dtptREQSDelvDateTo.Validating
-        If glbSkipEvnt = True Then Return
+        ' 表示中の要求が無ければ保存先も無い（起動直後のフォーカス移動など）
+        If glbSkipEvnt = True OrElse glbORDERListId = 0 Then Return
         Dim dtpt As MaskedTextBox = CType(sender, MaskedTextBox)
         If dtpt.ReadOnly Then Return
         ' On an invalid date the text goes back to the picker's value and nothing is written.

@@ -57,24 +57,43 @@ Partial Public Class frmPartsDetail
     ''' </summary>
     Private Sub editPartsImage()
         Dim dlg As New dlgImageAddDel
+        ' 画面は閉じると破棄されるので、閉じる前に結果（変更/削除と変更後の画像）を受け取る
+        Dim result As String = ""
+        Dim newImage As Image = Nothing
+        AddHandler dlg.FormClosing, Sub()
+                                        result = dlg.lblDEL.Text
+                                        newImage = dlg.imageAfter.Image
+                                    End Sub
         dlg.ShowDialog(Me)
 
         Dim orgE As String = "", orgP As String = ""
         Call GetOrgCode(CStr(cmbEquipCode.SelectedValue), txtPartsCode.Text, orgE, orgP)
         Dim target As String = glbImagePATH & "\" & orgE & orgP
 
-        Select Case dlg.lblDEL.Text
+        Select Case result
             Case "CHANGE"
                 For Each f As String In Directory.GetFiles(glbImagePATH, orgE & orgP & ".*")
                     File.Delete(f)
                 Next
-                dlg.imageAfter.Image.Save(target & "." & glbImageExt)
+                ' 選んだ画像の形式のまま保存する（ファイルはストリームで書く）
+                Dim fmt As Imaging.ImageFormat
+                Select Case LCase(glbImageExt)
+                    Case "jpg", "jpeg" : fmt = Imaging.ImageFormat.Jpeg
+                    Case "bmp" : fmt = Imaging.ImageFormat.Bmp
+                    Case "gif" : fmt = Imaging.ImageFormat.Gif
+                    Case "tif", "tiff" : fmt = Imaging.ImageFormat.Tiff
+                    Case Else : fmt = Imaging.ImageFormat.Png
+                End Select
+                Using fs As New FileStream(target & "." & glbImageExt, FileMode.Create, FileAccess.Write)
+                    newImage.Save(fs, fmt)
+                End Using
             Case "DELETE"
                 For Each f As String In Directory.GetFiles(glbImagePATH, orgE & orgP & ".*")
                     File.Delete(f)
                 Next
         End Select
         If Not dlg.IsDisposed Then dlg.Dispose()
+        If newImage IsNot Nothing Then newImage.Dispose()
 
         Call showPartsImage()
     End Sub

@@ -140,13 +140,14 @@ Module mdlCommon
 #Region "値の変換"
     '   機能      : nullをzeroに,blankをnullに
     '   パラメタ  : pNum (I/-)  変換する値
-    '   戻り値    : 変換後の値（NULL は 0、数値でないものは Nothing）
+    '   戻り値    : 変換後の値（NULL・Nothing は 0、空文字は Nothing、数値でないものはそのまま）
     Public Function NULLToZERO(ByVal pNum As Object) As Object
         Dim rtn As Object
 
         If IsDBNull(pNum) = False Then
             If IsNumeric(pNum) = False Then
-                rtn = Nothing
+                ' 数値以外（コード等）はそのまま、Nothing（該当行なし）は 0、空文字は Nothing（005/006 の NULLToZERO と同じ）
+                rtn = If(pNum Is Nothing, 0, If(TypeOf pNum Is String AndAlso pNum = "", Nothing, pNum))
             Else
                 If TypeOf pNum Is String Then
                     If pNum = "" Then

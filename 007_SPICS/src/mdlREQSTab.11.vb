@@ -94,27 +94,45 @@ Partial Module mdlREQSTab
 
         glbSkipEvnt = True
 
-        Select Case glbCallFromWorkFlow
-            Case UiCntrl.RelUICall.REQS_ODER
-                ' 作成中（Status=False）の発注リストが無ければ新規作成する
-                If checkOrderListStatusOff(lngOID) = False Then
-                    Call appendORDERList()
-                    Call checkOrderListStatusOff(lngOID)
-                End If
-                glbORDERListId = lngOID
-                mode = getAndMakeORDERDetail()
-            Case UiCntrl.RelUICall.REORDER
-                mode = 4
-            Case 34
-                mode = 3
-            Case UiCntrl.RelUICall.CHECK_ACCSESS
-                ' 完了済みの最新の発注リスト
-                glbORDERListId = 0
-                glbREQSHistorySortType = 2
-                mode = getAndMakeORDERDetail()
-            Case Else
-                mode = getAndMakeORDERDetail()
-        End Select
+        If glbPmsToSpics.Mode = "2" Then
+            '-----------------------------------------------------------------------
+            ' PMSから連携されてきた場合（PMS の消耗部品リストから発注リストを作成する）
+            '-----------------------------------------------------------------------
+            Call makeNewREQSPmsToSpics()
+            ' 作成した最新の発注リストを表示する
+            glbORDERListId = 0
+            glbREQSHistorySortType = 1
+            mode = getAndMakeORDERDetail()
+            glbPMS_ORDERListId = glbORDERListId
+
+            ' 画面を表示する
+            frmMain_DALTETEC.WindowState = System.Windows.Forms.FormWindowState.Maximized
+            frmMain_DALTETEC.Activate()
+
+            glbPmsToSpics.Mode = "0"
+        Else
+            Select Case glbCallFromWorkFlow
+                Case UiCntrl.RelUICall.REQS_ODER
+                    ' 作成中（Status=False）の発注リストが無ければ新規作成する
+                    If checkOrderListStatusOff(lngOID) = False Then
+                        Call appendORDERList()
+                        Call checkOrderListStatusOff(lngOID)
+                    End If
+                    glbORDERListId = lngOID
+                    mode = getAndMakeORDERDetail()
+                Case UiCntrl.RelUICall.REORDER
+                    mode = 4
+                Case 34
+                    mode = 3
+                Case UiCntrl.RelUICall.CHECK_ACCSESS
+                    ' 完了済みの最新の発注リスト
+                    glbORDERListId = 0
+                    glbREQSHistorySortType = 2
+                    mode = getAndMakeORDERDetail()
+                Case Else
+                    mode = getAndMakeORDERDetail()
+            End Select
+        End If
 
         Select Case mode
             Case 3

@@ -269,7 +269,8 @@ namespace FarPoint.Win.Spread
         // ---- editing ----
         /// <summary>True while a cell is being edited; setting it starts or ends editing of the active cell.</summary>
         public bool EditMode { get => editor != null; set { if (value) BeginEdit(null); else EndEdit(true); } }
-        public Control EditingControl => editor;
+        public Control EditingControl => editor ?? closingEditor;
+        Control closingEditor;   // the editor while EditModeOff runs (handlers unhook its events)
 
         bool BeginEdit(string initial)
         {
@@ -351,9 +352,11 @@ namespace FarPoint.Win.Spread
                     Change?.Invoke(this, new ChangeEventArgs(View, editRow, editColumn));
                 }
             }
+            closingEditor = ed;
+            EditModeOff?.Invoke(this, EventArgs.Empty);
+            closingEditor = null;
             Controls.Remove(ed);
             ed.Dispose();
-            EditModeOff?.Invoke(this, EventArgs.Empty);
             if (!IsDisposed && Visible) Focus();
             Invalidate();
         }

@@ -7,6 +7,7 @@ Namespace DialogTests
     ''' The dialogs and lists of SPICS run through their own code on the sample MariaDB (needs Xvfb:
     ''' they are forms).
     ''' </summary>
+    <Collection("SPICS globals")>
     Public Class DialogTests
 
         <Fact>

@@ -16,7 +16,16 @@ Namespace HQS
         Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "spics-hqs-" & Guid.NewGuid().ToString("N"))
         Public ReadOnly Db As String
 
+        ' The globals the site and the window change, put back by Restore for the other test classes.
+        Private Shared ReadOnly Kept As String() = {"glbINIPATH", "glbCompanyID", "glbCompanyCODE", "glbCNN_CMNDB", "glbCNN_SHPDB",
+            "gclsMessageBox", "glbAppInfo", "glbAppOpt", "glbORDERListId", "glbDELIVListId", "glbSkipEvnt", "glbTempEquipCode",
+            "glbTempPartsCode", "glbAutoImpFlg", "glbAutoExpFlg", "glbFilter"}
+        Private ReadOnly _kept As New Dictionary(Of String, Object)
+
         Public Sub New()
+            For Each name As String In Kept
+                _kept(name) = FindField(name).GetValue(Nothing)
+            Next
             Db = Path.Combine(Root, "Db") & "/"
             Directory.CreateDirectory(Root)
             Using p As Process = Process.Start(New ProcessStartInfo("sh", """" & RepoRoot() & "/stubs/SampleCompany/load-sqlite.sh"" """ & Db & """") With {
@@ -49,6 +58,13 @@ Namespace HQS
             [Call]("mdlPatch", "Alter_Table_CMNDB")
             [Call]("mdlPatch", "Alter_Table")
             [Call]("mdlCommon", "getControlOption")
+        End Sub
+
+        Public Sub Restore()
+            For Each kv As KeyValuePair(Of String, Object) In _kept
+                FindField(kv.Key).SetValue(Nothing, kv.Value)
+            Next
+            Directory.Delete(Root, True)
         End Sub
 
         Public Shared Function FindField(ByVal name As String) As FieldInfo

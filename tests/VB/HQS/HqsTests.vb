@@ -29,8 +29,7 @@ Namespace HQS
 
         Public Sub Dispose() Implements IDisposable.Dispose
             _frm.Dispose()
-            HqsSite.SetGlobal("glbORDERListId", 0)
-            IO.Directory.Delete(_site.Root, True)
+            _site.Restore()
         End Sub
 
         Private Function Sheet(ByVal spr As String) As FarPoint.Win.Spread.SheetView
@@ -111,6 +110,10 @@ Namespace HQS
 
             Assert.Equal(2L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Supplier_02_id FROM ORDER_List WHERE ORDER_List_ID=901;")))
             Assert.Equal("EUR", _site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Supplier_02_currency FROM ORDER_List WHERE ORDER_List_ID=901;"))
+            ' the rate typed in the second header row (dlgRateInput) replaces the supplier's own rate (1.1)
+            quot.ColumnHeader.Cells(1, 13).Value = 1.25
+            HqsSite.Call("mdlOrderTab", "inputORDERPartsListHeader", 13, CShort(1))
+            Assert.Equal(1.25, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Supplier_02_rate FROM ORDER_List WHERE ORDER_List_ID=901;")))
         End Sub
 
         ' マスター管理：機器一覧と削除
@@ -150,6 +153,28 @@ Namespace HQS
 
             Assert.Equal(0, CInt(HqsSite.AppInfo("INIT_DEPT")))
             Assert.Equal("0", HqsSite.Call("mdlCommon", "GetINIValue", "SYSTEM", "INIT_DEPT", ""))
+        End Sub
+
+        ' 部品リストの確認・参照
+        <Fact>
+        Public Sub ReviewPartsShowsTheShipsPartsOfTheDepartment()
+            HqsSite.Invoke(_frm, "btnReviewParts_Click", Nothing, EventArgs.Empty)
+
+            Assert.Equal("tabParts", CType(HqsSite.Ctl(_frm, "tabMain"), TabControl).SelectedTab.Name)
+            Dim expected As Long = CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM PARTS_Master WHERE SHIP_ID=1 AND DEPT_CODE='E';"))
+            Assert.Equal(expected, CLng(Sheet("sprParts").RowCount))
+        End Sub
+
+        ' 納入リスト・年次報告書の確認：タブが開き、船名が出る
+        <Fact>
+        Public Sub ReviewDeliveryAndAnnualReportOpenTheirTabsForTheShip()
+            HqsSite.Invoke(_frm, "btnReviewDELIV_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("tabDELIV", CType(HqsSite.Ctl(_frm, "tabMain"), TabControl).SelectedTab.Name)
+            Assert.Contains("SAMPLE MARU", CType(HqsSite.Ctl(_frm, "lblDELIVSHIP"), Label).Text)
+
+            HqsSite.Invoke(_frm, "btnReviewARPT_Click", Nothing, EventArgs.Empty)
+            Assert.Equal("tabARPT", CType(HqsSite.Ctl(_frm, "tabMain"), TabControl).SelectedTab.Name)
+            Assert.Contains("SAMPLE MARU", CType(HqsSite.Ctl(_frm, "lblARPTSHIP"), Label).Text)
         End Sub
 
     End Class

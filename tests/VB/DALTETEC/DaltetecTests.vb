@@ -1,0 +1,213 @@
+Imports FarPoint.Win.Spread
+Imports Xunit
+
+Namespace DALTETEC
+
+    ''' <summary>
+    ''' The shipboard jobs of frmMain_DALTETEC, each through the window's own handlers and the tab modules
+    ''' on the sample company (SMP1, engine department: parts ME000001-0001/0002 critical, GE000001-0001;
+    ''' 0002 and GE 0001 short), the effect read back from the database or the grid. Paths with message
+    ''' boxes are left out (they wait for a click).
+    ''' </summary>
+    Public Class DaltetecTests
+        Implements IDisposable
+
+        Private ReadOnly _site As New DaltetecSite()
+        Private ReadOnly _frm As Global.SPICS.frmMain_DALTETEC
+
+        Public Sub New()
+            _frm = _site.Window()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _site.Dispose()
+        End Sub
+
+        ' 起動：メニュー（船の一覧）と一時登録用の機器
+        <Fact>
+        Public Sub MenuListsTheShipAndTheTemporaryEquipmentIsAddedOnce()
+            Assert.Equal("SMP1", CStr(_frm.sprSHIP.Sheets(0).GetValue(0, 2)))
+            Global.SPICS.mdlMainMenuTab.AddTemporaryEquipAndParts()
+            Assert.Equal(1L, CLng(_site.Sql("ADMAXC_DB.mdb", "SELECT Count(*) FROM M_EQUIPMENT WHERE SHIP_ID=1 AND DEPT_CODE='E' AND EQUIP_CODE='TEMPITEM'")))
+        End Sub
+
+        ' 部品マスター：全て／在庫不足の表示
+        <Fact>
+        Public Sub PartsTabListsAllPartsAndTheShortageView()
+            _frm.tabMain.SelectedTab = _frm.tabParts
+            Assert.Equal(3, _frm.sprParts.Sheets(0).RowCount)
+            Assert.Equal(3L, CLng(_frm.sprParts.Sheets(0).GetValue(2, Global.SPICS.mdlPartsTab.PARTSClm.PARTS_Master_ID)))
+
+            _frm.optPartsST.Checked = True
+
+            Assert.Equal(2, _frm.sprParts.Sheets(0).RowCount)
+            Assert.Equal("*", CStr(_frm.sprParts.Sheets(0).GetValue(0, Global.SPICS.mdlPartsTab.PARTSClm.Shortage)))
+        End Sub
+
+        ' メニュー：重要機器の印から重要機器の部品リストへ
+        <Fact>
+        Public Sub CriticalMarkOfTheShipOpensThePartsOfCriticalEquipment()
+            Assert.Equal("*", CStr(_frm.sprSHIP.Sheets(0).GetValue(0, 4)))
+
+            DaltetecSite.Invoke(_frm, "sprSHIP_CellClick", _frm.sprSHIP, New CellClickEventArgs(Nothing, 0, 4, 0, 0, MouseButtons.Left, False, False))
+
+            ' the shortage view of the critical equipment: only ME000001-0002 (0001 is not short, GE is not critical)
+            Assert.Same(_frm.tabParts, _frm.tabMain.SelectedTab)
+            Assert.True(_frm.optPartsST.Checked)
+            Assert.Equal(1, _frm.sprParts.Sheets(0).RowCount)
+            Assert.Equal(2L, CLng(_frm.sprParts.Sheets(0).GetValue(0, Global.SPICS.mdlPartsTab.PARTSClm.PARTS_Master_ID)))
+        End Sub
+
+        ' 発注：メニューから発注シートを作成し、部品を選んで要求する
+        <Fact>
+        Public Sub RequisitionFromTheMenuOpensAListAndSelectedPartsJoinIt()
+            DaltetecSite.Invoke(_frm, "btnMakeRequisition_Click", Nothing, EventArgs.Empty)
+            Dim lid As Long = CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ORDER_List_ID FROM ORDER_List WHERE DEPT_CODE='E' AND Status=0"))
+            Assert.Equal(lid, Global.SPICS.glbORDERListId)
+
+            ' a new list starts on the shortage parts, with the select check column
+            DaltetecSite.Invoke(_frm, "btnREQSSelREQD_Click", Nothing, EventArgs.Empty)
+            Dim sheet As SheetView = _frm.sprREQS.Sheets(0)
+            Assert.Equal(2, sheet.RowCount)
+            Assert.IsType(Of CellType.CheckBoxCellType)(sheet.Columns(0).CellType)
+            Dim pid As Long = CLng(sheet.GetValue(0, Global.SPICS.mdlREQSTab.REQSClm.PARTS_Master_ID))
+            Global.SPICS.mdlREQSTab.selectREQS(0)
+
+            Assert.Equal(pid, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT PARTS_Master_ID FROM ORDER_History WHERE ORDER_List_ID=" & lid)))
+            Global.SPICS.mdlREQSTab.selectREQS(0)
+            Assert.Equal(0L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM ORDER_History WHERE ORDER_List_ID=" & lid)))
+        End Sub
+
+        ' 消耗部品：メニューから消費データを作成する
+        <Fact>
+        Public Sub ConsumedPartsFromTheMenuOpensAConsumptionList()
+            DaltetecSite.Invoke(_frm, "btnInputCSMDPartsQTY_Click", Nothing, EventArgs.Empty)
+
+            Assert.Same(_frm.tabCSMD, _frm.tabMain.SelectedTab)
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM CSMD_List WHERE DEPT_CODE='E' AND Status=0")))
+        End Sub
+
+        ' 消耗部品：部品を選び消費数を入れて完了すると在庫が減る
+        <Fact>
+        Public Sub ConsumedPartsAreRecordedAndCompleteTakesThemFromStock()
+            DaltetecSite.Invoke(_frm, "btnInputCSMDPartsQTY_Click", Nothing, EventArgs.Empty)
+            Global.SPICS.glbCallFromWorkFlow = Global.SPICS.UiCntrl.RelUICall.START
+            Global.SPICS.mdlCSMDTab.setCSMDDisp()
+            Dim sheet As SheetView = _frm.sprCSMD.Sheets(0)
+            Dim row As Integer = Enumerable.Range(0, sheet.RowCount).First(Function(r) CLng(sheet.GetValue(r, Global.SPICS.mdlCSMDTab.CSMDClm.PARTS_Master_ID)) = 3)
+            Global.SPICS.mdlCSMDTab.selectCSMD(row)
+
+            Global.SPICS.glbCallFromWorkFlow = Global.SPICS.UiCntrl.RelUICall.COMMIT
+            Global.SPICS.mdlCSMDTab.setCSMDDisp()
+            sheet.SetValue(0, Global.SPICS.mdlCSMDTab.CSMDClm.CSMD, 2)
+            Global.SPICS.mdlCSMDTab.inputCSMD(0)
+            Global.SPICS.mdlCSMDTab.updateCSMDList(1)
+
+            Assert.Equal(6.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ONHND FROM PARTS_Master WHERE PARTS_Master_ID=3")))
+            Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM CSMD_List WHERE DEPT_CODE='E'")))
+        End Sub
+
+        ' 発注：要求数を入れて完了すると発注数が部品マスターに載る
+        <Fact>
+        Public Sub RequisitionQuantitiesAreSavedAndCompleteCountsThemOnOrder()
+            DaltetecSite.Invoke(_frm, "btnMakeRequisition_Click", Nothing, EventArgs.Empty)
+            DaltetecSite.Invoke(_frm, "btnREQSSelREQD_Click", Nothing, EventArgs.Empty)
+            Dim sheet As SheetView = _frm.sprREQS.Sheets(0)
+            Dim pid As Long = CLng(sheet.GetValue(0, Global.SPICS.mdlREQSTab.REQSClm.PARTS_Master_ID))
+            Global.SPICS.mdlREQSTab.selectREQS(0)
+
+            Global.SPICS.glbCallFromWorkFlow = Global.SPICS.UiCntrl.RelUICall.REORDER
+            Global.SPICS.mdlREQSTab.setREQSParts()
+            Assert.Equal(1, sheet.RowCount)
+            sheet.SetValue(0, Global.SPICS.mdlREQSTab.REQSClm.ORDR, 3)
+            Global.SPICS.mdlREQSTab.inputORDR(0)
+            Global.SPICS.mdlREQSTab.updateORDERList(1)
+
+            Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM ORDER_List WHERE ORDER_List_ID=" & Global.SPICS.glbORDERListId)))
+            Assert.Equal(3.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ORDR FROM ORDER_History WHERE PARTS_Master_ID=" & pid)))
+            Assert.Equal(3.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ONODR FROM PARTS_Master WHERE PARTS_Master_ID=" & pid)))
+        End Sub
+
+        ' 受領：受領数を入れて完了すると在庫が増え発注数が減る
+        <Fact>
+        Public Sub DeliveryCompleteAddsTheDeliveredPartsToStock()
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "UPDATE PARTS_Master SET ONODR=4 WHERE PARTS_Master_ID=3;" &
+                "INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Status,ORDER_STATUS,Assessed_On) VALUES (1,1,'E',701,'R-701',-1,11,'2026-12-01');" &
+                "INSERT INTO ORDER_History (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,ORDER_History_ID,Equip_Code,Parts_Master_ID,ORDR,Asses,ONODR) VALUES (1,1,'E',701,7011,'GE000001',3,4,4,4);" &
+                "INSERT INTO DELIV_List (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,Requisition_No,Status,Delivered_Date,Port) VALUES (1,1,'E',801,'R-701',0,'2026-12-10','KOBE');" &
+                "INSERT INTO DELIV_History (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,DELIV_History_ID,Equip_Code,Parts_Master_ID,Asses,DELIV,ONODR,cbox) VALUES (1,1,'E',801,8011,'GE000001',3,4,4,4,-1);")
+            _frm.tabMain.SelectedTab = _frm.tabDELIV
+            Assert.Equal(1, _frm.sprDELIV.Sheets(0).RowCount)
+            _frm.txtlDELIVMadeOn.Text = "2026/12/10"
+
+            Global.SPICS.mdlDELIVTab.updateDelivList()
+
+            Assert.Equal(12.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ONHND FROM PARTS_Master WHERE PARTS_Master_ID=3")))
+            Assert.Equal(0.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ONODR FROM PARTS_Master WHERE PARTS_Master_ID=3")))
+            Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM DELIV_List WHERE DELIV_List_ID=801")))
+        End Sub
+
+        ' PMS 連携（Timer2）：pms2spics.ini の消耗部品の依頼で消耗部品タブが開き、消費データができる
+        <Fact>
+        Public Sub PmsHandOffOpensTheConsumptionOfTheMaintenanceJob()
+            Global.SPICS.glbAppInfo.PASS = "admin"
+            IO.File.WriteAllText(IO.Path.Combine(_site.Root, "pms2spics.ini"),
+                "[PMS2SPICS]" & vbLf & "MODE=1" & vbLf & "PASSWORD=admin" & vbLf & "DEPARTMENT=1" & vbLf & "DATE=2026/12/10" & vbLf &
+                "DATEFORMAT=y/m/d" & vbLf & "MAINTENANCE_CODE=M-01" & vbLf & "ITEM=Overhaul" & vbLf & "INITIAL=1" & vbLf)
+
+            DaltetecSite.Invoke(_frm, "Timer2_Tick", Nothing, EventArgs.Empty)
+
+            Assert.Same(_frm.tabCSMD, _frm.tabMain.SelectedTab)
+            Assert.Equal("M-01", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT MAINTENANCE_CODE FROM CSMD_List WHERE DEPT_CODE='E'")))
+        End Sub
+
+        ' 履歴：期間内の消費履歴と、発注履歴への切替
+        <Fact>
+        Public Sub HistoryListsTheConsumptionOfThePeriod()
+            Dim day As String = Date.Today.AddDays(-10).ToString("yyyy-MM-dd")
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO CSMD_List (COMPANY_ID,SHIP_ID,DEPT_CODE,CSMD_List_ID,Consumed_Date,Maintenance_Code,Made_On,Made_By,Status) VALUES (1,1,'E',601,'" & day & "','M-601','" & day & "','ship',-1);" &
+                "INSERT INTO CSMD_History (COMPANY_ID,SHIP_ID,DEPT_CODE,CSMD_List_ID,CSMD_History_ID,Equip_Code,Equip_Name,Parts_Master_ID,Parts_Code,Parts_Name,CSMD) VALUES (1,1,'E',601,6011,'GE000001','Generator Engine',3,1,'Oil Filter Element',2);")
+
+            _frm.tabMain.SelectedTab = _frm.tabHistory
+
+            Assert.True(_frm.optHISTORYCsmd.Checked)
+            Assert.Equal(1, _frm.sprHISTORY.Sheets(0).RowCount)
+            Assert.Equal("GE000001", CStr(_frm.sprHISTORY.Sheets(0).GetValue(0, 0)))
+            _frm.optHISTORYReqs.Checked = True
+            Assert.Equal(0, _frm.sprHISTORY.Sheets(0).RowCount)
+        End Sub
+
+        ' 受領：作成中の受領リストのヘッダー
+        <Fact>
+        Public Sub DeliveryTabShowsTheOpenDeliveryList()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "INSERT INTO DELIV_List (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,Port,Requisition_No,Status,Delivered_Date) VALUES (1,1,'E',801,'KOBE','R-801',0,'2026-12-10');")
+
+            _frm.tabMain.SelectedTab = _frm.tabDELIV
+
+            Assert.Equal(801L, Global.SPICS.glbDELIVListId)
+            Assert.Equal("KOBE", _frm.txtDELIVPort.Text)
+            Assert.Equal("R-801", _frm.txtDELIVREQSNo.Text)
+        End Sub
+
+        ' IHM 部品：部位ごとの一覧
+        <Fact>
+        Public Sub IhmTabListsThePartsOfTheChosenPart()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "INSERT INTO IHM_Master (COMPANY_ID,Ship_ID,DEPT_CODE,IHM_PARTS_Master_ID,IHM_PARTS_CODE,PARTS_NAME,Equip_Code,IHM_PART_ID) VALUES " &
+                "(1,1,'E','IHM-1','0001','Insulation','ME000001',1),(1,1,'E','IHM-5','0002','Paint','ME000001',5);")
+
+            _frm.tabMain.SelectedTab = _frm.tabIHM
+            Assert.Equal(1, _frm.sprIHM.Sheets(0).RowCount)
+            Assert.Equal("IHM-1", CStr(_frm.sprIHM.Sheets(0).GetValue(0, 23)))
+
+            Global.SPICS.mdlIHMTab.checkIHMPartCheck(5)
+            Global.SPICS.mdlIHMTab.setIHMList()
+
+            Assert.True(_frm.optIHMPartⅢ_1.Checked)
+            Assert.Equal("IHM-5", CStr(_frm.sprIHM.Sheets(0).GetValue(0, 23)))
+        End Sub
+
+    End Class
+
+End Namespace
