@@ -2972,6 +2972,9 @@ Partial Public Class frmMain_DALTETEC
         Me.sprIHM_Sheet1.ColumnHeader.Cells.Get(0, 23).Value = "IHM_PARTS_Master_ID"
         Me.sprIHM_Sheet1.ColumnHeader.Cells.Get(0, 9).CellType = New FarPoint.Win.Spread.CellType.ButtonCellType()
         CType(Me.sprIHM_Sheet1.ColumnHeader.Cells.Get(0, 9).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text = "Category"
+        Me.sprIHM_Sheet1.Columns.Get(19).CellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType()
+        Me.sprIHM_Sheet1.Columns.Get(20).CellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType()
+        Me.sprIHM_Sheet1.Columns.Get(21).CellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType()
         Me.sprIHM_Sheet1.Columns.Get(23).Visible = False
         Me.sprIHM_Sheet1.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
         Me.sprIHM_Sheet1.ReferenceStyle = FarPoint.Win.Spread.Model.ReferenceStyle.R1C1

@@ -45,13 +45,7 @@ Module mdlMasterTab
             sheet.ActiveRowIndex = 0
             sheet.AddSelection(0, 0, 1, 1)
         End If
-        Dim frm As Form = p_Spr.FindForm()
-        If frm IsNot Nothing Then
-            Dim sts() As Control = frm.Controls.Find("StatusStrip1", True)
-            If sts.Length > 0 Then
-                CType(sts(0), StatusStrip).Items("stsDBSIZE").Text = IIf(sheet.RowCount = 0, "0", "1") & " / " & sheet.RowCount.ToString
-            End If
-        End If
+        Call setMainStatus(IIf(sheet.RowCount = 0, "0", "1") & " / " & sheet.RowCount.ToString)
     End Sub
 
     '******************************************************************************

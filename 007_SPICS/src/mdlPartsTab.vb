@@ -58,7 +58,6 @@ Module mdlPartsTab
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim frm As Form = getMainForm()
 
         getMainCtl("lblPartsSHIP").Text = makeShipTitle(1)
         '在庫数の種類・カテゴリー

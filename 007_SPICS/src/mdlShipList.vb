@@ -37,26 +37,13 @@ Module mdlShipList
         SEND_STATUS = 7
     End Enum
 
-    Private Function getMainSheet(ByVal p_Name As String) As FarPoint.Win.Spread.SheetView
-        Dim frm As Form
-        If glbAppInfo.SYSMODE = SystemMode.SP Then
-            frm = frmMain_DALTETEC
-        Else
-            frm = frmMain_HQS
-        End If
-        Dim found() As Control = frm.Controls.Find(p_Name, True)
-        If found.Length = 0 Then Return Nothing
-        Return DirectCast(found(0), FarPoint.Win.Spread.FpSpread).Sheets(0)
-    End Function
-
     '******************************************************************************
     '　機能：船舶一覧を作成する（本社：契約船すべて、本船：自船）。現在の船の行を選ぶ
     '******************************************************************************
     Public Sub setShipList()
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim sheet As FarPoint.Win.Spread.SheetView = getMainSheet("sprSHIP")
-        If sheet Is Nothing Then Return
+        Dim sheet As FarPoint.Win.Spread.SheetView = CType(getMainCtl("sprSHIP"), FarPoint.Win.Spread.FpSpread).Sheets(0)
         Dim iActive As Integer = fillShipRows(sheet)
 
         Call setShipList_ShortagePartsAlive()
@@ -129,14 +116,8 @@ Module mdlShipList
     Public Sub setShipList_ShortagePartsAlive()
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim sheet As FarPoint.Win.Spread.SheetView = getMainSheet("sprSHIP")
-        If sheet Is Nothing Then Return
-        Dim strMark As String
-        If glbAppInfo.SYSMODE = SystemMode.SP Then
-            strMark = frmMain_DALTETEC.lblCMark.Text
-        Else
-            strMark = frmMain_HQS.lblCMark.Text
-        End If
+        Dim sheet As FarPoint.Win.Spread.SheetView = CType(getMainCtl("sprSHIP"), FarPoint.Win.Spread.FpSpread).Sheets(0)
+        Dim strMark As String = getMainCtl("lblCMark").Text
         Dim strDept As String = IIf(glbAppInfo.INIT_DEPT = 0, "D", "E")
         ' 本船のメニュータブはこの処理だけを呼ぶので、行が無ければ作る
         If sheet.RowCount = 0 Then Call fillShipRows(sheet)
@@ -175,8 +156,7 @@ Module mdlShipList
     Public Sub setImpExpHistory()
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim sheet As FarPoint.Win.Spread.SheetView = getMainSheet("sprIMPEXPH")
-        If sheet Is Nothing Then Return
+        Dim sheet As FarPoint.Win.Spread.SheetView = CType(getMainCtl("sprIMPEXPH"), FarPoint.Win.Spread.FpSpread).Sheets(0)
         Dim cnn As Object = Nothing, cmd As Object = Nothing, dt As DataTable = Nothing
 
         cnn = openDatabase(glbCNN_SHPDB)
@@ -208,10 +188,7 @@ Module mdlShipList
         Call subDispose(dt)
 
         ' 件数表示
-        Dim lbl As Control() = If(glbAppInfo.SYSMODE = SystemMode.SP, frmMain_DALTETEC.Controls, frmMain_HQS.Controls).Find("lblIEHReccnt", True)
-        If lbl.Length > 0 Then
-            lbl(0).Text = IIf(sheet.RowCount = 0, "0", "1") & " / " & sheet.RowCount.ToString
-        End If
+        getMainCtl("lblIEHReccnt").Text = IIf(sheet.RowCount = 0, "0", "1") & " / " & sheet.RowCount.ToString
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub

@@ -179,6 +179,23 @@ Namespace DALTETEC
             Assert.Equal(0, _frm.sprHISTORY.Sheets(0).RowCount)
         End Sub
 
+        ' 本社データ受信後：査定結果の確認で査定済みの最新の発注リストを開く
+        <Fact>
+        Public Sub CheckAssessedResultOpensTheLatestCompletedRequisition()
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Status,ORDER_STATUS,Made_On,Made_By,Assessed_On,Assessed_By,Port) VALUES " &
+                "(1,1,'E',711,'R-711',-1,11,'2026-11-01','ship','2026-11-05','HQ','KOBE'),(1,1,'E',712,'R-712',0,10,'2026-12-01','',NULL,'','');" &
+                "INSERT INTO ORDER_History (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,ORDER_History_ID,Equip_Code,Parts_Master_ID,ORDR,Asses) VALUES (1,1,'E',711,7111,'GE000001',3,4,3);")
+
+            DaltetecSite.Invoke(_frm, "btnChkAssess_Click", Nothing, EventArgs.Empty)
+
+            Assert.Same(_frm.tabREQS, _frm.tabMain.SelectedTab)
+            Assert.Equal(711L, Global.SPICS.glbORDERListId)
+            Assert.Equal("R-711", _frm.txtREQSNo.Text)
+            Assert.Equal("HQ", _frm.txtlREQSAssessBy.Text)
+            Assert.Equal(1, _frm.sprREQS.Sheets(0).RowCount)
+        End Sub
+
         ' 受領：作成中の受領リストのヘッダー
         <Fact>
         Public Sub DeliveryTabShowsTheOpenDeliveryList()
