@@ -12,9 +12,9 @@ Namespace Global.System.Data.OleDb
     Friend NotInheritable Class OleDbDataReader
         Inherits DbDataReader
 
-        ''' <summary>One result of the statement: column names, declared types, field types and rows as SQLite gave them.</summary>
+        ''' <summary>One result of the statement: column names (as Jet gives them, and as SQLite gave them), declared types, field types and rows.</summary>
         Private NotInheritable Class Result
-            Friend Names, Declared, Kinds As String()
+            Friend Names, Bare, Declared, Kinds As String()
             Friend Types As Type()
             Friend ReadOnly Rows As New List(Of Object())
         End Class
@@ -51,6 +51,21 @@ Namespace Global.System.Data.OleDb
                 res.Declared(c) = inner.GetDataTypeName(c)
                 res.Kinds(c) = If(TypeOf inner Is SqliteDataReader, KindOf(res.Declared(c)), "")
             Next
+            ' Jet names a column "Table.Column" when two or more columns of the result share its name (SQLite keeps
+            ' the bare name). The table is the column's origin table, not an alias: the code's joins that read such
+            ' names (mdlHistoryTab) call their derived tables by the table's own name.
+            res.Bare = CType(res.Names.Clone(), String())
+            Dim seen As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+            For Each name In res.Bare
+                seen(name) = If(seen.ContainsKey(name), seen(name), 0) + 1
+            Next
+            If TypeOf inner Is SqliteDataReader AndAlso seen.Count < n Then
+                Dim schema = inner.GetSchemaTable()
+                For c = 0 To n - 1
+                    Dim table = Convert.ToString(schema.Rows(c)("BaseTableName"))
+                    If seen(res.Bare(c)) > 1 AndAlso table <> "" Then res.Names(c) = table & "." & res.Bare(c)
+                Next
+            End If
             Dim first = True
             Do
                 Dim more = n > 0 AndAlso inner.Read()
@@ -170,6 +185,11 @@ Namespace Global.System.Data.OleDb
             Next
             For i = 0 To FieldCount - 1
                 If String.Equals(Current.Names(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
+            Next
+            ' The bare name of a shared column finds the first of them, as the code's bare reads of one need
+            ' (GENUINE_TYPE in the history join).
+            For i = 0 To FieldCount - 1
+                If String.Equals(Current.Bare(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
             Next
             Throw New IndexOutOfRangeException(name)
         End Function
