@@ -5,6 +5,8 @@ cd "$(dirname "$0")"
 bash build.sh || { echo "0 passed, 1 failed"; exit 1; }
 # MariaDB with the schema and the sample company, for the tests of the MySQL mode
 sh 007_SPICS/db/setup-mariadb.sh >/dev/null || { echo "0 passed, 1 failed"; exit 1; }
+# the printer stand-in (a CUPS queue printing to a file) that dlgReportViewer asks for
+bash stubs/Printer/start-printer.sh >/dev/null || { echo "0 passed, 1 failed"; exit 1; }
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
   xvfb=$!; export DISPLAY=:97; sleep 1
