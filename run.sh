@@ -9,6 +9,8 @@ if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:99; sleep 1
 fi
 export MONO_IOMAP=all
+# the printer stand-in, for print and preview (needs root the first time: apt-get, cupsd)
+bash stubs/Printer/start-printer.sh >/dev/null 2>&1 || true
 case "${1:-}" in
   launcher)
     # the installation media: launcher, Setup stand-in, Program\ (SPICS), DBConvSPICS, Template\, Database\
