@@ -346,7 +346,6 @@ Public Class frmDELIVReqNo
 		sql = "SELECT Count(*) FROM DELIV_List "
 		sql &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
 		sql &= "AND Requisition_No='" & DECODE_Str2(p_ReqNo) & "';"
-		cnn = openDatabase(glbCNN_SHPDB)
 		setCommandObj(odrList, cnn, sql)
 		' Counted before the UPDATE below stamps the new row with this requisition number. A
 		' result of 0 therefore means no earlier delivery record for it.

@@ -697,7 +697,8 @@ Partial Public Class frmMain_HQS
         If e.Column < ORDER2Clm.Cbox1 OrElse e.Column > ORDER2Clm.Price10 Then Return
         ' 最終行は合計行
         If e.Row >= sprORDERQuotation.Sheets(0).RowCount - 1 Then Return
-        Call inputORDERPartsList(e.Row, e.Column, 1, Nothing)
+        ' 仕入先ごとにチェック列（Cbox、偶数）と単価列（Price、奇数）が並ぶ：チェックは 0、単価は 1
+        Call inputORDERPartsList(e.Row, e.Column, CShort(IIf((e.Column - ORDER2Clm.Cbox1) Mod 2 = 0, 0, 1)), Nothing)
     End Sub
 #End Region
 

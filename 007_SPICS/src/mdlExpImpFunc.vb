@@ -825,6 +825,14 @@ Module mdlExpImpFunc
     ''' </summary>
     Public Sub copyExportTable(ByVal p_Src As Object, ByVal p_DstFile As String, ByVal p_Dst As Object, ByVal p_Table As String,
                                ByVal p_Where As String, ByVal ParamArray p_Values() As Object)
+        copyExportTableAs(p_Src, p_DstFile, p_Dst, p_Table, p_Table, p_Where, p_Values)
+    End Sub
+
+    ''' <summary>
+    ''' copyExportTable の写し先の表名を指定する版（本船の PARTS_Master を交換用DBの PARTS_Master2/3 へ）
+    ''' </summary>
+    Public Sub copyExportTableAs(ByVal p_Src As Object, ByVal p_DstFile As String, ByVal p_Dst As Object, ByVal p_Table As String,
+                                 ByVal p_DstTable As String, ByVal p_Where As String, ByVal ParamArray p_Values() As Object)
         If isExistsTable(p_Src, p_Table) = False Then Exit Sub
 
         Dim cmS As Object = Nothing
@@ -835,19 +843,19 @@ Module mdlExpImpFunc
             rd = setDataReader(cmS)
             setCommandObjOLEDB(cmD, p_Dst, "")
 
-            If MDBTableExists(p_DstFile, p_Table) = False Then
+            If MDBTableExists(p_DstFile, p_DstTable) = False Then
                 Dim ddl As New List(Of String)
                 For i As Integer = 0 To rd.FieldCount - 1
                     ddl.Add("[" & rd.GetName(i) & "] " & jetColumnType(rd.GetFieldType(i)))
                 Next
-                setCommandObjOLEDB(cmD, Nothing, "CREATE TABLE " & p_Table & " (" & String.Join(", ", ddl.ToArray()) & ");")
+                setCommandObjOLEDB(cmD, Nothing, "CREATE TABLE " & p_DstTable & " (" & String.Join(", ", ddl.ToArray()) & ");")
                 log.InfoFormat("[DB] SQL Write Command : {0}", cmD.CommandText)
                 cmD.ExecuteNonQuery()
             End If
 
             '写し先の列
             Dim dstCols As New List(Of String)
-            setCommandObjOLEDB(cmD, Nothing, "SELECT * FROM " & p_Table & " WHERE 1=0;")
+            setCommandObjOLEDB(cmD, Nothing, "SELECT * FROM " & p_DstTable & " WHERE 1=0;")
             Dim rdD As Object = setDataReaderOLEDB(cmD)
             For i As Integer = 0 To rdD.FieldCount - 1
                 dstCols.Add(rdD.GetName(i).ToUpper())
@@ -858,7 +866,7 @@ Module mdlExpImpFunc
             For i As Integer = 0 To rd.FieldCount - 1
                 If dstCols.Contains(rd.GetName(i).ToUpper()) Then cols.Add(rd.GetName(i))
             Next
-            Dim ins As String = "INSERT INTO " & p_Table & " ([" & String.Join("], [", cols.ToArray()) & "]) VALUES (" &
+            Dim ins As String = "INSERT INTO " & p_DstTable & " ([" & String.Join("], [", cols.ToArray()) & "]) VALUES (" &
                                 String.Join(", ", Enumerable.Repeat("?", cols.Count).ToArray()) & ");"
             While rd.Read()
                 Dim vals As New List(Of Object)

@@ -20,15 +20,18 @@ INSERT INTO M_PERSON (USER_ID, COMPANY_ID, PERSON_ID, USER_NAME, USER_PASSWORD, 
 INSERT INTO M_PERSON (USER_ID, COMPANY_ID, PERSON_ID, USER_NAME, USER_PASSWORD, USER_RANK, USER_RIGHT, DEPT_CODE, PIC_CODE) VALUES (3, 1, 3, 'Input User', 'input', 'Chief Engineer', 4, 'E', '');
 INSERT INTO M_PERSON (USER_ID, COMPANY_ID, PERSON_ID, USER_NAME, USER_PASSWORD, USER_RANK, USER_RIGHT, DEPT_CODE, PIC_CODE) VALUES (4, 1, 4, 'View User', 'view', 'Cadet', 5, '', '');
 
--- SPICS options (SYSTEM_NO 2); OPTION_FLAG12 is the language (0 English), all features off.
+-- SPICS options (SYSTEM_NO 2); OPTION_FLAG12 is the language (0 English), other features off but the
+-- requisition workbooks: OPTION_FLAG5 1 (supplier Excel export/import of the office, as DBConvSPICS
+-- sets up), OPTION_STR1 the supplier's template, OPTION_STR2 the ship's requisition template (normal/dock
+-- use), OPTION_STR3 the sheet of each equipment code's initial (ME -> 0, GE -> 1).
 INSERT INTO M_OPTION (COMPANY_ID, SYSTEM_NO,
   OPTION_FLAG1, OPTION_FLAG2, OPTION_FLAG3, OPTION_FLAG4, OPTION_FLAG5, OPTION_FLAG6, OPTION_FLAG7, OPTION_FLAG8, OPTION_FLAG9, OPTION_FLAG10,
   OPTION_FLAG11, OPTION_FLAG12, OPTION_FLAG13, OPTION_FLAG14, OPTION_FLAG15, OPTION_FLAG16, OPTION_FLAG17, OPTION_FLAG18, OPTION_FLAG19, OPTION_FLAG20,
   OPTION_DATA1, OPTION_DATA2, OPTION_DATA3, OPTION_DATA4, OPTION_DATA5,
   OPTION_STR1, OPTION_STR2, OPTION_STR3, OPTION_STR4, OPTION_STR5,
   CONTROL_VAL1, CONTROL_VAL2, CONTROL_VAL3, CONTROL_VAL4, CONTROL_VAL5)
-VALUES (1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0,
-  0, 0, 0, 0, 0, '', '', '', '', '', '', '', '', '', '');
+VALUES (1, 2, 0, 0, 0, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0,
+  0, 0, 0, 0, 0, 'ExportTemplate1.xls', 'ShipsRequisition.xls/ShipsRequisition.xls', 'M,G/0,1', '', '', '', '', '', '', '');
 
 INSERT INTO M_CATEGORY (CATEGORY_ID, COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) VALUES (1, 1, 1, '01', 'Engine Parts', 'Engine Parts');
 INSERT INTO M_CATEGORY (CATEGORY_ID, COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) VALUES (2, 1, 2, '02', 'Deck Parts', 'Deck Parts');
