@@ -38,13 +38,17 @@ Partial Public Class dlgExport_DALTETEC
             If chkDELIV.Checked Then tables.AddRange(New String() {"DELIV_List", "DELIV_History"})
             If chkARPT.Checked Then tables.Add("Annual_List")
             If chkCSMD.Checked Then tables.AddRange(New String() {"CSMD_List", "CSMD_History"})
-            If chkMaster.Checked Then tables.AddRange(New String() {"PARTS_Master", "STORES_Master"})
+            '年次報告（部品の ONHND1..12）は本社でマスタデータと共に取り込むため、マスタも写す
+            If chkMaster.Checked OrElse chkARPT.Checked Then tables.AddRange(New String() {"PARTS_Master", "STORES_Master"})
             If chkIHMData.Checked Then tables.Add("IHM_Master")
             For Each tbl As String In tables
                 copyExportTable(cnSHP, expMdb, cnEXP, tbl, where, glbCompanyID, glbAppInfo.SHIP_ID)
                 ProgBar.Value = Math.Min(80, ProgBar.Value + 10)
             Next
-            If chkMaster.Checked Then
+            '本社の取込が更新する部品（PARTS_Master2：発注、PARTS_Master3：受領の部品）。表は選択に関わらず作る
+            copyExportTableAs(cnSHP, expMdb, cnEXP, "PARTS_Master", "PARTS_Master2", where & IIf(chkREQS.Checked, "", " AND 1=0"), glbCompanyID, glbAppInfo.SHIP_ID)
+            copyExportTableAs(cnSHP, expMdb, cnEXP, "PARTS_Master", "PARTS_Master3", where & IIf(chkDELIV.Checked, "", " AND 1=0"), glbCompanyID, glbAppInfo.SHIP_ID)
+            If chkMaster.Checked OrElse chkARPT.Checked Then
                 copyExportTable(cnCMN, expMdb, cnEXP, "M_EQUIPMENT", where, glbCompanyID, glbAppInfo.SHIP_ID)
                 'コード変換(M_EQUIP_CONV, CODE_CONV)は Jet の IN 句で写す
                 Dim cmCMN As Object = Nothing
