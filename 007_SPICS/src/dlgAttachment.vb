@@ -266,7 +266,7 @@ Public Class dlgAttachment
             log.WarnFormat("[UI] Click Yes")
             If System.IO.File.Exists(lvrFolderPath & lstAttachment.Items(lstAttachment.SelectedIndex)) = True Then
                 ' 他のレポートで使用されていないかチェックする
-                If checkAttachment(lstAttachment.Items(lstAttachment.SelectedIndex), glbCompanyID) = False Then
+                If checkAttachment(lstAttachment.Items(lstAttachment.SelectedIndex), glbCommentID) = False Then
                     If System.IO.File.Exists(lvrFolderPath & "DEL#_" & lstAttachment.Items(lstAttachment.SelectedIndex)) = True Then
                         System.IO.File.Delete(lvrFolderPath & lstAttachment.Items(lstAttachment.SelectedIndex))
                     Else

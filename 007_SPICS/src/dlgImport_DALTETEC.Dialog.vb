@@ -34,7 +34,8 @@ Partial Public Class dlgImport_DALTETEC
 
         ' インポートファイルの選択（自動インポート時は選択済み）
         If m_AutoIMP = False Then
-            If selectImpFile(Me, glbAppInfo.INIT_DEPT) = False Then
+            ' 自動取込(glbAutoImpFlg)は受信済みの最新ファイル、それ以外はファイルを選択する
+            If If(glbAutoImpFlg, selectEmailImpFile(glbAppInfo.INIT_DEPT), selectImpFile(Me, glbAppInfo.INIT_DEPT)) = False Then
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
                 Exit Sub
@@ -71,6 +72,11 @@ Partial Public Class dlgImport_DALTETEC
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+    End Sub
+
+    Private Sub dlgImport_DALTETEC_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        ' 自動インポート(Timer3)は画面を閉じて終わる。次の取込はファイル選択から
+        m_AutoIMP = False
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -37,7 +37,8 @@ Partial Public Class dlgImport_HQS
 
         ' インポートファイルの選択（自動インポート時は選択済み）
         If m_AutoIMP = False Then
-            If selectImpFile(Me, glbAppInfo.INIT_DEPT) = False Then
+            ' 自動取込(glbAutoImpFlg)は受信済みの最新ファイル、それ以外はファイルを選択する
+            If If(glbAutoImpFlg, selectEmailImpFile(glbAppInfo.INIT_DEPT), selectImpFile(Me, glbAppInfo.INIT_DEPT)) = False Then
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
                 Exit Sub

@@ -645,6 +645,8 @@ Partial Public Class frmMain_DALTETEC
                 ' remains. A three-letter pattern like "*.cmx" also matches longer extensions that
                 ' start with cmx.
                 If System.IO.Directory.GetFiles(strPath, "*.cmx").Length > 0 Then
+                    ' 自動インポート(m_AutoIMP)：受信ファイルを展開してから開く（ファイル選択なし）
+                    If dlgImport_DALTETEC.Visible = False Then m_AutoIMP = unpackImpFile(System.IO.Directory.GetFiles(strPath, "*.cmx")(0))
                     dlgImport_DALTETEC.Show()
                 End If
             End If

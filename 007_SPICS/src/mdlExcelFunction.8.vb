@@ -70,9 +70,10 @@ Partial Module mdlExcelFunction
 
         'csvファイルを開く
         lngFileNum = FreeFile()
-        ' The ship name is taken from column 1 of the active row on the ship list and is used only
-        ' in the default file name.
-        Dim ship_name As String = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 1).Value
+        ' The ship name is taken from column 1 of the active row on the ship list of the main window
+        ' (ship or office) and is used only in the default file name.
+        Dim sprShip As FpSpread = CType(getMainCtl("sprSHIP"), FpSpread)
+        Dim ship_name As String = sprShip.Sheets(0).Cells(sprShip.Sheets(0).ActiveRowIndex, 1).Value
         Dim fyear As String = getFiscalYear(DateTime.Now)
         Dim today As Date = Date.Now
 

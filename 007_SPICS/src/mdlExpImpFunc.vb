@@ -182,11 +182,30 @@ Module mdlExpImpFunc
         fileName = GetINIValue("PATH", "IMP", "")
         If fileName = "" Then fileName = My.Computer.FileSystem.SpecialDirectories.MyDocuments
 
+        '受信済みの最新ファイル（メール連携DB）を取込む。そのIDでインポート結果を登録する(g_ImportTargetID)
+        fileName = getNewestInfo(glbAppInfo.SHIP_CODE, p_Mode, g_ImportTargetID)
+        If fileName = "" OrElse unpackImpFile(fileName) = False Then
+            log.DebugFormat("[TRACE] Return {0} : {1}", 1, Reflection.MethodBase.GetCurrentMethod().Name)
+            Return False
+        End If
 
         log.DebugFormat("[TRACE] END : {0}", Reflection.MethodBase.GetCurrentMethod.Name())
         '-----------------------------------------------------
         Return True
 
+    End Function
+
+    ''' <summary>
+    ''' 受信ファイル(.cmx/.zip)をImportフォルダに解凍する（ファイル選択のない取込：メール連携・自動インポート）。
+    ''' Unpacks as selectImpFile does; the archive must hold this ship's database.
+    ''' </summary>
+    Public Function unpackImpFile(ByVal aFile As String) As Boolean
+        Dim iniPath As String = glbINIPATH & "\Import\"
+        If System.IO.Directory.Exists(iniPath) = False Then System.IO.Directory.CreateDirectory(iniPath)
+        subDeleteFile(iniPath, "*.*")
+        If mdlZIP.GetZip(aFile, iniPath) = False Then Return False
+        g_ImportMDBFileL = iniPath & "SPICSC_DB_" + glbAppInfo.SHIP_CODE + ".mdb"
+        Return System.IO.File.Exists(g_ImportMDBFileL)
     End Function
 
 

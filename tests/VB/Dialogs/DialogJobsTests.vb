@@ -319,6 +319,152 @@ Namespace DialogTests
             Assert.Equal("Deck 'Parts'", CStr(_site.Sql("ADMAXC_DB.mdb", "SELECT CATEGORY_NAME_E FROM M_CATEGORY WHERE CATEGORY_CODE='02'")))
         End Sub
 
+        ''' <summary>Opens the parts detail from the ship's parts list by the handler named, and runs act on it with its message boxes answered.</summary>
+        Private Function PartsDetail(ByVal handler As String, ByVal act As Action(Of Form)) As List(Of String)
+            Dim frm As Form = ShipWindow("tabParts")
+            CType(HqsSite.Ctl(frm, "sprParts"), FarPoint.Win.Spread.FpSpread).Sheets(0).ActiveRowIndex = 0
+            Dim messages As New List(Of String)
+            Answer("frmPartsDetail", Sub(d)
+                                         Try
+                                             Using Boxes(messages)
+                                                 act(d)
+                                             End Using
+                                         Finally
+                                             If Not d.IsDisposed Then d.Close()
+                                         End Try
+                                     End Sub)
+            HqsSite.Invoke(frm, handler, frm, EventArgs.Empty)
+            Assert.Null(_failure)
+            Return messages
+        End Function
+
+        <Fact>
+        Public Sub PartAddedInThePartsDetailIsSavedOnceItsCodeHasFourDigits()
+            Dim messages As List(Of String) = PartsDetail("btnPartsAppend_Click",
+                Sub(d)
+                    Find(Of ComboBox)(d, "cmbEquipCode").SelectedValue = "ME000001"
+                    d.Controls.Find("txtPartsCode", True)(0).Text = "42"
+                    d.Controls.Find("txtPartsName", True)(0).Text = "Valve 'C'"
+                    Click(d, "btnSave")
+                    d.Controls.Find("txtPartsCode", True)(0).Text = "0042"
+                    Click(d, "btnSave")
+                End Sub)
+
+            Assert.Equal("Please enter 4 digits for the Parts Number.", messages(0))
+            Assert.Equal("Valve 'C'", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Parts_Name FROM PARTS_Master WHERE Equip_Code='ME000001' AND Parts_Code=42")))
+        End Sub
+
+        <Fact>
+        Public Sub PartChangedInThePartsDetailIsSaved()
+            Dim shown As String = ""
+            PartsDetail("btnPartsModify_Click",
+                Sub(d)
+                    shown = d.Controls.Find("txtPartsName", True)(0).Text
+                    Click(d, "btnModify")
+                    d.Controls.Find("txtPartsName", True)(0).Text = "Renamed part"
+                    Click(d, "btnSave")
+                End Sub)
+
+            Assert.NotEqual("", shown)
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT COUNT(*) FROM PARTS_Master WHERE Parts_Name='Renamed part'")))
+            Assert.Equal(0L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT COUNT(*) FROM PARTS_Master WHERE Parts_Name='" & shown.Replace("'", "''") & "' AND DEPT_CODE='E' AND SHIP_ID=1")))
+        End Sub
+
+        <Fact>
+        Public Sub PartDeletedInThePartsDetailIsMarkedDeleted()
+            Dim serial As Long
+            Dim messages As List(Of String) = PartsDetail("btnPartsDetail_Click",
+                Sub(d)
+                    serial = CLng(d.GetType().GetField("cmnSerial").GetValue(d))
+                    Click(d, "btnDelete")
+                End Sub)
+
+            Assert.Equal({"Are you sure to delete the selected parts?"}, messages)
+            Assert.Equal("D", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT APPLICATION_FLAG FROM PARTS_Master WHERE PARTS_Master_ID=" & serial)))
+        End Sub
+
+        <Fact>
+        Public Sub IhmPartAddedInItsDetailIsSavedOnceItsCodeHasFourDigits()
+            _site.Sql("ADMAXC_DB.mdb", "INSERT INTO M_IHM_Part (IHM_PART_ID, PART_TYPE, DESCRIPTION, DESCRIPTION_J) VALUES (1, 'I-1', 'Part I', 'Part I')")
+            Dim frm As Form = ShipWindow("tabIHM")
+            Dim messages As New List(Of String)
+            Answer("frmIHMPartsDetail", Sub(d)
+                                            Try
+                                                Using Boxes(messages)
+                                                    Find(Of ComboBox)(d, "cmbEquipCode").SelectedValue = "ME000001"
+                                                    d.Controls.Find("txtPartsName", True)(0).Text = "Gasket 'IHM'"
+                                                    d.Controls.Find("txtIHMPartsCode", True)(0).Text = "H1"
+                                                    Click(d, "btnSave")
+                                                    d.Controls.Find("txtIHMPartsCode", True)(0).Text = "H001"
+                                                    Click(d, "btnSave")
+                                                End Using
+                                            Finally
+                                                If Not d.IsDisposed Then d.Close()
+                                            End Try
+                                        End Sub)
+
+            HqsSite.Invoke(frm, "btnIHMAppend_Click", frm, EventArgs.Empty)
+            Assert.Null(_failure)
+
+            Assert.Equal("Please enter 4 digits for the Parts Number.", messages(0))
+            Assert.Equal("Gasket 'IHM'", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Parts_Name FROM IHM_Master WHERE Equip_Code='ME000001' AND IHM_Parts_Code='H001'")))
+        End Sub
+
+        <Fact>
+        Public Sub OrderImportOffersAutoOnlyForDataReadyAndReturnsTheMethodChosen()
+            Using dlg As New Global.SPICS.dlgImportExportOrder With {.ExportImportType = False, .DataStatus = ExchangeDataAccessLib.DataStatus.Sent}
+                dlg.Show()
+                Dim ok As Button = Find(Of Button)(dlg, "OK_Button")
+                Assert.Equal("Import Quotation", dlg.Text)
+                Assert.Equal("Import", ok.Text)
+                Find(Of RadioButton)(dlg, "radioManualImpExp").Checked = True
+                Assert.True(ok.Enabled)
+                Find(Of RadioButton)(dlg, "radioAutoExpImp").Checked = True
+                Assert.False(ok.Enabled)
+                Find(Of RadioButton)(dlg, "radioManualImpExp").Checked = True
+                ok.PerformClick()
+                Assert.Equal(DialogResult.OK, dlg.DialogResult)
+                Assert.Equal(Global.SPICS.dlgImportExportOrder.OrderMethod.Manual, dlg.SelectOrderMethod)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub AttachmentRemovedFromARequisitionCommentIsSetAsideAndDropped()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "INSERT INTO ORDER_History (COMPANY_ID, SHIP_ID, DEPT_CODE, ORDER_List_ID, ORDER_History_ID, ORDR_Comment, Attachment) VALUES (1, 1, 'E', 61, 611, 'see files', 'a.txt,b.txt')")
+            Dim folder As String = IO.Path.Combine(_site.Root, "Attach")
+            IO.Directory.CreateDirectory(folder)
+            IO.File.WriteAllText(IO.Path.Combine(folder, "a.txt"), "a")
+            Global.SPICS.glbAttachPATH = folder
+            Dim frm As Form = ShipWindow()
+            Global.SPICS.glbCommentMode = 1
+            Global.SPICS.glbCommentID = 611
+            Dim listed As String = "", messages As New List(Of String), ticked As Boolean = True
+            Answer("dlgREQSComment", Sub(d)
+                                         Answer("dlgAttachment", Sub(a)
+                                                                     Dim lst As ListBox = Find(Of ListBox)(a, "lstAttachment")
+                                                                     listed = String.Join(",", lst.Items.Cast(Of Object))
+                                                                     lst.SelectedIndex = 0
+                                                                     Using Boxes(messages)
+                                                                         Click(a, "btnDelete")
+                                                                     End Using
+                                                                     Click(a, "btnClose")
+                                                                 End Sub)
+                                         Click(d, "btnAttach")
+                                         ticked = Find(Of CheckBox)(d, "chkAttach").Checked
+                                         Click(d, "btnClose")
+                                     End Sub)
+
+            Global.SPICS.My.MyProject.Forms.dlgREQSComment.ShowDialog(frm)
+            Assert.Null(_failure)
+
+            Assert.Equal("a.txt,b.txt", listed)
+            Assert.Equal({"Are you sure to delete this attached file ?"}, messages)
+            Assert.True(IO.File.Exists(IO.Path.Combine(folder, "DEL#_a.txt")))
+            Assert.Equal("b.txt", Global.SPICS.cmnAttachment(0))
+            Assert.Equal("", Global.SPICS.cmnAttachment(1))
+            Assert.True(ticked)
+        End Sub
+
     End Class
 
 End Namespace

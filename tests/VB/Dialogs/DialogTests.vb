@@ -128,7 +128,7 @@ Namespace DialogTests
             Global.SPICS.glbWaitMsgNo = 4
             Dim prog As New Global.SPICS.clsProgress
             prog.dlgProgress_Start()
-            Dim shown As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "dlgProgress")
+            Dim shown As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Name = "dlgProgress")
             Assert.NotNull(shown)
             Assert.Equal("Import", shown.Text)
             prog.dlgProgress_End()

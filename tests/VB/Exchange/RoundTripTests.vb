@@ -18,14 +18,14 @@ Namespace ExchangeTests
         Private Const Ship As String = "SPICSC_DB_SMP1.mdb"
 
         ''' <summary>The ship exports the ticked data (dlgExport_DALTETEC.ExportFunction); returns the queued archive.</summary>
-        Private Shared Function ShipExports(ByVal site As DaltetecSite, ParamArray checks As String()) As String
+        Friend Shared Function ShipExports(ByVal site As DaltetecSite, ParamArray checks As String()) As String
             Using dlg As Form = Tick(New Global.SPICS.dlgExport_DALTETEC(), checks)
                 Return Exports(site.Root, site.Db & Ship, Function() CBool(GetType(Global.SPICS.dlgExport_DALTETEC).GetMethod("ExportFunction", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, Nothing)))
             End Using
         End Function
 
         ''' <summary>Ticks the named boxes of the dialog and no others.</summary>
-        Private Shared Function Tick(ByVal dlg As Form, ByVal checks As String()) As Form
+        Friend Shared Function Tick(ByVal dlg As Form, ByVal checks As String()) As Form
             For Each chk As String In {"chkREQS", "chkDELIV", "chkARPT", "chkCSMD", "chkMaster", "chkIHMData"}
                 For Each c As CheckBox In dlg.Controls.Find(chk, True)
                     c.Checked = checks.Contains(chk)
@@ -61,7 +61,7 @@ Namespace ExchangeTests
             Return CType(Tick(Activator.CreateInstance(Of T)(), checks), T)
         End Function
 
-        Private Shared Function Import(ByVal dlg As Form) As Boolean
+        Friend Shared Function Import(ByVal dlg As Form) As Boolean
             Try
                 Dim messages As New List(Of String)
                 Dim ok As Boolean = Answering(messages, Function()

@@ -33,16 +33,31 @@ Namespace HQS
         ''' (or closed). Returns the types of the modal forms seen, in order.
         ''' </summary>
         Private Function Driving(ByVal handler As String, ByVal dialog As String, ByVal fill As Action(Of Form)) As List(Of String)
+            Return Driving(Sub() HqsSite.Invoke(_frm, handler, Nothing, EventArgs.Empty), dialog, fill)
+        End Function
+
+        Private Function Driving(ByVal run As Action, ByVal dialog As String, ByVal fill As Action(Of Form)) As List(Of String)
             Dim seen As New List(Of String)
             Dim answered As New HashSet(Of Form)
             Dim timer As New Timer With {.Interval = 200}
             AddHandler timer.Tick, Sub()
                                        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                            If Not frm.Modal OrElse frm.InvokeRequired OrElse Not answered.Add(frm) Then Continue For
-                                           seen.Add(frm.GetType().Name)
                                            If frm.GetType().Name = dialog Then
-                                               fill(frm)
+                                               seen.Add(dialog)
+                                               ' after this tick: a box the dialog shows needs the next ticks
+                                               Dim d As Form = frm
+                                               frm.BeginInvoke(New MethodInvoker(Sub()
+                                                                                     Try
+                                                                                         fill(d)
+                                                                                     Catch ex As Exception
+                                                                                         seen.Add(ex.ToString())
+                                                                                         d.Close()
+                                                                                     End Try
+                                                                                 End Sub))
                                            Else
+                                               ' a message box: its type and text
+                                               seen.Add(frm.GetType().Name & ": " & String.Join(" ", ControlsOf(frm).OfType(Of Label).Select(Function(l) l.Text)))
                                                Dim yes As Button = ControlsOf(frm).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Yes" OrElse b.Text = "OK")
                                                If yes IsNot Nothing Then yes.PerformClick() Else frm.Close()
                                            End If
@@ -50,7 +65,7 @@ Namespace HQS
                                    End Sub
             timer.Start()
             Try
-                HqsSite.Invoke(_frm, handler, Nothing, EventArgs.Empty)
+                run()
             Finally
                 timer.Dispose()
             End Try
@@ -113,6 +128,150 @@ Namespace HQS
             Assert.Equal(2, seen.Count)  ' the dialog and its confirmation
             Assert.Equal(0L, CLng(Scalar("ADMAXC_DB.mdb", "SELECT Count(*) FROM M_SHIP WHERE SHIP_CODE='SMP2';")))
             Assert.Equal(1L, CLng(Scalar("ADMAXC_DB.mdb", "SELECT Count(*) FROM M_SHIP WHERE SHIP_CODE='SMP1';")))
+        End Sub
+
+        ' パスワード変更：修正・保存で M_PERSON に書く
+        <Fact>
+        Public Sub PasswordChangedInThePasswordListIsSaved()
+            Dim seen As List(Of String) = Driving("btnPASSWD_Click", "dlgPassword",
+                Sub(d)
+                    CType(Find(d, "btnModify"), Button).PerformClick()
+                    Dim spr As FarPoint.Win.Spread.FpSpread = CType(Find(d, "sprPasswd"), FarPoint.Win.Spread.FpSpread)
+                    spr.StopCellEditing()  ' the edit that Modify starts, left as the user leaves the cell
+                    Dim users As FarPoint.Win.Spread.SheetView = spr.Sheets(0)
+                    For r As Integer = 0 To users.RowCount - 1
+                        If CInt(users.GetValue(r, 3)) = 1 Then users.SetValue(r, 0, "admin2")
+                    Next
+                    CType(Find(d, "btnSave"), Button).PerformClick()
+                    CType(Find(d, "btnClose"), Button).PerformClick()
+                End Sub)
+
+            Assert.Equal({"dlgPassword"}, seen)
+            Assert.Equal("admin2", Scalar("ADMAXC_DB.mdb", "SELECT USER_PASSWORD FROM M_PERSON WHERE USER_ID=1;"))
+            Assert.Equal("approve", Scalar("ADMAXC_DB.mdb", "SELECT USER_PASSWORD FROM M_PERSON WHERE USER_ID=2;"))
+        End Sub
+
+        ' オプション：日付書式を SPICSC.ini に保存
+        <Fact>
+        Public Sub OptionsSaveTheDateFormatToTheIni()
+            Dim seen As List(Of String) = Driving("btnCTRL_Click", "dlgOption",
+                Sub(d)
+                    CType(Find(d, "optDF1"), RadioButton).Checked = True
+                    CType(Find(d, "btnOK"), Button).PerformClick()
+                End Sub)
+
+            Assert.Equal("dlgOption", seen(0))
+            Assert.Equal("DD/MM/YYYY", HqsSite.Call("mdlCommon", "GetINIValue", "CONTROL", "DATEFORMAT", ""))
+        End Sub
+
+        ' 見積の見出し3行目（送料、OPTION_FLAG8=1）：dlgFeeInput の金額を ORDER_List に保存
+        <Fact>
+        Public Sub ShippingFeeTypedInTheQuotationHeaderIsSaved()
+            _site.Sql("ADMAXC_DB.mdb", "UPDATE M_OPTION SET OPTION_FLAG8=1 WHERE COMPANY_ID=1;")
+            Dim spr As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
+
+            Dim seen As List(Of String) = Driving(
+                Sub() HqsSite.Invoke(_frm, "sprORDERQuotation_CellClick", spr, New FarPoint.Win.Spread.CellClickEventArgs(Nothing, 2, 13, 0, 0, MouseButtons.Left, True, False)),
+                "dlgFeeInput",
+                Sub(d)
+                    CType(Find(d, "numtxtFee"), NumericUpDown).Value = 1500
+                    CType(Find(d, "btnOK"), Button).PerformClick()
+                End Sub)
+
+            Assert.Equal({"dlgFeeInput"}, seen)
+            Assert.Equal(1500.0, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Supplier_02_Fee FROM ORDER_List WHERE ORDER_List_ID=901;")))
+        End Sub
+
+        ' CSV 出力：選んでいる船の部品マスターを保存先の CSV に書く
+        <Fact>
+        Public Sub CsvOutputWritesTheShipsPartsToTheChosenFile()
+            Dim csv As String = Path.Combine(_site.Root, "parts.csv")
+            ' Mono's save dialog (DialogForm): the file name box holds the name the code proposes
+            Dim seen As List(Of String) = Driving("btnCSVOut_Click", "DialogForm",
+                Sub(d)
+                    Dim name As ComboBox = ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SPICS Master SAMPLE MARU_"))
+                    name.Text = csv
+                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                End Sub)
+
+            Assert.Equal(2, seen.Count)  ' the save dialog and "Data export has been completed."
+            Dim lines As String() = File.ReadAllLines(csv)
+            Assert.Equal("商品コード,商品名,単位", lines(0))
+            Assert.Equal(CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM PARTS_Master WHERE SHIP_ID=1 AND DEPT_CODE='E';")), CLng(lines.Length - 1))
+        End Sub
+
+        ' 発注の Excel 書出（OPTION_FLAG5=1：RS）：見積ページで印を付けた仕入先の Excel を保存先に書く
+        <Fact>
+        Public Sub OrderExcelExportWritesTheFlaggedSuppliersWorkbook()
+            _site.Sql("ADMAXC_DB.mdb", "UPDATE M_OPTION SET OPTION_FLAG5=1, OPTION_STR1='ExportTemplate1.xls' WHERE COMPANY_ID=1;")
+            Dim spr As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
+            ' the supplier's mark in the header: "1" the one exported, "2" the others
+            spr.Sheets(0).ColumnHeader.Cells(0, 10).Text = "2"
+            spr.Sheets(0).ColumnHeader.Cells(0, 12).Text = "1"
+            spr.Sheets(0).SetValue(0, 12, True)
+            Dim xls As String = Path.Combine(_site.Root, "order.xls")
+
+            Dim seen As List(Of String) = Driving("btnExportXls_Click", "DialogForm",
+                Sub(d)
+                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SMP1_H9-REQ_")).Text = xls
+                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                End Sub)
+
+            Assert.Equal("DialogForm", seen(0))
+            Assert.Equal("Form: Data export has been completed.", seen(1))
+            ' the supplier's layout (RequisLib) writes one workbook a page: order-1.xls
+            Assert.True(New FileInfo(Path.Combine(_site.Root, "order-1.xls")).Length > 0)
+        End Sub
+
+        ' 発注の Excel 取込（OPTION_FLAG5=1）：仕入先から戻った Excel（ここでは書き出したもの）を読む
+        <Fact>
+        Public Sub OrderExcelImportReadsTheSuppliersWorkbookBack()
+            OrderExcelExportWritesTheFlaggedSuppliersWorkbook()
+            Dim xls As String = Path.Combine(_site.Root, "order-1.xls")
+
+            Dim seen As List(Of String) = Driving("btnImportXls_Click", "DialogForm",
+                Sub(d)
+                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Parent Is d AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = xls
+                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                End Sub)
+
+            Assert.Equal("DialogForm", seen(0))
+            Assert.StartsWith("Form: Data import has been c", seen(1))
+            ' the order of the workbook is marked as quoted by the supplier
+            Assert.Equal(31L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_STATUS FROM ORDER_List WHERE ORDER_List_ID=901;")))
+        End Sub
+
+        ' 見積ページ：要求 H9-REQ（部品1点）と見出しの仕入先2
+        Private Function QuotationWithSupplier2() As FarPoint.Win.Spread.FpSpread
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Made_On,Made_By,Status,ORDER_STATUS,Asses,Port,Urgent,Dock_Use,Delivered_Date_From,Delivered_Date_To) " &
+                "VALUES (1,1,'E',901,'H9-REQ','2026-12-01','ship',-1,11,0,'KOBE',0,0,'2026-12-20','2026-12-24');" &
+                "INSERT INTO ORDER_History (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,ORDER_History_ID,Equip_Code,Equip_Name,Parts_Master_ID,Parts_Code,Parts_Name,Unit,STD,ONHND,ONODR,REQD,ORDR,Asses) VALUES " &
+                "(1,1,'E',901,9011,'ME000001','MAIN ENGINE',2,2,'Piston Ring Set','SET',2,1,0,1,1,0);")
+            HqsSite.Invoke(_frm, "btnRqstQuot_Click", Nothing, EventArgs.Empty)
+            Dim spr As FarPoint.Win.Spread.FpSpread = CType(HqsSite.Ctl(_frm, "sprORDERQuotation"), FarPoint.Win.Spread.FpSpread)
+            spr.Sheets(0).ColumnHeader.Cells(0, 13).Value = 2
+            HqsSite.Call("mdlOrderTab", "inputORDERPartsListHeader", 13, CShort(0))
+            HqsSite.Call("mdlOrderTab", "setORDERParts")
+            Return spr
+        End Function
+
+        ' 部品の追加（部品タブ）：部品データ詳細を追加モードで開き、保存で PARTS_Master に入る
+        <Fact>
+        Public Sub PartAppendedFromThePartsTabIsSaved()
+            HqsSite.Invoke(_frm, "btnReviewParts_Click", Nothing, EventArgs.Empty)
+
+            Dim seen As List(Of String) = Driving("btnPartsAppend_Click", "frmPartsDetail",
+                Sub(d)
+                    CType(Find(d, "cmbEquipCode"), ComboBox).SelectedValue = "ME000001"
+                    Find(d, "txtPartsCode").Text = "0042"
+                    Find(d, "txtPartsName").Text = "Valve C"
+                    CType(Find(d, "btnSave"), Button).PerformClick()
+                    If Not d.IsDisposed Then d.Close()
+                End Sub)
+
+            Assert.Equal("frmPartsDetail", seen(0))
+            Assert.Equal("Valve C", Scalar("SPICSC_DB_SMP1.mdb", "SELECT Parts_Name FROM PARTS_Master WHERE Equip_Code='ME000001' AND Parts_Code=42;"))
         End Sub
 
         ' バックアップ・復元（本社）：BackupLib の画面が本社画面の上に開く
