@@ -465,12 +465,6 @@ Partial Public Class frmMain_HQS
 
     End Sub
 
-    ''' <summary>部品を追加（本船画面と同じく部品データ詳細を追加モードで開く）</summary>
-    Private Sub btnPartsAppend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPartsAppend.Click
-        glbPartsOpenMode = 2
-        frmPartsDetail.ShowDialog(Me)
-    End Sub
-
     Private Sub btnPartsPrint_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles btnPartsPrint.Click, btnPartsPreview.Click
         Dim bPreivew As Boolean
 

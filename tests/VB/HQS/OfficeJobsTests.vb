@@ -5,7 +5,8 @@ Namespace HQS
 
     ''' <summary>
     ''' The office jobs of the head office window that open a dialog (ship add/modify/delete, password,
-    ''' options, fee header, CSV output, backup/restore from both main windows), each through the window's
+    ''' options, fee header, CSV output, order Excel export/import, backup/restore from both main windows),
+    ''' each through the window's
     ''' own handler: while it runs, a timer fills the dialog and presses its own button, and answers the
     ''' message boxes (Yes/OK) as tests/VB/BackupLib/Dialogs.vb does. Effects are read back from the
     ''' site's database copy.
@@ -30,7 +31,7 @@ Namespace HQS
         ''' <summary>
         ''' Runs a handler of the window; the first modal form of type <paramref name="dialog"/> is handed to
         ''' <paramref name="fill"/> (which presses its button), every other modal form is answered Yes/OK
-        ''' (or closed). Returns the types of the modal forms seen, in order.
+        ''' (or closed). Returns what was seen, in order: the dialog's type, each box's type and text.
         ''' </summary>
         Private Function Driving(ByVal handler As String, ByVal dialog As String, ByVal fill As Action(Of Form)) As List(Of String)
             Return Driving(Sub() HqsSite.Invoke(_frm, handler, Nothing, EventArgs.Empty), dialog, fill)
@@ -255,24 +256,6 @@ Namespace HQS
             HqsSite.Call("mdlOrderTab", "setORDERParts")
             Return spr
         End Function
-
-        ' 部品の追加（部品タブ）：部品データ詳細を追加モードで開き、保存で PARTS_Master に入る
-        <Fact>
-        Public Sub PartAppendedFromThePartsTabIsSaved()
-            HqsSite.Invoke(_frm, "btnReviewParts_Click", Nothing, EventArgs.Empty)
-
-            Dim seen As List(Of String) = Driving("btnPartsAppend_Click", "frmPartsDetail",
-                Sub(d)
-                    CType(Find(d, "cmbEquipCode"), ComboBox).SelectedValue = "ME000001"
-                    Find(d, "txtPartsCode").Text = "0042"
-                    Find(d, "txtPartsName").Text = "Valve C"
-                    CType(Find(d, "btnSave"), Button).PerformClick()
-                    If Not d.IsDisposed Then d.Close()
-                End Sub)
-
-            Assert.Equal("frmPartsDetail", seen(0))
-            Assert.Equal("Valve C", Scalar("SPICSC_DB_SMP1.mdb", "SELECT Parts_Name FROM PARTS_Master WHERE Equip_Code='ME000001' AND Parts_Code=42;"))
-        End Sub
 
         ' バックアップ・復元（本社）：BackupLib の画面が本社画面の上に開く
         <Fact>
