@@ -13,6 +13,11 @@ Namespace ExchangeTests
     <Collection("SPICS globals")>
     Public Class SpicsExchangeTests
 
+        ''' <summary>The module reads [DB] SENDRECV once (m_MailDB): point it at this site's store, whichever site came first.</summary>
+        Public Sub New()
+            SpicsSite.SetGlobal("m_MailDB", SpicsSite.Store)
+        End Sub
+
         ''' <summary>An export archive as the ship makes it: the database and export.info (SetExportInfo) zipped by mdlZIP.</summary>
         Private Shared Function ShipExport(ByVal name As String) As String
             Dim folder As String = Path.Combine(SpicsSite.IniDir, "Export")
