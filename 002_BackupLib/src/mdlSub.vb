@@ -10,6 +10,7 @@ Imports System.Security.Cryptography
 ' SPICS はパスワードの暗号化に Password_Func を使う（一つの実装）
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SPICS")>
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("EmailLib")>
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("DBConvSPICS")>
 
 Module mdlSub
 

@@ -106,23 +106,11 @@ Module mdlCommon
     End Sub
 
     ' ******************************************************************
-    ' * 機能 : パスワードの暗号化                                      *
+    ' * 機能 : パスワードの暗号化（BackupLib の mdlSub.Password_Func を使う）*
     ' * 引数 : ARG1 - SET:暗号化 RESET:暗号化を解除                    *
     ' ******************************************************************
     Function Password_Func(ByVal p_Func As String, ByVal p_Password As String) As String
-        Dim Ret As String = ""
-        Dim Wrk As Short
-        Select Case UCase(p_Func)
-            Case "SET"
-                For Wrk = 0 To (p_Password.Length - 1)
-                    Ret = Ret & Chr(Asc(p_Password.Substring(Wrk, 1)) - 15)
-                Next
-            Case "RESET"
-                For Wrk = 0 To (p_Password.Length - 1)
-                    Ret = Ret & Chr(Asc(p_Password.Substring(Wrk, 1)) + 15)
-                Next
-        End Select
-        Password_Func = Ret
+        Return BackupLib.mdlSub.Password_Func(p_Func, p_Password)
     End Function
 
     '   機能      : OBJの開放
