@@ -45,6 +45,7 @@ Namespace BackupLibTests
                 Next
                 Caller.pCompanyID = 1 : Caller.pCompanyCODE = "SMPL" : Caller.pShipCode = "SMP1"
             Else
+                DatabaseTests.MariaDbStart.Patch()
                 MariaDb(TestCompanySql())
                 Caller.pCompanyID = TestCompanyID : Caller.pCompanyCODE = "BKT" : Caller.pShipCode = ""
             End If
@@ -120,14 +121,10 @@ Namespace BackupLibTests
         Private Const IhmMasterSql As String = "CREATE TABLE IF NOT EXISTS IHM_Master (COMPANY_ID INT NOT NULL DEFAULT 1, Ship_ID INT NOT NULL DEFAULT 1, " &
             "DEPT_CODE VARCHAR(1) DEFAULT 'D', IHM_PARTS_Idx INTEGER PRIMARY KEY AUTOINCREMENT, IHM_PARTS_Master_ID VARCHAR(128) NOT NULL DEFAULT '', PARTS_NAME VARCHAR(255) DEFAULT '');"
 
-        ' The test company BKT: one ship BKT1 with one part, anew in MariaDB (and M_EQUIP_CONV,
-        ' which SPICS makes at its start in MySQL mode).
+        ' The test company BKT: one ship BKT1 with one part, anew in MariaDB.
         Private Shared Function TestCompanySql() As String
             Dim id As String = TestCompanyID.ToString()
-            Return "CREATE TABLE IF NOT EXISTS admax_db.M_EQUIP_CONV (COMPANY_ID INT NOT NULL DEFAULT 1, SHIP_ID INT NOT NULL DEFAULT 1, " &
-                   "DEPT_CODE VARCHAR(1) NOT NULL DEFAULT '', CONV_ID INT AUTO_INCREMENT NOT NULL PRIMARY KEY, Equip_Code VARCHAR(8) NOT NULL DEFAULT '', " &
-                   "CUSTOM_Equip_Code VARCHAR(8) NOT NULL DEFAULT '', PMS_USE bit(1) DEFAULT 0, SPICS_USE bit(1) DEFAULT 0, APPLICATION_FLAG VARCHAR(2) DEFAULT '') CHARSET=cp932;" &
-                   "DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & id & ";" &
+            Return "DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & id & ";" &
                    "DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & id & ";" &
                    "DELETE FROM spics_db.PARTS_Master WHERE COMPANY_ID=" & id & ";" &
                    "INSERT INTO admax_db.M_COMPANY (COMPANY_ID, COMPANY_CODE, COMPANY_NAME) VALUES (" & id & ", 'BKT', 'Backup Test Co.');" &

@@ -96,6 +96,7 @@ Namespace ExchangeTests
         <SpicsFact>
         Public Sub OfficeExportOfAssessedRequisitionsIsQueuedForTheShip()
             ' The office on MariaDB (company 95 of this test only), its ship's assessed requisition.
+            DatabaseTests.MariaDbStart.Patch()
             SpicsSite.MariaDb("DELETE FROM spics_db.ORDER_List WHERE COMPANY_ID=95; DELETE FROM spics_db.ImpExp_History WHERE COMPANY_ID=95;" &
                               "INSERT INTO spics_db.ORDER_List (COMPANY_ID, SHIP_ID, DEPT_CODE, ORDER_List_ID, Requisition_No, Asses) VALUES (95, 1, 'D', 3, 'SMP1-D-003', 1), (95, 1, 'E', 4, 'SMP1-E-004', 1);")
             Dim tpl As String = Path.Combine(Application.StartupPath, "Template")
