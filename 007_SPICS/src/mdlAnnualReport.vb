@@ -925,7 +925,7 @@ Close_DB:
 
         ' DB_TYPE selects the null-test syntax for the database in use.
         If glbAppInfo.DB_TYPE = 0 Then
-            ssql = ssql & "AND Made_On<>Null "
+            ssql = ssql & "AND Not Made_On Is Null "
         Else
             ssql = ssql & "AND Not Made_On Is Null "
 
@@ -1285,7 +1285,7 @@ Close_DB:
 
         strSQL = "SELECT * FROM Annual_List "      '2010/01/22
         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
-        strSQL = strSQL & "AND Made_On<>Null ORDER BY Made_On DESC;"
+        strSQL = strSQL & "AND Not Made_On Is Null ORDER BY Made_On DESC;"
         If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
             strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
@@ -1441,7 +1441,7 @@ Close_DB:
         '//// 直近に作成した年次報告書 ID
         strSQL = "SELECT * FROM Annual_List "                                                                  '2010/01/22
         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
-        strSQL = strSQL & "AND Made_On<>Null ORDER BY Made_On DESC;"
+        strSQL = strSQL & "AND Not Made_On Is Null ORDER BY Made_On DESC;"
         If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
             strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If

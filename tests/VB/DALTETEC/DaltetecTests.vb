@@ -196,6 +196,22 @@ Namespace DALTETEC
             Assert.Equal(1, _frm.sprREQS.Sheets(0).RowCount)
         End Sub
 
+        ' 年次報告書：完了した報告書がタブに出て、次の報告書はそれを前期とする
+        <Fact>
+        Public Sub AnnualReportCompleteShowsTheReportAndTheNextStartsAfterIt()
+            DaltetecSite.Invoke(_frm, "btnMakeARPR_Click", Nothing, EventArgs.Empty)
+            DaltetecSite.Invoke(_frm, "btnARPTComplete_Click", Nothing, EventArgs.Empty)
+
+            Assert.Equal(3, _frm.sprAnnualRep.Sheets(0).RowCount)
+            Assert.True(_frm.btnARPTPeriod.Enabled)
+            Assert.Equal(6.0, CDbl(_frm.sprAnnualRep.Sheets(0).GetValue(0, Global.SPICS.mdlAnnualReport.ARPTClm.ONHNDC)))
+
+            ' the second period starts after the first (today), not at the ship's delivery (2015)
+            DaltetecSite.Invoke(_frm, "btnMakeARPR_Click", Nothing, EventArgs.Empty)
+            DaltetecSite.Invoke(_frm, "btnARPTComplete_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(Date.Today.ToString("yyyy/MM/dd"), CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT substr(Period_Last,1,10) FROM Annual_List WHERE Annual_List_No=2")))
+        End Sub
+
         ' 受領：作成中の受領リストのヘッダー
         <Fact>
         Public Sub DeliveryTabShowsTheOpenDeliveryList()
