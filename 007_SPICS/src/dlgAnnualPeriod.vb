@@ -300,10 +300,9 @@ Public Class dlgAnnualPeriod
         'SQL作成
         strSQL = "SELECT * FROM Annual_List "
         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-        ' DB_TYPE 0 takes the "<>Null" form and any other value takes the "Is Null" form. Either
-        ' way, rows without Made_On are left out of the list.
+        ' Rows without Made_On are left out of the list.
         If glbAppInfo.DB_TYPE = 0 Then
-            strSQL = strSQL & "AND Made_On<>Null "
+            strSQL = strSQL & "AND Not Made_On Is Null "
         Else
             strSQL = strSQL & "AND Not Made_On Is Null "
         End If

@@ -210,6 +210,11 @@ Namespace DALTETEC
             DaltetecSite.Invoke(_frm, "btnMakeARPR_Click", Nothing, EventArgs.Empty)
             DaltetecSite.Invoke(_frm, "btnARPTComplete_Click", Nothing, EventArgs.Empty)
             Assert.Equal(Date.Today.ToString("yyyy/MM/dd"), CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT substr(Period_Last,1,10) FROM Annual_List WHERE Annual_List_No=2")))
+            ' the period dialog lists both
+            Using dlg As New Global.SPICS.dlgAnnualPeriod
+                dlg.Show()
+                Assert.Equal(2, dlg.sprAnnualList.Sheets(0).RowCount)
+            End Using
         End Sub
 
         ' 受領：作成中の受領リストのヘッダー
