@@ -271,6 +271,30 @@ Namespace HQS
             Assert.Same(_frm, owner)
         End Sub
 
+        ' IHM 部品：一覧の値は見出しの下、行のダブルクリックでその部品の詳細
+        <Fact>
+        Public Sub IhmListRowOpensItsOwnPartInTheDetail()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "INSERT INTO IHM_Master (COMPANY_ID,Ship_ID,DEPT_CODE,IHM_PARTS_Master_ID,IHM_PARTS_CODE,PARTS_NAME,Equip_Code,IHM_PART_ID) VALUES " &
+                "(1,1,'E','IHM-1','0001','Insulation','ME000001',1),(1,1,'E','IHM-2','0002','Paint','ME000001',1);")
+            CType(HqsSite.Ctl(_frm, "tabMain"), TabControl).SelectedTab = CType(HqsSite.Ctl(_frm, "tabIHM"), TabPage)
+            Dim spr As FarPoint.Win.Spread.FpSpread = CType(HqsSite.Ctl(_frm, "sprIHM"), FarPoint.Win.Spread.FpSpread)
+            Assert.Equal("Parts Name", spr.Sheets(0).ColumnHeader.Cells(0, 4).Text)
+            Assert.Equal("Paint", spr.Sheets(0).GetValue(1, 4))
+            spr.Sheets(0).ActiveRowIndex = 1
+
+            Dim shown As String = Nothing
+            Dim seen As List(Of String) = Driving(
+                Sub() HqsSite.Invoke(_frm, "spr_CellDoubleClick", spr, New FarPoint.Win.Spread.CellClickEventArgs(Nothing, 1, 2, 0, 0, MouseButtons.Left, False, False)),
+                "frmIHMPartsDetail",
+                Sub(d)
+                    shown = Find(d, "txtIHMPartsCode").Text & " " & Find(d, "txtPartsName").Text
+                    CType(Find(d, "btnClose"), Button).PerformClick()
+                End Sub)
+
+            Assert.Equal({"frmIHMPartsDetail"}, seen)
+            Assert.Equal("0002 Paint", shown)
+        End Sub
+
     End Class
 
     ''' <summary>The same backup/restore job from the ship window (frmMain_DALTETEC).</summary>
