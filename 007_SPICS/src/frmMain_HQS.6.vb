@@ -700,6 +700,15 @@ Partial Public Class frmMain_HQS
         ' 仕入先ごとにチェック列（Cbox、偶数）と単価列（Price、奇数）が並ぶ：チェックは 0、単価は 1
         Call inputORDERPartsList(e.Row, e.Column, CShort(IIf((e.Column - ORDER2Clm.Cbox1) Mod 2 = 0, 0, 1)), Nothing)
     End Sub
+
+    ''' <summary>注文の仕入先チェックを発注履歴へ保存（発注先・単価・発注日）</summary>
+    Private Sub sprORDEROrder_Change(ByVal sender As Object, ByVal e As ChangeEventArgs) Handles sprORDEROrder.Change
+        If glbSkipEvnt = True Then Return
+        ' チェック列（Cbox、偶数）だけ。最終行は合計行
+        If e.Column < ORDER2Clm.Cbox1 OrElse e.Column > ORDER2Clm.Cbox10 OrElse (e.Column - ORDER2Clm.Cbox1) Mod 2 <> 0 Then Return
+        If e.Row >= sprORDEROrder.Sheets(0).RowCount - 1 Then Return
+        Call inputORDERPartsList(e.Row, e.Column, 0, Nothing)
+    End Sub
 #End Region
 
 End Class
