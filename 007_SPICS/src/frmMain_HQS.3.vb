@@ -90,7 +90,7 @@ Partial Public Class frmMain_HQS
             ' Digits and the listed codes pass through unchanged. Every other non-digit character
             ' except Enter is swallowed by setting KeyChar to Chr(0), so only numeric input
             ' reaches the cell.
-            If iKeyNo <> 110 _
+            If iKeyNo <> 46 _
             And iKeyNo <> 27 _
             And iKeyNo <> 32 _
             And iKeyNo <> 37 _
