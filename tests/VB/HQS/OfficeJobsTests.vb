@@ -9,7 +9,8 @@ Namespace HQS
     ''' each through the window's
     ''' own handler: while it runs, a timer fills the dialog and presses its own button, and answers the
     ''' message boxes (Yes/OK) as tests/VB/BackupLib/Dialogs.vb does. Effects are read back from the
-    ''' site's database copy.
+    ''' site's database copy. The quotation price and the order page's ticks are typed and clicked
+    ''' through the grid's own key and mouse handling.
     ''' </summary>
     Public Class OfficeJobsTests
         Implements IDisposable
@@ -256,6 +257,56 @@ Namespace HQS
             HqsSite.Call("mdlOrderTab", "setORDERParts")
             Return spr
         End Function
+
+        ''' <summary>A left click in the middle of a cell, through the grid's own mouse handling.</summary>
+        Private Shared Sub ClickCell(ByVal spr As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer)
+            Const flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim data As Object = GetType(FarPoint.Win.Spread.SheetView).GetField("Data", flags).GetValue(spr.Sheets(0))
+            Dim rect As Drawing.Rectangle = CType(spr.GetType().GetMethod("CellRect", flags).Invoke(spr, {data, row, col}), Drawing.Rectangle)
+            GetType(Control).GetMethod("OnMouseDown", flags).Invoke(spr, {New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)})
+        End Sub
+
+        ' 見積の単価：小数点を打った 20.5 がそのまま入る（為替レート 1.1 で割って保存）
+        <Fact>
+        Public Sub QuotationPriceTypedWithADecimalPointIsKept()
+            Dim spr As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
+            spr.Sheets(0).SetActiveCell(0, 13)
+            spr.StartCellEditing(Nothing, False)
+            Dim editor As Control = spr.EditingControl
+            For Each ch As Char In "20.5"
+                Dim m As Message = Message.Create(editor.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)  ' WM_CHAR
+                GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(editor, {m})
+            Next
+            spr.StopCellEditing()
+
+            Assert.Equal(20.5 / 1.1, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price_02 FROM ORDER_History WHERE ORDER_History_ID=9011;")), 6)
+        End Sub
+
+        ' 注文ページ（査定済）：仕入先のチェックをクリックで付けると発注先と単価が入り、Excel 書出で発注済（40）
+        <Fact>
+        Public Sub OrderPageTickedByAClickIsExportedAsOrdered()
+            QuotationWithSupplier2()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "UPDATE ORDER_List SET Asses=-1, ORDER_STATUS=30 WHERE ORDER_List_ID=901;" &
+                "UPDATE ORDER_History SET Unit_Price_02=20, cbox_02=-1 WHERE ORDER_History_ID=9011;")
+            HqsSite.Invoke(_frm, "btnMakeOrderSheet_Click", Nothing, EventArgs.Empty)
+            Dim spr As FarPoint.Win.Spread.FpSpread = CType(HqsSite.Ctl(_frm, "sprORDEROrder"), FarPoint.Win.Spread.FpSpread)
+            ' the supplier's mark in the header: "1" the one exported, "2" the others
+            spr.Sheets(0).ColumnHeader.Cells(0, 10).Text = "2"
+            spr.Sheets(0).ColumnHeader.Cells(0, 12).Text = "1"
+
+            ClickCell(spr, 0, 12)
+
+            Assert.Equal(2L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_Supplier_No FROM ORDER_History WHERE ORDER_History_ID=9011;")))
+            Assert.Equal(22.0, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price FROM ORDER_History WHERE ORDER_History_ID=9011;")), 6)
+            Dim xls As String = Path.Combine(_site.Root, "order.xls")
+            Dim seen As List(Of String) = Driving("btnExportXls_Click", "DialogForm",
+                Sub(d)
+                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SMP1_H9-REQ_")).Text = xls
+                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                End Sub)
+            Assert.Equal("Form: Data export has been completed.", seen(1))
+            Assert.Equal(40L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_STATUS FROM ORDER_List WHERE ORDER_List_ID=901;")))
+        End Sub
 
         ' バックアップ・復元（本社）：BackupLib の画面が本社画面の上に開く
         <Fact>
