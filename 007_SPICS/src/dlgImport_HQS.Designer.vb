@@ -53,7 +53,6 @@ Partial Class dlgImport_HQS
         Me.chkREQS.Size = New System.Drawing.Size(300, 20)
         Me.chkREQS.TabIndex = 1
         Me.chkREQS.Text = "Requisition"
-        Me.chkREQS.Checked = True
         '
         'chkDELIV
         '
@@ -63,7 +62,6 @@ Partial Class dlgImport_HQS
         Me.chkDELIV.Size = New System.Drawing.Size(300, 20)
         Me.chkDELIV.TabIndex = 2
         Me.chkDELIV.Text = "Delivery"
-        Me.chkDELIV.Checked = True
         '
         'chkCSMD
         '
@@ -73,7 +71,6 @@ Partial Class dlgImport_HQS
         Me.chkCSMD.Size = New System.Drawing.Size(300, 20)
         Me.chkCSMD.TabIndex = 3
         Me.chkCSMD.Text = "Consumption"
-        Me.chkCSMD.Checked = True
         '
         'chkMaster
         '
@@ -83,7 +80,6 @@ Partial Class dlgImport_HQS
         Me.chkMaster.Size = New System.Drawing.Size(300, 20)
         Me.chkMaster.TabIndex = 4
         Me.chkMaster.Text = "Master data (Parts / Stores / Equipment)"
-        Me.chkMaster.Checked = True
         '
         'chkIHMData
         '
@@ -93,7 +89,6 @@ Partial Class dlgImport_HQS
         Me.chkIHMData.Size = New System.Drawing.Size(300, 20)
         Me.chkIHMData.TabIndex = 5
         Me.chkIHMData.Text = "IHM data"
-        Me.chkIHMData.Checked = True
         '
         'ProgBar
         '

@@ -221,13 +221,14 @@ Partial Public Class frmMain_HQS
         Call setImpExpHistory()
     End Sub
 
-    ''' <summary>受領タブ（本社）：要求番号の一覧を作り、選ばれた受領リストの部品を表示する</summary>
+    ''' <summary>受領タブ（本社）：要求番号の一覧を作り、選ばれた受領リストのヘッダーと部品を表示する</summary>
     Private Sub setDELIVTabHQS()
         lblDELIVSHIP.Text = makeShipTitle(1)
         dtpDELIVDate.CustomFormat = glbAppOpt.strDATE_FMT
         dtptDELIVDate.Mask = glbAppOpt.strDATE_MSK
         Call setDELIVREQSComboData()
         glbDELIVListId = CLng(NULLToZERO(cmbDELIVREQSNo.SelectedValue))
+        Call setDELIVList(1)
         Call SetDELIVPartsList(2)
         Call setDELIVInputFrowMode(0)
         Call setColumnWidth(DispNo.DELIV, 1, False)
@@ -338,6 +339,10 @@ Partial Public Class frmMain_HQS
         '取込可？
         If glbAutoImpFlg = True AndAlso
            (chkServerInfo(glbAutoImpFlg, 0) = False OrElse checkImportData() = False) Then Return
+        '取込別の初期選択（年次報告はマスタデータと共に取り込む）
+        dlgImport_HQS.chkREQS.Checked = sender Is btnImportREQS
+        dlgImport_HQS.chkDELIV.Checked = sender Is btnImportDELIV
+        dlgImport_HQS.chkMaster.Checked = sender Is btnImportARPT
         dlgImport_HQS.ShowDialog(Me)
         Call setShipList_ShortagePartsAlive()
         Call setImpExpHistory()
