@@ -520,16 +520,36 @@ Partial Public Class frmMain_HQS
         dlg.ShowDialog(Me)
     End Sub
 
+    ''' <summary>仕入先への書出：自動（交換ストアからメール）か手動（ファイル）かを選ぶ</summary>
     Private Sub btnExportXls_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExportXls.Click
-        Me.Cursor = Cursors.WaitCursor
-        Call ExpImpOrderExcel(CNS_MODE.FTP, False)
-        Me.Cursor = Cursors.Default
+        Dim dlg As New dlgImportExportOrder
+        dlg.OrderType = IIf(tabORDER.SelectedIndex = 1, "Quotation", "Order")
+        dlg.ExportImportType = True
+        dlg.txtReqNo.Text = txtREQSNo.Text
+        dlg.txtOrderNo.Text = txtOrderNo.Text
+        dlg.txtStatus.Text = GetOrderImportExportStatus(txtREQSNo.Text, IIf(tabORDER.SelectedIndex = 1, ExchangeDataAccessLib.OrderType.kind_sales, ExchangeDataAccessLib.OrderType.kind_order), ExchangeDataAccessLib.DataDirection.ToSupplier, dlg.DataStatus)
+        If dlg.ShowDialog(Me) = DialogResult.OK Then
+            Me.Cursor = Cursors.WaitCursor
+            Call ExpImpOrderExcel(CNS_MODE.FTP, dlg.SelectOrderMethod = dlgImportExportOrder.OrderMethod.Auto)
+            Me.Cursor = Cursors.Default
+        End If
+        dlg.Dispose()
     End Sub
 
+    ''' <summary>仕入先からの取込：自動は受信した返信を取り込む（返信の状態 DataStatus を渡して選ぶ）</summary>
     Private Sub btnImportXls_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnImportXls.Click
-        Me.Cursor = Cursors.WaitCursor
-        If ExpImpOrderExcel(CNS_MODE.READFILE, False) <> 0 Then Call setORDERParts()
-        Me.Cursor = Cursors.Default
+        Dim dlg As New dlgImportExportOrder
+        dlg.OrderType = IIf(tabORDER.SelectedIndex = 1, "Quotation", "Order")
+        dlg.ExportImportType = False
+        dlg.txtReqNo.Text = txtREQSNo.Text
+        dlg.txtOrderNo.Text = txtOrderNo.Text
+        dlg.txtStatus.Text = GetOrderImportExportStatus(txtREQSNo.Text, IIf(tabORDER.SelectedIndex = 1, ExchangeDataAccessLib.OrderType.kind_sales, ExchangeDataAccessLib.OrderType.kind_order), ExchangeDataAccessLib.DataDirection.DALTETEC_To_Supplier, dlg.DataStatus)
+        If dlg.ShowDialog(Me) = DialogResult.OK Then
+            Me.Cursor = Cursors.WaitCursor
+            If ExpImpOrderExcel(CNS_MODE.READFILE, dlg.SelectOrderMethod = dlgImportExportOrder.OrderMethod.Auto) <> 0 Then Call setORDERParts()
+            Me.Cursor = Cursors.Default
+        End If
+        dlg.Dispose()
     End Sub
 
     Private Sub cmbREQSCodeNo_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbREQSCodeNo.DrawItem

@@ -19,7 +19,7 @@ Namespace HQS
         ' The globals the site and the window change, put back by Restore for the other test classes.
         Private Shared ReadOnly Kept As String() = {"glbINIPATH", "glbCompanyID", "glbCompanyCODE", "glbCNN_CMNDB", "glbCNN_SHPDB",
             "gclsMessageBox", "glbAppInfo", "glbAppOpt", "glbORDERListId", "glbDELIVListId", "glbSkipEvnt", "glbTempEquipCode",
-            "glbTempPartsCode", "glbAutoImpFlg", "glbAutoExpFlg", "glbFilter"}
+            "glbTempPartsCode", "glbAutoImpFlg", "glbAutoExpFlg", "glbFilter", "m_MailDB"}
         Private ReadOnly _kept As New Dictionary(Of String, Object)
 
         Public Sub New()

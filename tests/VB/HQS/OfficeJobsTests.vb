@@ -57,6 +57,10 @@ Namespace HQS
                                                                                          d.Close()
                                                                                      End Try
                                                                                  End Sub))
+                                           ElseIf TypeOf frm Is Global.SPICS.dlgImportExportOrder Then
+                                               ' the supplier Excel's Auto/Manual choice: Manual, today's file path
+                                               CType(frm, Global.SPICS.dlgImportExportOrder).radioManualImpExp.Checked = True
+                                               CType(frm, Global.SPICS.dlgImportExportOrder).OK_Button.PerformClick()
                                            Else
                                                ' a message box: its type and text
                                                seen.Add(frm.GetType().Name & ": " & String.Join(" ", ControlsOf(frm).OfType(Of Label).Select(Function(l) l.Text)))
@@ -205,12 +209,7 @@ Namespace HQS
         ' 発注の Excel 書出（OPTION_FLAG5=1：RS）：見積ページで印を付けた仕入先の Excel を保存先に書く
         <Fact>
         Public Sub OrderExcelExportWritesTheFlaggedSuppliersWorkbook()
-            _site.Sql("ADMAXC_DB.mdb", "UPDATE M_OPTION SET OPTION_FLAG5=1, OPTION_STR1='ExportTemplate1.xls' WHERE COMPANY_ID=1;")
-            Dim spr As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
-            ' the supplier's mark in the header: "1" the one exported, "2" the others
-            spr.Sheets(0).ColumnHeader.Cells(0, 10).Text = "2"
-            spr.Sheets(0).ColumnHeader.Cells(0, 12).Text = "1"
-            spr.Sheets(0).SetValue(0, 12, True)
+            FlaggedQuotationForSupplier2()
             Dim xls As String = Path.Combine(_site.Root, "order.xls")
 
             Dim seen As List(Of String) = Driving("btnExportXls_Click", "DialogForm",
@@ -241,6 +240,75 @@ Namespace HQS
             Assert.StartsWith("Form: Data import has been c", seen(1))
             ' the order of the workbook is marked as quoted by the supplier
             Assert.Equal(31L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_STATUS FROM ORDER_List WHERE ORDER_List_ID=901;")))
+        End Sub
+
+        ' 発注の自動書出（Auto を選ぶ）：業者のメールテンプレートの文面と注文の Excel が交換ストアに入る
+        <Fact>
+        Public Sub OrderAutoExportPutsTheSuppliersMailAndWorkbookInTheExchangeStore()
+            Dim dao As ExchangeDataAccessLib.ExchangeDataAccessor = MailStore()
+            dao.UpdateOrderMailTemplate(New ExchangeDataAccessLib.OrderMailTemplate With {.ID = 7, .COMPANY_CODE = "SMPL", .TEMPLATE_NAME = "Quotation",
+                .BODY = "Please quote.", .TO_ADDRESS = New List(Of String) From {"order@supplier2.invalid"}, .CC_ADDRESS = New List(Of String)})
+            _site.Sql("ADMAXC_DB.mdb", "UPDATE SUPPLIER_Master SET MAIL_TEMPLATE_ID=7 WHERE SUPPLIER_CODE='SUP002';")
+            ' the office's IDE layout writes the one workbook it is named (the standard layout writes name-1.xls ...)
+            FlaggedQuotationForSupplier2("ExportTemplate10.xls")
+
+            Dim seen As List(Of String) = Driving("btnExportXls_Click", "dlgImportExportOrder",
+                Sub(d) CType(d, Global.SPICS.dlgImportExportOrder).OK_Button.PerformClick())
+
+            Assert.Equal("Form: Data export has been completed.", seen(1))
+            Dim sent As ExchangeDataAccessLib.OrderExchangeData = dao.GetDataFromSuppliers("SMPL", "SMP1", "E", "H9-REQ",
+                ExchangeDataAccessLib.OrderType.Quotation, ExchangeDataAccessLib.DataDirection.ToSupplier)
+            Assert.Equal("Please quote.", sent.MESSAGE_BODY)
+            Assert.Equal({"order@supplier2.invalid"}, sent.TO_ADDRESS)
+            Assert.True(File.Exists(Path.Combine(_site.Root, "Store", sent.FILE_PATH)))
+        End Sub
+
+        ' 発注の自動取込（Auto を選ぶ）：交換ストアに届いた仕入先の返信の単価が見積に入り、返信は取込済みになる
+        <Fact>
+        Public Sub OrderAutoImportTakesTheSuppliersReplyFromTheExchangeStore()
+            OrderAutoExportPutsTheSuppliersMailAndWorkbookInTheExchangeStore()
+            Dim dao As New ExchangeDataAccessLib.ExchangeDataAccessor
+            dao.Initialize(Path.Combine(_site.Root, "Store"))
+            Dim sent As ExchangeDataAccessLib.OrderExchangeData = dao.GetDataFromSuppliers("SMPL", "SMP1", "E", "H9-REQ",
+                ExchangeDataAccessLib.OrderType.Quotation, ExchangeDataAccessLib.DataDirection.ToSupplier)
+            ' the supplier's reply: the sent workbook with its unit price filled in (the IDE form's first item, row 24 column I)
+            Dim book As New FarPoint.Win.Spread.FpSpread
+            book.OpenExcel(Path.Combine(_site.Root, "Store", sent.FILE_PATH))
+            book.Sheets(0).SetValue(23, 8, 123.5)
+            book.SaveExcel(Path.Combine(_site.Root, "reply.xls"))
+            ' registered as the mail service does when the supplier's mail arrives
+            Dim reply As New ExchangeDataAccessLib.OrderExchangeData With {.COMPANY_CODE = "SMPL", .SHIP_CODE = "SMP1", .DEPT_CODE = "E",
+                .REQUISITION_NO = "H9-REQ", .ORDER_ID = sent.ORDER_ID, .ORDER_TYPE = ExchangeDataAccessLib.OrderType.Quotation,
+                .DIRECTION = ExchangeDataAccessLib.DataDirection.FromSupplier, .FILE_PATH = Path.Combine(_site.Root, "reply.xls")}
+            Assert.True(dao.RegistOrderExchangeData(reply))
+
+            Dim seen As List(Of String) = Driving("btnImportXls_Click", "dlgImportExportOrder",
+                Sub(d) CType(d, Global.SPICS.dlgImportExportOrder).OK_Button.PerformClick())
+
+            Assert.StartsWith("Form: Data import has been c", seen(1))
+            Assert.Equal(123.5, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price_02 FROM ORDER_History WHERE ORDER_History_ID=9011;")))
+            Assert.Equal(ExchangeDataAccessLib.DataStatus.Imported, dao.GetOrderData(reply.ID).STATUS)
+        End Sub
+
+        ''' <summary>The office's exchange store ([DB] SENDRECV; mdlAutoImpExp keeps it as m_MailDB) in the site's folder.</summary>
+        Private Function MailStore() As ExchangeDataAccessLib.ExchangeDataAccessor
+            Dim store As String = Directory.CreateDirectory(Path.Combine(_site.Root, "Store")).FullName
+            File.AppendAllText(Path.Combine(_site.Root, "SPICSC.ini"), "[DB]" & vbLf & "SENDRECV=" & store & vbLf)
+            HqsSite.SetGlobal("m_MailDB", store)
+            Dim dao As New ExchangeDataAccessLib.ExchangeDataAccessor
+            dao.Initialize(store)
+            Return dao
+        End Function
+
+        ' 見積ページの仕入先2に印（見出し "1" が書き出す仕入先、"2" はほか）と部品のチェック
+        Private Sub FlaggedQuotationForSupplier2(Optional ByVal template As String = "ExportTemplate1.xls")
+            _site.Sql("ADMAXC_DB.mdb", "UPDATE M_OPTION SET OPTION_FLAG5=1, OPTION_STR1='" & template & "' WHERE COMPANY_ID=1;")
+            Dim spr As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
+            spr.Sheets(0).ColumnHeader.Cells(0, 10).Text = "2"
+            spr.Sheets(0).ColumnHeader.Cells(0, 12).Text = "1"
+            spr.Sheets(0).SetValue(0, 12, True)
+            ' the tick as the grid's Change saves it (a value set from code raises no Change)
+            _site.Sql("SPICSC_DB_SMP1.mdb", "UPDATE ORDER_History SET cbox_02=-1 WHERE ORDER_History_ID=9011;")
         End Sub
 
         ' 見積ページ：要求 H9-REQ（部品1点）と見出しの仕入先2

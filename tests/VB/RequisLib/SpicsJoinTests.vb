@@ -217,6 +217,10 @@ Namespace RequisLib
                         If save IsNot Nothing Then
                             all.OfType(Of ComboBox).First(Function(c) c.Visible AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                             save.PerformClick()
+                        ElseIf TypeOf f Is Global.SPICS.dlgImportExportOrder Then
+                            ' the supplier workbook's Auto/Manual choice: Manual, today's file path
+                            CType(f, Global.SPICS.dlgImportExportOrder).radioManualImpExp.Checked = True
+                            CType(f, Global.SPICS.dlgImportExportOrder).OK_Button.PerformClick()
                         ElseIf f.GetType().Assembly Is GetType(Global.ShipsRequisLib.clsShipsRequisCtrl).Assembly Then
                             onForm(f)
                             f.Close()
