@@ -152,6 +152,8 @@ Public Class frmMasterDetail
         Dim dlg As New dlgEditMailTemplate
         dlg.CompanyCode = glbCompanyCODE
         dlg.SelectedTemplateID = m_MailTemplateID
+        ' 選ぶのは修正・追加中だけ：その時は OK を見せる（設計では隠れていて、編集だけの画面）
+        dlg.OK_Button.Visible = (glbMasterEditMode <> 0)
         If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK AndAlso glbMasterEditMode <> 0 Then
             Dim tpl As ExchangeDataAccessLib.OrderMailTemplate = TryCast(dlg.cmbTemplateList.SelectedItem, ExchangeDataAccessLib.OrderMailTemplate)
             If tpl IsNot Nothing Then m_MailTemplateID = tpl.ID
