@@ -23,7 +23,8 @@ INSERT INTO M_PERSON (USER_ID, COMPANY_ID, PERSON_ID, USER_NAME, USER_PASSWORD, 
 -- SPICS options (SYSTEM_NO 2); OPTION_FLAG12 is the language (0 English), other features off but the
 -- requisition workbooks: OPTION_FLAG5 1 (supplier Excel export/import of the office, as DBConvSPICS
 -- sets up), OPTION_STR1 the supplier's template, OPTION_STR2 the ship's requisition template (normal/dock
--- use), OPTION_STR3 the sheet of each equipment code's initial (ME -> 0, GE -> 1).
+-- use), OPTION_STR3 the sheet of each equipment code's initial (ME -> 0, GE -> 1), OPTION_STR5 the units
+-- of the part detail's list (those the sample parts use).
 INSERT INTO M_OPTION (COMPANY_ID, SYSTEM_NO,
   OPTION_FLAG1, OPTION_FLAG2, OPTION_FLAG3, OPTION_FLAG4, OPTION_FLAG5, OPTION_FLAG6, OPTION_FLAG7, OPTION_FLAG8, OPTION_FLAG9, OPTION_FLAG10,
   OPTION_FLAG11, OPTION_FLAG12, OPTION_FLAG13, OPTION_FLAG14, OPTION_FLAG15, OPTION_FLAG16, OPTION_FLAG17, OPTION_FLAG18, OPTION_FLAG19, OPTION_FLAG20,
@@ -31,7 +32,7 @@ INSERT INTO M_OPTION (COMPANY_ID, SYSTEM_NO,
   OPTION_STR1, OPTION_STR2, OPTION_STR3, OPTION_STR4, OPTION_STR5,
   CONTROL_VAL1, CONTROL_VAL2, CONTROL_VAL3, CONTROL_VAL4, CONTROL_VAL5)
 VALUES (1, 2, 0, 0, 0, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0,
-  0, 0, 0, 0, 0, 'ExportTemplate1.xls', 'ShipsRequisition.xls/ShipsRequisition.xls', 'M,G/0,1', '', '', '', '', '', '', '');
+  0, 0, 0, 0, 0, 'ExportTemplate1.xls', 'ShipsRequisition.xls/ShipsRequisition.xls', 'M,G/0,1', '', 'PCS,SET', '', '', '', '', '');
 
 INSERT INTO M_CATEGORY (CATEGORY_ID, COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) VALUES (1, 1, 1, '01', 'Engine Parts', 'Engine Parts');
 INSERT INTO M_CATEGORY (CATEGORY_ID, COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) VALUES (2, 1, 2, '02', 'Deck Parts', 'Deck Parts');
