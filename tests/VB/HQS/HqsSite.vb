@@ -7,14 +7,17 @@ Namespace HQS
     ''' <summary>
     ''' The head office window (frmMain_HQS) of SPICS as the HQS tests drive it: the sample company in
     ''' the Jet stand-in (stubs/SampleCompany/load-sqlite.sh: ADMAXC_DB.mdb and one SPICSC_DB_&lt;code&gt;.mdb
-    ''' a ship), SPICSC.ini in a folder of its own, SYSMODE 1 (head office). The SPICS modules are Friend,
-    ''' so their globals, functions and the form's controls are reached by name.
+    ''' a ship), SPICSC.ini in a folder of its own (its [DB] SENDRECV the exchange store Store), SYSMODE 1
+    ''' (head office). The SPICS modules are Friend, so their globals, functions and the form's controls are
+    ''' reached by name.
     ''' </summary>
     Friend NotInheritable Class HqsSite
 
         Public Shared ReadOnly Asm As Assembly = Assembly.Load("SPICS")
         Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "spics-hqs-" & Guid.NewGuid().ToString("N"))
         Public ReadOnly Db As String
+        ''' <summary>The exchange store ([DB] SENDRECV) of the office.</summary>
+        Public ReadOnly Store As String
 
         ' The globals the site and the window change, put back by Restore for the other test classes.
         Private Shared ReadOnly Kept As String() = {"glbINIPATH", "glbCompanyID", "glbCompanyCODE", "glbCNN_CMNDB", "glbCNN_SHPDB",
@@ -37,6 +40,9 @@ Namespace HQS
                 "[SYSTEM]" & vbLf & "MODE=1" & vbLf & "INIT_DEPT=1" & vbLf & "SHIPNO=1" & vbLf &
                 "[CONTROL]" & vbLf & "DATEFORMAT=YYYY/MM/DD" & vbLf & "SORTTYPE=0" & vbLf &
                 "[TEMPORARY]" & vbLf & "EQUIPCODE=TEMPITEM" & vbLf & "PARTSCODE=9999" & vbLf)
+            Store = Directory.CreateDirectory(Path.Combine(Root, "Store")).FullName
+            File.AppendAllText(Path.Combine(Root, "SPICSC.ini"), "[DB]" & vbLf & "SENDRECV=" & Store & vbLf)
+            SetGlobal("m_MailDB", Store)   ' what mdlAutoImpExp reads from [DB] SENDRECV once
             SetGlobal("glbINIPATH", Root)
             SetGlobal("glbCompanyID", 1)
             SetGlobal("glbCompanyCODE", "SMPL")

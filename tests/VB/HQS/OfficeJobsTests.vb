@@ -260,20 +260,19 @@ Namespace HQS
                 ExchangeDataAccessLib.OrderType.Quotation, ExchangeDataAccessLib.DataDirection.ToSupplier)
             Assert.Equal("Please quote.", sent.MESSAGE_BODY)
             Assert.Equal({"order@supplier2.invalid"}, sent.TO_ADDRESS)
-            Assert.True(File.Exists(Path.Combine(_site.Root, "Store", sent.FILE_PATH)))
+            Assert.True(File.Exists(Path.Combine(_site.Store, sent.FILE_PATH)))
         End Sub
 
         ' 発注の自動取込（Auto を選ぶ）：交換ストアに届いた仕入先の返信の単価が見積に入り、返信は取込済みになる
         <Fact>
         Public Sub OrderAutoImportTakesTheSuppliersReplyFromTheExchangeStore()
             OrderAutoExportPutsTheSuppliersMailAndWorkbookInTheExchangeStore()
-            Dim dao As New ExchangeDataAccessLib.ExchangeDataAccessor
-            dao.Initialize(Path.Combine(_site.Root, "Store"))
+            Dim dao As ExchangeDataAccessLib.ExchangeDataAccessor = MailStore()
             Dim sent As ExchangeDataAccessLib.OrderExchangeData = dao.GetDataFromSuppliers("SMPL", "SMP1", "E", "H9-REQ",
                 ExchangeDataAccessLib.OrderType.Quotation, ExchangeDataAccessLib.DataDirection.ToSupplier)
             ' the supplier's reply: the sent workbook with its unit price filled in (the IDE form's first item, row 24 column I)
             Dim book As New FarPoint.Win.Spread.FpSpread
-            book.OpenExcel(Path.Combine(_site.Root, "Store", sent.FILE_PATH))
+            book.OpenExcel(Path.Combine(_site.Store, sent.FILE_PATH))
             book.Sheets(0).SetValue(23, 8, 123.5)
             book.SaveExcel(Path.Combine(_site.Root, "reply.xls"))
             ' registered as the mail service does when the supplier's mail arrives
@@ -290,13 +289,10 @@ Namespace HQS
             Assert.Equal(ExchangeDataAccessLib.DataStatus.Imported, dao.GetOrderData(reply.ID).STATUS)
         End Sub
 
-        ''' <summary>The office's exchange store ([DB] SENDRECV; mdlAutoImpExp keeps it as m_MailDB) in the site's folder.</summary>
+        ''' <summary>The office's exchange store (the site's [DB] SENDRECV).</summary>
         Private Function MailStore() As ExchangeDataAccessLib.ExchangeDataAccessor
-            Dim store As String = Directory.CreateDirectory(Path.Combine(_site.Root, "Store")).FullName
-            File.AppendAllText(Path.Combine(_site.Root, "SPICSC.ini"), "[DB]" & vbLf & "SENDRECV=" & store & vbLf)
-            HqsSite.SetGlobal("m_MailDB", store)
             Dim dao As New ExchangeDataAccessLib.ExchangeDataAccessor
-            dao.Initialize(store)
+            dao.Initialize(_site.Store)
             Return dao
         End Function
 
