@@ -218,7 +218,7 @@ Public Class frmShipEdit
 
                     '// SQL(INSERT文)の作成
                     strSQL = "INSERT INTO M_SHIP (COMPANY_ID, SHIP_CODE, SHIP_NAME, " _
-                         & "SHIP_DELIVERY) "
+                         & "SHIP_DELIV) "
                     strSQL = strSQL & "VALUES ("
                     strSQL = strSQL & glbCompanyID.ToString & ","
                     ' Single quotes are doubled to keep the SQL literal intact, e.g. O'Neil

@@ -2,7 +2,7 @@ Imports log4net
 
 ''' <summary>
 ''' メニュータブの船舶一覧（sprSHIP）と入出力履歴（sprIMPEXPH）
-''' The ship list of the menu tab: the contracted ships of the company (head office: all of them,
+''' The ship list of the menu tab: the ships of the company in M_SHIP (head office: all of them,
 ''' or with "Selected" only those with a mark; ship: the one ship) with the shortage mark and the
 ''' import notice, and the import/export history (ImpExp_History) of the current ship and
 ''' department. SYSMODE picks the window (0: frmMain_DALTETEC, else frmMain_HQS).
@@ -38,7 +38,7 @@ Module mdlShipList
     End Enum
 
     '******************************************************************************
-    '　機能：船舶一覧を作成する（本社：契約船すべて、本船：自船）。現在の船の行を選ぶ
+    '　機能：船舶一覧を作成する（本社：船すべて、本船：自船）。現在の船の行を選ぶ
     '******************************************************************************
     Public Sub setShipList()
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -73,11 +73,11 @@ Module mdlShipList
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 
-    ''' <summary>船舶の行を作る（本社：契約船すべて、本船：自船）。戻値は現在の船の行</summary>
+    ''' <summary>船舶の行を作る（本社：船すべて、本船：自船）。戻値は現在の船の行</summary>
     Private Function fillShipRows(ByVal sheet As FarPoint.Win.Spread.SheetView) As Integer
         Dim cnn As Object = Nothing, cmd As Object = Nothing, dt As DataTable = Nothing
 
-        Dim sql As String = "SELECT SHIP_ID, SHIP_CODE, SHIP_NAME, SHIP_DELIV FROM M_SHIP WHERE COMPANY_ID={0} AND SYSTEM_FLAG2=TRUE"
+        Dim sql As String = "SELECT SHIP_ID, SHIP_CODE, SHIP_NAME, SHIP_DELIV FROM M_SHIP WHERE COMPANY_ID={0}"
         If glbAppInfo.SYSMODE = SystemMode.SP Then sql &= " AND SHIP_ID={1}"
         sql &= " ORDER BY SHIP_NAME;"
         cnn = openDatabase(glbCNN_CMNDB)
