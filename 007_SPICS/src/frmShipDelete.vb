@@ -58,7 +58,7 @@ Public Class frmShipDelete
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
-        Dim cnCN As New OleDbConnection(glbCNN_CMNDB)
+        Dim cnCN As Object = Nothing
         Dim cmCM As Object = Nothing
         Dim trTRN As Object = Nothing
         Dim rdRD As Object = Nothing
@@ -81,8 +81,8 @@ Public Class frmShipDelete
 
                 Dim strSQL As String = ""
                 ' The ship is checked first, so an unknown code never starts a transaction. OleDb
-                ' binds "?" by position, so the parameter name is ignored.
-                strSQL = "SELECT * FROM M_SHIP WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE=?;"
+                ' binds @SHIP_CODE by position, MySQL by its name.
+                strSQL = "SELECT * FROM M_SHIP WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE=@SHIP_CODE;"
                 Call setCommandObj(cmCM, Nothing, strSQL)
                 ' The command object is reused for each statement, so old parameters must be
                 ' cleared before the next one is added.
@@ -115,7 +115,7 @@ Public Class frmShipDelete
                 Try
                     ' M_SHIPの削除
                     strSQL = "DELETE FROM M_SHIP WHERE COMPANY_ID=" & glbCompanyID &
-                            " AND SHIP_CODE=?;"
+                            " AND SHIP_CODE=@SHIP_CODE;"
                     Call setCommandObj(cmCM, Nothing, strSQL)
                     cmCM.Parameters.Clear()
                     cmCM.Parameters.AddWithValue("@SHIP_CODE", txtCode.Text)
@@ -124,7 +124,7 @@ Public Class frmShipDelete
 
                     'M_SHIP2の削除
                     strSQL = "DELETE FROM M_SHIP2 WHERE COMPANY_ID=" & glbCompanyID &
-                            " AND SHIP_CODE=?;"
+                            " AND SHIP_CODE=@SHIP_CODE;"
                     Call setCommandObj(cmCM, Nothing, strSQL)
                     cmCM.Parameters.Clear()
                     cmCM.Parameters.AddWithValue("@SHIP_CODE", txtCode.Text)
