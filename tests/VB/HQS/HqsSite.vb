@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 Imports Mono.Data.Sqlite
+Imports MySql.Data.MySqlClient
 
 Namespace HQS
 
@@ -9,7 +10,7 @@ Namespace HQS
     ''' the Jet stand-in (stubs/SampleCompany/load-sqlite.sh: ADMAXC_DB.mdb and one SPICSC_DB_&lt;code&gt;.mdb
     ''' a ship), SPICSC.ini in a folder of its own (its [DB] SENDRECV the exchange store Store), SYSMODE 1
     ''' (head office). The SPICS modules are Friend, so their globals, functions and the form's controls are
-    ''' reached by name.
+    ''' reached by name. OnMariaDb moves it to MariaDB as the office runs there.
     ''' </summary>
     Friend NotInheritable Class HqsSite
 
@@ -24,6 +25,11 @@ Namespace HQS
             "gclsMessageBox", "glbAppInfo", "glbAppOpt", "glbORDERListId", "glbDELIVListId", "glbSkipEvnt", "glbTempEquipCode",
             "glbTempPartsCode", "glbAutoImpFlg", "glbAutoExpFlg", "glbFilter", "m_MailDB"}
         Private ReadOnly _kept As New Dictionary(Of String, Object)
+
+        ' On MariaDB (OnMariaDb): a test company of its own, removed again by Restore.
+        Public Const MariaCompany As Integer = 94
+        Private Const MariaServer As String = "Data Source=127.0.0.1;User Id=spics;Password=spicsdb"
+        Private _maria As Boolean
 
         Public Sub New()
             For Each name As String In Kept
@@ -66,7 +72,38 @@ Namespace HQS
             [Call]("mdlCommon", "getControlOption")
         End Sub
 
+        ''' <summary>
+        ''' The office on MariaDB ([DB] TYPE=1, admax_db/spics_db, as run.sh hqs): company 94 with the sample
+        ''' company's two ships (SMP1 SAMPLE MARU, the current one, and SMP2 TRIAL STAR) and its option row
+        ''' (OPTION_FLAG8 0), made anew; the window's ship list is filled again.
+        ''' </summary>
+        Public Sub OnMariaDb()
+            _maria = True
+            RemoveMariaCompany()
+            Sql("ADMAXC_DB.mdb", "INSERT INTO M_COMPANY (COMPANY_ID, COMPANY_CODE, COMPANY_NAME) VALUES (94, 'T94', 'Test Company 94');" &
+                "INSERT INTO M_SHIP (COMPANY_ID, SHIP_CODE, SHIP_NAME, SHIP_DELIV, SYSTEM_FLAG2) VALUES (94, 'SMP1', 'SAMPLE MARU', '2015-04-01', TRUE), (94, 'SMP2', 'TRIAL STAR', '2018-10-01', TRUE);" &
+                "INSERT INTO M_OPTION (COMPANY_ID, SYSTEM_NO, OPTION_FLAG8) VALUES (94, 2, 0);")
+            SetGlobal("glbCompanyID", MariaCompany)
+            SetGlobal("glbCNN_CMNDB", "Database=admax_db;" & MariaServer)
+            SetGlobal("glbCNN_SHPDB", "Database=spics_db;" & MariaServer)
+            SetAppInfo("DB_TYPE", 1)
+            SetAppInfo("SHIP_ID", Sql("ADMAXC_DB.mdb", "SELECT SHIP_ID FROM M_SHIP WHERE COMPANY_ID=94 AND SHIP_CODE='SMP1';"))
+            [Call]("mdlShipList", "setShipList")
+        End Sub
+
+        ''' <summary>The company of the window: the sample company's, or MariaCompany on MariaDB.</summary>
+        Public ReadOnly Property Company As Integer
+            Get
+                Return If(_maria, MariaCompany, 1)
+            End Get
+        End Property
+
+        Private Sub RemoveMariaCompany()
+            Sql("ADMAXC_DB.mdb", String.Join("", {"M_COMPANY", "M_SHIP", "M_SHIP2", "M_OPTION"}.Select(Function(t) "DELETE FROM " & t & " WHERE COMPANY_ID=94;")))
+        End Sub
+
         Public Sub Restore()
+            If _maria Then RemoveMariaCompany()
             For Each kv As KeyValuePair(Of String, Object) In _kept
                 FindField(kv.Key).SetValue(Nothing, kv.Value)
             Next
@@ -127,8 +164,16 @@ Namespace HQS
             Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frm, args)
         End Function
 
-        ''' <summary>Runs SQL on a database of the site (ADMAXC_DB or SPICSC_DB_SMP1); returns the first value.</summary>
+        ''' <summary>Runs SQL on a database of the site (ADMAXC_DB or SPICSC_DB_SMP1; on MariaDB admax_db or spics_db); returns the first value.</summary>
         Public Function Sql(ByVal dbFile As String, ByVal text As String) As Object
+            If _maria Then
+                Using cn As New MySqlConnection("Database=" & If(dbFile.StartsWith("ADMAXC"), "admax_db", "spics_db") & ";" & MariaServer)
+                    cn.Open()
+                    Using cmd As New MySqlCommand(text, cn)
+                        Return cmd.ExecuteScalar()
+                    End Using
+                End Using
+            End If
             Using cn As New SqliteConnection("Data Source=" & Db & dbFile)
                 cn.Open()
                 Using cmd As New SqliteCommand(text, cn)

@@ -4,7 +4,7 @@ Imports Xunit
 Namespace HQS
 
     ''' <summary>
-    ''' The office jobs of the head office window that open a dialog (ship add/modify/delete, password,
+    ''' The office jobs of the head office window that open a dialog (ship add/modify/delete, also on MariaDB, password,
     ''' options, fee header, CSV output, order Excel export/import, backup/restore from both main windows),
     ''' each through the window's
     ''' own handler: while it runs, a timer fills the dialog and presses its own button, and answers the
@@ -90,51 +90,74 @@ Namespace HQS
             Return _site.Sql(db, sql)
         End Function
 
-        ' 船舶の追加：M_SHIP の行と船のデータベース（テンプレートの写し）
-        <Fact>
-        Public Sub ShipAppendSavesTheShipAndCopiesItsDatabase()
+        ' 船舶の追加（MariaDB と Jet）：名前が空なら保存しない。保存した船は一覧にコード・船名・就航日で出る（Jet は船のデータベースも作る）
+        <Theory>
+        <InlineData(1)>
+        <InlineData(0)>
+        Public Sub ShipAppendSavesTheShipAndListsIt(ByVal dbType As Integer)
+            If dbType = 1 Then _site.OnMariaDb()
             Dim seen As List(Of String) = Driving("btnShipAppend_Click", "frmShipEdit",
                 Sub(d)
-                    Find(d, "txtCode").Text = "SM3"
-                    Find(d, "txtName").Text = "THIRD MARU"
+                    Find(d, "txtCode").Text = "NWS"
+                    CType(Find(d, "btnSave"), Button).PerformClick()
+                    Assert.True(d.Visible)  ' no name: refused
+                    Find(d, "txtName").Text = "NEW STAR"
+                    CType(Find(d, "dtpDeliv"), DateTimePicker).Value = New Date(2024, 5, 1)
                     CType(Find(d, "btnSave"), Button).PerformClick()
                 End Sub)
 
             Assert.Equal({"frmShipEdit"}, seen)
-            Assert.Equal("THIRD MARU", Scalar("ADMAXC_DB.mdb", "SELECT SHIP_NAME FROM M_SHIP WHERE COMPANY_ID=1 AND SHIP_CODE='SM3';"))
-            Assert.True(File.Exists(_site.Db & "SPICSC_DB_SM3.mdb"))
+            Dim ships As FarPoint.Win.Spread.SheetView = ShipList()
+            Dim row As Integer = Enumerable.Range(0, ships.RowCount).Single(Function(r) CStr(ships.GetValue(r, 2)) = "NWS")
+            Assert.Equal({"NEW STAR", "2024/05/01"}, {CStr(ships.GetValue(row, 1)), CStr(ships.GetValue(row, 3))})
+            Assert.Equal(dbType = 0, File.Exists(_site.Db & "SPICSC_DB_NWS.mdb"))
         End Sub
 
-        ' 船舶の修正：選択中の船の船名
-        <Fact>
-        Public Sub ShipModifySavesTheNameOfTheSelectedShip()
-            Dim ships As FarPoint.Win.Spread.SheetView = CType(HqsSite.Ctl(_frm, "sprSHIP"), FarPoint.Win.Spread.FpSpread).Sheets(0)
+        ' 船舶の修正（MariaDB と Jet）：選択中の船を就航日とともに開き、船名を保存する
+        <Theory>
+        <InlineData(1)>
+        <InlineData(0)>
+        Public Sub ShipModifySavesTheNameOfTheSelectedShip(ByVal dbType As Integer)
+            If dbType = 1 Then _site.OnMariaDb()
+            Dim ships As FarPoint.Win.Spread.SheetView = ShipList()
             ships.ActiveRowIndex = If(CStr(ships.GetValue(0, 2)) = "SMP1", 0, 1)
 
             Dim seen As List(Of String) = Driving("btnShipModify_Click", "frmShipEdit",
                 Sub(d)
-                    Assert.Equal("SMP1", Find(d, "txtCode").Text)
+                    Assert.Equal({"SMP1", "2015/04/01"}, {Find(d, "txtCode").Text, CType(Find(d, "dtpDeliv"), DateTimePicker).Value.ToString("yyyy/MM/dd")})
                     Find(d, "txtName").Text = "SAMPLE MARU II"
                     CType(Find(d, "btnSave"), Button).PerformClick()
                 End Sub)
 
             Assert.Equal({"frmShipEdit"}, seen)
-            Assert.Equal("SAMPLE MARU II", Scalar("ADMAXC_DB.mdb", "SELECT SHIP_NAME FROM M_SHIP WHERE SHIP_ID=1;"))
+            Assert.Equal("SAMPLE MARU II", Scalar("ADMAXC_DB.mdb", "SELECT SHIP_NAME FROM M_SHIP WHERE COMPANY_ID=" & _site.Company & " AND SHIP_CODE='SMP1';"))
         End Sub
 
-        ' 船舶の削除：コードを入れて確認（はい）で M_SHIP から消える
-        <Fact>
-        Public Sub ShipDeleteRemovesTheShipAfterTheConfirmation()
+        ' 船舶の削除（MariaDB と Jet）：コードを入れて確認（はい）で M_SHIP・M_SHIP2 と一覧から消える
+        <Theory>
+        <InlineData(1)>
+        <InlineData(0)>
+        Public Sub ShipDeleteRemovesTheShipAfterTheConfirmation(ByVal dbType As Integer)
+            If dbType = 1 Then _site.OnMariaDb()
+            Scalar("ADMAXC_DB.mdb", "INSERT INTO M_SHIP2 (COMPANY_ID, SHIP_CODE, SHIP_CODE2, SHIP_NO) VALUES (" & _site.Company & ", 'SMP2', 'TS-2', '2');")
             Dim seen As List(Of String) = Driving("btnShipDelete_Click", "frmShipDelete",
                 Sub(d)
                     Find(d, "txtCode").Text = "SMP2"
                     CType(Find(d, "btnDelete"), Button).PerformClick()
                 End Sub)
 
-            Assert.Equal(2, seen.Count)  ' the dialog and its confirmation
-            Assert.Equal(0L, CLng(Scalar("ADMAXC_DB.mdb", "SELECT Count(*) FROM M_SHIP WHERE SHIP_CODE='SMP2';")))
-            Assert.Equal(1L, CLng(Scalar("ADMAXC_DB.mdb", "SELECT Count(*) FROM M_SHIP WHERE SHIP_CODE='SMP1';")))
+            Assert.Equal(2, seen.Count)
+            Assert.Contains("Are you sure to delete", seen(1))  ' the confirmation
+            For Each table As String In {"M_SHIP", "M_SHIP2"}
+                Assert.Equal(0L, CLng(Scalar("ADMAXC_DB.mdb", "SELECT Count(*) FROM " & table & " WHERE COMPANY_ID=" & _site.Company & " AND SHIP_CODE='SMP2';")))
+            Next
+            Dim ships As FarPoint.Win.Spread.SheetView = ShipList()
+            Assert.Equal({"SMP1"}, Enumerable.Range(0, ships.RowCount).Select(Function(r) CStr(ships.GetValue(r, 2))))
         End Sub
+
+        Private Function ShipList() As FarPoint.Win.Spread.SheetView
+            Return CType(HqsSite.Ctl(_frm, "sprSHIP"), FarPoint.Win.Spread.FpSpread).Sheets(0)
+        End Function
 
         ' パスワード変更：修正・保存で M_PERSON に書く
         <Fact>
