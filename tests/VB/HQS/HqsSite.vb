@@ -78,6 +78,7 @@ Namespace HQS
         ''' (OPTION_FLAG8 0), made anew; the window's ship list is filled again.
         ''' </summary>
         Public Sub OnMariaDb()
+            DatabaseTests.MariaDbStart.Patch()  ' M_SHIP2 ...
             _maria = True
             RemoveMariaCompany()
             Sql("ADMAXC_DB.mdb", "INSERT INTO M_COMPANY (COMPANY_ID, COMPANY_CODE, COMPANY_NAME) VALUES (94, 'T94', 'Test Company 94');" &
