@@ -440,7 +440,7 @@ Partial Public Class frmMain_HQS
 
     Private Sub btnBackupRestore_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBackupRestore.Click
         Dim objBackup As New BackupLib.clsBackupLib()
-        objBackup.pSysType = "1"
+        objBackup.pSysType = "2"
         objBackup.pLANG = glbAppInfo.LANG
         objBackup.pAppPath = Application.StartupPath
         objBackup.pApptitle = glbAppInfo.TITLE
