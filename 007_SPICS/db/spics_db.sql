@@ -1,7 +1,7 @@
 -- spics_db: the ship database of SPICS (MariaDB spics_db, all ships in one, keyed by COMPANY_ID,
 -- SHIP_ID, DEPT_CODE; on Jet one file SPICSC_DB_<SHIP_CODE>.mdb per ship).
 -- Tables and columns as the code reads and writes them. Tables the code creates itself at start
--- (DBVER_SPICS, CODE_CONV, IHM_Master: mdlPatch Alter_Table from frmGuide) are not here.
+-- (DBVER_SPICS: mdlPatch Alter_Table from frmGuide) are not here, but for IHM_Master and CODE_CONV.
 -- Each list/history pair: <X>_L_ID / <X>_H_ID is the row key the database numbers, the code then
 -- copies it into <X>_List_ID / <X>_History_ID (the number the screens and exchange files use).
 -- DEPT_CODE: 'D' deck, 'E' engine. Quantities are DOUBLE, flags BIT.
@@ -55,6 +55,22 @@ CREATE TABLE IF NOT EXISTS IHM_Master (
   APPEND_USER VARCHAR(50) NULL DEFAULT '',
   UPDATE_DATE DATETIME NULL DEFAULT '1900/01/01 00:00:00',
   UPDATE_USER VARCHAR(50) NULL DEFAULT ''
+) CHARSET=cp932;
+
+-- Equipment and part codes as the customer numbers them; the start patch (mdlPatch Alter_Table) creates
+-- it too, as here, but only in the ship file it opens: BackupLib's restore updates it in every ship's file.
+CREATE TABLE IF NOT EXISTS CODE_CONV (
+  COMPANY_ID INT NOT NULL,
+  SHIP_ID INT NOT NULL,
+  DEPT_CODE VARCHAR(1) NOT NULL,
+  CONV_ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  Equip_Code VARCHAR(8) NOT NULL,
+  Parts_Code INT,
+  CUSTOM_Equip_Code VARCHAR(8) NOT NULL,
+  CUSTOM_Parts_Code INT,
+  APPLICATION_FLAG VARCHAR(1) DEFAULT '',
+  Parts_Code_Txt VARCHAR(50) DEFAULT '',
+  CUSTOM_Parts_Code_Txt VARCHAR(50) DEFAULT ''
 ) CHARSET=cp932;
 
 -- Spare parts of each ship and department; ONHND1..ONHND12 hold the stock of the annual reports (Annual_List_No).
