@@ -4,9 +4,10 @@ Imports Xunit
 Namespace BackupLibTests
 
     ''' <summary>
-    ''' Backup and restore of SPICS through BackupLib: the globals come from clsBackupLib (as SPICS
-    ''' sets them), the backup runs through dlgBackupRestore's own button handler, the restore through
-    ''' the functions below the dialog (the dialog itself restarts the program when it is done).
+    ''' Backup and restore of SPICS through BackupLib: the globals come from clsBackupLib (in the office
+    ''' as frmMain_HQS's own handler sets it, on the ship as frmMain_DALTETEC's), the backup runs through
+    ''' dlgBackupRestore's own button handler, the restore through the functions below the dialog (the
+    ''' dialog itself restarts the program when it is done).
     ''' Needs sqlite3 (sample databases), Xvfb (the dialog is a form) and, for MySQL mode, MariaDB set
     ''' up by 007_SPICS/db/setup-mariadb.sh.
     ''' </summary>
@@ -52,9 +53,9 @@ Namespace BackupLibTests
                 site.MariaDb("UPDATE spics_db.PARTS_Master SET Parts_Name='CHANGED' WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;")
 
                 Dim temp As String = site.IniPath & "\Temp"
-                Assert.True(site.Quietly(Function() BackupLib.GetZip(zip, temp)))
-                Assert.True(site.Quietly(Function() BackupLib.restore_ADMAXC_DB_SPICS(temp & "\")))
-                Assert.True(site.Quietly(Function() BackupLib.restoreMySQL_SPICSC_DB_SPICS(temp & "\")))
+                Dim restored As Boolean
+                site.Open(Sub() restored = BackupLib.GetZip(zip, temp) AndAlso BackupLib.restore_ADMAXC_DB_SPICS(temp & "\") AndAlso BackupLib.restoreMySQL_SPICSC_DB_SPICS(temp & "\"))
+                Assert.True(restored)
                 Assert.Equal({"Database backup has completed."}, site.Messages)
 
                 Assert.Equal("Fuel Injection Valve", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;"))
@@ -68,11 +69,24 @@ Namespace BackupLibTests
                 site.MariaDb("UPDATE spics_db.PARTS_Master SET Parts_Name='CHANGED' WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;")
 
                 ' The same zip restored by another company's SPICS is dropped without a change.
-                site.Caller.pCompanyCODE = "OTHER"
+                Global.SPICS.glbCompanyCODE = "OTHER"
                 site.Restore(zip)
 
                 Assert.Equal("CHANGED", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;"))
                 Assert.Empty(Directory.GetFiles(site.IniPath & "\Temp"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub RestoreRefusesAFileThatIsNotABackup()
+            Using site As New BackupSite(1)
+                File.WriteAllText(site.Root & "/Backup/parts.zip", "Fuel Injection Valve")
+                site.MariaDb("UPDATE spics_db.PARTS_Master SET Parts_Name='CHANGED' WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;")
+
+                site.Restore(site.Root & "/Backup/parts.zip")
+
+                Assert.EndsWith("Failed in the decompression in the data compressed file.", site.Messages.Single())
+                Assert.Equal("CHANGED", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;"))
             End Using
         End Sub
 

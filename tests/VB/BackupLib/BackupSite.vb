@@ -7,18 +7,23 @@ Namespace BackupLibTests
     ''' One SPICS installation in a temp folder for the BackupLib tests: App\Template (the templates of
     ''' 007_SPICS/db/make-templates.sh), Ini\SPICSC.ini ([SYSTEM] MODE and [DB] TYPE of the mode),
     ''' Db\ (Jet mode: the sample company of stubs/SampleCompany/load-sqlite.sh), Backup\.
-    ''' MySQL mode uses its own company (BKT, COMPANY_ID 90) in MariaDB's admax_db/spics_db, made anew.
+    ''' MySQL mode is the office: its own company (BKT, COMPANY_ID 90) in MariaDB's admax_db/spics_db,
+    ''' made anew, in SPICS's globals as the office log-in sets them; the dialog opens through the office
+    ''' window's own handler (frmMain_HQS.btnBackupRestore_Click), which sets BackupLib up.
     ''' </summary>
     Friend Class BackupSite
         Implements IDisposable
 
         Public Const TestCompanyID As Integer = 90
         Public ReadOnly Root As String
+        ''' <summary>Jet mode: BackupLib's caller as the ship window sets it.</summary>
         Public ReadOnly Caller As BackupLib.clsBackupLib
-        ''' <summary>The texts of the message boxes shown (and answered) in Backup, Restore and Quietly.</summary>
+        ''' <summary>The texts of the message boxes shown (and answered) in Backup, Restore, Open and Quietly.</summary>
         Public ReadOnly Messages As New List(Of String)
 
         Private ReadOnly mySql As Boolean
+        ' SPICS's globals that the office case sets (and the window's New), put back by Dispose
+        Private ReadOnly kept() As Object = {Global.SPICS.glbAppInfo, Global.SPICS.glbINIPATH, Global.SPICS.glbCompanyID, Global.SPICS.glbCompanyCODE, Global.SPICS.glbSkipEvnt}
 
         Public Sub New(ByVal dbType As Integer)
             mySql = (dbType = 1)
@@ -27,32 +32,31 @@ Namespace BackupLibTests
             Directory.CreateDirectory(Root & "/Backup")
             Directory.CreateDirectory(Root & "/Db")
             Run("sh", Quote(RepoRoot() & "/007_SPICS/db/make-templates.sh") & " " & Quote(Root & "/App/Template"))
-            Sqlite(Root & "/App/Template/SPICSC_DB_xxx.mdb", IhmMasterSql)
             File.WriteAllText(Root & "/Ini/SPICSC.ini", String.Join(vbLf, {
                 "[SYSTEM]", "MODE=" & dbType, "[DB]", "TYPE=" & dbType, "PATH=" & DbPath,
                 "DATASOURCE=127.0.0.1", "USERID=spics", "PWD=daZTdUS", ""}))
 
-            Caller = New BackupLib.clsBackupLib With {
-                .pSysType = 2, .pLANG = 0, .pApptitle = "SPICS", .pAppPath = Root & "/App",
-                .pINIPath = IniPath, .pDBPath = Root & "/Db\"}
             If dbType = 0 Then
                 Run("sh", Quote(RepoRoot() & "/stubs/SampleCompany/load-sqlite.sh") & " " & Quote(Root & "/Db"))
-                ' The tables SPICS adds at its start (BackupLib's own patches)
+                ' The tables SPICS adds at its start (BackupLib's own patches), in the ship it opens (SMP1)
                 BackupLib.AlterTableADMAXCDB(DbPath & "ADMAXC_DB.mdb")
-                For Each ship As String In {"SMP1", "SMP2"}
-                    BackupLib.AlterTableSPICSCDB(DbPath & "SPICSC_DB_" & ship & ".mdb")
-                    Sqlite(DbPath & "SPICSC_DB_" & ship & ".mdb", IhmMasterSql)
-                Next
-                Caller.pCompanyID = 1 : Caller.pCompanyCODE = "SMPL" : Caller.pShipCode = "SMP1"
+                BackupLib.AlterTableSPICSCDB(DbPath & "SPICSC_DB_SMP1.mdb")
+                Caller = New BackupLib.clsBackupLib With {
+                    .pSysType = 2, .pLANG = 0, .pApptitle = "SPICS", .pAppPath = Root & "/App",
+                    .pINIPath = IniPath, .pDBPath = Root & "/Db\", .pCompanyID = 1, .pCompanyCODE = "SMPL", .pShipCode = "SMP1"}
             Else
                 DatabaseTests.MariaDbStart.Patch()
                 MariaDb(TestCompanySql())
-                Caller.pCompanyID = TestCompanyID : Caller.pCompanyCODE = "BKT" : Caller.pShipCode = ""
+                Global.SPICS.glbAppInfo.LANG = 0 : Global.SPICS.glbAppInfo.TITLE = "SPICS" : Global.SPICS.glbAppInfo.SHIP_CODE = ""
+                Global.SPICS.glbAppInfo.DB_PATH = Root & "/Db\" : Global.SPICS.glbINIPATH = IniPath
+                Global.SPICS.glbCompanyID = TestCompanyID : Global.SPICS.glbCompanyCODE = "BKT"
             End If
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             If mySql Then MariaDb("DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & TestCompanyID & "; DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & TestCompanyID & ";")
+            Global.SPICS.glbAppInfo = CType(kept(0), Global.SPICS.S_APP) : Global.SPICS.glbINIPATH = CStr(kept(1))
+            Global.SPICS.glbCompanyID = CInt(kept(2)) : Global.SPICS.glbCompanyCODE = CStr(kept(3)) : Global.SPICS.glbSkipEvnt = CBool(kept(4))
             If Environment.GetEnvironmentVariable("SPICS_KEEP") Is Nothing Then Directory.Delete(Root, True)
         End Sub
 
@@ -71,9 +75,10 @@ Namespace BackupLibTests
         ''' <summary>Backs up through the dialog's Start button into folder; returns the zip, or Nothing.</summary>
         Public Function Backup(Optional ByVal folder As String = Nothing) As String
             If folder Is Nothing Then folder = Root & "/Backup"
-            Dim dlg As BackupLib.dlgBackupRestore = NewDialog()
-            dlg.txtBackupPath.Text = folder
-            Click(dlg, "btnStartB_Click")
+            Open(Sub(dlg)
+                     dlg.txtBackupPath.Text = folder
+                     Click(dlg, "btnStartB_Click")
+                 End Sub)
             If Not Directory.Exists(folder) Then Return Nothing
             Dim zips() As String = Directory.GetFiles(folder, "*.zip")
             Return If(zips.Length = 1, zips(0), Nothing)
@@ -81,21 +86,54 @@ Namespace BackupLibTests
 
         ''' <summary>Restores zip through the dialog's Start button (only for paths that end before the restart).</summary>
         Public Sub Restore(ByVal zip As String)
-            Dim dlg As BackupLib.dlgBackupRestore = NewDialog()
-            dlg.txtRestorePath.Text = Path.GetDirectoryName(zip)
-            dlg.txtRestoreFile.Text = Path.GetFileName(zip)
-            Click(dlg, "btnStartR_Click")
+            Open(Sub(dlg)
+                     dlg.txtRestorePath.Text = Path.GetDirectoryName(zip)
+                     dlg.txtRestoreFile.Text = Path.GetFileName(zip)
+                     Click(dlg, "btnStartR_Click")
+                 End Sub)
         End Sub
 
-        Private Function NewDialog() As BackupLib.dlgBackupRestore
-            Caller.setGlobals()
-            BackupLib.glbDlg = New BackupLib.dlgBackupRestore
-            Return BackupLib.glbDlg
-        End Function
+        ''' <summary>
+        ''' Opens the dialog as SPICS does and runs job on it, its message boxes read into Messages and answered:
+        ''' the office through frmMain_HQS's own handler (job runs in the shown dialog, then it is closed), the
+        ''' ship through Caller (the dialog stays glbDlg for the restore functions).
+        ''' </summary>
+        Public Sub Open(ByVal job As Action(Of BackupLib.dlgBackupRestore))
+            If Not mySql Then
+                Caller.setGlobals()
+                BackupLib.glbDlg = New BackupLib.dlgBackupRestore
+                Quietly(Function()
+                            job(BackupLib.glbDlg)
+                            Return True
+                        End Function)
+                Return
+            End If
+            Dim timer As New Timer With {.Interval = 200}
+            AddHandler timer.Tick, Sub()
+                                       Dim dlg As BackupLib.dlgBackupRestore = BackupLib.glbDlg
+                                       If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                       timer.Stop()
+                                       dlg.BeginInvoke(New MethodInvoker(Sub()
+                                                                             Try
+                                                                                 job(dlg)
+                                                                             Finally
+                                                                                 If dlg.Visible Then dlg.Close()
+                                                                             End Try
+                                                                         End Sub))
+                                   End Sub
+            Using frm As New Global.SPICS.frmMain_HQS()
+                timer.Start()
+                Try
+                    Quietly(Function() HQS.HqsSite.Invoke(frm, "btnBackupRestore_Click", frm, EventArgs.Empty))
+                Finally
+                    timer.Dispose()
+                End Try
+            End Using
+        End Sub
 
         ' Runs a button handler of the dialog.
         Private Sub Click(ByVal dlg As Form, ByVal handler As String)
-            Quietly(Function() dlg.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty}))
+            dlg.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dlg, {dlg, EventArgs.Empty})
         End Sub
 
         ''' <summary>Runs f; the message boxes it shows are read into Messages and answered.</summary>
@@ -116,10 +154,6 @@ Namespace BackupLibTests
         Public Function MariaDb(ByVal sql As String) As String
             Return Run("mariadb", "-N -h 127.0.0.1 -u spics -pspicsdb -e " & Quote(sql))
         End Function
-
-        ' IHM_Master, which SPICS's start patch makes (007 mdlPatch) and BackupLib copies with the ship's tables.
-        Private Const IhmMasterSql As String = "CREATE TABLE IF NOT EXISTS IHM_Master (COMPANY_ID INT NOT NULL DEFAULT 1, Ship_ID INT NOT NULL DEFAULT 1, " &
-            "DEPT_CODE VARCHAR(1) DEFAULT 'D', IHM_PARTS_Idx INTEGER PRIMARY KEY AUTOINCREMENT, IHM_PARTS_Master_ID VARCHAR(128) NOT NULL DEFAULT '', PARTS_NAME VARCHAR(255) DEFAULT '');"
 
         ' The test company BKT: one ship BKT1 with one part, anew in MariaDB.
         Private Shared Function TestCompanySql() As String

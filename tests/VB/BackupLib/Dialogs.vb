@@ -11,8 +11,9 @@ Friend Module Dialogs
         Dim answered As New HashSet(Of Form)
         AddHandler closer.Tick, Sub()
                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        ' Only this thread's boxes: other tests may show theirs meanwhile.
-                                        If frm.Modal AndAlso Not frm.InvokeRequired AndAlso answered.Add(frm) Then
+                                        ' Only this thread's boxes: other tests may show theirs meanwhile; the backup
+                                        ' dialog itself is BackupSite's to fill.
+                                        If frm.Modal AndAlso Not frm.InvokeRequired AndAlso Not TypeOf frm Is BackupLib.dlgBackupRestore AndAlso answered.Add(frm) Then
                                             messages.Add(TextOf(frm))
                                             Dim buttons As List(Of Button) = ButtonsOf(frm)
                                             Dim yes As Button = buttons.FirstOrDefault(Function(b) b.Text = "Yes" OrElse b.Text = "OK")
