@@ -4,7 +4,8 @@ Namespace DatabaseTests
     ''' MariaDB (admax_db, spics_db) as the office program's start leaves it: the patches that frmSplash
     ''' (Alter_Table_CMNDB, CreateIHMMaster, Alter_Table_M_CATEGORY) and frmGuide (Alter_Table) run after
     ''' the log-in of the sample company in the head office configuration. The schema files leave out what
-    ''' these patches make (DBVER_SPICS, CODE_CONV ...); run once before a test that reads it.
+    ''' these patches make (DBVER_SPICS, and CODE_CONV in a database set up before spics_db.sql had it ...);
+    ''' run once before a test that reads it.
     ''' </summary>
     Friend Module MariaDbStart
 
