@@ -75,6 +75,9 @@ Public Class clsBackupLib
         Finally
             glbDlg = Nothing
         End Try
+        '復旧の終わりに Application.Restart は新しいプロセスを起こし、呼出元の画面も閉じる。Mono ではその終了が
+        'ダイアログのループにしか届かずこのプロセスが残る（新しいプロセスは多重起動として止まる）ため、ここで終える
+        If TypeOf owner Is Form AndAlso CType(owner, Form).IsDisposed Then Environment.Exit(0)
     End Sub
 
 End Class
