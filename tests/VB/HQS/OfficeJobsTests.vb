@@ -233,19 +233,23 @@ Namespace HQS
         <Fact>
         Public Sub OrderExcelExportWritesTheFlaggedSuppliersWorkbook()
             FlaggedQuotationForSupplier2()
-            Dim xls As String = Path.Combine(_site.Root, "order.xls")
-
-            Dim seen As List(Of String) = Driving("btnExportXls_Click", "DialogForm",
-                Sub(d)
-                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SMP1_H9-REQ_")).Text = xls
-                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
-                End Sub)
+            Dim seen As List(Of String) = ExportOrderToFile()
 
             Assert.Equal("DialogForm", seen(0))
             Assert.Equal("Form: Data export has been completed.", seen(1))
             ' the supplier's layout (RequisLib) writes one workbook a page: order-1.xls
             Assert.True(New FileInfo(Path.Combine(_site.Root, "order-1.xls")).Length > 0)
         End Sub
+
+        ' Excel File → Export（手動）：保存ダイアログで order.xls を選んで保存する
+        Private Function ExportOrderToFile() As List(Of String)
+            Dim xls As String = Path.Combine(_site.Root, "order.xls")
+            Return Driving("btnExportXls_Click", "DialogForm",
+                Sub(d)
+                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SMP1_H9-REQ_")).Text = xls
+                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                End Sub)
+        End Function
 
         ' 発注の Excel 取込（OPTION_FLAG5=1）：仕入先から戻った Excel（ここでは書き出したもの）を読む
         <Fact>
@@ -385,12 +389,7 @@ Namespace HQS
 
             Assert.Equal(2L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_Supplier_No FROM ORDER_History WHERE ORDER_History_ID=9011;")))
             Assert.Equal(22.0, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price FROM ORDER_History WHERE ORDER_History_ID=9011;")), 6)
-            Dim xls As String = Path.Combine(_site.Root, "order.xls")
-            Dim seen As List(Of String) = Driving("btnExportXls_Click", "DialogForm",
-                Sub(d)
-                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SMP1_H9-REQ_")).Text = xls
-                    ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
-                End Sub)
+            Dim seen As List(Of String) = ExportOrderToFile()
             Assert.Equal("Form: Data export has been completed.", seen(1))
             Assert.Equal(40L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_STATUS FROM ORDER_List WHERE ORDER_List_ID=901;")))
         End Sub
