@@ -19,3 +19,6 @@ for pair in "admax_db.sql:ADMAXC_DB.mdb" "spics_db.sql:SPICSC_DB_xxx.mdb"; do
     rm -f "$dst"
     tosqlite "$HERE/$src" | sqlite3 -bail "$dst"
 done
+# SUPPLIER_Master.MAIL_TEMPLATE_ID is left to the patches, as the code's patches expect of the template:
+# 002's AlterTableADMAXCDB (backup) rebuilds the table and adds it where it was missing, 007's start adds it
+sqlite3 -bail "$OUT/ADMAXC_DB.mdb" "ALTER TABLE SUPPLIER_Master DROP COLUMN MAIL_TEMPLATE_ID;"

@@ -14,6 +14,8 @@ sh "$HERE/../../007_SPICS/db/make-templates.sh" "$TPL"
 mkdir -p "$DIR"
 jet() { sed -e 's/\bTRUE\b/-1/g' -e 's/\bFALSE\b/0/g' "$1"; }
 cp "$TPL/ADMAXC_DB.mdb" "$DIR/ADMAXC_DB.mdb"
+# a running database holds MAIL_TEMPLATE_ID, which the template leaves to the patches (make-templates.sh)
+sqlite3 -bail "$DIR/ADMAXC_DB.mdb" "ALTER TABLE SUPPLIER_Master ADD COLUMN MAIL_TEMPLATE_ID INT NULL DEFAULT 0;"
 cp "$TPL/SPICSC_DB_xxx.mdb" "$DIR/SPICSC_DB_xxx.mdb"
 jet "$HERE/admax.sql" | sqlite3 -bail "$DIR/ADMAXC_DB.mdb"
 rm -f "$DIR/ADMAXC_EmailInf.mdb"

@@ -51,6 +51,7 @@ Namespace BackupLibTests
                 Assert.Contains("SPICSC_DB_BKT1.mdb", BackupSite.ZipEntries(zip))
 
                 site.MariaDb("UPDATE spics_db.PARTS_Master SET Parts_Name='CHANGED' WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;")
+                site.MariaDb("UPDATE admax_db.SUPPLIER_Master SET SUPPLIER_NAME='CHANGED' WHERE COMPANY_ID=90 AND SUPPLIER_CODE='BKS1';")
 
                 Dim temp As String = site.IniPath & "\Temp"
                 Dim restored As Boolean
@@ -59,6 +60,7 @@ Namespace BackupLibTests
                 Assert.Equal({"Database backup has completed."}, site.Messages)
 
                 Assert.Equal("Fuel Injection Valve", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=90 AND Parts_Master_ID=1;"))
+                Assert.Equal("BKS1 Harbour Supply 3|BKS2 Ocean Trading 0", site.MariaDb("SELECT GROUP_CONCAT(CONCAT_WS(' ', SUPPLIER_CODE, SUPPLIER_NAME, MAIL_TEMPLATE_ID) ORDER BY SUPPLIER_CODE SEPARATOR '|') FROM admax_db.SUPPLIER_Master WHERE COMPANY_ID=90;"))
             End Using
         End Sub
 

@@ -54,7 +54,7 @@ Namespace BackupLibTests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If mySql Then MariaDb("DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & TestCompanyID & "; DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & TestCompanyID & ";")
+            If mySql Then MariaDb("DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & TestCompanyID & "; DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & TestCompanyID & "; DELETE FROM admax_db.SUPPLIER_Master WHERE COMPANY_ID=" & TestCompanyID & ";")
             Global.SPICS.glbAppInfo = CType(kept(0), Global.SPICS.S_APP) : Global.SPICS.glbINIPATH = CStr(kept(1))
             Global.SPICS.glbCompanyID = CInt(kept(2)) : Global.SPICS.glbCompanyCODE = CStr(kept(3)) : Global.SPICS.glbSkipEvnt = CBool(kept(4))
             If Environment.GetEnvironmentVariable("SPICS_KEEP") Is Nothing Then Directory.Delete(Root, True)
@@ -155,12 +155,14 @@ Namespace BackupLibTests
             Return Run("mariadb", "-N -h 127.0.0.1 -u spics -pspicsdb -e " & Quote(sql))
         End Function
 
-        ' The test company BKT: one ship BKT1 with one part, anew in MariaDB.
+        ' The test company BKT: one ship BKT1 with one part, two suppliers, anew in MariaDB.
         Private Shared Function TestCompanySql() As String
             Dim id As String = TestCompanyID.ToString()
             Return "DELETE FROM admax_db.M_COMPANY WHERE COMPANY_ID=" & id & ";" &
                    "DELETE FROM admax_db.M_SHIP WHERE COMPANY_ID=" & id & ";" &
                    "DELETE FROM spics_db.PARTS_Master WHERE COMPANY_ID=" & id & ";" &
+                   "DELETE FROM admax_db.SUPPLIER_Master WHERE COMPANY_ID=" & id & ";" &
+                   "INSERT INTO admax_db.SUPPLIER_Master (COMPANY_ID, SUPPLIER_ID, SUPPLIER_CODE, SUPPLIER_NAME, MAIL_TEMPLATE_ID) VALUES (" & id & ", 1, 'BKS1', 'Harbour Supply', 3), (" & id & ", 2, 'BKS2', 'Ocean Trading', 0);" &
                    "INSERT INTO admax_db.M_COMPANY (COMPANY_ID, COMPANY_CODE, COMPANY_NAME) VALUES (" & id & ", 'BKT', 'Backup Test Co.');" &
                    "INSERT INTO admax_db.M_SHIP (SHIP_ID, COMPANY_ID, SHIP_CODE, SHIP_NAME, SYSTEM_FLAG2) VALUES (" & id & ", " & id & ", 'BKT1', 'BACKUP MARU', TRUE);" &
                    "INSERT INTO spics_db.PARTS_Master (COMPANY_ID, SHIP_ID, DEPT_CODE, Parts_Master_ID, Equip_Code, Parts_Name) VALUES (" & id & ", " & id & ", 'E', 1, 'ME000001', 'Fuel Injection Valve');"

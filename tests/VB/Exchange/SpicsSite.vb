@@ -32,6 +32,8 @@ Namespace ExchangeTests
             End Using
             File.Copy(Path.Combine(Root, "Template", "SPICSC_DB_xxx.mdb"), ShipDb)
             File.Copy(Path.Combine(Root, "Template", "ADMAXC_DB.mdb"), CmnDb)
+            ' the column that the office's start patch (CreateSupplierMaster) adds to the template's table
+            Sqlite(CmnDb, "ALTER TABLE SUPPLIER_Master ADD COLUMN MAIL_TEMPLATE_ID INT NULL DEFAULT 0;")
             File.WriteAllText(Path.Combine(IniDir, "SPICSC.ini"),
                 "[DB]" & vbLf & "SENDRECV=" & Store & vbLf &
                 "[FTP]" & vbLf & "FTP_IP=127.0.0.1" & vbLf & "FTP_PORT=2121" & vbLf &
