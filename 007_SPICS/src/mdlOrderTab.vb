@@ -1308,7 +1308,7 @@ Module mdlOrderTab
                 dbZero = CType(NULLToZERO(objCommand.ExecuteScalar), Long)
 
                 If Not IsNumeric(frmMain_HQS.sprORDERAssess.Sheets(0).GetValue(pRow, pCol)) Then
-                    glbMSG &= setIfLangText("Input integer or 0. (larger than or equal to 0)",
+                    glbMSG = setIfLangText("Input integer or 0. (larger than or equal to 0)",
                         "0以上の整数を入力してください。")
                     log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                     Call gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
@@ -1361,7 +1361,7 @@ Module mdlOrderTab
                     Call setCommandObj(objCommand, cn, strSQL)
                     dbZero = CType(NULLToZERO(objCommand.ExecuteScalar), Long)
                     If Not IsNumeric(frmMain_HQS.sprORDERQuotation.Sheets(0).GetValue(pRow, pCol)) Then
-                        glbMSG &= setIfLangText("Input integer or 0. (larger than or equal to 0)",
+                        glbMSG = setIfLangText("Input integer or 0. (larger than or equal to 0)",
                             "0以上の整数を入力してください。")
                         log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                         Call gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))

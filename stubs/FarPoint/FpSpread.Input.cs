@@ -86,9 +86,9 @@ namespace FarPoint.Win.Spread
                 if (MoveTo(r, s.ActiveColumnIndex)) { s.Selections.Clear(); s.Selections.Add(new CellRange(r, -1, 1, -1)); Invalidate(); }
                 return;
             }
+            if (!MoveTo(r, c)) return;
+            if (!s.CanFocusCell(r, c)) return;
             var ct = s.CellTypeAt(s.Data, r, c);
-            // a cell that cannot take focus leaves the active cell where it is; a check box there still toggles, as in the control
-            if (s.CanFocusCell(r, c) ? !MoveTo(r, c) : !(ct is CheckBoxCellType)) return;
             if (ct is CheckBoxCellType && !s.IsLocked(r, c))
             {
                 s.SetValue(r, c, !CheckBoxCellType.IsChecked(s.GetValue(r, c)));

@@ -132,8 +132,8 @@ namespace FarPoint.Win.Spread
 
         internal void SheetsChanged() { if (activeSheetIndex >= Sheets.Count) activeSheetIndex = Math.Max(0, Sheets.Count - 1); RefreshLayout(); }
         internal void SheetChanged(SheetView s) { if (!updating && s == ActiveSheet) RefreshLayout(); }
-        /// <summary>Normal and RowMode (a row highlighted) let cells be edited, as in the control; ReadOnly and SingleSelect do not.</summary>
-        internal bool OperationModeIsReadOnly(SheetView s) => s.OperationMode != OperationMode.Normal && s.OperationMode != OperationMode.RowMode;
+        /// <summary>Only Normal lets cells be edited: the callers browse in ReadOnly, RowMode and SingleSelect and switch to Normal to edit.</summary>
+        internal bool OperationModeIsReadOnly(SheetView s) => s.OperationMode != OperationMode.Normal;
 
         int FrozenColumns => ActiveSheet?.FrozenColumnCount ?? 0;
 

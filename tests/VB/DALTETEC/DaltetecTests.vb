@@ -71,10 +71,14 @@ Namespace DALTETEC
             Assert.Equal(2, sheet.RowCount)
             Assert.IsType(Of CellType.CheckBoxCellType)(sheet.Columns(0).CellType)
             Dim pid As Long = CLng(sheet.GetValue(0, Global.SPICS.mdlREQSTab.REQSClm.PARTS_Master_ID))
-            Global.SPICS.mdlREQSTab.selectREQS(0)
+            ' a click on the box (it takes no focus: the window's CellClick ticks it), a second one unticks it
+            HQS.HqsSite.ClickCell(_frm.sprREQS, 0, 0)
 
+            Assert.True(CBool(sheet.GetValue(0, 0)))
             Assert.Equal(pid, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT PARTS_Master_ID FROM ORDER_History WHERE ORDER_List_ID=" & lid)))
-            Global.SPICS.mdlREQSTab.selectREQS(0)
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM ORDER_History WHERE ORDER_List_ID=" & lid)))
+            HQS.HqsSite.ClickCell(_frm.sprREQS, 0, 0)
+            Assert.False(CBool(sheet.GetValue(0, 0)))
             Assert.Equal(0L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM ORDER_History WHERE ORDER_List_ID=" & lid)))
         End Sub
 

@@ -165,6 +165,14 @@ Namespace HQS
             Return frm.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frm, args)
         End Function
 
+        ''' <summary>A left click in the middle of a cell, through the grid's own mouse handling.</summary>
+        Public Shared Sub ClickCell(ByVal spr As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer)
+            Const flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim data As Object = GetType(FarPoint.Win.Spread.SheetView).GetField("Data", flags).GetValue(spr.Sheets(0))
+            Dim rect As Drawing.Rectangle = CType(spr.GetType().GetMethod("CellRect", flags).Invoke(spr, {data, row, col}), Drawing.Rectangle)
+            GetType(Control).GetMethod("OnMouseDown", flags).Invoke(spr, {New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)})
+        End Sub
+
         ''' <summary>Runs SQL on a database of the site (ADMAXC_DB or SPICSC_DB_SMP1; on MariaDB admax_db or spics_db); returns the first value.</summary>
         Public Function Sql(ByVal dbFile As String, ByVal text As String) As Object
             If _maria Then

@@ -349,14 +349,6 @@ Namespace HQS
             Return spr
         End Function
 
-        ''' <summary>A left click in the middle of a cell, through the grid's own mouse handling.</summary>
-        Private Shared Sub ClickCell(ByVal spr As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer)
-            Const flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-            Dim data As Object = GetType(FarPoint.Win.Spread.SheetView).GetField("Data", flags).GetValue(spr.Sheets(0))
-            Dim rect As Drawing.Rectangle = CType(spr.GetType().GetMethod("CellRect", flags).Invoke(spr, {data, row, col}), Drawing.Rectangle)
-            GetType(Control).GetMethod("OnMouseDown", flags).Invoke(spr, {New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)})
-        End Sub
-
         ' 見積の単価：小数点を打った 20.5 がそのまま入る（為替レート 1.1 で割って保存）
         <Fact>
         Public Sub QuotationPriceTypedWithADecimalPointIsKept()
@@ -373,6 +365,25 @@ Namespace HQS
             Assert.Equal(20.5 / 1.1, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price_02 FROM ORDER_History WHERE ORDER_History_ID=9011;")), 6)
         End Sub
 
+        ' 査定数：数でない値は前のメッセージを付けない警告だけで断り、元の値に戻す（見積ページの査定列と査定ページ）
+        <Fact>
+        Public Sub AssessedQuantityThatIsNotANumberIsRefusedWithItsOwnWarning()
+            Dim quot As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
+            HqsSite.SetGlobal("glbMSG", "Data import has been completed.")
+            quot.Sheets(0).SetValue(0, 5, "")
+            Dim seen As List(Of String) = Driving(Sub() HqsSite.Invoke(_frm, "sprORDERQuotation_Change", quot, New FarPoint.Win.Spread.ChangeEventArgs(Nothing, 0, 5)), "-", Nothing)
+            Assert.Equal({"Form: Input integer or 0. (larger than or equal to 0)"}, seen)
+            Assert.Equal(0L, CLng(quot.Sheets(0).GetValue(0, 5)))
+
+            HqsSite.Invoke(_frm, "btnInpuAssessQty_Click", Nothing, EventArgs.Empty)
+            Dim assess As FarPoint.Win.Spread.FpSpread = CType(HqsSite.Ctl(_frm, "sprORDERAssess"), FarPoint.Win.Spread.FpSpread)
+            HqsSite.SetGlobal("glbMSG", "Data import has been completed.")
+            assess.Sheets(0).SetValue(0, 16, "")
+            seen = Driving(Sub() HqsSite.Invoke(_frm, "sprORDERAssess_Change", assess, New FarPoint.Win.Spread.ChangeEventArgs(Nothing, 0, 16)), "-", Nothing)
+            Assert.Equal({"Form: Input integer or 0. (larger than or equal to 0)"}, seen)
+            Assert.Equal(0L, CLng(assess.Sheets(0).GetValue(0, 16)))
+        End Sub
+
         ' 注文ページ（査定済）：仕入先のチェックをクリックで付けると発注先と単価が入り、Excel 書出で発注済（40）
         <Fact>
         Public Sub OrderPageTickedByAClickIsExportedAsOrdered()
@@ -385,8 +396,9 @@ Namespace HQS
             spr.Sheets(0).ColumnHeader.Cells(0, 10).Text = "2"
             spr.Sheets(0).ColumnHeader.Cells(0, 12).Text = "1"
 
-            ClickCell(spr, 0, 12)
+            HqsSite.ClickCell(spr, 0, 12)
 
+            Assert.True(CBool(spr.Sheets(0).GetValue(0, 12)))
             Assert.Equal(2L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_Supplier_No FROM ORDER_History WHERE ORDER_History_ID=9011;")))
             Assert.Equal(22.0, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price FROM ORDER_History WHERE ORDER_History_ID=9011;")), 6)
             Dim seen As List(Of String) = ExportOrderToFile()
