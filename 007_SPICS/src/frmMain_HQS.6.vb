@@ -678,12 +678,12 @@ Partial Public Class frmMain_HQS
 
     ''' <summary>
     ''' 見積の見出し：1行目（仕入先）は仕入先選択、2行目はレート、3行目は送料。値を入れたら
-    ''' inputORDERPartsListHeader で ORDER_List に保存して合計を出し直す。注文ページの明細は仕入先チェックの切替。
+    ''' inputORDERPartsListHeader で ORDER_List に保存して合計を出し直す。明細は仕入先チェックの切替。
     ''' </summary>
     Private Sub sprORDERQuotation_CellClick(ByVal sender As Object, ByVal e As CellClickEventArgs) Handles sprORDERQuotation.CellClick, sprORDEROrder.CellClick
         Dim spr As FpSpread = CType(sender, FpSpread)
-        If spr Is sprORDEROrder AndAlso e.ColumnHeader = False AndAlso e.RowHeader = False Then
-            ' 仕入先チェック（Cbox、偶数列）はフォーカスを受けないのでここで切り替え、発注先・単価・発注日を保存。最終行は合計行
+        If e.ColumnHeader = False AndAlso e.RowHeader = False Then
+            ' 仕入先チェック（Cbox、偶数列）はフォーカスを受けないのでここで切り替えて保存（注文ページは発注先・単価・発注日）。最終行は合計行
             If e.Column < ORDER2Clm.Cbox1 OrElse e.Column > ORDER2Clm.Cbox10 OrElse (e.Column - ORDER2Clm.Cbox1) Mod 2 <> 0 Then Return
             If e.Row >= spr.Sheets(0).RowCount - 1 Then Return
             spr.Sheets(0).SetValue(e.Row, e.Column, Not CBool(NULLToZERO(spr.Sheets(0).GetValue(e.Row, e.Column))))
@@ -724,10 +724,10 @@ Partial Public Class frmMain_HQS
         End Select
     End Sub
 
-    ''' <summary>見積の査定数・単価・仕入先チェックの入力を発注履歴へ保存</summary>
+    ''' <summary>見積の単価・仕入先チェックの入力を発注履歴へ保存</summary>
     Private Sub sprORDERQuotation_Change(ByVal sender As Object, ByVal e As ChangeEventArgs) Handles sprORDERQuotation.Change
         If glbSkipEvnt = True Then Return
-        If e.Column <> ORDER2Clm.ASSESS AndAlso (e.Column < ORDER2Clm.Cbox1 OrElse e.Column > ORDER2Clm.Price10) Then Return
+        If e.Column < ORDER2Clm.Cbox1 OrElse e.Column > ORDER2Clm.Price10 Then Return
         ' 最終行は合計行
         If e.Row >= sprORDERQuotation.Sheets(0).RowCount - 1 Then Return
         ' 仕入先ごとにチェック列（Cbox、偶数）と単価列（Price、奇数）が並ぶ：チェックは 0、単価は 1

@@ -365,21 +365,17 @@ Namespace HQS
             Assert.Equal(20.5 / 1.1, CDbl(Scalar("SPICSC_DB_SMP1.mdb", "SELECT Unit_Price_02 FROM ORDER_History WHERE ORDER_History_ID=9011;")), 6)
         End Sub
 
-        ' 査定数：数でない値は前のメッセージを付けない警告だけで断り、元の値に戻す（見積ページの査定列と査定ページ）
+        ' 査定数：数でない値は前のメッセージを付けない警告だけで断り、元の値に戻す
         <Fact>
         Public Sub AssessedQuantityThatIsNotANumberIsRefusedWithItsOwnWarning()
-            Dim quot As FarPoint.Win.Spread.FpSpread = QuotationWithSupplier2()
-            HqsSite.SetGlobal("glbMSG", "Data import has been completed.")
-            quot.Sheets(0).SetValue(0, 5, "")
-            Dim seen As List(Of String) = Driving(Sub() HqsSite.Invoke(_frm, "sprORDERQuotation_Change", quot, New FarPoint.Win.Spread.ChangeEventArgs(Nothing, 0, 5)), "-", Nothing)
-            Assert.Equal({"Form: Input integer or 0. (larger than or equal to 0)"}, seen)
-            Assert.Equal(0L, CLng(quot.Sheets(0).GetValue(0, 5)))
-
+            QuotationWithSupplier2()
             HqsSite.Invoke(_frm, "btnInpuAssessQty_Click", Nothing, EventArgs.Empty)
             Dim assess As FarPoint.Win.Spread.FpSpread = CType(HqsSite.Ctl(_frm, "sprORDERAssess"), FarPoint.Win.Spread.FpSpread)
             HqsSite.SetGlobal("glbMSG", "Data import has been completed.")
             assess.Sheets(0).SetValue(0, 16, "")
-            seen = Driving(Sub() HqsSite.Invoke(_frm, "sprORDERAssess_Change", assess, New FarPoint.Win.Spread.ChangeEventArgs(Nothing, 0, 16)), "-", Nothing)
+
+            Dim seen As List(Of String) = Driving(Sub() HqsSite.Invoke(_frm, "sprORDERAssess_Change", assess, New FarPoint.Win.Spread.ChangeEventArgs(Nothing, 0, 16)), "-", Nothing)
+
             Assert.Equal({"Form: Input integer or 0. (larger than or equal to 0)"}, seen)
             Assert.Equal(0L, CLng(assess.Sheets(0).GetValue(0, 16)))
         End Sub

@@ -149,8 +149,7 @@ Namespace RequisLib
             quot.ColumnHeader.Cells(0, 10).Text = "2"
             quot.ColumnHeader.Cells(0, 12).Text = "1"
             For r As Integer = 0 To 1
-                quot.SetValue(r, 12, True)
-                Global.SPICS.Tests.HQS.HqsSite.Invoke(_frm, "sprORDERQuotation_Change", Global.SPICS.Tests.HQS.HqsSite.Ctl(_frm, "sprORDERQuotation"), New ChangeEventArgs(Nothing, r, 12))
+                Global.SPICS.Tests.HQS.HqsSite.ClickCell(CType(Global.SPICS.Tests.HQS.HqsSite.Ctl(_frm, "sprORDERQuotation"), FpSpread), r, 12)
             Next
             Answering(_messages, Path.Combine(_site.Root, "quot.xls"), Nothing,
                       Sub() Global.SPICS.Tests.HQS.HqsSite.Invoke(_frm, "btnExportXls_Click", Nothing, EventArgs.Empty))
