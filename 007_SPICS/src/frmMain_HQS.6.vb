@@ -724,14 +724,13 @@ Partial Public Class frmMain_HQS
         End Select
     End Sub
 
-    ''' <summary>見積の単価・仕入先チェックの入力を発注履歴へ保存</summary>
+    ''' <summary>見積の単価の入力を発注履歴へ保存（仕入先チェックは CellClick が保存する）</summary>
     Private Sub sprORDERQuotation_Change(ByVal sender As Object, ByVal e As ChangeEventArgs) Handles sprORDERQuotation.Change
         If glbSkipEvnt = True Then Return
-        If e.Column < ORDER2Clm.Cbox1 OrElse e.Column > ORDER2Clm.Price10 Then Return
+        If e.Column < ORDER2Clm.Price1 OrElse e.Column > ORDER2Clm.Price10 OrElse (e.Column - ORDER2Clm.Price1) Mod 2 <> 0 Then Return
         ' 最終行は合計行
         If e.Row >= sprORDERQuotation.Sheets(0).RowCount - 1 Then Return
-        ' 仕入先ごとにチェック列（Cbox、偶数）と単価列（Price、奇数）が並ぶ：チェックは 0、単価は 1
-        Call inputORDERPartsList(e.Row, e.Column, CShort(IIf((e.Column - ORDER2Clm.Cbox1) Mod 2 = 0, 0, 1)), Nothing)
+        Call inputORDERPartsList(e.Row, e.Column, 1, Nothing)
     End Sub
 #End Region
 
