@@ -1,6 +1,7 @@
 namespace Launcher_SPICS;
 
 using System;
+using System.ComponentModel;
 using System.Diagnostics;
 using System.IO;
 using Microsoft.VisualBasic;
@@ -97,7 +98,15 @@ internal partial class frmMain
         // Exec as administrator
         ProcessEXEC.StartInfo.Verb = "RunAs";
         ProcessEXEC.StartInfo.WindowStyle = ProcessWindowStyle.Normal;
-        ProcessEXEC.Start();
+        try
+        {
+            ProcessEXEC.Start();
+        }
+        catch (Win32Exception)
+        {
+            ProcessEXEC.Close();
+            return;
+        }
         // The form is blocked until the installer exits; the timer resumes polling afterwards.
         ProcessEXEC.WaitForExit();
         ProcessEXEC.Close();
@@ -117,7 +126,15 @@ internal partial class frmMain
         // Exec SPICS DB as administrator
         ProcessEXEC.StartInfo.Verb = "RunAs";
         ProcessEXEC.StartInfo.WindowStyle = ProcessWindowStyle.Normal;
-        ProcessEXEC.Start();
+        try
+        {
+            ProcessEXEC.Start();
+        }
+        catch (Win32Exception)
+        {
+            ProcessEXEC.Close();
+            return;
+        }
         ProcessEXEC.WaitForExit();
         ProcessEXEC.Close();
     }
@@ -163,6 +180,7 @@ internal partial class frmMain
 
                 if (vbMsg == DialogResult.No)
                 {
+                    Timer1.Enabled = true;
                     return;
                 }
             }

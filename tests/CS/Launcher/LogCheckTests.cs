@@ -60,6 +60,35 @@ namespace SPICS.Tests.Launcher
             Assert.Single(Directory.GetFiles(temp, "SPICSC_Setup*.log"));
         }
 
+        [Fact]
+        public void ExitAnsweredNoWithoutDatabaseKeepsPollingTheLog()
+        {
+            // The installed SPICSC.ini names a database folder that holds no ADMAXC_DB.mdb.
+            File.WriteAllText(Path.Combine(temp, "SPICSC.ini"), "[DB]\r\nPATH=" + temp + "\\\r\n");
+            Field("_iniPath").SetValue(launcher, temp);
+            string asked = null;
+            var answer = new Timer { Interval = 200 };
+            answer.Tick += (s, e) =>
+            {
+                foreach (Form box in Application.OpenForms)
+                    if (box.Modal)
+                    {
+                        asked = box.Text;
+                        box.DialogResult = DialogResult.No;
+                        answer.Stop();
+                        return;
+                    }
+            };
+            answer.Start();
+
+            launcher.GetType().GetMethod("Command3_Click", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(launcher, new object[] { null, EventArgs.Empty });
+
+            Assert.Equal(launcher.Text, asked);
+            var timer = (Timer)launcher.GetType().GetProperty("Timer1").GetValue(launcher);
+            Assert.True(timer.Enabled);
+            Assert.False(launcher.IsDisposed);
+        }
+
         public void Dispose()
         {
             launcher.Dispose();
