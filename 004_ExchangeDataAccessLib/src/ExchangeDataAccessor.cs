@@ -1847,7 +1847,14 @@ namespace ExchangeDataAccessLib
                 }
 
                 System.IO.File.Move(mDBPath + System.IO.Path.DirectorySeparatorChar + exchangeData.FILE_PATH, copyPath);
-                System.IO.Directory.Delete(System.IO.Path.GetDirectoryName(mDBPath + System.IO.Path.DirectorySeparatorChar + exchangeData.FILE_PATH));
+                try
+                {
+                    System.IO.Directory.Delete(System.IO.Path.GetDirectoryName(mDBPath + System.IO.Path.DirectorySeparatorChar + exchangeData.FILE_PATH));
+                }
+                catch (System.IO.IOException ex)
+                {
+                    _logger.Info("[MESSAGE] source directory is not deleted " + ex.Message);
+                }
                 if (aSucceed)
                 {
                     var ret = this.UpdateOrderDataStatus(aID, DataStatus.Import, copyPath);

@@ -122,13 +122,15 @@ namespace SPICS.Tests.Exchange
             Assert.Equal(DataDirection.ToSupplier, sent.DIRECTION);
             Assert.Equal(DataStatus.Init, sent.STATUS);
 
+            // The supplier's reply comes twice: both files lie in the order's folder of the store.
             string reply = Path.Combine(src, "REPLY_R001.xls");
             File.WriteAllText(reply, "reply");
-            Assert.True(dao.RegistOrderExchangeData(new OrderExchangeData
-            {
-                COMPANY_CODE = "SMPL", SHIP_CODE = "SMP1", DEPT_CODE = "D", REQUISITION_NO = "R001", ORDER_ID = sent.ORDER_ID,
-                ORDER_TYPE = OrderType.kind_order, DIRECTION = DataDirection.FromSupplier, FILE_PATH = reply,
-            }));
+            for (int i = 0; i < 2; i++)
+                Assert.True(dao.RegistOrderExchangeData(new OrderExchangeData
+                {
+                    COMPANY_CODE = "SMPL", SHIP_CODE = "SMP1", DEPT_CODE = "D", REQUISITION_NO = "R001", ORDER_ID = sent.ORDER_ID,
+                    ORDER_TYPE = OrderType.kind_order, DIRECTION = DataDirection.FromSupplier, FILE_PATH = reply,
+                }));
 
             // SPICS asks for the reply by the name DALTETEC_To_Supplier and a quotation is another kind.
             Assert.Null(dao.GetDataFromSuppliers("SMPL", "SMP1", "D", "R001", OrderType.kind_sales, DataDirection.DALTETEC_To_Supplier));
@@ -136,6 +138,7 @@ namespace SPICS.Tests.Exchange
             Assert.Equal(DataStatus.Ready, got.STATUS);
             Assert.True(dao.RegistOrderImportResult(got.ID, true));
             Assert.Equal(DataStatus.Imported, dao.GetOrderData(got.ID).STATUS);
+            Assert.True(File.Exists(Path.Combine(store, dao.GetOrderData(got.ID).FILE_PATH)));
         }
 
         [Fact]
