@@ -96,7 +96,6 @@ Module mdlDBPatch
 
         End If
 
-        '#0030.s
         If (Not HasField(conn, "M_SHIP", "CALL_SIGN")) Then
 
             sqls((J)) = "ALTER TABLE M_SHIP ADD COLUMN CALL_SIGN TEXT(20) NOT NULL ;"
@@ -106,7 +105,6 @@ Module mdlDBPatch
 
         End If
 
-        '#1704.s
         If Not isExistsTableMDB(conn, "M_SHIP2") Then
 
             ' M_SHIP2 is created only when missing. For an existing table, only SHIP_NO is touched
@@ -164,7 +162,6 @@ Module mdlDBPatch
             J += 1
 
         End If
-        '#1704.e
 
         If Not HasField(conn, "MM_EQUIPMENT", "SEG") Then
 
@@ -175,9 +172,7 @@ Module mdlDBPatch
             J += 1
 
         End If
-        '#0030.e
 
-        '#0249.s
         If isExistsTableMDB(conn, "SUPPLIER_Master") Then
             ' This is queued whenever the table exists, so every call drops SUPPLIER_Master with
             ' its rows and rebuilds it empty from the CREATE below. The DROP must stay ahead of
@@ -249,9 +244,7 @@ Module mdlDBPatch
         J += 1
         sqls((J)) = "ALTER TABLE SUPPLIER_Master ALTER TNID SET DEFAULT """" ;"
         J += 1
-        '#0249.e
 
-        '#0345.s
         If (Not HasField(conn, "SUPPLIER_Master", "MAIL_TEMPLATE_ID")) Then
             ' HasField here looks at SUPPLIER_Master as it stood before the DROP and CREATE above,
             ' because those are only queued and have not run yet. This J += 1 leaves one slot
@@ -262,7 +255,6 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE SUPPLIER_Master ALTER MAIL_TEMPLATE_ID SET DEFAULT 0 ;"
         End If
         J += 1
-        '#0345.e
 
         If isExistsTableMDB(conn, "PO_Master") Then
             ' PO_Master follows the same rule as SUPPLIER_Master: it is dropped and rebuilt empty
@@ -281,7 +273,6 @@ Module mdlDBPatch
         sqls((J)) = sqls((J)) & "po_name varchar(50) DEFAULT """");"
         J += 1
 
-        '#1406.s
         If (Not isExistsTableMDB(conn, "M_EQUIP_CONV")) Then
 
             sqls((J)) = "CREATE TABLE M_EQUIP_CONV (COMPANY_ID INT NOT NULL, SHIP_ID INT NOT NULL, DEPT_CODE VARCHAR(1) NOT NULL, " & _
@@ -292,7 +283,6 @@ Module mdlDBPatch
 
             J += 1
         End If
-        '#1406.e
 
         For i = 0 To J - 1
             ' Indexes 0 to J - 1 run in the order they were queued, so a CREATE or ADD COLUMN runs
@@ -341,7 +331,6 @@ Module mdlDBPatch
 
         Call setCommandObjOLEDB(cmd, conn, "")
 
-        '#0961.s
         If Not isExistsTableMDB(conn, "EMISSION_FACTOR") Then
 
             ' This key is named MyFieldConstraint. Any later DROP CONSTRAINT on this table must
@@ -361,9 +350,7 @@ Module mdlDBPatch
 
             J += 1
         End If
-        '#0961.e
 
-        '#0772.s
         If Not HasField(conn, "Voyage_List", "SubmitData") Then
             sqls((J)) = "ALTER TABLE Voyage_List ADD COLUMN SubmitData BIT;"
             J += 1
@@ -378,7 +365,6 @@ Module mdlDBPatch
             J += 1
         End If
 
-        '#0432.s
         If Not HasField(conn, "Ablog_Entry", "MELOInTH") Then
 
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN MELOInTH DOUBLE;"
@@ -401,24 +387,18 @@ Module mdlDBPatch
 
         End If
 
-        '#0432.e
 
-        '#0775.s
         If Not HasField(conn, "Ablog_Entry", "IDENTIFIER_SEL") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN IDENTIFIER_SEL BYTE;"
             J += 1
         End If
 
-        '#0775.e
 
-        '#0955.s
         If Not HasField(conn, "Ablog_Entry", "STS_MODE") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN STS_MODE BIT;"
             J += 1
         End If
-        '#0955.e
 
-        '#0956.s
         If Not HasField(conn, "Ablog_Entry", "LSMGO_Supply") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN LSMGO_Supply DOUBLE;"
             J += 1
@@ -479,9 +459,7 @@ Module mdlDBPatch
             J += 1
         End If
 
-        '#0956.e
 
-        '#0480.s
         sqls((J)) = "ALTER TABLE Ablog_Entry ALTER COLUMN Port_Name TEXT(50) ;"
         J += 1
         sqls((J)) = "ALTER TABLE Ablog_Entry ALTER Port_Name SET DEFAULT """" ;"
@@ -496,14 +474,12 @@ Module mdlDBPatch
         J += 1
         sqls((J)) = "ALTER TABLE Ablog_Entry ALTER Destination SET DEFAULT """" ;"
         J += 1
-        '#0480.e
 
         If Not HasField(conn, "Ablog_Entry", "QRT_Output") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN QRT_Output BIT;"
             J += 1
         End If
 
-        '#0867.s
         If Not HasField(conn, "Ablog_Entry", "TG_FLAG") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN TG_FLAG BIT ;"
             J += 1
@@ -550,7 +526,6 @@ Module mdlDBPatch
 
 
         Next
-        '#0867.e
 
         ' '2010/1/7 log_entryフィールド追加．----------------.s
         If Not HasField(conn, "Ablog_Entry", "DistanceRun_HP_LOG") Then
@@ -567,14 +542,11 @@ Module mdlDBPatch
         End If
         ' '2010/1/7 log_entryフィールド追加．----------------.e
 
-        '#0890.s
         If Not HasField(conn, "Ablog_Entry", "ME_PowerR") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN ME_PowerR DOUBLE;"
             J += 1
         End If
-        '#0890.e
 
-        '#1264.s
         If Not HasField(conn, "Ablog_Entry", "Port_Code") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN Port_Code TEXT(10);"
             J += 1
@@ -587,9 +559,7 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN Status TEXT(20);"
             J += 1
         End If
-        '#1264.e
 
-        '#1319.s
         If Not HasField(conn, "Ablog_Entry", "GYRO") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN GYRO DOUBLE;"
             J += 1
@@ -610,9 +580,7 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN BT DATETIME;"
             J += 1
         End If
-        '#1319.e
 
-        '#1996.s
         If Not HasField(conn, "Ablog_Entry", "EST") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN EST DATETIME;"
             J += 1
@@ -622,16 +590,12 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE Ablog_Entry ALTER COLUMN EST DATETIME;"
             J += 1
         End If
-        '#1996.e
 
-        '#0991.s
         If Not HasField(conn, "Ablog_Entry", "Remarks") Then
             sqls((J)) = "ALTER TABLE Ablog_Entry ADD COLUMN Remarks MEMO;"
             J += 1
         End If
-        '#0991.e
 
-        '#1335.s
         If Not HasField(conn, "Working_Hour", "Captain") Then
             sqls((J)) = "ALTER TABLE Working_Hour ADD COLUMN Captain TEXT(50);"
             J += 1
@@ -680,9 +644,7 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE Working_Hour ALTER COLUMN PIC_Name2 SET DEFAULT """" ;"
             J += 1
         End If
-        '#1335.e
 
-        '#1206.s
         If Not HasField(conn, "Working_Hour", "#4GE_WHr") Then
             ' The brackets are needed because the name starts with #, which Jet uses to delimit
             ' date literals. HasField is given the bare name.
@@ -734,9 +696,7 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE Range_Set ADD COLUMN ExhGasTC2Out_Low DOUBLE;"
             J += 1
         End If
-        '#1206.e
 
-        '#1704.s
         If Not HasField(conn, "Range_Set", "MELOInTH_High") Then
             sqls((J)) = "ALTER TABLE Range_Set ADD COLUMN MELOInTH_High DOUBLE;"
             J += 1
@@ -779,7 +739,6 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE Shop_Trial DROP  CONSTRAINT PrimaryKey;"
             J += 1
         End If
-        '#1704.e
 
         For i = 0 To J - 1
 
@@ -821,7 +780,6 @@ Module mdlDBPatch
 
         Call setCommandObjOLEDB(cmd, conn, "")
 
-        '0584.s
         If Not HasField(conn, "M_REPORT", "WORK_RESULT_CODE") Then
             sqls((J)) = "ALTER TABLE M_REPORT ALTER COLUMN WORK_RESULT_CODE TEXT(10) NOT NULL ;"
             J += 1
@@ -843,9 +801,7 @@ Module mdlDBPatch
 
         sqls((J)) = "ALTER TABLE M_REPORT ALTER REPORT_TYPE SET DEFAULT """" ;"
         J += 1
-        '0584.e
 
-        '0464.s
         If Not HasField(conn, "M_REPORT", "ATTACHMENT_HQS") Then
 
             sqls((J)) = "ALTER TABLE M_REPORT ADD COLUMN ATTACHMENT_HQS MEMO ;"
@@ -855,7 +811,6 @@ Module mdlDBPatch
             J += 1
 
         End If
-        '0464.e
 
 
         If Not HasField(conn, "M_REPORT", "FREE_NAME") Then
@@ -887,7 +842,6 @@ Module mdlDBPatch
         sqls((J)) = "UPDATE M_PLAN SET ATTACHMENT='' WHERE ATTACHMENT=""''"" ;"
         J += 1
 
-        '#1944.s
         If Not HasField(conn, "M_PLAN", "EXT_JOB_TYPE") Then
 
             sqls((J)) = "ALTER TABLE M_PLAN ADD COLUMN EXT_JOB_TYPE TEXT(32) ;"
@@ -919,10 +873,8 @@ Module mdlDBPatch
 
             J += 1
         End If
-        '#1944.e
 
 
-        '#1990.s
         If Not HasField(conn, "M_REPORT", "EXT_JOB_TYPE") Then
             sqls((J)) = "ALTER TABLE M_REPORT ADD COLUMN EXT_JOB_TYPE TEXT(32) ;"
             J += 1
@@ -930,7 +882,6 @@ Module mdlDBPatch
             J += 1
         End If
 
-        '#2047.s
         If Not HasField(conn, "M_REPORT", "HQS_IMPORTED") Then
             sqls((J)) = "ALTER TABLE M_REPORT ADD COLUMN HQS_IMPORTED BIT ;"
             J += 1
@@ -944,7 +895,6 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE M_REPORT ALTER DELETED SET DEFAULT False ;"
             J += 1
         End If
-        '#2047.e
 
         If Not HasField(conn, "M_REPORT", "CONFIRM_FLAG2") Then
             sqls((J)) = "ALTER TABLE M_REPORT ADD COLUMN CONFIRM_FLAG2 BIT ;"
@@ -960,7 +910,6 @@ Module mdlDBPatch
             J += 1
         End If
 
-        '#1807.s
         If Not HasField(conn, "M_REPORT", "TR_HISTORY") Then
             sqls((J)) = "ALTER TABLE M_REPORT ADD COLUMN TR_HISTORY TEXT;"
             J += 1
@@ -974,8 +923,6 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE M_REPORT ALTER EXPORTED_HQS_FLAG SET DEFAULT False ;"
             J += 1
         End If
-        '#1807.e
-        '#1990.e
 
         For i = 0 To J - 1
 
@@ -1022,7 +969,6 @@ Module mdlDBPatch
 
 
 
-        '#1735.s
         sqls((J)) = "ALTER TABLE CSMD_History ALTER COLUMN Equip_Name TEXT(255) ;"
         J += 1
 
@@ -1117,10 +1063,8 @@ Module mdlDBPatch
         J += 1
         sqls((J)) = "ALTER TABLE DELIV_History ALTER FinishedPlan SET DEFAULT  """" ;"
 
-        '#1735.e
 
 
-        '#1550.s
         For i = 1 To 10
             ' i.ToString("00") pads to two digits: i = 7 gives Supplier_07_Fee, and i = 10 gives
             ' Supplier_10_Fee.
@@ -1133,7 +1077,6 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE ORDER_List ALTER Supplier_" & i.ToString("00") & "_Fee SET DEFAULT 0 ;"
             J += 1
         Next
-        '#1550.e
 
 
         '2009/8/9----履歴改ページについて ORDER_Historyテーブルの改修
@@ -1270,7 +1213,6 @@ Module mdlDBPatch
         'End 2009/09/07
 
 
-        '#2052.s
         If Not isExistsTableMDB(conn, "M_CATEGORY") Then
 
             ' Defaults for all the M_CATEGORY columns are set only when the table is created here.
@@ -1309,9 +1251,7 @@ Module mdlDBPatch
             J += 1
 
         End If
-        '#2052.e
 
-        '#1655.s
         If Not isExistsTableMDB(conn, "CODE_CONV") Then
 
             ' CODE_CONV is created only when missing. An existing CODE_CONV table is not altered
@@ -1323,7 +1263,6 @@ Module mdlDBPatch
 
             J += 1
         End If
-        '#1655.e
 
 
         For i = 0 To J - 1
@@ -1368,7 +1307,6 @@ Module mdlDBPatch
 
         If Not isExistsTableMDB(conn, "FL_LOG") Then
 
-            '#1525.s
             sqls((J)) = "CREATE TABLE FL_LOG (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
                         "UTC_Date datetime, " & _
                         "Comment text(255), " & _
@@ -1386,7 +1324,6 @@ Module mdlDBPatch
             J += 1
             sqls((J)) = "ALTER TABLE FL_LOG ALTER Application_Flag SET DEFAULT """" ;"
             J += 1
-            '#1525.e
 
         End If
 
@@ -1394,7 +1331,6 @@ Module mdlDBPatch
 
         If Not isExistsTableMDB(conn, "FL_DATA") Then
 
-            '#1581.s
             sqls((J)) = "CREATE TABLE FL_DATA (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
                         "UTC_Date datetime, " & _
                         "Cyl_No integer not null, " & _
@@ -1483,7 +1419,6 @@ Module mdlDBPatch
             J += 1
             sqls((J)) = "ALTER TABLE FL_DATA ALTER Liner_T SET DEFAULT 0 ;"
             J += 1
-            '#1581.e
 
         End If
 
@@ -1491,7 +1426,6 @@ Module mdlDBPatch
 
         If Not isExistsTableMDB(conn, "FL_DEFRECTION") Then
 
-            '#1525.s
             sqls((J)) = "CREATE TABLE FL_DEFRECTION (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
                         "Cyl_No integer not null, " & _
                         "UTC_Date datetime, " & _
@@ -1533,20 +1467,17 @@ Module mdlDBPatch
             J += 1
             sqls((J)) = "ALTER TABLE FL_DEFRECTION ALTER Eng_Speed SET DEFAULT 0 ;"
             J += 1
-            '#1931.s
             'models:DS2013
             sqls((J)) = "ALTER TABLE FL_DEFRECTION ALTER EXHG_T SET DEFAULT 0 ;"
             J += 1
             sqls((J)) = "ALTER TABLE FL_DEFRECTION ALTER Liner_T SET DEFAULT 0 ;"
             J += 1
-            '#1931.e
         End If
 
         J = 0
 
         If Not isExistsTableMDB(conn, "FL_PRESS") Then
 
-            '#1581.s
             sqls((J)) = "CREATE TABLE FL_PRESS (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
                         "UTC_Date datetime, " & _
                         "Angle single, " & _
@@ -1666,7 +1597,6 @@ Module mdlDBPatch
             J += 1
             sqls((J)) = "ALTER TABLE FL_PRESS ALTER dp_dTH12 SET DEFAULT 0 ;"
             J += 1
-            '#1581.e
 
         End If
 
@@ -1674,7 +1604,6 @@ Module mdlDBPatch
 
         If Not isExistsTableMDB(conn, "FL_TrendItem") Then
 
-            '#1525.s
             sqls((J)) = "CREATE TABLE FL_TrendItem (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
                         "DNo integer not null, " & _
                         "Title TEXT(40), " & _

@@ -467,7 +467,7 @@ Module mdlTypeIDE
             .SetValue(barrR + 2, 0, SheetFrm.GetValue(1, 16))
             .SetFormula(barrR + 2, 3, "IF(A4<>"""","""",""御中"")")
 
-            'BUG415 Sub-company か、Dockit の場合、住所欄に全件同じ Address が入るケースがある。
+            'Sub-company か、Dockit の場合、住所欄に全件同じ Address が入るケースがある。
             'TemplateにてA列に住所を入力するよう訂正する.
             'でも、A列から取得するとNothingを返す(DBNullにならない)、気持ち悪い処方だが、下記のように改修
             w_place = IIf(IsDBNull(SheetFrm.GetValue(1, 25)), "", SheetFrm.GetValue(1, 25))

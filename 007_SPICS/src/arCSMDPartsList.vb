@@ -124,7 +124,7 @@ Public Class arCSMDPartsList
     End Sub
 
     '印刷時
-    Dim wStatus As Boolean      '000.10.기안자/작성자 저장기능 추가(2012.05.04)
+    Dim wStatus As Boolean      '기안자/작성자 저장기능 추가(2012.05.04)
     ''' <summary>
     ''' These page settings override the designer's Letter portrait size. A4 landscape is 29.7 cm
     ''' wide. After the 1.2 cm of side margins, that leaves about 11.22 in, which fits PrintWidth

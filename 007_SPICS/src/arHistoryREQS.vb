@@ -977,10 +977,9 @@ Imports DataDynamics.ActiveReports.Document
     Public Sub New()
         InitializeComponent()
 
-        'Changed for request 1175　2018/05/11
         Me.lblSpare.Text = getControlValue("CONTROL_VAL2")
 
-        'Ticket No. 1448 Fleet Header:------Start------
+        'Fleet Header:------Start------
         If getOptionValue("OPTION_FLAG19") = "1" Then
             '16 - Fleet
             Me.lblItemCode.Text = "Product No."

@@ -20,7 +20,6 @@ Public Class arImpExpHistory
     Public Sub New()
         InitializeComponent()
         '↓↓↓ 2014/07/04 日本語化対応
-        ' EDIT START 2016/08/04 Build-0007 ENGLISH_SUPPORT
         If glbAppInfo.LANG = 1 Then
             setJText(lblDate, "データ入出力日", True, 0)
             setJText(lblImp, "インポート", True, 0)
@@ -35,7 +34,6 @@ Public Class arImpExpHistory
 
         End If
         '↑↑↑ 2014/07/04
-        ' EDIT E_N_D 2016/08/04 Build-0007 ENGLISH_SUPPORT
     End Sub
 
     ''' <summary>
@@ -107,7 +105,6 @@ Public Class arImpExpHistory
 
 
         '↓↓↓ 2014/07/04 日本語化対応
-        ' EDIT START 2016/08/04 Build-0007 ENGLISH_SUPPORT
         If glbAppInfo.LANG = 1 Then
             lblPrintDate.Text = "日付 : " & DECODE_Date(Now, 6)
             setJText(lblHeader, "インポートとエクスポートの履歴", True, 0)
@@ -116,7 +113,6 @@ Public Class arImpExpHistory
             lblHeader.Text = "Import & Export History"
         End If
         '↑↑↑ 2014/07/04
-        ' EDIT E_N_D 2016/08/04 Build-0007 ENGLISH_SUPPORT
 
         lblShipName.Text = makeShipTitle(1)
         lblCompany.Text = getCompanyNames()

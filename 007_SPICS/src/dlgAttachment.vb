@@ -43,7 +43,7 @@ Public Class dlgAttachment
         btnDelete.Visible = False
 
         ' 添付ファイルリストを表示
-        ' 01.007. 最初の1行目を選択状態にする
+        ' 最初の1行目を選択状態にする
         dispAttachList()
         If lstAttachment.Items.Count > 0 Then lstAttachment.SelectedIndex = 0
         If lstAttachment.Items.Count > 0 Then
@@ -52,11 +52,11 @@ Public Class dlgAttachment
             btnRefer.Enabled = False
         End If
 
-        ' 01.000. 追加・削除可能にする
+        ' 追加・削除可能にする
         Select Case glbAppInfo.SYSMODE
             ' DALTETEC and Ship Side
             Case 0
-                ' Admin権限以外の場合    01.008 Add
+                ' Admin権限以外の場合
                 If (glbAppInfo.AUTHOR <> 5) Then
                     btnAdd.Visible = True
                     btnDelete.Visible = True
@@ -254,7 +254,6 @@ Public Class dlgAttachment
             Exit Sub
         End If
 
-        ' 03.012 Change START
         lvrFolderPath = glbAttachPATH & "\"
         ' この添付ファイルを削除します。
         ' よろしいですか?

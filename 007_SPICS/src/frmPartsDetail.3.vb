@@ -290,7 +290,7 @@ Partial Public Class frmPartsDetail
                         kensaku = 1
                     End If
                 Else
-                    '#179 add start  一覧内容を選択行の内容に応じて更新
+                    '一覧内容を選択行の内容に応じて更新
                     readData = frmMain_HQS.tabMain.SelectedTab.Name
 
                     If readData = S_Tab.ORDR Then
@@ -334,7 +334,6 @@ Partial Public Class frmPartsDetail
                         kensaku = 1
 
                     End If
-                    '#179 add end
                 End If
 
                 With Spr.Sheets(0)
@@ -396,7 +395,7 @@ Partial Public Class frmPartsDetail
                 Spr = frmMain_DALTETEC.sprAnnualRep
             End If
         Else
-            '#179 add start  一覧内容を選択行の内容に応じて更新
+            '一覧内容を選択行の内容に応じて更新
             readData = frmMain_HQS.tabMain.SelectedTab.Name
 
             If readData = S_Tab.ORDR Then
@@ -529,7 +528,7 @@ Partial Public Class frmPartsDetail
                 Me.ResumeLayout(True)
             End If
         Else
-            '#179 add start  一覧内容を選択行の内容に応じて更新
+            '一覧内容を選択行の内容に応じて更新
             readData = frmMain_HQS.tabMain.SelectedTab.Name
 
             If readData = S_Tab.ORDR Then
@@ -603,14 +602,12 @@ Partial Public Class frmPartsDetail
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
 
         Dim max_row As Long
-        '#179 add start
         Dim Spr As FarPoint.Win.Spread.FpSpread = Nothing
         Dim readData As String
         Dim RowIndex As Integer
-        '#179 add end
 
         If glbAppInfo.SYSMODE = 0 Then
-            '#179 add start  一覧内容を選択行の内容に応じて更新
+            '一覧内容を選択行の内容に応じて更新
             readData = frmMain_DALTETEC.tabMain.SelectedTab.Name
 
             If readData = S_Tab.Parts Then
@@ -626,7 +623,6 @@ Partial Public Class frmPartsDetail
                 Spr = frmMain_DALTETEC.sprAnnualRep
 
             End If
-            '#179 add end
 
             '現在編集中なら保存
             If cmnPartsEditMode = 1 Then
@@ -666,7 +662,7 @@ Partial Public Class frmPartsDetail
                 Me.ResumeLayout(True)
             End If
         Else
-            '#179 add start  一覧内容を選択行の内容に応じて更新
+            '一覧内容を選択行の内容に応じて更新
             readData = frmMain_HQS.tabMain.SelectedTab.Name
 
             If readData = S_Tab.ORDR Then

@@ -76,7 +76,7 @@ Partial Public Class frmPartsDetail
 ChkNext:
             '重複チェック
             glbMSG = ""
-            '2015/10/28 MSO-029 カテゴリーソート対応
+            '2015/10/28 カテゴリーソート対応
             Call SortCategory()
             cmd = Nothing
             rs = Nothing

@@ -447,7 +447,7 @@ Public NotInheritable Class frmSplash
             End If
             '追加終了-------------------------------------------2018/03/25
 
-            '2020/04/04 議事録126 628.テンポラリコード
+            '2020/04/04 テンポラリコード
             '一時的に活用するコード
             glbTempEquipCode = GetINIValue("TEMPORARY", "EQUIPCODE", "")
             glbTempPartsCode = GetINIValue("TEMPORARY", "PARTSCODE", "")

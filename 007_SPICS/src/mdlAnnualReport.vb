@@ -10,9 +10,9 @@ Module mdlAnnualReport
     ''' These tables are filled once per report by the OPEN call and then queried per part by GET.
     ''' This avoids one database query per grid row.
     ''' </summary>
-    Private w_dtARPTCSMD As DataTable       '///// 2011/06/06 Tags No.8 CSM History検索用テーブル(集計作業軽減のため）
+    Private w_dtARPTCSMD As DataTable       '///// 2011/06/06 CSM History検索用テーブル(集計作業軽減のため）
     Private w_dtARPTORDR As DataTable       '///// 2012/09/10 ORDER History検索用テーブル(集計作業軽減のため）
-    Private w_dtARPTDELIV As DataTable      '///// 2011/06/06 Tags No.8 DELIV History検索用テーブル(集計作業軽減のため）
+    Private w_dtARPTDELIV As DataTable      '///// 2011/06/06 DELIV History検索用テーブル(集計作業軽減のため）
     Private w_dtARPTGENUINE As DataTable    '///// 2012/09/10 GENUINE_TYPE History検索用テーブル(集計作業軽減のため）
 
     ''' <summary>
@@ -27,7 +27,6 @@ Module mdlAnnualReport
     Public cmnONHNDNoL As Short             '///// ONHND Column No. (前回)
     Public cmnONHNDNoC As Short             '///// ONHND Column No. (今回)
 
-    '///// 2017/03/03 Tags No.46
     '///// 年次報告書画面表示制御用 Mode 0:初期表示(フィルタ指定必要) 1:表示(期間有り) 2:表示(期間無し[ワークフロー])
     Public gARPDispMode As Integer
     '///// 2017/03/03 ----------
@@ -39,12 +38,12 @@ Module mdlAnnualReport
   ' Return  : none                       (/O)
   ' Create  : 2010/01/22
   ' Update  : 2011/02/23  項目-数量合計追加
-  ' Update  : 2011/06/06  Tags No.8 (CSMDに１年間の最初から最後までのすべての数量）
+  ' Update  : 2011/06/06  (CSMDに１年間の最初から最後までのすべての数量）
   ' Update  : 2012/09/10  結果を考察  画面・帳票の注記
   ' Update  : 2012/11/08  初期の画面表示（総額）金額にかかわらず「US $」
-  ' Update  : 2013/05/28  Tags No.30 保管場所２.検索対象項目を追加
-  ' Update  : 2015/09/29  Tags No.35 マルチ通貨対応
-  ' Update  : 2016/09/28  Tags No.42 ランゲージ/摘要/ドクトリン等管理項目のマルチ設定対応
+  ' Update  : 2013/05/28  保管場所２.検索対象項目を追加
+  ' Update  : 2015/09/29  マルチ通貨対応
+  ' Update  : 2016/09/28  ランゲージ/摘要/ドクトリン等管理項目のマルチ設定対応
   '***********************************************************************
   Public Sub setAnnualRepTab()
     log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -188,7 +187,7 @@ Module mdlAnnualReport
             setAnnualDispMode(1)    '///// 初期表示時に画面表示モード=1(登録済み）
         End If
 
-        '///// 2017/03/02 Tags No.46 ワークフローからのモード判定
+        '///// 2017/03/02 ワークフローからのモード判定
         gARPDispMode = 0
         frmMain_DALTETEC.btnARPTFilter.Visible = True
         '///// 2017/03/02 ----------
@@ -196,7 +195,7 @@ Module mdlAnnualReport
     Else                                    'ワークフロー起動モード
         setAnnualDispMode(2)    '///// 初期表示時に画面表示モード=2(ワークフローからの起動）
 
-        '///// 2017/03/02 Tags No.46 ワークフローからのモード判定
+        '///// 2017/03/02 ワークフローからのモード判定
         gARPDispMode = 1
         frmMain_DALTETEC.btnARPTFilter.Visible = False
         '///// 2017/03/02  ----------
@@ -218,16 +217,16 @@ Module mdlAnnualReport
   ' Create  :2010/01/22
   ' Update  :2011/02/08  (数量合計数・ONHND#-1, ONHND#変更対応)
   ' Update  :2011/02/23  項目-数量合計追加
-  ' Update  :2011/06/06  Tags No.8 (CSMDに１年間の最初から最後までのすべての数量）
+  ' Update  :2011/06/06  (CSMDに１年間の最初から最後までのすべての数量）
   ' Update  :2012/02/27  option flag 19:"1"  ship identification code変更対応
-  ' Update  :2012/06/28  Tags No.15 基準在庫数(£)・価格・合計価格を追加
-  ' Update  :2013/05/28  Tags No.30 Spare Parts Location 2対応
-  ' Update  :2013/07/09  Tags No.25 並び替え再表示
-  ' Update  :2016/09/27  Tags No.42 マルチ通貨対応
-  ' Update  :2016/09/28  Tags No.42 ランゲージ/摘要/ドクトリン等管理項目のマルチ設定対応
-  ' Update  :2016/11/17  Tags No.44 数量桁数設定対応
-  ' Update  :2017/03/03  Tags No.46 機器制限検索対応
-  ' Update  :2017/09/11  Tags No.50 会社ID、船ID対応
+  ' Update  :2012/06/28  基準在庫数(£)・価格・合計価格を追加
+  ' Update  :2013/05/28  Spare Parts Location 2対応
+  ' Update  :2013/07/09  並び替え再表示
+  ' Update  :2016/09/27  マルチ通貨対応
+  ' Update  :2016/09/28  ランゲージ/摘要/ドクトリン等管理項目のマルチ設定対応
+  ' Update  :2016/11/17  数量桁数設定対応
+  ' Update  :2017/03/03  機器制限検索対応
+  ' Update  :2017/09/11  会社ID、船ID対応
   '***********************************************************************
   Public Sub setAnnualRepList(Optional p_Mode As Integer = ARPTDispMode.Normal)
     log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -246,7 +245,6 @@ Module mdlAnnualReport
     Dim StrSQL As String = ""
     Dim StrSQL_Count As String = ""
 
-    '///// 2017/03/02 Tags No.46
     Dim intMode As Integer = 0
     '///// 2017/03/02 ----------
 
@@ -291,7 +289,6 @@ Module mdlAnnualReport
     spr.SuspendLayout()             '2011/02/23の追加(設計不良）
     sheet = spr.Sheets(0)
 
-    '//// 2017/03/02 Tags No.46
     If p_Mode = ARPTDispMode.Normal Then
         ' Under Option Strict Off a True flag becomes -1 here. Later checks therefore compare
         ' against False or 0, never 1.
@@ -305,7 +302,7 @@ Module mdlAnnualReport
 
         '#### Get Annual_List_ID ####
         StrSQL = "SELECT * FROM Annual_List "      '2010/01/22
-        StrSQL = StrSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+        StrSQL = StrSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
         StrSQL = StrSQL & "AND Annual_List_ID=" & cmnAnnualListID & ";"         '///// 最新の年次報告書リストID
 
         '定数化().cmnAnnualListIDの追加
@@ -367,7 +364,7 @@ Module mdlAnnualReport
     StrSQL_Count &= "AND (Parts_Master.DEPT_CODE = CODE_CONV.DEPT_CODE) AND (Parts_Master.Equip_Code = CODE_CONV.Equip_Code) "
     StrSQL_Count &= "AND (Parts_Master." & glbPartsCodeFieldName & " = CODE_CONV." & glbPartsCodeFieldName & ") "
 
-    StrSQL_Count &= "WHERE Parts_Master.COMPANY_ID=" & glbCompanyID & " AND Parts_Master.SHIP_ID=" & glbAppInfo.SHIP_ID & " AND Parts_Master.DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+    StrSQL_Count &= "WHERE Parts_Master.COMPANY_ID=" & glbCompanyID & " AND Parts_Master.SHIP_ID=" & glbAppInfo.SHIP_ID & " AND Parts_Master.DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
     StrSQL_Count &= "AND (Parts_Master.APPLICATION_FLAG<>'D' Or Parts_Master.APPLICATION_FLAG Is NULL) "     '///// 削除扱いでない？　(D='削除')
     StrSQL_Count &= "AND Parts_Master.EQUIP_CODE<>'" & glbTempEquipCode & "' "
 
@@ -411,7 +408,7 @@ Module mdlAnnualReport
     objCmdSHP_R = setDataReader(objCmdSHP)  'Parts_Master reader
 
     '前期（最新年次報告書）の項目「CSMD」に直近１年間のCSMDの履歴テーブルから累積数量を取得(残数を算出するため)
-    '///// 2011/06/06 Tags No.8 １年間をCSMD,ORDER,DELIVが履歴テーブル取得
+    '///// 2011/06/06 １年間をCSMD,ORDER,DELIVが履歴テーブル取得
     Dim strSTART As Date
     Dim strEND As Date
     '///// 2010/02/19 ----------
@@ -481,7 +478,7 @@ Module mdlAnnualReport
                 '//// 2012/09/10 ＧＥＮＵＩＮＥータイプを取得
                 Dim strGENUINE_TYPE As String = getAnnualGenuineType("GET", strSTART, strEND, objCmdSHP_R.Item("PARTS_Master_ID"))
 
-                '//// 2017/03/03 Tags No.46 機器制限検索
+                '//// 2017/03/03 機器制限検索
                 '-- FilterGenuineTypeのListIndex(0:指定なし 1:純正品 2:汎用品)
                 Select Case glbFilter.GenuineType
                     Case 1
@@ -608,7 +605,6 @@ Close_DB:
         End If
     Next i
 
-    '//// 2017/03/03 Tags No.46 -->
     If intMode = 0 Then
         sheet.Columns(ARPTClm.ONHND).Visible = False
         sheet.Columns(ARPTClm.ONODR).Visible = False
@@ -649,7 +645,6 @@ Close_DB:
     For i = ARPTClm.PARTS_Master_ID To ARPTClm.Maker_Name
         sheet.Columns(i).Visible = False
     Next
-    '//// 2017/03/03 Tags No.46 <--
 
     '////////// 2011/02/23 
     sheet.Columns(ARPTClm.EquipCode).AllowAutoSort = True     'コード
@@ -921,7 +916,7 @@ Close_DB:
         Dim ssql As String = ""
 
         ssql = "SELECT Annual_List_ID FROM Annual_List "
-        ssql = ssql & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+        ssql = ssql & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
 
         ' DB_TYPE selects the null-test syntax for the database in use.
         If glbAppInfo.DB_TYPE = 0 Then
@@ -983,13 +978,13 @@ Close_DB:
                 Dim objAdpList As Object = Nothing
 
 
-                StrSQL = "SELECT CSMD_History.CSMD, CSMD_History.PARTS_Master_ID FROM CSMD_History, CSMD_List "    '2011/06/06 Tags No.8 CSMD_history→CSMD_list変更
-                StrSQL = StrSQL & "WHERE CSMD_List.COMPANY_ID=" & glbCompanyID & " "                              '///// 2017/09/11 Tags No.50 COMPANY_ID条件追加
+                StrSQL = "SELECT CSMD_History.CSMD, CSMD_History.PARTS_Master_ID FROM CSMD_History, CSMD_List "    '2011/06/06 CSMD_history→CSMD_list変更
+                StrSQL = StrSQL & "WHERE CSMD_List.COMPANY_ID=" & glbCompanyID & " "                              '///// 2017/09/11 COMPANY_ID条件追加
                 StrSQL = StrSQL & "AND CSMD_List.SHIP_ID=" & glbAppInfo.SHIP_ID & " "
                 StrSQL = StrSQL & "AND CSMD_List.DEPT_CODE='E' "
                 StrSQL = StrSQL & "AND CSMD_List.CSMD_List_ID=CSMD_History.CSMD_List_ID "        '2011/06/06 追加
                 '2010/02/17 TO END    ----------
-                StrSQL = StrSQL & "AND CSMD_List.Consumed_Date BETWEEN " & DECODE_Date(p_From, 8) & " AND " & DECODE_Date(convDate(p_To, 3), 10) & ";"     '///// 2011/06/06 Tags No.8 指定期間
+                StrSQL = StrSQL & "AND CSMD_List.Consumed_Date BETWEEN " & DECODE_Date(p_From, 8) & " AND " & DECODE_Date(convDate(p_To, 3), 10) & ";"     '///// 2011/06/06 指定期間
                 If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                     StrSQL = Replace(StrSQL, "='E'", "<>'E'")
                 End If
@@ -1044,13 +1039,13 @@ Close_DB:
 
 
                 StrSQL = "SELECT ORDER_History.ORDR, ORDER_History.PARTS_Master_ID FROM ORDER_History, ORDER_List "
-                StrSQL = StrSQL & "WHERE ORDER_List.COMPANY_ID=" & glbCompanyID & " "                              '///// 2017/09/11 Tags No.50 COMPANY_ID条件追加
+                StrSQL = StrSQL & "WHERE ORDER_List.COMPANY_ID=" & glbCompanyID & " "                              '///// 2017/09/11 COMPANY_ID条件追加
                 StrSQL = StrSQL & "AND ORDER_List.SHIP_ID=" & glbAppInfo.SHIP_ID & " "
                 StrSQL = StrSQL & "AND ORDER_List.DEPT_CODE='E' "
                 StrSQL = StrSQL & "AND ORDER_List.ORDER_List_ID=ORDER_History.ORDER_List_ID "        '2011/02/14 追加
 
                 ' Orders are counted by ORDER_List.Made_On, not by a consumption or delivery date.
-                StrSQL = StrSQL & "AND ORDER_List.Made_On BETWEEN " & DECODE_Date(p_From, 8) & " AND " & DECODE_Date(convDate(p_To, 3), 10) & ";"     '///// 2011/06/06 Tags No.8 指定期間
+                StrSQL = StrSQL & "AND ORDER_List.Made_On BETWEEN " & DECODE_Date(p_From, 8) & " AND " & DECODE_Date(convDate(p_To, 3), 10) & ";"     '///// 2011/06/06 指定期間
 
                 If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                     StrSQL = Replace(StrSQL, "='E'", "<>'E'")
@@ -1104,7 +1099,7 @@ Close_DB:
 
 
                 StrSQL = "SELECT DELIV_History.Deliv, DELIV_History.PARTS_Master_ID FROM DELIV_History, DELIV_List "         '2011/02/14 追加
-                StrSQL = StrSQL & "WHERE DELIV_List.COMPANY_ID=" & glbCompanyID & " "                             '///// 2017/09/11 Tags No.50 COMPANY_ID条件追加
+                StrSQL = StrSQL & "WHERE DELIV_List.COMPANY_ID=" & glbCompanyID & " "                             '///// 2017/09/11 COMPANY_ID条件追加
                 StrSQL = StrSQL & "AND DELIV_List.SHIP_ID=" & glbAppInfo.SHIP_ID & " "
                 StrSQL = StrSQL & "AND DELIV_List.DEPT_CODE='E' "
                 StrSQL = StrSQL & "AND DELIV_List.DELIV_List_ID=DELIV_History.DELIV_List_ID "        '///// 2011/02/14 追加
@@ -1166,11 +1161,11 @@ Close_DB:
                 ' GENUINE_TYPE comes from order history only, so a part with no orders in the
                 ' period gets no type.
                 StrSQL = "SELECT ORDER_History.ORDR, ORDER_History.PARTS_Master_ID, ORDER_History.GENUINE_TYPE FROM ORDER_History, ORDER_List "
-                StrSQL = StrSQL & "WHERE ORDER_List.COMPANY_ID=" & glbCompanyID & " "                              '///// 2017/09/11 Tags No.50 COMPANY_ID条件追加
+                StrSQL = StrSQL & "WHERE ORDER_List.COMPANY_ID=" & glbCompanyID & " "                              '///// 2017/09/11 COMPANY_ID条件追加
                 StrSQL = StrSQL & "AND ORDER_List.SHIP_ID=" & glbAppInfo.SHIP_ID & " "
                 StrSQL = StrSQL & "AND ORDER_List.DEPT_CODE='E' "
                 StrSQL = StrSQL & "AND ORDER_List.ORDER_List_ID=ORDER_History.ORDER_List_ID "        '2011/02/14 追加
-                StrSQL = StrSQL & "AND ORDER_List.Made_On BETWEEN " & DECODE_Date(p_From, 8) & " AND " & DECODE_Date(convDate(p_To, 3), 10) & ";"     '///// 2011/06/06 Tags No.8 指定期間
+                StrSQL = StrSQL & "AND ORDER_List.Made_On BETWEEN " & DECODE_Date(p_From, 8) & " AND " & DECODE_Date(convDate(p_To, 3), 10) & ";"     '///// 2011/06/06 指定期間
 
                 If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                     StrSQL = Replace(StrSQL, "='E'", "<>'E'")
@@ -1271,7 +1266,7 @@ Close_DB:
         ' example, with n=4 the statement sets ONHND4 equal to ONHND.
         strSQL = strSQL & "ONHND" & iAnnualListNewNo & "=" & "ONHND" & " "
 
-        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"        '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"        '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
 
         If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
             strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1284,7 +1279,7 @@ Close_DB:
         cmdWrite.ExecuteNonQuery()
 
         strSQL = "SELECT * FROM Annual_List "      '2010/01/22
-        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
         strSQL = strSQL & "AND Not Made_On Is Null ORDER BY Made_On DESC;"
         If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
             strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1310,7 +1305,7 @@ Close_DB:
 
         '///// 先ず、次年度の年次報告書データを更新する。寄港地番号、IDを取得
         strSQL = "SELECT * FROM Annual_List "      '2010/01/22
-        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
         strSQL = strSQL & "AND Annual_List_No=" & iAnnualListNewNo & ";"        '///// 次年度の寄港地番号
         If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
             strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1332,7 +1327,7 @@ Close_DB:
             strSQL = strSQL & "Made_On=" & DECODE_Date(Now, 10) & ","
             ' Single quotes in the user name are doubled so the name stays one SQL string literal.
             strSQL = strSQL & "Made_By='" & Replace(glbAppInfo.USER, "'", "''") & "' "
-            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
             strSQL = strSQL & "AND Annual_List_No=" & iAnnualListNewNo & ";"
             If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1349,7 +1344,7 @@ Close_DB:
             strSQL = "INSERT INTO Annual_List (COMPANY_ID,SHIP_ID,DEPT_CODE,Annual_List_No,Period_Last,Period_Current,Made_On, Made_By) "
             strSQL = strSQL & "VALUES ("
 
-            strSQL = strSQL & glbCompanyID.ToString & ","                                   '///// 2017/09/11 Tags No.50 COMPANY_ID追加
+            strSQL = strSQL & glbCompanyID.ToString & ","                                   '///// 2017/09/11 COMPANY_ID追加
             strSQL = strSQL & glbAppInfo.SHIP_ID.ToString & ","
             ' The INSERT text contains no ='E' literal for Replace to turn. The department code is
             ' therefore chosen here directly from INIT_DEPT.
@@ -1384,7 +1379,7 @@ Close_DB:
             ' The inserted row is found through Annual_List_ID=0, so this step relies on the
             ' INSERT leaving that column at 0. The value read here is the candidate new ID.
             strSQL = "SELECT Annual_L_ID FROM Annual_List "
-            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
             strSQL = strSQL & "AND Annual_List_ID=0;"
             If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1397,7 +1392,7 @@ Close_DB:
             iNo = iAnnualListNewID
 
             strSQL = "SELECT Count(*) FROM Annual_List "
-            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
             strSQL = strSQL & "AND Annual_List_ID=" & iAnnualListNewID & ";"
             If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1410,7 +1405,7 @@ Close_DB:
             ' 9, gives 10.
             If NULLToZERO(cmdCount.ExecuteScalar) > 0 Then           '上が重複する場合
                 strSQL = "SELECT MAX(Annual_List_ID) FROM Annual_List "
-                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
                 If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                     strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
@@ -1423,7 +1418,7 @@ Close_DB:
             ' This gives the new row its final ID. It must run before the latest-report query
             ' below so that query can return it.
             strSQL = "UPDATE Annual_List SET Annual_List_ID=" & iNo & " "
-            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
             strSQL = strSQL & "AND Annual_LIST_ID=0;"
             If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1440,7 +1435,7 @@ Close_DB:
 
         '//// 直近に作成した年次報告書 ID
         strSQL = "SELECT * FROM Annual_List "                                                                  '2010/01/22
-        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
         strSQL = strSQL & "AND Not Made_On Is Null ORDER BY Made_On DESC;"
         If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
             strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1490,7 +1485,7 @@ Close_DB:
     Dim strSQL As String
 
     strSQL = "SELECT Annual_List_No FROM Annual_List "  '2010/01/22
-    strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+    strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
     strSQL = strSQL & "ORDER BY Made_On DESC;"
     If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
       strSQL = Replace(strSQL, "='E'", "<>'E'")
@@ -1540,7 +1535,7 @@ Close_DB:
     Dim strSQL As String
 
     strSQL = "SELECT Annual_List_No FROM Annual_List "  '2010/01/22
-    strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 Tags No.50 COMPANY_ID,SHIP_ID条件追加
+    strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "     '///// 2017/09/11 COMPANY_ID,SHIP_ID条件追加
     strSQL = strSQL & "ORDER BY Made_On DESC;"
     If glbAppInfo.INIT_DEPT = 0 Then              'D'ept
       strSQL = Replace(strSQL, "='E'", "<>'E'")

@@ -143,11 +143,9 @@ Partial Module mdlDELIVTab
             Select Case p_Mode
                 Case DispMODE.UNDELIV
                     blkData(rowCnt, TAB_DELIV_C_SEL) = rs.Item("cbox")                           'チェックボックス
-                    '#132 BEGIN
                     Call GetCustomCode(rs.Item("Equip_Code"), getFormatPartsCode(rs.Item(glbPartsCodeFieldName)), strItem_Code, strBudget_Code)
                     blkData(rowCnt, 1) = strItem_Code                                           '項目コード
                     blkData(rowCnt, 2) = strBudget_Code                                         '科目コード
-                    '#132 END
                     blkData(rowCnt, TAB_DELIV_C_SHIP_NAME) = DECODE_Str(rs.Item("Equip_Name"))
                     blkData(rowCnt, TAB_DELIV_C_KIND_PARTS) = DECODE_Str(rs.Item("Parts_Name"))
                     ' Marks column 5 when the standard quantity exceeds on-hand plus on-order,
@@ -198,11 +196,9 @@ Partial Module mdlDELIVTab
                         Else
                             blkData(rowCnt, TAB_DELIV_C_SEL) = ""                          'チェックボックス
                         End If
-                        '#132 BEGIN
                         Call GetCustomCode(rs.Item("Equip_Code"), getFormatPartsCode(rs.Item(glbPartsCodeFieldName)), strItem_Code, strBudget_Code)
                         blkData(rowCnt, 1) = strItem_Code                                       '項目コード
                         blkData(rowCnt, 2) = strBudget_Code                                     '科目コード
-                        '#132 END
 
                         blkData(rowCnt, TAB_DELIV_C_SHIP_NAME) = DECODE_Str(rs.Item("Equip_Name"))
 

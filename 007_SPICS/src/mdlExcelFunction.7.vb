@@ -26,9 +26,7 @@ Partial Module mdlExcelFunction
 
         ' A requisition number must be exactly 12 characters long.
         If (frmMain_DALTETEC.txtREQSNo.Text.Length <> 12) Then
-            '#1569 2021/02/25 CHANGE START
             glbMSG = setIfLangText("The Requisition Number is incorrect.", "RequisitionNoが正しくありません")
-            '#1569 2021/02/25 CHANGE END
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             Return 2  'Failure
@@ -85,9 +83,7 @@ Partial Module mdlExcelFunction
         '検索データの有無確認
         If cmd.ExecuteScalar <> frmMain_DALTETEC.sprREQS.Sheets(0).RowCount Then
             subDispose(cmd)
-            '2010.11.04 #999 START
             glbMSG = setIfLangText("Displayed data count does not match DB.", "表示データとDBデータの件数が異なります。")
-            '2010.11.04 #999 END
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             Return 2  'Failure
@@ -108,9 +104,7 @@ Partial Module mdlExcelFunction
             closeDatabase(DatabaseObj)
             subDispose(reader)
             subDispose(cmd)
-            '2010.11.04 #999 START
             glbMSG = setIfLangText("There is no requisition data.", "発注データがありません。")
-            '2010.11.04 #999 END
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             Return 2  'Failure
@@ -140,9 +134,7 @@ Partial Module mdlExcelFunction
             closeDatabase(DatabaseObj)
             subDispose(reader)
             subDispose(cmd)
-            '2010.11.04 #999 START
             glbMSG = setIfLangText("There is no requisition data.", "発注データがありません。")
-            '2010.11.04 #999 END
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             Return 2  'Failure
@@ -251,11 +243,9 @@ Partial Module mdlExcelFunction
                 ' already copied by exportAttachFile are left in place.
                 IO.File.Delete(dlg.FileName)
 
-                '2010.11.04 #999 START
                 glbMSG = setIfLangText("Parts cannot be found.", "パーツが見つかりません。")
                 log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                 gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
-                '2010.11.04 #999 END
                 Return 2  'Failure
             End If
             aryStr = aryStr & numVal & ","
@@ -313,9 +303,7 @@ Partial Module mdlExcelFunction
         ' the last one.
         p = exportPath.LastIndexOf(".")
         If p = -1 Then
-            '2010.11.04 #999 START
             glbMSG = setIfLangText("Cannot read the attached file name.", "添付されているファイル名を読み取れません。")
-            '2010.11.04 #999 END
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -390,9 +378,7 @@ Partial Module mdlExcelFunction
         ' Attachment names are resolved relative to glbAttachPATH.
         Dim FileName As String = glbAttachPATH & "\" & value
         If Not IO.File.Exists(FileName) Then
-            '2010.11.04 #999 START
             glbMSG = setIfLangText("This attached file is not found.", "この添付ファイルは見つかりません。")
-            '2010.11.04 #999 END
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -406,9 +392,7 @@ Partial Module mdlExcelFunction
             Try
                 IO.File.Copy(FileName, exportFile, True)
             Catch
-                '2010.11.04 #999 START
                 glbMSG = setIfLangText("The file copy failed.", "ファイルのコピーに失敗しました。")
-                '2010.11.04 #999 END
                 log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                 gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
                 log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)

@@ -81,10 +81,10 @@ Partial Module mdlREQSTab
                 End If
 
             Case "CLOSE"
-                '''@ADD START 20131020 障害対応#20942
+                '''@ADD START 20131020 障害対応
                 ' オブジェクト変数にNothingセット
                 subDispose(g_dtORDERHistory)
-                '''@ADD END 20131020 障害対応#20942
+                '''@ADD END 20131020 障害対応
         End Select
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name) '20150817
@@ -121,7 +121,7 @@ Partial Module mdlREQSTab
 
                 frmMain_DALTETEC.btnREQSSelREQD.Enabled = False
                 frmMain_DALTETEC.btnREQSInputOrder.Enabled = False
-                '20131022 障害対応#20000
+                '20131022 障害対応
                 frmMain_DALTETEC.btnREQSComplete.Enabled = False
 
                 frmMain_DALTETEC.grpREQSView.Visible = False
@@ -135,7 +135,7 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.btnREQSInputOrder.ForeColor = System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.ControlText)
 
                 frmMain_DALTETEC.btnREQSSelREQD.Enabled = True
-                '20131022 障害対応#20000
+                '20131022 障害対応
                 frmMain_DALTETEC.btnREQSInputOrder.Enabled = True
                 frmMain_DALTETEC.btnREQSComplete.Enabled = False
 
@@ -164,7 +164,7 @@ Partial Module mdlREQSTab
                     EnaOpe = True
                 End If
                 If EnaOpe = True Then       '権限 = システム管理者、情報管理者の時のみ
-                    '20131022 障害対応#20000
+                    '20131022 障害対応
                     frmMain_DALTETEC.btnREQSComplete.Enabled = False
                 Else
                     frmMain_DALTETEC.btnREQSComplete.Enabled = True
@@ -214,10 +214,10 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.btnREQSAppend.Visible = False
                 frmMain_DALTETEC.btnREQSModify.Visible = False
                 frmMain_DALTETEC.btnREQSDelete.Visible = False
-                '20130830 障害改修#20314
+                '20130830 障害改修
                 frmMain_DALTETEC.btnREQSSearch.Visible = False
                 frmMain_DALTETEC.btnREQSFilter.Visible = False
-                '20130201 障害改修#20121
+                '20130201 障害改修
                 frmMain_DALTETEC.btnREQSShipsR_P.Visible = False
                 frmMain_DALTETEC.lblSREQSARW.Visible = False
                 frmMain_DALTETEC.btnREQSShipsR_E.Visible = False
@@ -272,11 +272,11 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.btnREQSAppend.Visible = True
                 frmMain_DALTETEC.btnREQSModify.Visible = True
                 frmMain_DALTETEC.btnREQSDelete.Visible = True
-                '20130830 障害改修#20314
+                '20130830 障害改修
                 frmMain_DALTETEC.btnREQSSearch.Visible = True
                 frmMain_DALTETEC.btnREQSFilter.Visible = True
 
-                '20130201 障害改修#20121
+                '20130201 障害改修
                 frmMain_DALTETEC.btnREQSShipsR_P.Visible = False
                 frmMain_DALTETEC.lblSREQSARW.Visible = False
                 frmMain_DALTETEC.btnREQSShipsR_E.Visible = False
@@ -316,10 +316,10 @@ Partial Module mdlREQSTab
                 '20131118
                 If getOptionValue("OPTION_FLAG19") = "1" Then
                     '''@2013020 START
-                    'MODIFY START 20130920 障害対応#20435
+                    'MODIFY START 20130920 障害対応
                     frmMain_DALTETEC.btnREQSSheet.Enabled = False
                     '''@2013020 END
-                    'MODIFY START 20130920 障害対応#20435
+                    'MODIFY START 20130920 障害対応
                 End If
 
             Case 2
@@ -328,10 +328,10 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.btnREQSAppend.Visible = False
                 frmMain_DALTETEC.btnREQSModify.Visible = False
                 frmMain_DALTETEC.btnREQSDelete.Visible = False
-                '20130830 障害改修#20314
+                '20130830 障害改修
                 frmMain_DALTETEC.btnREQSSearch.Visible = False
                 frmMain_DALTETEC.btnREQSFilter.Visible = False
-                '20130201 障害改修#20121
+                '20130201 障害改修
                 frmMain_DALTETEC.btnREQSShipsR_P.Visible = False
                 frmMain_DALTETEC.lblSREQSARW.Visible = False
                 frmMain_DALTETEC.btnREQSShipsR_E.Visible = False
@@ -395,7 +395,7 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.btnREQSAppend.Visible = False
                 frmMain_DALTETEC.btnREQSModify.Visible = False
                 frmMain_DALTETEC.btnREQSDelete.Visible = False
-                '20130201 障害改修#20121
+                '20130201 障害改修
                 frmMain_DALTETEC.btnREQSShipsR_P.Visible = False
                 frmMain_DALTETEC.lblSREQSARW.Visible = False
                 frmMain_DALTETEC.btnREQSShipsR_E.Visible = False

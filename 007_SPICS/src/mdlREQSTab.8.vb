@@ -54,7 +54,7 @@ Partial Module mdlREQSTab
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Maker_Name")) & "',"
             sSQL = sSQL & objRec2("Parts_Master_ID") & ","
             sSQL = sSQL & getPartsCodeValue(objRec2(glbPartsCodeFieldName), True) & ","
-            sSQL = sSQL & "'" & DECODE_Str2(objRec2("Parts_Name")) & "',"  '###221-
+            sSQL = sSQL & "'" & DECODE_Str2(objRec2("Parts_Name")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Mfg_Code")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("FinishedPlan")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Dwg_No1")) & "',"

@@ -7,7 +7,7 @@ Imports Xunit
 Namespace DatabaseTests
 
     ''' <summary>
-    ''' The database of SPICS as its start uses it (issue 7), on a test company of its own (COMPANY_ID 97,
+    ''' The database of SPICS as its start uses it, on a test company of its own (COMPANY_ID 97,
     ''' code T97, ship T971, HQS account spicstest97), made and removed by each test; the sample company
     ''' SMPL is not touched. The start checks of frmSplash end the program (End), so the head office start
     ''' runs as its own process: SPICS.exe of 007_SPICS/src/bin/Release in a folder of links with its own

@@ -5,13 +5,13 @@ Imports Xunit
 Namespace RequisLib
 
     ''' <summary>
-    ''' The requisition workbooks as SPICS joins them (issue 12, item 4), each through the window's own
+    ''' The requisition workbooks as SPICS joins them, each through the window's own
     ''' handler on the sample company (M_OPTION: OPTION_STR1 ExportTemplate1.xls, OPTION_STR2
     ''' ShipsRequisition.xls, OPTION_STR3 "M,G/0,1"). A requisition is made on the ship as the REQS tab
     ''' does (menu, shortage parts, one part selected, its order quantity set in the database), numbered
     ''' (the number box's Validating) and completed by the tab's Complete button. The save dialog is
     ''' answered with a path in the site's folder, message boxes with OK. The ship's requisition buttons
-    ''' are hidden in every display mode (setREQSDispMode, fix #20121): their handlers are called.
+    ''' are hidden in every display mode (setREQSDispMode): their handlers are called.
     ''' </summary>
     Public Class SpicsJoinTests
         Implements IDisposable
