@@ -230,11 +230,11 @@ internal partial class frmMain
             // skipped.
             FileSystem.FileOpen(intFile, strLogPath, OpenMode.Input);
 
-            string logPath = null;
+            string strInstPath = null;
 
             if (!FileSystem.EOF(intFile))
             {
-                FileSystem.Input(intFile, ref logPath);
+                FileSystem.Input(intFile, ref strInstPath);
                 FileSystem.FileClose(intFile);
             }
             else
@@ -244,23 +244,23 @@ internal partial class frmMain
                 return;
             }
 
-            if (logPath == null)
+            if (strInstPath == null)
             {
-                logPath = string.Empty;
+                strInstPath = string.Empty;
             }
 
-            // Check end of logPath
-            if (logPath.EndsWith(@"\", StringComparison.Ordinal))
+            // Check end of strInstPath
+            if (strInstPath.EndsWith(@"\", StringComparison.Ordinal))
             {
-                logPath = logPath.Substring(0, logPath.Length - 1);
+                strInstPath = strInstPath.Substring(0, strInstPath.Length - 1);
             }
 
-            // Check validity of logPath
-            if (logPath.IndexOf('"') >= 0 || !Directory.Exists(logPath))
+            // Check validity of strInstPath
+            if (strInstPath.IndexOf('"') >= 0 || !Directory.Exists(strInstPath))
             {
                 File.Delete(strLogPath);
             }
-            else if (!File.Exists(logPath + @"\SPICSC.EXE"))
+            else if (!File.Exists(strInstPath + @"\SPICSC.EXE"))
             {
                 File.Delete(strLogPath);
             }
@@ -268,7 +268,7 @@ internal partial class frmMain
             {
                 // Setting _iniPath here is the only way btnSetupDB becomes enabled, so
                 // Command2_Click always receives a validated folder.
-                _iniPath = logPath;
+                _iniPath = strInstPath;
                 btnSetupDB.Enabled = true;
             }
         }

@@ -19,13 +19,13 @@ Partial Public Class clsDBConv
     Public Sub margeADMAXC_DB(ByVal inDB As String, ByVal outDB As String)
 
         Dim strConn As String
-        Dim jvDB As Object = Nothing
-        Dim jvDBCmd As Object = Nothing
-        Dim jvDBCmd2 As Object = Nothing
-        Dim jvRS As Object
+        Dim oldDB As Object = Nothing
+        Dim oldDBCmd As Object = Nothing
+        Dim oldDBCmd2 As Object = Nothing
+        Dim oldRS As Object
 
-        Dim goDB As Object = Nothing
-        Dim goDBCmd As Object = Nothing
+        Dim newDB As Object = Nothing
+        Dim newDBCmd As Object = Nothing
         Dim strSQL As String
         Dim strShip_Code As String
         Dim SHIP_ID As Integer
@@ -37,11 +37,11 @@ Partial Public Class clsDBConv
         '旧DBオープン
         '-----------------------------------------
         strConn = mdlDBCtl.setStrConn(inDB, 0)
-        jvDB = mdlDBCtl.openDatabaseOLEDB(strConn)   '旧DBオープン
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd, jvDB, "")
+        oldDB = mdlDBCtl.openDatabaseOLEDB(strConn)   '旧DBオープン
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd, oldDB, "")
         ' A second command on the old database is needed for the lookup inside the M_EQUIPMENT
         ' loop.
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd2, jvDB, "")
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd2, oldDB, "")
 
         '-----------------------------------------
         '新DBオープン
@@ -53,37 +53,37 @@ Partial Public Class clsDBConv
         End If
         strConn = mdlDBCtl.setStrConn(outDB, 0)
 
-        goDB = mdlDBCtl.openDatabase(strConn)       '新DBオープン
-        mdlDBCtl.setCommandObj(goDBCmd, goDB, "")
+        newDB = mdlDBCtl.openDatabase(strConn)       '新DBオープン
+        mdlDBCtl.setCommandObj(newDBCmd, newDB, "")
 
         '-----------------------------------------
         '自社 判定
         '-----------------------------------------
         strSQL = "SELECT COMPANY_NAME FROM M_COMPANY;"
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)
         ' ExecuteScalar returns the first column of the first row, so only one company of the old
         ' database is merged.
-        Dim strCompany As String = jvDBCmd.ExecuteScalar
+        Dim strCompany As String = oldDBCmd.ExecuteScalar
         strSQL = "SELECT * FROM M_COMPANY WHERE COMPANY_NAME='" & chkEscapeString(strCompany) & "';"
-        mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
+        mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
         ' m_COMPANYID keys every later delete, insert and lookup, so this step must run before all
         ' others.
-        m_COMPANYID = NULLToZERO(goDBCmd.ExecuteScalar)
+        m_COMPANYID = NULLToZERO(newDBCmd.ExecuteScalar)
 
         '-----------------------------------------
         '会社コード 取得
         '-----------------------------------------
         strSQL = "SELECT SHIP_CODE FROM M_SHIP;"
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)
         ' Likewise, only the first ship code of the old M_SHIP is used.
-        strShip_Code = jvDBCmd.ExecuteScalar    '会社コード
+        strShip_Code = oldDBCmd.ExecuteScalar    '会社コード
 
         '-----------------------------------------
         '自社船のSHIP_IDを取得
         '-----------------------------------------
         strSQL = "SELECT SHIP_ID FROM M_SHIP WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_CODE='" & chkEscapeString(strShip_Code) & "';"
-        mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-        SHIP_ID = NULLToZERO(goDBCmd.ExecuteScalar)
+        mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+        SHIP_ID = NULLToZERO(newDBCmd.ExecuteScalar)
 
         ' A SHIP_ID of zero or less means the ship is not yet in the new database.
         If SHIP_ID <= 0 Then
@@ -92,86 +92,86 @@ Partial Public Class clsDBConv
             '会社区分マスター  'システムフラグ８５′
             '-----------------------------------------
             strSQL = "SELECT * FROM M_SHIP;"
-            mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)
-            jvRS = mdlDBCtl.setDataReaderOLEDB(jvDBCmd)
-            If jvRS.Read() Then
+            mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)
+            oldRS = mdlDBCtl.setDataReaderOLEDB(oldDBCmd)
+            If oldRS.Read() Then
 
                 ' The column list and the value list skip the same names in the same field order,
                 ' so each value lands under its own column. SHIP_ID is left out so the new
                 ' database assigns it.
                 strSQL = "INSERT INTO M_SHIP (COMPANY_ID"
-                For i As Short = 0 To jvRS.FieldCount - 1
+                For i As Short = 0 To oldRS.FieldCount - 1
                     '必須項目は処理済み
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "COMPANY_ID", "SHIP_ID"
                         Case Else
-                            strSQL &= "," & jvRS.GetName(i)
+                            strSQL &= "," & oldRS.GetName(i)
                     End Select
                 Next
                 strSQL &= ") VALUES ("
                 strSQL &= m_COMPANYID.ToString & ","
-                ' intMax counts the copied values so that only the first one goes without a
+                ' intCnt counts the copied values so that only the first one goes without a
                 ' leading comma. The COMPANY_ID value already ends with its own comma.
-                Dim intMax As Short = 0
-                For i As Short = 0 To jvRS.FieldCount - 1
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                Dim intCnt As Short = 0
+                For i As Short = 0 To oldRS.FieldCount - 1
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "COMPANY_ID", "SHIP_ID"
                         Case Else
-                            If intMax > 0 Then strSQL &= ", "
+                            If intCnt > 0 Then strSQL &= ", "
                             ' A null string arrives as '' because ToString of a null value gives
                             ' empty text. A null date becomes NULL, and any other null becomes 0.
-                            Select Case jvRS.GetFieldType(i).Name
+                            Select Case oldRS.GetFieldType(i).Name
                                 Case "String"
-                                    strF = chkEscapeString(jvRS.GetValue(i).ToString)
+                                    strF = chkEscapeString(oldRS.GetValue(i).ToString)
                                     strSQL &= "'" & strF & "'"
                                 Case "DateTime"
-                                    If IsDBNull(jvRS.GetValue(i)) Then
+                                    If IsDBNull(oldRS.GetValue(i)) Then
                                         strSQL &= "NULL"
                                     Else
                                         ' Dates are written as quoted text in year/month/day
                                         ' hour:minute:second form, with 24-hour time.
-                                        strSQL &= "'" & Format(jvRS.GetValue(i), "yyyy/MM/dd HH:mm:ss") & "'"
+                                        strSQL &= "'" & Format(oldRS.GetValue(i), "yyyy/MM/dd HH:mm:ss") & "'"
                                     End If
                                 Case Else
-                                    If IsDBNull(jvRS.GetValue(i)) Then
+                                    If IsDBNull(oldRS.GetValue(i)) Then
                                         strSQL &= "0"
                                     Else
-                                        strSQL &= jvRS.GetValue(i)
+                                        strSQL &= oldRS.GetValue(i)
                                     End If
                             End Select
-                            intMax += 1
+                            intCnt += 1
                     End Select
                 Next i
                 strSQL &= ");"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             End If
-            mdlDBCtl.closeDataReaderOLEDB(jvRS)
+            mdlDBCtl.closeDataReaderOLEDB(oldRS)
             ' The new SHIP_ID is read back after the insert. If the old M_SHIP was empty, nothing
             ' was inserted and this lookup finds no row.
             strSQL = "SELECT SHIP_ID FROM M_SHIP WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_CODE='" & chkEscapeString(strShip_Code) & "';"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-            SHIP_ID = NULLToZERO(goDBCmd.ExecuteScalar)
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+            SHIP_ID = NULLToZERO(newDBCmd.ExecuteScalar)
         Else
             'SHIP_IDが作成済みの場合、システムフラグ２をTrueにする。
             strSQL = "UPDATE M_SHIP SET SYSTEM_FLAG2=True WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_CODE='" & chkEscapeString(strShip_Code) & "';"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-            goDBCmd.ExecuteNonQuery()
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+            newDBCmd.ExecuteNonQuery()
         End If
 
         '-----------------------------------------
         'オプション変更
         '-----------------------------------------
         strSQL = "DELETE FROM M_OPTION WHERE COMPANY_ID=" & m_COMPANYID & " AND SYSTEM_NO=2;"
-        mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-        goDBCmd.ExecuteNonQuery()
+        mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+        newDBCmd.ExecuteNonQuery()
 
         strSQL = "SELECT * FROM M_OPTION WHERE SYSTEM_NO=2;"
-        mdlDBCtl.setCommandObj(jvDBCmd, , strSQL)
-        jvRS = mdlDBCtl.setDataReaderOLEDB(jvDBCmd)
+        mdlDBCtl.setCommandObj(oldDBCmd, , strSQL)
+        oldRS = mdlDBCtl.setDataReaderOLEDB(oldDBCmd)
         ' Only the first old SYSTEM_NO=2 row is copied. If the old database has none, the values
         ' come from the OPTION section of DBConvINST.ini in the startup folder.
-        If jvRS.Read() Then
+        If oldRS.Read() Then
             strSQL = "INSERT INTO M_OPTION (COMPANY_ID, SYSTEM_NO, "
             For i As Integer = 1 To 20 '最大20項目
                 strSQL &= "OPTION_FLAG" & i & ","
@@ -191,20 +191,20 @@ Partial Public Class clsDBConv
             strSQL &= m_COMPANYID & ","
             strSQL &= "2,"
             For i As Integer = 1 To 20
-                strSQL &= IIf(IsDBNull(jvRS.Item("OPTION_FLAG" & i)), "0", jvRS.Item("OPTION_FLAG" & i)) & ","
+                strSQL &= IIf(IsDBNull(oldRS.Item("OPTION_FLAG" & i)), "0", oldRS.Item("OPTION_FLAG" & i)) & ","
             Next
             For i As Integer = 1 To 5
-                strSQL &= IIf(IsDBNull(jvRS.Item("OPTION_DATA" & i)), "0", jvRS.Item("OPTION_DATA" & i)) & ","
+                strSQL &= IIf(IsDBNull(oldRS.Item("OPTION_DATA" & i)), "0", oldRS.Item("OPTION_DATA" & i)) & ","
             Next
             For i As Integer = 1 To 5
-                strSQL &= IIf(IsDBNull(jvRS.Item("OPTION_STR" & i)), "''", "'" & chkEscapeString(jvRS.Item("OPTION_STR" & i).ToString) & "'") & ","
+                strSQL &= IIf(IsDBNull(oldRS.Item("OPTION_STR" & i)), "''", "'" & chkEscapeString(oldRS.Item("OPTION_STR" & i).ToString) & "'") & ","
             Next
             For i As Integer = 1 To 5
-                strSQL &= IIf(IsDBNull(jvRS.Item("CONTROL_VAL" & i)), "''", "'" & chkEscapeString(jvRS.Item("CONTROL_VAL" & i).ToString) & "'") & ","
+                strSQL &= IIf(IsDBNull(oldRS.Item("CONTROL_VAL" & i)), "''", "'" & chkEscapeString(oldRS.Item("CONTROL_VAL" & i).ToString) & "'") & ","
             Next
             strSQL = strSQL.Substring(0, strSQL.Length - 1) & ");"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-            goDBCmd.ExecuteNonQuery()
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+            newDBCmd.ExecuteNonQuery()
         Else
             strSQL = "INSERT INTO M_OPTION (COMPANY_ID, SYSTEM_NO, "
             For i As Short = 1 To 20
@@ -254,11 +254,11 @@ Partial Public Class clsDBConv
                 strSQL &= IIf(strWk = "ERROR", "''", "'" & strWk & "'") & ","
             Next
             strSQL = strSQL.Substring(0, strSQL.Length - 1) & ");"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-            goDBCmd.ExecuteNonQuery()
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+            newDBCmd.ExecuteNonQuery()
 
         End If
-        mdlDBCtl.closeDataReaderOLEDB(jvRS)
+        mdlDBCtl.closeDataReaderOLEDB(oldRS)
 
         ' Each Response message is raised before the step it names is run.
         RaiseEvent Response("M_PERSON Created")
@@ -269,25 +269,25 @@ Partial Public Class clsDBConv
         '-----------------------------------------
 
         strSQL = "SELECT Count(*) FROM M_PERSON WHERE COMPANY_ID=" + m_COMPANYID.ToString + ";"
-        mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
+        mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
         ' Users are copied only when the company has none yet, so a second run adds no duplicates.
         ' PERSON_ID is kept from the old database.
-        If goDBCmd.ExecuteScalar <= 0 Then
+        If newDBCmd.ExecuteScalar <= 0 Then
             strSQL = "SELECT * FROM M_PERSON ORDER BY PERSON_ID"
-            mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)  '2009.07.06 update to OLDDB
-            jvRS = mdlDBCtl.setDataReaderOLEDB(jvDBCmd)     '2009.07.06 update to OLDDB
-            Do While jvRS.Read
+            mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)  '2009.07.06 update to OLDDB
+            oldRS = mdlDBCtl.setDataReaderOLEDB(oldDBCmd)     '2009.07.06 update to OLDDB
+            Do While oldRS.Read
                 strSQL = "INSERT INTO M_PERSON (COMPANY_ID, PERSON_ID, USER_NAME, USER_PASSWORD, USER_RANK, USER_RIGHT) "
                 strSQL = strSQL & "VALUES (" & m_COMPANYID.ToString & ", "
-                strSQL = strSQL & jvRS.Item("PERSON_ID").ToString & ", "
-                strSQL = strSQL & "'" & chkEscapeString(jvRS.Item("USER_NAME").ToString) & "', "
-                strSQL = strSQL & "'" & chkEscapeString(jvRS.Item("USER_PASSWORD").ToString) & "', "
-                strSQL = strSQL & "'" & chkEscapeString(jvRS.Item("USER_RANK").ToString) & "', "
-                strSQL = strSQL & jvRS.Item("USER_RIGHT") & ");"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                strSQL = strSQL & oldRS.Item("PERSON_ID").ToString & ", "
+                strSQL = strSQL & "'" & chkEscapeString(oldRS.Item("USER_NAME").ToString) & "', "
+                strSQL = strSQL & "'" & chkEscapeString(oldRS.Item("USER_PASSWORD").ToString) & "', "
+                strSQL = strSQL & "'" & chkEscapeString(oldRS.Item("USER_RANK").ToString) & "', "
+                strSQL = strSQL & oldRS.Item("USER_RIGHT") & ");"
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             Loop
-            mdlDBCtl.closeDataReaderOLEDB(jvRS)
+            mdlDBCtl.closeDataReaderOLEDB(oldRS)
         End If
 
         RaiseEvent Response("M_CATEGORY Created")
@@ -296,57 +296,57 @@ Partial Public Class clsDBConv
         'スペア品目名称マスタ
         '-----------------------------------------
         strSQL = "DELETE FROM M_CATEGORY;"
-        mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-        goDBCmd.ExecuteNonQuery()
+        mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+        newDBCmd.ExecuteNonQuery()
 
         strSQL = "SELECT * FROM M_CATEGORY ORDER BY CATEGORY_CODE;"
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)  '2009.07.06 update to OLDDB
-        jvRS = mdlDBCtl.setDataReaderOLEDB(jvDBCmd)     '2009.07.06 update to OLDDB
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)  '2009.07.06 update to OLDDB
+        oldRS = mdlDBCtl.setDataReaderOLEDB(oldDBCmd)     '2009.07.06 update to OLDDB
         strWk = ""
-        Do While jvRS.Read
+        Do While oldRS.Read
             ' The INSERT head is built once from the first row and reused, since every row of the
             ' reader has the same columns. CATEGORY_ID is left for the new database.
             If strWk = "" Then
                 strWk = "INSERT INTO M_CATEGORY ("
-                Dim intMax As Short = 0
-                For i As Short = 0 To jvRS.FieldCount - 1
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                Dim intCnt As Short = 0
+                For i As Short = 0 To oldRS.FieldCount - 1
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "CATEGORY_ID"
                         Case Else
-                            If intMax > 0 Then strWk &= ", "
-                            strWk &= jvRS.GetName(i)
-                            intMax += 1
+                            If intCnt > 0 Then strWk &= ", "
+                            strWk &= oldRS.GetName(i)
+                            intCnt += 1
                     End Select
                 Next
                 strWk &= ") VALUES ("
             End If
             strSQL = strWk
-            Dim intMax2 As Short = 0
-            For i As Short = 0 To jvRS.FieldCount - 1
-                Select Case jvRS.GetName(i).ToString.ToUpper
+            Dim intCnt2 As Short = 0
+            For i As Short = 0 To oldRS.FieldCount - 1
+                Select Case oldRS.GetName(i).ToString.ToUpper
                     Case "CATEGORY_ID"
                     Case Else
-                        If intMax2 > 0 Then strSQL &= ", "
-                        Select Case jvRS.GetFieldType(i).Name
+                        If intCnt2 > 0 Then strSQL &= ", "
+                        Select Case oldRS.GetFieldType(i).Name
                             Case "String"
-                                strF = chkEscapeString(jvRS.GetValue(i).ToString)
+                                strF = chkEscapeString(oldRS.GetValue(i).ToString)
                                 strSQL &= "'" & strF & "'"
                             Case Else
                                 ' Every null non-string field here becomes 0.
-                                If IsDBNull(jvRS.GetValue(i)) Then
+                                If IsDBNull(oldRS.GetValue(i)) Then
                                     strSQL &= "0"
                                 Else
-                                    strSQL &= jvRS.GetValue(i)
+                                    strSQL &= oldRS.GetValue(i)
                                 End If
                         End Select
-                        intMax2 += 1
+                        intCnt2 += 1
                 End Select
             Next i
             strSQL &= ");"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-            goDBCmd.ExecuteNonQuery()
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+            newDBCmd.ExecuteNonQuery()
         Loop
-        mdlDBCtl.closeDataReaderOLEDB(jvRS)
+        mdlDBCtl.closeDataReaderOLEDB(oldRS)
 
         RaiseEvent Response("MM_EQUIPMENT Created")
 
@@ -359,75 +359,75 @@ Partial Public Class clsDBConv
             ' to the console.
             Try
                 strSQL = "ALTER TABLE MM_EQUIPMENT ADD COLUMN SEG SMALLINT;"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             Catch aEx As Exception
                 Console.WriteLine("エラースキップ")
             End Try
             Try
                 strSQL = "ALTER TABLE MM_EQUIPMENT ALTER SEG SET DEFAULT 0 ;"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             Catch aEx As Exception
                 Console.WriteLine("エラースキップ")
             End Try
         End If
 
         strSQL = "SELECT * FROM MM_EQUIPMENT;"
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)
-        jvRS = mdlDBCtl.setDataReaderOLEDB(jvDBCmd)
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)
+        oldRS = mdlDBCtl.setDataReaderOLEDB(oldDBCmd)
         strWk = ""
-        Do While jvRS.Read
+        Do While oldRS.Read
             strSQL = "SELECT Count(*) FROM MM_EQUIPMENT "
             strSQL &= "WHERE COMPANY_ID=" & m_COMPANYID & " AND DEPT_CODE='"    'COMPANY_CODE
-            strSQL &= chkEscapeString(jvRS.Item("DEPT_CODE").ToString) & "' "
-            strSQL &= "AND EQUIP_CODE='" & chkEscapeString(jvRS.Item("EQUIP_CODE").ToString) & "';"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
+            strSQL &= chkEscapeString(oldRS.Item("DEPT_CODE").ToString) & "' "
+            strSQL &= "AND EQUIP_CODE='" & chkEscapeString(oldRS.Item("EQUIP_CODE").ToString) & "';"
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
 
             ' A master row is inserted only when no row with this company, DEPT_CODE and
             ' EQUIP_CODE exists, so reruns skip rows already merged. EQUIP_ID is left to the new
             ' database.
-            If goDBCmd.ExecuteScalar <= 0 Then
+            If newDBCmd.ExecuteScalar <= 0 Then
                 strSQL = "INSERT INTO MM_EQUIPMENT (COMPANY_ID"
-                For i As Short = 0 To jvRS.FieldCount - 1
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                For i As Short = 0 To oldRS.FieldCount - 1
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "COMPANY_ID", "EQUIP_ID"
                         Case Else
                             strSQL &= ","
-                            strSQL &= jvRS.GetName(i)
+                            strSQL &= oldRS.GetName(i)
                     End Select
                 Next
                 strSQL &= ") VALUES ("
                 strSQL &= m_COMPANYID.ToString & ","
-                Dim intMax2 As Short = 0
-                For i As Short = 0 To jvRS.FieldCount - 1
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                Dim intCnt2 As Short = 0
+                For i As Short = 0 To oldRS.FieldCount - 1
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "COMPANY_ID", "EQUIP_ID"
                             ' Continue For skips the column just as the empty Case in the other
                             ' loops does.
                             Continue For
                         Case Else
-                            If intMax2 > 0 Then strSQL &= ", "
-                            Select Case jvRS.GetFieldType(i).Name
+                            If intCnt2 > 0 Then strSQL &= ", "
+                            Select Case oldRS.GetFieldType(i).Name
                                 Case "String"
-                                    strF = chkEscapeString(jvRS.GetValue(i).ToString)
+                                    strF = chkEscapeString(oldRS.GetValue(i).ToString)
                                     strSQL &= "'" & strF & "'"
                                 Case Else
-                                    If IsDBNull(jvRS.GetValue(i)) Then
+                                    If IsDBNull(oldRS.GetValue(i)) Then
                                         strSQL &= "0"
                                     Else
-                                        strSQL &= jvRS.GetValue(i)
+                                        strSQL &= oldRS.GetValue(i)
                                     End If
                             End Select
-                            intMax2 += 1
+                            intCnt2 += 1
                     End Select
                 Next i
                 strSQL &= ");"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             End If
         Loop
-        mdlDBCtl.closeDataReaderOLEDB(jvRS)
+        mdlDBCtl.closeDataReaderOLEDB(oldRS)
 
         RaiseEvent Response("M_EQUIPMENT Created")
 
@@ -435,25 +435,25 @@ Partial Public Class clsDBConv
         '装置マスター  'システムフラグ１０‴
         '-----------------------------------------
         strSQL = "SELECT * FROM M_EQUIPMENT;"
-        mdlDBCtl.setCommandObjOLEDB(jvDBCmd, , strSQL)  '2009.07.06 update to OLDDB
-        jvRS = mdlDBCtl.setDataReaderOLEDB(jvDBCmd)     '2009.07.06 update to OLDDB
-        Do While jvRS.Read
+        mdlDBCtl.setCommandObjOLEDB(oldDBCmd, , strSQL)  '2009.07.06 update to OLDDB
+        oldRS = mdlDBCtl.setDataReaderOLEDB(oldDBCmd)     '2009.07.06 update to OLDDB
+        Do While oldRS.Read
             strSQL = "SELECT Count(*) FROM M_EQUIPMENT "
             strSQL &= "WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_ID=" & SHIP_ID & " AND DEPT_CODE='"
-            strSQL &= chkEscapeString(jvRS.Item("DEPT_CODE").ToString) & "' "
-            strSQL &= "AND EQUIP_CODE='" & chkEscapeString(jvRS.Item("EQUIP_CODE").ToString) & "';"
-            mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
+            strSQL &= chkEscapeString(oldRS.Item("DEPT_CODE").ToString) & "' "
+            strSQL &= "AND EQUIP_CODE='" & chkEscapeString(oldRS.Item("EQUIP_CODE").ToString) & "';"
+            mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
             ' Rows are matched per company and ship here. A match only gets its SPICS_USE updated,
             ' and its other columns are kept.
-            If goDBCmd.ExecuteScalar <= 0 Then
+            If newDBCmd.ExecuteScalar <= 0 Then
                 strSQL = "INSERT INTO M_EQUIPMENT (COMPANY_ID,SHIP_ID"
-                For i As Short = 0 To jvRS.FieldCount - 1
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                For i As Short = 0 To oldRS.FieldCount - 1
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "COMPANY_ID", "EQUIP_ID", "SHIP_ID"
                             Continue For
                         Case Else
                             strSQL &= ","
-                            strSQL &= jvRS.GetName(i)
+                            strSQL &= oldRS.GetName(i)
                     End Select
                 Next
                 strSQL &= ") VALUES ("
@@ -461,67 +461,67 @@ Partial Public Class clsDBConv
                 ' SHIP_ID is the one found or created above, so every equipment row of the old
                 ' database is tied to that single ship.
                 strSQL &= SHIP_ID.ToString & ","
-                Dim intMax2 As Short = 0
-                For i As Short = 0 To jvRS.FieldCount - 1
-                    Select Case jvRS.GetName(i).ToString.ToUpper
+                Dim intCnt2 As Short = 0
+                For i As Short = 0 To oldRS.FieldCount - 1
+                    Select Case oldRS.GetName(i).ToString.ToUpper
                         Case "COMPANY_ID", "EQUIP_ID", "SHIP_ID"
                             Continue For
                         Case Else
-                            If intMax2 > 0 Then strSQL &= ", "
-                            Select Case jvRS.GetFieldType(i).Name
+                            If intCnt2 > 0 Then strSQL &= ", "
+                            Select Case oldRS.GetFieldType(i).Name
                                 Case "String"
-                                    strF = chkEscapeString(jvRS.GetValue(i).ToString)
+                                    strF = chkEscapeString(oldRS.GetValue(i).ToString)
                                     strSQL &= "'" & strF & "'"
                                 Case "DateTime"
-                                    If IsDBNull(jvRS.GetValue(i)) Then
+                                    If IsDBNull(oldRS.GetValue(i)) Then
                                         strSQL &= "NULL"
                                     Else
-                                        strSQL &= "'" & Format(jvRS.GetValue(i), "yyyy/MM/dd HH:mm:ss") & "'"
+                                        strSQL &= "'" & Format(oldRS.GetValue(i), "yyyy/MM/dd HH:mm:ss") & "'"
                                     End If
                                 Case Else
-                                    If IsDBNull(jvRS.GetValue(i)) Then
+                                    If IsDBNull(oldRS.GetValue(i)) Then
                                         strSQL &= "0"
                                     Else
-                                        strSQL &= jvRS.GetValue(i)
+                                        strSQL &= oldRS.GetValue(i)
                                     End If
                             End Select
-                            intMax2 += 1
+                            intCnt2 += 1
                     End Select
                 Next i
                 strSQL &= ");"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             Else
                 strSQL = "SELECT SPICS_USE FROM M_EQUIPMENT "
                 strSQL &= "WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_ID=" & SHIP_ID & " AND DEPT_CODE='"
-                strSQL &= chkEscapeString(jvRS.Item("DEPT_CODE").ToString) & "' "
-                strSQL &= "AND EQUIP_CODE='" & chkEscapeString(jvRS.Item("EQUIP_CODE").ToString) & "';"
-                ' The second old-database command is used here because jvDBCmd still holds the
+                strSQL &= chkEscapeString(oldRS.Item("DEPT_CODE").ToString) & "' "
+                strSQL &= "AND EQUIP_CODE='" & chkEscapeString(oldRS.Item("EQUIP_CODE").ToString) & "';"
+                ' The second old-database command is used here because oldDBCmd still holds the
                 ' reader that drives this loop, and a command cannot run another query while its
                 ' reader is open.
-                mdlDBCtl.setCommandObjOLEDB(jvDBCmd2, , strSQL)  '2009.07.06 update to OLDDB
+                mdlDBCtl.setCommandObjOLEDB(oldDBCmd2, , strSQL)  '2009.07.06 update to OLDDB
                 ' When the query finds no row, ExecuteScalar gives Nothing, which converts to
                 ' False, so SPICS_USE is then written as FALSE.
-                Dim bolFlag As Boolean = jvDBCmd2.ExecuteScalar
+                Dim bolFlag As Boolean = oldDBCmd2.ExecuteScalar
                 strSQL = "UPDATE M_EQUIPMENT SET SPICS_USE="
                 strSQL &= IIf(bolFlag, "TRUE", "FALSE") & " "
                 strSQL &= "WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_ID=" & SHIP_ID & " AND DEPT_CODE='"
-                strSQL &= chkEscapeString(jvRS.Item("DEPT_CODE").ToString) & "' "
-                strSQL &= "AND EQUIP_CODE='" & chkEscapeString(jvRS.Item("EQUIP_CODE").ToString) & "';"
-                mdlDBCtl.setCommandObj(goDBCmd, , strSQL)
-                goDBCmd.ExecuteNonQuery()
+                strSQL &= chkEscapeString(oldRS.Item("DEPT_CODE").ToString) & "' "
+                strSQL &= "AND EQUIP_CODE='" & chkEscapeString(oldRS.Item("EQUIP_CODE").ToString) & "';"
+                mdlDBCtl.setCommandObj(newDBCmd, , strSQL)
+                newDBCmd.ExecuteNonQuery()
             End If
         Loop
-        mdlDBCtl.closeDataReaderOLEDB(jvRS)
+        mdlDBCtl.closeDataReaderOLEDB(oldRS)
 
         RaiseEvent Response("")
 
         ' Commands are released before their connections are closed.
-        subDispose(jvDBCmd)
-        subDispose(jvDBCmd2)
-        mdlDBCtl.closeDatabaseOLEDB(jvDB)
-        subDispose(goDBCmd)
-        mdlDBCtl.closeDatabase(goDB)
+        subDispose(oldDBCmd)
+        subDispose(oldDBCmd2)
+        mdlDBCtl.closeDatabaseOLEDB(oldDB)
+        subDispose(newDBCmd)
+        mdlDBCtl.closeDatabase(newDB)
 
     End Sub
 

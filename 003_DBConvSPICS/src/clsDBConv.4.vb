@@ -21,11 +21,10 @@ Partial Public Class clsDBConv
         Dim CAT1 As Integer = 0
         Dim CAT2 As Integer = 0
         Dim CAT3 As Integer = 0
-        Dim INDEX = 0
         Dim wstr As String
 
         ' LCOUNT counts emitted values so commas go only between them.
-        For i As Short = INDEX To p_dr.FieldCount - 1
+        For i As Short = 0 To p_dr.FieldCount - 1
             Select Case p_dr.GetName(i).ToUpper
 
                 ' These columns emit no value, so the matching column list must leave them out

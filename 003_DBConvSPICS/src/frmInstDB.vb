@@ -124,7 +124,7 @@ Public Class frmInstDB
     End Sub
 
     Private Sub btnStart_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnStart.Click
-        Dim efave As MessageBoxIcon = MessageBoxIcon.None
+        Dim msgIcon As MessageBoxIcon = MessageBoxIcon.None
         ' データベースフォルダが無ければメッセージを表示して中止
         If rbtnREPLDB.Checked = True Then
             ' Only the convert option checks its source folder; the new-database option has no
@@ -169,12 +169,11 @@ Public Class frmInstDB
         SetFolderAccess(txtOutDBPath.Text)
 
         ' 読み取り専用を解除
-        Dim filed As IO.DirectoryInfo
-        filed = My.Computer.FileSystem.GetDirectoryInfo(txtOutDBPath.Text)
-        ' Bit 1 is FileAttributes.ReadOnly.
-        If (filed.Attributes And 1) > 0 Then
-            filed.Attributes = filed.Attributes And Not 1
-            File.SetAttributes(txtOutDBPath.Text, filed.Attributes)
+        Dim di As IO.DirectoryInfo
+        di = My.Computer.FileSystem.GetDirectoryInfo(txtOutDBPath.Text)
+        If (di.Attributes And FileAttributes.ReadOnly) > 0 Then
+            di.Attributes = di.Attributes And Not FileAttributes.ReadOnly
+            File.SetAttributes(txtOutDBPath.Text, di.Attributes)
         End If
 
         Dim ret As Boolean
@@ -289,7 +288,7 @@ Public Class frmInstDB
                     g_strMsg = "Database setup has been successfully completed."
                 End If
             End If
-            efave = MessageBoxIcon.None
+            msgIcon = MessageBoxIcon.None
         Else
             If g_Lang = "Japan" Then
                 If rbtnPATHDB.Checked = True Then
@@ -304,9 +303,9 @@ Public Class frmInstDB
                     g_strMsg = "The database was not able to be set."
                 End If
             End If
-            efave = MessageBoxIcon.Warning
+            msgIcon = MessageBoxIcon.Warning
         End If
-        MessageBox.Show(g_strMsg, Me.Text, MessageBoxButtons.OK, efave)
+        MessageBox.Show(g_strMsg, Me.Text, MessageBoxButtons.OK, msgIcon)
 
         lblNote.Text = ""
         Me.Cursor = Cursors.Default

@@ -384,7 +384,7 @@ namespace ExchangeDataAccessLib
         {
             _logger.Debug("[TRACE] BEGIN : " + MethodBase.GetCurrentMethod().Name);
 
-            List<ExchangeData> lst = _GetLatestData(aCompanyCode, aShipCode, aDeptCode, 1);
+            List<ExchangeData> lst = _GetLatestData(aCompanyCode, aShipCode, aDeptCode, (int)CmaxsSystemNo.CMAXS_PMS);
 
             _logger.Debug("[TRACE] END : " + MethodBase.GetCurrentMethod().Name);
             return lst;
@@ -401,7 +401,7 @@ namespace ExchangeDataAccessLib
         {
             _logger.Debug("[TRACE] BEGIN : " + MethodBase.GetCurrentMethod().Name);
 
-            List<ExchangeData> lst = _GetLatestData(aCompanyCode, aShipCode, aDeptCode, 2);
+            List<ExchangeData> lst = _GetLatestData(aCompanyCode, aShipCode, aDeptCode, (int)CmaxsSystemNo.CMAXS_SPICS);
 
             _logger.Debug("[TRACE] END : " + MethodBase.GetCurrentMethod().Name);
             return lst;
@@ -492,10 +492,10 @@ namespace ExchangeDataAccessLib
                     return null;
                 }
 
-                int no = 4;
+                int no = (int)CmaxsSystemNo.CMAXS_ABLOG;
                 if (aChartered)
                 {
-                    no = 41;
+                    no = (int)CmaxsSystemNo.CMAXS_CHARTERED_ABLOG;
                 }
 
                 // すべての最新のデータ取得
@@ -539,10 +539,10 @@ namespace ExchangeDataAccessLib
                     return null;
                 }
 
-                int no = 4;
+                int no = (int)CmaxsSystemNo.CMAXS_ABLOG;
                 if (aChartered)
                 {
-                    no = 41;
+                    no = (int)CmaxsSystemNo.CMAXS_CHARTERED_ABLOG;
                 }
 
                 // すべての最新のデータ取得
@@ -1080,7 +1080,7 @@ namespace ExchangeDataAccessLib
             expData.ID = Guid.NewGuid().ToString() + "_" + aCompanyCode + "_" + aShipCode + "_CHR";
             expData.COMPANY_CODE = aCompanyCode;
             expData.SHIP_CODE = aShipCode;
-            expData.SYSTEM_NO = 41;
+            expData.SYSTEM_NO = (int)CmaxsSystemNo.CMAXS_CHARTERED_ABLOG;
             expData.EXECUTE_DATE = executeDate;
 
             // 格納データをファイルコピー&格納
@@ -1943,10 +1943,9 @@ namespace ExchangeDataAccessLib
 
                 // 保存 (Upsert は新規なら true・更新なら false を返すので、結果は保存できたかどうか)
                 col.Upsert(aData);
-                Boolean ret = true;
 
                 _logger.Debug("[TRACE] END : " + MethodBase.GetCurrentMethod().Name);
-                return ret;
+                return true;
             }
         }
 
