@@ -72,7 +72,7 @@ Public Class dlgBackupRestore
 
         With Me.OpenFileDlg
             If glbHQS = 0 Then
-                ' These patterns must match the names built at 459 and 461. An archive made under
+                ' These patterns must match the names that btnStartB_Click builds (base_name). An archive made under
                 ' the other glbHQS setting is not offered.
                 .Filter = glbAPPSYMBOL & " BACKUP ZIP Archive (" & glbAPPSYMBOL & "C_DALTETEC*.zip)|" & _
                           glbAPPSYMBOL & "C_DALTETEC*.zip"
@@ -86,7 +86,7 @@ Public Class dlgBackupRestore
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Me.txtRestorePath.Text = System.IO.Path.GetDirectoryName(.FileName)
                 Me.txtRestoreFile.Text = .SafeFileName
-                ' The backup folder follows the restore folder, as 409 does the other way, so that
+                ' The backup folder follows the restore folder, as btnBrowsB_Click does the other way, so that
                 ' both tabs point at one folder.
                 Me.txtBackupPath.Text = Me.txtRestorePath.Text
             End If
@@ -147,7 +147,7 @@ Public Class dlgBackupRestore
             ProgressBarB.Refresh()
 
             For Each dbfile In di.GetFiles(glbAPPSYMBOL & "C_DB_*.mdb")
-                ' glbDBPATH is joined by plain concatenation here and at 487, so it must end with
+                ' glbDBPATH is joined by plain concatenation here and for ADMAXC_DB.mdb below, so it must end with
                 ' a path separator.
                 dbpath = glbDBPATH & dbfile.Name
                 ' Each database goes through MDBOptimize before zipping, so the archive holds the
@@ -218,7 +218,7 @@ Public Class dlgBackupRestore
 
         Else
 
-            ' Temp is cleared so that the archive built at 589 holds only this run's dumps and
+            ' Temp is cleared so that the archive that CreateZip builds holds only this run's dumps and
             ' Backup_info.txt.
             subDeleteFile(save_path, "*.*")
 
@@ -257,7 +257,7 @@ Public Class dlgBackupRestore
 
             Dim FileNum As Integer
             FileNum = FreeFile()
-            ' Written into Temp so that CreateZip at 589 puts it in the archive. The restore reads
+            ' Written into Temp so that CreateZip puts it in the archive. The restore reads
             ' it back to reject archives of another company.
             FileOpen(FileNum, glbINIPATH & "\Temp\Backup_info.txt", OpenMode.Output)
             PrintLine(FileNum, "Backup date:" & Now().ToString("yyyy/MM/dd HH:mm"))
@@ -487,35 +487,35 @@ Public Class dlgBackupRestore
                         Dim fi1 As System.IO.FileInfo
 
                         Dim dirSrc As System.IO.DirectoryInfo 'Directory(Source)
-                        Dim dirDes As System.IO.DirectoryInfo
+                        Dim dirSrcSub As System.IO.DirectoryInfo
 
                         dirSrc = New System.IO.DirectoryInfo(save_path & "\" & glbCompanyCODE)
 
                         ' Image and AttachRequis are copied one level deep only, overwriting
                         ' existing files of the same name.
-                        For Each dirDes In dirSrc.GetDirectories()
+                        For Each dirSrcSub In dirSrc.GetDirectories()
 
-                            For Each di2A In dirDes.GetDirectories("Image")
-                                If Not System.IO.Directory.Exists(glbDBPATH & glbCompanyCODE & "\" & dirDes.Name & "\" & "Image") Then
-                                    System.IO.Directory.CreateDirectory(glbDBPATH & glbCompanyCODE & "\" & dirDes.Name & "\" & "Image")
+                            For Each di2A In dirSrcSub.GetDirectories("Image")
+                                If Not System.IO.Directory.Exists(glbDBPATH & glbCompanyCODE & "\" & dirSrcSub.Name & "\" & "Image") Then
+                                    System.IO.Directory.CreateDirectory(glbDBPATH & glbCompanyCODE & "\" & dirSrcSub.Name & "\" & "Image")
                                 End If
                                 For Each fi1 In di2A.GetFiles("*.*")
-                                    System.IO.File.Copy(fi1.FullName, glbDBPATH & glbCompanyCODE & "\" & dirDes.Name & "\" & "Image\" & fi1.Name, True)
+                                    System.IO.File.Copy(fi1.FullName, glbDBPATH & glbCompanyCODE & "\" & dirSrcSub.Name & "\" & "Image\" & fi1.Name, True)
                                 Next fi1
                             Next di2A
-                        Next dirDes
+                        Next dirSrcSub
 
-                        For Each dirDes In dirSrc.GetDirectories()
+                        For Each dirSrcSub In dirSrc.GetDirectories()
 
-                            For Each di2A In dirDes.GetDirectories("AttachRequis")
-                                If Not System.IO.Directory.Exists(glbDBPATH & glbCompanyCODE & "\" & dirDes.Name & "\" & "AttachRequis") Then
-                                    System.IO.Directory.CreateDirectory(glbDBPATH & glbCompanyCODE & "\" & dirDes.Name & "\" & "AttachRequis")
+                            For Each di2A In dirSrcSub.GetDirectories("AttachRequis")
+                                If Not System.IO.Directory.Exists(glbDBPATH & glbCompanyCODE & "\" & dirSrcSub.Name & "\" & "AttachRequis") Then
+                                    System.IO.Directory.CreateDirectory(glbDBPATH & glbCompanyCODE & "\" & dirSrcSub.Name & "\" & "AttachRequis")
                                 End If
                                 For Each fi1 In di2A.GetFiles("*.*")
-                                    System.IO.File.Copy(fi1.FullName, glbDBPATH & glbCompanyCODE & "\" & dirDes.Name & "\" & "AttachRequis\" & fi1.Name, True)
+                                    System.IO.File.Copy(fi1.FullName, glbDBPATH & glbCompanyCODE & "\" & dirSrcSub.Name & "\" & "AttachRequis\" & fi1.Name, True)
                                 Next fi1
                             Next di2A
-                        Next dirDes
+                        Next dirSrcSub
 
                         DeleteDirectory(save_path & "\" & glbCompanyCODE)
                     End If
@@ -548,7 +548,7 @@ Public Class dlgBackupRestore
             Input(FileNum, Str)
 
             FileClose(FileNum)
-            ' The second line read is the one written at 580, and "Company:" is 8 characters. For
+            ' The second line read is the "Company:" line of the backup, and "Company:" is 8 characters. For
             ' example, "Company:A01" gives "A01". An archive of another company is dropped without
             ' a message. A line shorter than 8 characters makes Substring throw.
             If Str.Substring(8) <> glbCompanyCODE Then
@@ -558,14 +558,14 @@ Public Class dlgBackupRestore
 
             Select Case glbSysType
                 Case SystemID.PatentManagementSystem
-                    Dim numFastMote As Integer
+                    Dim numFastMode As Integer
 
-                    numFastMote = 0
+                    numFastMode = 0
                     If Me.checkFastModeR.Checked = True Then
-                        numFastMote = 1
+                        numFastMode = 1
                     End If
                     If restore_ADMAXC_DB_PMS(save_path & "\") = False Then GoTo ERROR_END
-                    If restoreMySQL_PMSC_DB_PMS(save_path & "\", numFastMote) = False Then GoTo ERROR_END
+                    If restoreMySQL_PMSC_DB_PMS(save_path & "\", numFastMode) = False Then GoTo ERROR_END
 
                 Case SystemID.SpecificationManagementSystem
                     If restore_ADMAXC_DB_SPICS(save_path & "\") = False Then GoTo ERROR_END

@@ -29,11 +29,11 @@ Module mdlfuncABLOG
         Dim l_cmdADMAX As Object = Nothing
         Dim l_cmdABLOG As Object = Nothing
         Dim l_drADMAX As Object = Nothing
-        Dim l_drABLOG As Object = Nothing
+        Dim l_cmdSetting As Object = Nothing
         Dim l_objMasterDBCN As Object = Nothing
         Dim l_objAblogDBCN As Object = Nothing
         Dim l_objSettingDBCN As Object = Nothing
-        Dim l_objSettingDBCMD As Object = Nothing
+        Dim l_drABLOG As Object = Nothing
 
         Dim l_shtMaxShip As Short
 
@@ -84,13 +84,13 @@ Module mdlfuncABLOG
         'DBオープン(追加先)
         l_objSettingDBCN = openDatabaseOLEDB(setStrConn(glbINIPATH & "\Temp\ADMAXC_DB.mdb", 0))
         'コマンドオブジェクト設定
-        setCommandObjOLEDB(l_drABLOG, l_objSettingDBCN, "")
+        setCommandObjOLEDB(l_cmdSetting, l_objSettingDBCN, "")
 
         'ADMAX_DB処理---------------------------------------------------------
         '追加
         '全てのマスタテーブルを処理
         For l_shtCnt = 0 To CTBL_MASTER.Length - 1
-            ' l_drABLOG now holds the OLE DB command on the Access copy, and insertDataMDB writes
+            ' l_cmdSetting holds the OLE DB command on the Access copy, and insertDataMDB writes
             ' every table through it. M_SHIP is limited to ships flagged with SYSTEM_FLAG4.
             ' M_OPTION is limited to SYSTEM_NO 4. Every other master table takes all rows of the
             ' company.
@@ -112,7 +112,7 @@ Module mdlfuncABLOG
             Try
                 'データリーダーセット
                 l_drADMAX = setDataReader(l_cmdADMAX)
-                insertDataMDB(CTBL_MASTER(l_shtCnt), l_drADMAX, l_drABLOG)
+                insertDataMDB(CTBL_MASTER(l_shtCnt), l_drADMAX, l_cmdSetting)
             Catch exp As Exception
                 Console.WriteLine(exp.Message)
             Finally
@@ -155,7 +155,7 @@ Module mdlfuncABLOG
             'DBオープン(追加先)
             l_objSettingDBCN = openDatabaseOLEDB(setStrConn(glbINIPATH & "\Temp\ABLOGC_DB_" & l_drADMAX.Item("SHIP_CODE") & ".mdb", 0))
             'コマンドオブジェクト設定
-            setCommandObjOLEDB(l_drABLOG, l_objSettingDBCN, "")
+            setCommandObjOLEDB(l_cmdSetting, l_objSettingDBCN, "")
 
             ' Every settings table is filtered by both COMPANY_ID and SHIP_ID, so each ship file
             ' holds only that ship's rows.
@@ -168,13 +168,13 @@ Module mdlfuncABLOG
                 setCommandObj(l_cmdABLOG, Nothing, l_strSQL)
                 Try
                     'データリーダーセット
-                    l_objSettingDBCMD = setDataReader(l_cmdABLOG)
-                    insertDataMDB(CTBL_SETTING(l_shtCnt), l_objSettingDBCMD, l_drABLOG)
+                    l_drABLOG = setDataReader(l_cmdABLOG)
+                    insertDataMDB(CTBL_SETTING(l_shtCnt), l_drABLOG, l_cmdSetting)
                 Catch exp As Exception
                     Console.WriteLine(exp.Message)
                 Finally
                     'データリーダークローズ
-                    closeDataReader(l_objSettingDBCMD)
+                    closeDataReader(l_drABLOG)
                 End Try
 
                 glbDlg.ProgressBarB.Value += 1
@@ -207,7 +207,7 @@ Module mdlfuncABLOG
         Dim l_objADMAXOLECMD_S As Object = Nothing
         Dim l_objADMAXOLECMD_I As Object = Nothing
         Dim l_objADMAXDR As Object
-        Dim l_objFMultiInspectionDR As Object
+        Dim l_objABLOGIMPDR As Object
         Dim l_objMasterDBCN As Object = Nothing
         Dim l_objMasterDBCMD As Object = Nothing
         Dim l_strSQL As String
@@ -363,20 +363,20 @@ Module mdlfuncABLOG
                 l_strSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & chkEscapeString(l_objADMAXDR.Item("SHIP_CODE").ToString(), 0) & "';"
                 'コマンドオブジェクト設定
                 setCommandObjOLEDB(l_objADMAXOLECMD_I, Nothing, l_strSQL)
-                l_objFMultiInspectionDR = setDataReaderOLEDB(l_objADMAXOLECMD_I)
-                If l_objFMultiInspectionDR.Read Then
+                l_objABLOGIMPDR = setDataReaderOLEDB(l_objADMAXOLECMD_I)
+                If l_objABLOGIMPDR.Read Then
                     'M_ABLOGIMPに挿入
                     l_strSQL = "INSERT INTO M_ABLOGIMP (COMPANY_ID, SHIP_CODE, LastImpDate) "
                     l_strSQL &= "VALUES ("
                     l_strSQL &= glbCompanyID & ", "
-                    l_strSQL &= "'" & chkEscapeString(l_objFMultiInspectionDR.Item("SHIP_CODE").ToString(), glbDBTYPE) & "', "
+                    l_strSQL &= "'" & chkEscapeString(l_objABLOGIMPDR.Item("SHIP_CODE").ToString(), glbDBTYPE) & "', "
 
-                    If IsDBNull(l_objFMultiInspectionDR.Item("LastImpDate")) Then
+                    If IsDBNull(l_objABLOGIMPDR.Item("LastImpDate")) Then
                         l_strSQL &= "Null"
                     Else
                         ' Only the date part of LastImpDate is kept and the time is dropped, e.g.
                         ' 2015/04/01 13:20 is stored as 2015/04/01.
-                        l_strSQL &= IIf(glbDBTYPE = 0, "#", "'") & CDate(l_objFMultiInspectionDR.Item("LastImpDate")).ToString("yyyy/MM/dd") & IIf(glbDBTYPE = 0, "#", "'")
+                        l_strSQL &= IIf(glbDBTYPE = 0, "#", "'") & CDate(l_objABLOGIMPDR.Item("LastImpDate")).ToString("yyyy/MM/dd") & IIf(glbDBTYPE = 0, "#", "'")
                     End If
 
                     l_strSQL &= ");"
@@ -386,7 +386,7 @@ Module mdlfuncABLOG
                 End If
                 ' The reader is closed on every pass so that command _I can be reused for the next
                 ' ship.
-                closeDataReaderOLEDB(l_objFMultiInspectionDR)
+                closeDataReaderOLEDB(l_objABLOGIMPDR)
             End While
             'データリーダークローズ
             closeDataReaderOLEDB(l_objADMAXDR)
@@ -678,7 +678,7 @@ Module mdlfuncABLOG
         Dim l_objOpenshipDBCMD As Object = Nothing
         Dim l_objOpenshipDBCMD_S As Object = Nothing
         Dim l_objSettingDR As Object = Nothing
-        Dim l_objFMultiInspectionDR As Object = Nothing
+        Dim l_objPFMReportDR As Object = Nothing
         Dim l_objSettingDBCN As Object = Nothing
         Dim l_objSettingDBCMD As Object = Nothing
         Dim l_objTransaction As Object = Nothing
@@ -960,18 +960,18 @@ Module mdlfuncABLOG
                     setCommandObjOLEDB(l_objOpenshipDBCMD_S, Nothing, l_strSQL)
                     ' The child query uses the separate _S command because l_objSettingDR is still
                     ' open on l_objOpenshipDBCMD.
-                    l_objFMultiInspectionDR = setDataReaderOLEDB(l_objOpenshipDBCMD_S)
+                    l_objPFMReportDR = setDataReaderOLEDB(l_objOpenshipDBCMD_S)
 
-                    If l_objFMultiInspectionDR.Read Then
+                    If l_objPFMReportDR.Read Then
                         'PFM_Report_2のレコードが存在する時
                         l_strSQL = "INSERT INTO PFM_Report_2 (COMPANY_ID,SHIP_ID,PFM1_ID"
-                        For j As Short = 0 To l_objFMultiInspectionDR.FieldCount - 1
-                            Select Case l_objFMultiInspectionDR.GetName(j).ToString().ToUpper()
+                        For j As Short = 0 To l_objPFMReportDR.FieldCount - 1
+                            Select Case l_objPFMReportDR.GetName(j).ToString().ToUpper()
                                 Case "COMPANY_ID", "SHIP_ID", "PFM1_ID", "PFM2_ID"
                                     Continue For
                                 Case Else
                                     l_strSQL &= ","
-                                    p_strData = l_objFMultiInspectionDR.GetName(j).ToString()
+                                    p_strData = l_objPFMReportDR.GetName(j).ToString()
                                     l_strSQL &= quoteColumnName(p_strData, 1)
                             End Select
                         Next
@@ -979,7 +979,7 @@ Module mdlfuncABLOG
                         l_strSQL &= glbCompanyID.ToString() & ","
                         l_strSQL &= l_objMasterDataTable.Rows(intCnt).Item("SHIP_ID").ToString() & ","
                         l_strSQL &= LastIdx.ToString() & ","
-                        l_strSQL &= makeINSQueryValue(l_objFMultiInspectionDR, 1)
+                        l_strSQL &= makeINSQueryValue(l_objPFMReportDR, 1)
                         l_strSQL &= ");"
 
                     Else
@@ -990,7 +990,7 @@ Module mdlfuncABLOG
                         l_strSQL &= l_objMasterDataTable.Rows(intCnt).Item("SHIP_ID").ToString() & ","
                         l_strSQL &= LastIdx.ToString() & ");"
                     End If
-                    closeDataReaderOLEDB(l_objFMultiInspectionDR)
+                    closeDataReaderOLEDB(l_objPFMReportDR)
                     'コマンドオブジェクト設定
                     setCommandObj(l_objSettingDBCMD, Nothing, l_strSQL)
                     l_objSettingDBCMD.ExecuteNonQuery()
@@ -998,18 +998,18 @@ Module mdlfuncABLOG
                     l_strSQL = "SELECT * FROM PFM_Report_3 WHERE PFM1_ID=" & l_objSettingDR.Item("PFM1_ID") & ";"
                     'コマンドオブジェクト設定
                     setCommandObjOLEDB(l_objOpenshipDBCMD_S, Nothing, l_strSQL)
-                    l_objFMultiInspectionDR = setDataReaderOLEDB(l_objOpenshipDBCMD_S)
+                    l_objPFMReportDR = setDataReaderOLEDB(l_objOpenshipDBCMD_S)
 
-                    If l_objFMultiInspectionDR.Read Then
+                    If l_objPFMReportDR.Read Then
                         'PFM_Report_3のレコードが存在する時
                         l_strSQL = "INSERT INTO PFM_Report_3 (COMPANY_ID,SHIP_ID,PFM1_ID"
-                        For j As Short = 0 To l_objFMultiInspectionDR.FieldCount - 1
-                            Select Case l_objFMultiInspectionDR.GetName(j).ToString().ToUpper()
+                        For j As Short = 0 To l_objPFMReportDR.FieldCount - 1
+                            Select Case l_objPFMReportDR.GetName(j).ToString().ToUpper()
                                 Case "COMPANY_ID", "SHIP_ID", "PFM1_ID", "PFM3_ID"
                                     Continue For
                                 Case Else
                                     l_strSQL &= ","
-                                    p_strData = l_objFMultiInspectionDR.GetName(j).ToString()
+                                    p_strData = l_objPFMReportDR.GetName(j).ToString()
                                     l_strSQL &= quoteColumnName(p_strData, 1)
                             End Select
                         Next
@@ -1017,7 +1017,7 @@ Module mdlfuncABLOG
                         l_strSQL &= glbCompanyID.ToString() & ","
                         l_strSQL &= l_objMasterDataTable.Rows(intCnt).Item("SHIP_ID").ToString() & ","
                         l_strSQL &= LastIdx.ToString() & ","
-                        l_strSQL &= makeINSQueryValue(l_objFMultiInspectionDR, 1)
+                        l_strSQL &= makeINSQueryValue(l_objPFMReportDR, 1)
                         l_strSQL &= ");"
 
                     Else
@@ -1029,7 +1029,7 @@ Module mdlfuncABLOG
                         l_strSQL &= LastIdx.ToString() & ");"
                     End If
 
-                    closeDataReaderOLEDB(l_objFMultiInspectionDR)
+                    closeDataReaderOLEDB(l_objPFMReportDR)
                     'コマンドオブジェクト設定
                     setCommandObj(l_objSettingDBCMD, Nothing, l_strSQL)
                     l_objSettingDBCMD.ExecuteNonQuery()
@@ -1037,18 +1037,18 @@ Module mdlfuncABLOG
                     l_strSQL = "SELECT * FROM PFM_Report_4 WHERE PFM1_ID=" & l_objSettingDR.Item("PFM1_ID") & ";"
                     'コマンドオブジェクト設定
                     setCommandObjOLEDB(l_objOpenshipDBCMD_S, Nothing, l_strSQL)
-                    l_objFMultiInspectionDR = setDataReaderOLEDB(l_objOpenshipDBCMD_S)
+                    l_objPFMReportDR = setDataReaderOLEDB(l_objOpenshipDBCMD_S)
 
-                    If l_objFMultiInspectionDR.Read Then
+                    If l_objPFMReportDR.Read Then
                         'PFM_Report_4のレコードが存在する時
                         l_strSQL = "INSERT INTO PFM_Report_4 (COMPANY_ID,SHIP_ID,PFM1_ID"
-                        For j As Short = 0 To l_objFMultiInspectionDR.FieldCount - 1
-                            Select Case l_objFMultiInspectionDR.GetName(j).ToString().ToUpper()
+                        For j As Short = 0 To l_objPFMReportDR.FieldCount - 1
+                            Select Case l_objPFMReportDR.GetName(j).ToString().ToUpper()
                                 Case "COMPANY_ID", "SHIP_ID", "PFM1_ID", "PFM4_ID"
                                     Continue For
                                 Case Else
                                     l_strSQL &= ","
-                                    p_strData = l_objFMultiInspectionDR.GetName(j).ToString()
+                                    p_strData = l_objPFMReportDR.GetName(j).ToString()
                                     l_strSQL &= quoteColumnName(p_strData, 1)
 
                             End Select
@@ -1057,7 +1057,7 @@ Module mdlfuncABLOG
                         l_strSQL &= glbCompanyID.ToString() & ","
                         l_strSQL &= l_objMasterDataTable.Rows(intCnt).Item("SHIP_ID").ToString() & ","
                         l_strSQL &= LastIdx.ToString() & ","
-                        l_strSQL &= makeINSQueryValue(l_objFMultiInspectionDR, 1)
+                        l_strSQL &= makeINSQueryValue(l_objPFMReportDR, 1)
                         l_strSQL &= ");"
 
                     Else
@@ -1069,7 +1069,7 @@ Module mdlfuncABLOG
                         l_strSQL &= LastIdx.ToString() & ");"
                     End If
 
-                    closeDataReaderOLEDB(l_objFMultiInspectionDR)
+                    closeDataReaderOLEDB(l_objPFMReportDR)
                     'コマンドオブジェクト設定
                     setCommandObj(l_objSettingDBCMD, Nothing, l_strSQL)
                     l_objSettingDBCMD.ExecuteNonQuery()

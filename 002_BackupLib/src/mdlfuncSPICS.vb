@@ -533,8 +533,8 @@ Module mdlfuncSPICS
 
                 setCommandObj(iCmd2, Nothing, iSqlupd)
                 iCmd2.ExecuteNonQuery()
-                Dim iMaxShipID As Integer
-                iMaxShipID = iCmd2.ExecuteScalar
+                Dim iShipID As Integer
+                iShipID = iCmd2.ExecuteScalar
 
                 iSqlupd = "SELECT * FROM M_EQUIPMENT "
                 iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iDr1.Item("SHIP_ID") & ";"
@@ -544,7 +544,7 @@ Module mdlfuncSPICS
                 Do While iDrO.Read
                     '〇レコード存在チェック
                     iSqlupd = "SELECT Count(*) FROM M_EQUIPMENT "
-                    iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iMaxShipID & " "
+                    iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iShipID & " "
                     iSqlupd = iSqlupd & "AND DEPT_CODE='" & chkEscapeString(iDrO.Item("DEPT_CODE").ToString, CShort(glbDBTYPE)) & "' AND EQUIP_CODE='" & chkEscapeString(iDrO.Item("EQUIP_CODE").ToString, CShort(glbDBTYPE)) & "';"
                     setCommandObj(iCmd2, Nothing, iSqlupd)
 
@@ -564,7 +564,7 @@ Module mdlfuncSPICS
                         Next
                         iSqlupd = iSqlupd & ") VALUES ("
                         iSqlupd = iSqlupd & glbCompanyID.ToString & ","
-                        iSqlupd = iSqlupd & iMaxShipID.ToString & ","
+                        iSqlupd = iSqlupd & iShipID.ToString & ","
                         k = 0
                         For iCNT = 0 To iDrO.FieldCount - 1
                             Select Case iDrO.GetName(iCNT).ToString.ToUpper
@@ -607,7 +607,7 @@ Module mdlfuncSPICS
                                     "' , Equip_Type='" & chkEscapeString(iDrO.Item("Equip_Type").ToString(), CShort(glbDBTYPE)) & "' "
                         iSqlupd = iSqlupd & ", Equip_Model='" & chkEscapeString(iDrO.Item("Equip_Model").ToString(), CShort(glbDBTYPE)) & _
                                     "' , Maker_Name='" & chkEscapeString(iDrO.Item("Maker_Name").ToString(), CShort(glbDBTYPE)) & "' "
-                        iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iMaxShipID & " "
+                        iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iShipID & " "
                         iSqlupd = iSqlupd & "AND DEPT_CODE='" & chkEscapeString(iDrO.Item("DEPT_CODE").ToString, CShort(glbDBTYPE)) & "' AND EQUIP_CODE='" & chkEscapeString(iDrO.Item("EQUIP_CODE").ToString, CShort(glbDBTYPE)) & "';"
                     End If
 
