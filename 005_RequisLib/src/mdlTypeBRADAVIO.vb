@@ -31,7 +31,7 @@ Module mdlTypeBRADAVIO
         Dim readfp As FpSpread
         Dim P_sheet As SheetView = Nothing
         Dim C_sheet As SheetView = Nothing
-        Dim col As Long
+        Dim P_row As Long
         Dim row As Long     'ローindex
         Dim sDate As String
         Dim TourokuNo As Integer
@@ -78,32 +78,32 @@ Module mdlTypeBRADAVIO
             P_sheet.SetValue(4, 20 + (TourokuNo - 1) * 3, C_sheet.GetValue(6, 13))
         End If
         row = 10
-        ' col counts target rows, not columns. Part lines are written from row 7 downward.
-        col = 7
+        ' Part lines are written from row 7 downward.
+        P_row = 7
         ' Rows with no part number and no "E" mark are skipped. The loop ends only at an "E" row
         ' that has no "S" row within the next five rows.
         While True
             'データ行読込み
             If C_sheet.GetValue(row, 16) <> "" Then
-                P_sheet.SetValue(col, 0, "H")
-                P_sheet.SetValue(col, 1, "1")
-                P_sheet.SetValue(col, 3, C_sheet.GetValue(1, 15))
-                P_sheet.SetValue(col, 4, C_sheet.GetValue(5, 15))
-                P_sheet.SetValue(col, 6, C_sheet.GetValue(row, 16)) '品番
-                P_sheet.SetValue(col, 10, C_sheet.GetValue(row, 17)) '品名
-                P_sheet.SetValue(col, 2, C_sheet.GetValue(row, 18)) '２１０品番の取得
-                P_sheet.SetValue(col, 27, C_sheet.GetValue(row, 6)) '台数
+                P_sheet.SetValue(P_row, 0, "H")
+                P_sheet.SetValue(P_row, 1, "1")
+                P_sheet.SetValue(P_row, 3, C_sheet.GetValue(1, 15))
+                P_sheet.SetValue(P_row, 4, C_sheet.GetValue(5, 15))
+                P_sheet.SetValue(P_row, 6, C_sheet.GetValue(row, 16)) '品番
+                P_sheet.SetValue(P_row, 10, C_sheet.GetValue(row, 17)) '品名
+                P_sheet.SetValue(P_row, 2, C_sheet.GetValue(row, 18)) '２１０品番の取得
+                P_sheet.SetValue(P_row, 27, C_sheet.GetValue(row, 6)) '台数
                 If TourokuNo > 0 Then
                     ' Each person owns two part columns, so person 3 writes columns 39 and 40.
                     ' Export8 reads them back from the same columns.
-                    P_sheet.SetValue(col, 35 + (TourokuNo - 1) * 2, C_sheet.GetValue(row, 9))
+                    P_sheet.SetValue(P_row, 35 + (TourokuNo - 1) * 2, C_sheet.GetValue(row, 9))
                     'ＳＥＮ
-                    P_sheet.SetValue(col, 36 + (TourokuNo - 1) * 2, C_sheet.GetValue(row, 8))
+                    P_sheet.SetValue(P_row, 36 + (TourokuNo - 1) * 2, C_sheet.GetValue(row, 8))
                     'ＳＥＧ
                 Else
                     ' With no person number, both spare columns are set to 0.
-                    P_sheet.SetValue(col, 35, 0)
-                    P_sheet.SetValue(col, 36, 0)
+                    P_sheet.SetValue(P_row, 35, 0)
+                    P_sheet.SetValue(P_row, 36, 0)
                 End If
                 Dim BUILD As Long = 0
                 Dim buf As String = C_sheet.GetValue(row, 5)
@@ -117,8 +117,8 @@ Module mdlTypeBRADAVIO
                     Case Else
                         BUILD = 0
                 End Select
-                P_sheet.SetValue(col, 56, BUILD)
-                col += 1
+                P_sheet.SetValue(P_row, 56, BUILD)
+                P_row += 1
             ElseIf DECODE_Str(C_sheet.Cells(row, 15).Value) = "E" Then
                 ' The block total is taken from column 12 of the row just above the "E" mark. For
                 ' person n it goes to row 4, column 49 + n - 1.
@@ -188,7 +188,7 @@ Module mdlTypeBRADAVIO
         iState = 0                                             'もと 0
         No = 1                                                 'Ｎｏカウンタ
         g_TotalFlg = False
-        Dim OrderNo As Object = "M.V：" & sheet2.GetValue(1, 4)
+        Dim ShipName As Object = "M.V：" & sheet2.GetValue(1, 4)
         Dim Company As String = "Company：" & m_Company
         Dim item As String = ""
         Dim requester As String = ""
@@ -282,7 +282,7 @@ Module mdlTypeBRADAVIO
                 Case 3
                     p_sheet.SetValue(my_row + 1, 15, fVersion)
                     p_sheet.SetValue(my_row + 1, 1, Company)
-                    p_sheet.SetValue(my_row + 2, 1, OrderNo)
+                    p_sheet.SetValue(my_row + 2, 1, ShipName)
                     p_sheet.SetValue(my_row + 2, 13, item)
                     p_sheet.SetValue(my_row + 3, 13, requester)
                     p_sheet.SetValue(my_row + 1, 13, department)
@@ -306,26 +306,26 @@ Module mdlTypeBRADAVIO
                             'Product Name
                             p_sheet.SetValue(my_row, 3, sheet2.GetValue(row, 11))
                             'Name
-                            Dim sQTY As String = DECODE_Str(sheet2.GetValue(row, 12))
+                            Dim sName As String = DECODE_Str(sheet2.GetValue(row, 12))
                             'Model
-                            Dim sUNIT As String = DECODE_Str(sheet2.GetValue(row, 13))
+                            Dim sModel As String = DECODE_Str(sheet2.GetValue(row, 13))
                             'Maker
-                            Dim STOK As String = DECODE_Str(sheet2.GetValue(row, 14))
+                            Dim sMaker As String = DECODE_Str(sheet2.GetValue(row, 14))
                             ' Name, model and maker are joined with " / ", skipping blanks, so
                             ' "A", "", "C" gives "A / C".
-                            If sUNIT <> "" Then
-                                If sQTY <> "" Then
-                                    sQTY = sQTY & " / "
+                            If sModel <> "" Then
+                                If sName <> "" Then
+                                    sName = sName & " / "
                                 End If
-                                sQTY = sQTY & sUNIT
+                                sName = sName & sModel
                             End If
-                            If STOK <> "" Then
-                                If sQTY <> "" Then
-                                    sQTY = sQTY & " / "
+                            If sMaker <> "" Then
+                                If sName <> "" Then
+                                    sName = sName & " / "
                                 End If
-                                sQTY = sQTY & STOK
+                                sName = sName & sMaker
                             End If
-                            p_sheet.SetValue(my_row, 4, sQTY)
+                            p_sheet.SetValue(my_row, 4, sName)
                             '項目：IQ-TOTAL SHEET 1 / 5 / 17 
                             Dim buildmark As String = ""
                             Dim buildcheck = NULLToZERO(sheet2.GetValue(row, 56))

@@ -171,7 +171,7 @@ Module mdlTypeEVMELIN
 
                     CopySheet(oSrcSheet2, oTgSheet)
 
-                    Dim oNewSheet As SheetView : oNewSheet = CType(oTgSheet, SheetView)
+                    Dim oNewSheet As SheetView : oNewSheet = oTgSheet
                     tIdx = 0
                     oNewSheet.SetValue(tIdx + 0, 21, m_Company)
 
@@ -183,7 +183,7 @@ Module mdlTypeEVMELIN
                     oNewSheet.SetValue(tIdx - 3, 7, oSrcSheet1.GetValue(1, 16)) ' Dep Count String Add
 
                     ' -----------------------------------
-                    w_DepCnt = 0 : t_Substr = CStr(Remark)
+                    w_DepCnt = 0 : t_Substr = Remark
                     If t_Substr <> "" Then
                         t_Substr = "  " + t_Substr ' add pre lastindex > 1
                         ' This is the same department-number rule as Import3: the last two

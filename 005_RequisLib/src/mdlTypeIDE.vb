@@ -62,7 +62,7 @@ Module mdlTypeIDE
     Dim SheetS As SheetView = Nothing
     Dim ri, si As Long
     Dim crntDate As String
-    Dim barrR As Short = 0
+    Dim barrNo As Short = 0
 
     ' The file's creation time, not today's date, goes into column 12 of the L row.
     crntDate = Format(IO.File.GetCreationTime(p_Fname), p_DateFmt)
@@ -94,23 +94,23 @@ Module mdlTypeIDE
       .SetValue(4, 3, SheetS.GetValue(0, 13))
       .SetValue(4, 12, crntDate)
       .SetValue(4, 13, "Headquarters")
-      barrR = 0
+      barrNo = 0
       ' The last two characters of this cell select group n. Group n uses columns 18+(n-1)*3 to
       ' 20+(n-1)*3 on the L row, 49+(n-1) for the fee, and 35+(n-1)*2 on H rows. For example
       ' '..03' gives 24-26, 51 and 39. Export9_HQS reads the same columns.
       If SheetS.Cells(1, 13).Value <> "" Then
-        barrR = Right(SheetS.Cells(1, 13).Value(), 2)
+        barrNo = Right(SheetS.Cells(1, 13).Value(), 2)
       End If
-      If barrR > 0 Then
-        .SetValue(4, 18 + (barrR - 1) * 3, SheetS.GetValue(17, 13))
-        .SetValue(4, 19 + (barrR - 1) * 3, SheetS.GetValue(17, 9))
-        .SetValue(4, 20 + (barrR - 1) * 3, SheetS.GetValue(17, 7))
+      If barrNo > 0 Then
+        .SetValue(4, 18 + (barrNo - 1) * 3, SheetS.GetValue(17, 13))
+        .SetValue(4, 19 + (barrNo - 1) * 3, SheetS.GetValue(17, 9))
+        .SetValue(4, 20 + (barrNo - 1) * 3, SheetS.GetValue(17, 7))
       End If
       'Feeを取得
       ri = 19
       Do
         If SheetS.Cells(ri, 12).Value = "Fee" Then
-          .SetValue(4, 49 + (barrR - 1), SheetS.GetValue(ri, 9))
+          .SetValue(4, 49 + (barrNo - 1), SheetS.GetValue(ri, 9))
           Exit Do
         Else
           ri = ri + 1
@@ -132,8 +132,8 @@ Module mdlTypeIDE
         .SetValue(si, 10, SheetS.GetValue(ri + 4, 14))
         .SetValue(si, 27, SheetS.GetValue(ri + 4, 5))
         ' Without a group, every H row gets 0 in column 35 and the L row price cells stay empty.
-        If barrR > 0 Then
-          .SetValue(si, 35 + ((barrR - 1) * 2), SheetS.GetValue(ri + 4, 8))
+        If barrNo > 0 Then
+          .SetValue(si, 35 + ((barrNo - 1) * 2), SheetS.GetValue(ri + 4, 8))
         Else
           .SetValue(si, 35, 0)
         End If

@@ -25,8 +25,8 @@ Module mdlTypeQUADAVEX
         Dim l_Book As SheetView = Nothing
         Dim l_Sheet As SheetView = Nothing
         Dim l_Rowi As Integer
-        Dim l_Coli As Integer
-        Dim l_LongInvDate As String
+        Dim l_SrcRow As Integer
+        Dim l_CreateDate As String
         Dim l_no As Short
         Dim l_Strl As String
 
@@ -36,7 +36,7 @@ Module mdlTypeQUADAVEX
         End If
 
         ' The file's creation time, not its last write time, becomes the date in row 4.
-        l_LongInvDate = Format(File.GetCreationTime(p_Fname), p_DateFmt)
+        l_CreateDate = Format(File.GetCreationTime(p_Fname), p_DateFmt)
 
         Dim l_readFs As New FileStream(p_Fname, FileMode.Open, FileAccess.Read)
         If l_FpSp.OpenExcel(l_readFs) = False Then
@@ -68,7 +68,7 @@ Module mdlTypeQUADAVEX
 
             .SetValue(4, 3, l_Sheet.GetValue(2, 15))
             .SetValue(4, 2, l_Sheet.GetValue(3, 15))
-            .SetValue(4, 12, l_LongInvDate)
+            .SetValue(4, 12, l_CreateDate)
             .SetValue(4, 13, "Headquarters")
             ' Reads back the first page's cells that Export5 fills: (4,15), H48 and O15. With l_no
             ' = 2 they land in columns 21, 22 and 23.
@@ -83,44 +83,44 @@ Module mdlTypeQUADAVEX
         ' row 7 on. Header fields come from the first sheet only.
         l_Rowi = 7
         For i As Integer = 0 To l_FpSp.Sheets.Count - 1
-            l_Coli = 17
+            l_SrcRow = 17
             l_Sheet = l_FpSp.Sheets(i)
 
             With l_Book
-                ' l_Coli is used as a row index here. The only exit is an "E" row with no "S" row
+                ' l_SrcRow is used as a row index here. The only exit is an "E" row with no "S" row
                 ' within the next five rows.
                 Do
                     ' A line row has both hidden key columns 15 and 16 filled. Other rows are
                     ' skipped unless column 15 holds "E".
-                    If DECODE_Str(l_Sheet.Cells(l_Coli, 15).Value) <> "" And DECODE_Str(l_Sheet.Cells(l_Coli, 16).Value) <> "" Then
+                    If DECODE_Str(l_Sheet.Cells(l_SrcRow, 15).Value) <> "" And DECODE_Str(l_Sheet.Cells(l_SrcRow, 16).Value) <> "" Then
                         .SetValue(l_Rowi, 0, "H")
                         .SetValue(l_Rowi, 1, "1")
                         .SetValue(l_Rowi, 3, l_Sheet.GetValue(3, 15))
                         .SetValue(l_Rowi, 4, l_Sheet.GetValue(2, 15))
-                        .SetValue(l_Rowi, 2, l_Sheet.GetValue(l_Coli, 17))
-                        .SetValue(l_Rowi, 6, l_Sheet.GetValue(l_Coli, 15))
-                        .SetValue(l_Rowi, 10, l_Sheet.GetValue(l_Coli, 16))
-                        .SetValue(l_Rowi, 27, l_Sheet.GetValue(l_Coli, 11))
+                        .SetValue(l_Rowi, 2, l_Sheet.GetValue(l_SrcRow, 17))
+                        .SetValue(l_Rowi, 6, l_Sheet.GetValue(l_SrcRow, 15))
+                        .SetValue(l_Rowi, 10, l_Sheet.GetValue(l_SrcRow, 16))
+                        .SetValue(l_Rowi, 27, l_Sheet.GetValue(l_SrcRow, 11))
                         If l_no > 0 Then
                             ' With l_no = 2 this goes to master column 37, which Export5 reads
                             ' back.
-                            .SetValue(l_Rowi, 35 + (l_no - 1) * 2, l_Sheet.GetValue(l_Coli, 13))
+                            .SetValue(l_Rowi, 35 + (l_no - 1) * 2, l_Sheet.GetValue(l_SrcRow, 13))
                         Else
                             .SetValue(l_Rowi, 35, 0)
                         End If
                         l_Rowi = l_Rowi + 1
-                    ElseIf DECODE_Str(l_Sheet.Cells(l_Coli, 15).Value) = "E" Then
+                    ElseIf DECODE_Str(l_Sheet.Cells(l_SrcRow, 15).Value) = "E" Then
                         For lc As Short = 1 To 5
-                            l_Coli = l_Coli + 1
-                            If DECODE_Str(l_Sheet.Cells(l_Coli, 15).Value) = "S" Then
+                            l_SrcRow = l_SrcRow + 1
+                            If DECODE_Str(l_Sheet.Cells(l_SrcRow, 15).Value) = "S" Then
                                 Exit For
                             End If
                         Next
-                        If DECODE_Str(l_Sheet.Cells(l_Coli, 15).Value) <> "S" Then
+                        If DECODE_Str(l_Sheet.Cells(l_SrcRow, 15).Value) <> "S" Then
                             Exit Do
                         End If
                     End If
-                    l_Coli = l_Coli + 1
+                    l_SrcRow = l_SrcRow + 1
                 Loop
             End With
         Next

@@ -145,7 +145,7 @@ Module mdlTypeStd
 
         Dim str9 As String
         Dim str10 As String
-        Dim [Cstr] As String = ""
+        Dim sCategory As String = ""
         Dim fntTmp As System.Drawing.Font
 
         Dim typGen As New FarPoint.Win.Spread.CellType.GeneralCellType
@@ -244,7 +244,7 @@ Module mdlTypeStd
 
                     ' Clearing the current category makes its heading repeat at the top of the
                     ' continuation page.
-                    [Cstr] = ""
+                    sCategory = ""
                 Case 2
 
                     ' This expects an "L"/0 row at m (row 3 at first), header values on the next
@@ -273,7 +273,7 @@ Module mdlTypeStd
                         ' Adding 2 moves m onto the "H" marker row. Resetting o restarts line
                         ' numbering for each requisition.
                         m = m + 2 : n = 0 : o = 0
-                        r = 3 : [Cstr] = ""
+                        r = 3 : sCategory = ""
 
                     Else
                         log.DebugFormat("[TRACE] Return {0} : {1}", 1, CStr(MethodBase.GetCurrentMethod().Name))
@@ -291,7 +291,7 @@ Module mdlTypeStd
                                 m = m + 1
                                 If Dsht.Cells(m, 1).Value = 1 Then
 
-                                    If [Cstr] <> Dsht.Cells(m, 6).Value Then
+                                    If sCategory <> Dsht.Cells(m, 6).Value Then
 
                                         If n <> 0 Then
                                             ' A category heading needs a spacer row, the heading
@@ -321,7 +321,7 @@ Module mdlTypeStd
 
                                     End If
 
-                                    [Cstr] = Dsht.GetValue(m, 6)
+                                    sCategory = Dsht.GetValue(m, 6)
 
                                     .SetValue(t, 1, Dsht.GetValue(m, 11))
                                     .SetValue(t, 4, Dsht.GetValue(m, 12))
@@ -367,7 +367,7 @@ Module mdlTypeStd
                             m = m + 1
                             If Dsht.Cells(m, 1).Value = 1 Then
 
-                                If [Cstr] <> Dsht.Cells(m, 6).Value Then
+                                If sCategory <> Dsht.Cells(m, 6).Value Then
 
                                     If n <> 0 Then
                                         If MaxPcnt - n <= 2 Then
@@ -391,7 +391,7 @@ Module mdlTypeStd
                                     n = n + 1
                                 End If
 
-                                [Cstr] = Dsht.GetValue(m, 6)
+                                sCategory = Dsht.GetValue(m, 6)
 
                                 .SetValue(t, 1, Dsht.GetValue(m, 11))
                                 .SetValue(t, 4, Dsht.GetValue(m, 12))

@@ -150,13 +150,13 @@ Module mdlTypeTELDARA
         Dim w_outExcel As String = ""
         Dim p_pcnt As Short
         Dim p_bcnt As Short
-        Dim p_pgCnt As Integer
+        Dim w_HdrRow As Integer
         Dim p_tblF As Byte
-        Dim w_ItemNo As String = ""
+        Dim w_Model As String = ""
         Dim w_Pcnt As String
         Dim w_Icnt As Short
         Dim w_Lcnt As Integer
-        Dim w_Yymmdd As Short
+        Dim w_Fcnt As Short
         Dim i As Integer                           '=== i -> Incremental Index 
         Dim j As Integer                           '=== j -> Incremental Index 
         Dim k As Integer                           '=== k -> Incremental Index 
@@ -166,18 +166,18 @@ Module mdlTypeTELDARA
         Dim w_tDate As New FarPoint.Win.Spread.CellType.GeneralCellType
         w_tDate.FormatString = p_DateFmt
 
-        w_Yymmdd = 1
+        w_Fcnt = 1
         i = 3
         p_tblF = 0
         p_bcnt = 0
 
-        ' The suffix is always "-1" because w_Yymmdd is 1 here, so "out.xls" becomes "out-1.xls".
-        w_outExcel = Replace(p_outFname, ".xls", "-" & CStr(w_Yymmdd) & ".xls")
+        ' The suffix is always "-1" because w_Fcnt is 1 here, so "out.xls" becomes "out-1.xls".
+        w_outExcel = Replace(p_outFname, ".xls", "-" & CStr(w_Fcnt) & ".xls")
         w_Book.Sheets.Count = 0
         Do
             Select Case p_tblF
                 Case 0 '====> v20.0 
-                    w_Yymmdd = 1
+                    w_Fcnt = 1
                     j = 0
                     p_bcnt = p_bcnt + 1
 
@@ -247,35 +247,35 @@ Module mdlTypeTELDARA
                         .Cells(j + 10, 9).Locked = True
                         ' Dealer and sales-rep cells sit at the same offsets from j as on the
                         ' first page.
-                        .SetValue(j + 3, 10, w_Ssheet.GetValue(p_pgCnt, 2))     'Dealer
+                        .SetValue(j + 3, 10, w_Ssheet.GetValue(w_HdrRow, 2))     'Dealer
                         If p_pcnt > 0 Then
-                            .SetValue(j + 4, 10, w_Ssheet.GetValue(p_pgCnt, 18 + (p_pcnt - 1) * 3))      'SalesRep
-                            .SetValue(j + 5, 10, w_Ssheet.GetValue(p_pgCnt, 19 + (p_pcnt - 1) * 3))      'SalesRep Date
-                            .SetValue(j + 5, 11, w_Ssheet.GetValue(p_pgCnt, MaxPcnt + (p_pcnt - 1) * 3))      'SalesRep Date
+                            .SetValue(j + 4, 10, w_Ssheet.GetValue(w_HdrRow, 18 + (p_pcnt - 1) * 3))      'SalesRep
+                            .SetValue(j + 5, 10, w_Ssheet.GetValue(w_HdrRow, 19 + (p_pcnt - 1) * 3))      'SalesRep Date
+                            .SetValue(j + 5, 11, w_Ssheet.GetValue(w_HdrRow, MaxPcnt + (p_pcnt - 1) * 3))      'SalesRep Date
                         End If
                     End With
                     w_Icnt = 0
                     p_tblF = 4
                     j = j + 13
-                    w_ItemNo = ""
-                    w_Yymmdd = w_Yymmdd + 1
+                    w_Model = ""
+                    w_Fcnt = w_Fcnt + 1
                 Case 2
-                    ' The first sheet needs an "L" row with 0 in column 1 at row 3. p_pgCnt then
+                    ' The first sheet needs an "L" row with 0 in column 1 at row 3. w_HdrRow then
                     ' keeps the dealer row for every later sheet, which also skips this check.
-                    If (w_Ssheet.Cells(i, 0).Value = "L" And w_Ssheet.Cells(i, 1).Value = 0) Or p_pgCnt <> 0 Then
-                        If p_pgCnt = 0 Then
+                    If (w_Ssheet.Cells(i, 0).Value = "L" And w_Ssheet.Cells(i, 1).Value = 0) Or w_HdrRow <> 0 Then
+                        If w_HdrRow = 0 Then
                             i = i + 1
-                            p_pgCnt = i
+                            w_HdrRow = i
                         End If
                         With w_Sheet
-                            .SetValue(8, 9, w_Ssheet.GetValue(p_pgCnt, 4))           'Opsys
-                            .SetValue(9, 9, w_Ssheet.GetValue(p_pgCnt, 8))           'Req Date
+                            .SetValue(8, 9, w_Ssheet.GetValue(w_HdrRow, 4))           'Opsys
+                            .SetValue(9, 9, w_Ssheet.GetValue(w_HdrRow, 8))           'Req Date
                             .Cells(9, 9).CellType = w_tDate
-                            .SetValue(3, 10, w_Ssheet.GetValue(p_pgCnt, 2))          'Dealer VENDOR
+                            .SetValue(3, 10, w_Ssheet.GetValue(w_HdrRow, 2))          'Dealer VENDOR
                             If p_pcnt > 0 Then
-                                .SetValue(4, 10, w_Ssheet.GetValue(p_pgCnt, 18 + (p_pcnt - 1) * 3))      'SalesRep
-                                .SetValue(5, 10, w_Ssheet.GetValue(p_pgCnt, 19 + (p_pcnt - 1) * 3))      'SalesRep Date
-                                .SetValue(5, 11, w_Ssheet.GetValue(p_pgCnt, MaxPcnt + (p_pcnt - 1) * 3))      'SalesRep Date
+                                .SetValue(4, 10, w_Ssheet.GetValue(w_HdrRow, 18 + (p_pcnt - 1) * 3))      'SalesRep
+                                .SetValue(5, 10, w_Ssheet.GetValue(w_HdrRow, 19 + (p_pcnt - 1) * 3))      'SalesRep Date
+                                .SetValue(5, 11, w_Ssheet.GetValue(w_HdrRow, MaxPcnt + (p_pcnt - 1) * 3))      'SalesRep Date
                             End If
                         End With
                         ' Only the first sheet skips ahead to the "H" row. Later sheets continue
@@ -286,20 +286,20 @@ Module mdlTypeTELDARA
                         w_Icnt = 0
                         w_Lcnt = 0
                         p_tblF = 3
-                        w_ItemNo = ""
+                        w_Model = ""
                     Else
                         log.DebugFormat("[TRACE] Return {0} : {1}", 1, System.Reflection.MethodBase.GetCurrentMethod().Name)
                         Return False
                     End If
                 Case 3, 4
-                    If (w_Ssheet.Cells(i, 0).Value = "H" And w_Ssheet.Cells(i, 1).Value = 0) Or p_pgCnt <> 0 Then
+                    If (w_Ssheet.Cells(i, 0).Value = "H" And w_Ssheet.Cells(i, 1).Value = 0) Or w_HdrRow <> 0 Then
                         Do
                             i = i + 1
                             If w_Ssheet.Cells(i, 1).Value = 1 Then
                                 With w_Sheet
                                     ' A new product model gets a two-row category header and seven
                                     ' rows of spacing before its first item.
-                                    If w_ItemNo <> w_Ssheet.Cells(i, 6).Value Then
+                                    If w_Model <> w_Ssheet.Cells(i, 6).Value Then
                                         If w_Icnt <> 0 Then
                                             ' Steps back so that Case 5 re-reads the row of the
                                             ' different model.
@@ -311,7 +311,7 @@ Module mdlTypeTELDARA
                                         .SetValue(j + 1, 3, w_Ssheet.GetValue(i, 31))      'G/L Code
                                         j = j + 7
                                     End If
-                                    w_ItemNo = w_Ssheet.Cells(i, 6).Value
+                                    w_Model = w_Ssheet.Cells(i, 6).Value
                                     .SetValue(j, 0, k)
                                     .SetValue(j, 1, w_Ssheet.GetValue(i, 11))      'Install Date
                                     .SetValue(j, 5, w_Ssheet.GetValue(i, 12))      'Delivery No
@@ -348,7 +348,7 @@ Module mdlTypeTELDARA
                     With w_Ssheet
                         Select Case .Cells(i, 1).Value
                             Case 1      'ItemNo
-                                If w_ItemNo <> .Cells(i, 6).Value Then
+                                If w_Model <> .Cells(i, 6).Value Then
                                     p_tblF = 6
                                 Else
                                     p_tblF = 1
@@ -415,7 +415,7 @@ Module mdlTypeTELDARA
 
                     ' The next dealer group starts a new sheet.
                     p_tblF = 0
-                    w_Yymmdd = w_Yymmdd + 1
+                    w_Fcnt = w_Fcnt + 1
             End Select
 
         Loop

@@ -180,7 +180,7 @@ Module mdlTypeUnix
 
 		Dim CellLfcnt As Short
 
-		Dim Flg As System.Drawing.Font
+		Dim fntTmp As System.Drawing.Font
 
 		Dim inEdate As String
 		Dim inCdate As String
@@ -399,10 +399,10 @@ Module mdlTypeUnix
 
 									' The existing family and size are reused, so only the weight
 									' changes.
-									Flg = outSht.Cells(outRow, 1).Font
+									fntTmp = outSht.Cells(outRow, 1).Font
 									outSht.Cells(outRow, 1).Font = New System.Drawing.Font( _
-																		Flg.FontFamily, _
-																	Flg.Size, System.Drawing.FontStyle.Bold)
+																		fntTmp.FontFamily, _
+																	fntTmp.Size, System.Drawing.FontStyle.Bold)
 									outSht.SetValue(outRow, 1, inSht.GetValue(inRow, 7))
 									outSht.Cells(outRow, 9).Locked = True
 									outRow = outRow + 1
@@ -496,9 +496,9 @@ Module mdlTypeUnix
 									End If
 								End If
 
-								Flg = outSht.Cells(outRow, 1).Font
-								outSht.Cells(outRow, 1).Font = New System.Drawing.Font(Flg.FontFamily, _
-															Flg.Size, System.Drawing.FontStyle.Bold)
+								fntTmp = outSht.Cells(outRow, 1).Font
+								outSht.Cells(outRow, 1).Font = New System.Drawing.Font(fntTmp.FontFamily, _
+															fntTmp.Size, System.Drawing.FontStyle.Bold)
 								'-- ×¸Ý–¼æ“¾
 								outSht.SetValue(outRow, 1, inSht.GetValue(inRow, 7))
 								outSht.Cells(outRow, 9).Locked = True

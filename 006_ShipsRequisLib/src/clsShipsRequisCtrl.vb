@@ -462,8 +462,8 @@ Public Class clsShipsRequisCtrl
             Else
 
 #Region "資材発注依頼書=>ORDER_History REBUILD"
-                Const rowMAX As Short = 13
-                For i As Short = rowMAX To 1012
+                Const rowSTART As Short = 13
+                For i As Short = rowSTART To 1012
                     xlsRange = xlsSheet2.Range("D" & i)
                     Dim strARY() As String = Split(xlsRange.Value, "/")
                     Call MRComObject(xlsRange)
@@ -746,7 +746,7 @@ Public Class clsShipsRequisCtrl
                 setCommandObj(w_CMDD, w_CONN, "")
 
 #Region "資材発注依頼書明細⇒DELIV_History REBUILD"
-                For i As Short = rowMAX To 1012
+                For i As Short = rowSTART To 1012
                     xlsRange = xlsSheet2.Range("D" & i)
                     Dim strARY() As String = Split(xlsRange.Value, "/")
 
@@ -946,7 +946,7 @@ Public Class clsShipsRequisCtrl
         Dim w_CMD As Object = Nothing
         Dim strSQL As String
         Dim rc As Long = 0
-        Dim ciORID As Long = 0
+        Dim ciORDR As Long = 0
 
         strSQL = "SELECT ORDER_List_ID FROM ORDER_List "
         strSQL = strSQL & "WHERE COMPANY_ID=" & p_CompanyID & " AND SHIP_ID=" & p_ShipID & " AND DEPT_CODE='E' "
@@ -969,15 +969,15 @@ Public Class clsShipsRequisCtrl
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
             setCommandObj(w_CMD, Nothing, strSQL)
-            ciORID = w_CMD.ExecuteScalar()
-            If NULLToZERO(ciORID) < 0 Then
-                ciORID = 0
+            ciORDR = w_CMD.ExecuteScalar()
+            If NULLToZERO(ciORDR) < 0 Then
+                ciORDR = 0
             End If
         End If
         Call closeDatabase(w_CONN)
         Call subDispose(w_CMD)
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Return ciORID
+        Return ciORDR
     End Function
 
     Private Function getORDEASSES(ByVal p_strConn As String, ByVal p_REQSNO As String, ByVal p_PID As Long, ByVal p_CompanyID As Integer, ByVal p_ShipID As Integer, ByVal p_Dept As Short) As Long

@@ -72,7 +72,7 @@ Public Class frmSREQS
       Next
 
       Dim ifs As New FileStream(m_TmpLFname, FileMode.Open, FileAccess.Read)
-      If Not .OpenExcel(ifs, 0) Then
+      If Not .OpenExcel(ifs, ExcelOpenFlags.NoFlagsSet) Then
         ifs.Close()
         ifs.Dispose()
         Me.Close()
@@ -232,7 +232,7 @@ Public Class frmSREQS
   Private Function getOrderComment(ByVal p_HID As Integer) As String
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim RS As Object = Nothing
+        Dim CNN As Object = Nothing
     Dim CMD As Object = Nothing
     Dim COMM As String
 
@@ -245,13 +245,13 @@ Public Class frmSREQS
         End If
 
     ' A connection is opened and closed for every item looked up.
-    RS = openDatabase(m_strCONN)
+    CNN = openDatabase(m_strCONN)
 
-    setCommandObj(CMD, RS, COMM)
+    setCommandObj(CMD, CNN, COMM)
 
     getOrderComment = DECODE_Str(CMD.ExecuteScalar)
 
-    Call closeDatabase(RS)
+    Call closeDatabase(CNN)
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Function
 End Class
