@@ -137,9 +137,7 @@ Module mdlCommonTable
         Public Critical As Boolean
         Public StrWhere As String                       'フィルタ文字列（WHERE)
         Public StrWhere2 As String                      'フィルタ文字列（WHERE 2)
-        'UPGRADE_001 Start  2020/02/12
         Public IHMStatus As Integer '0:NONE 1:Use 2:Inclusion
-        'UPGRADE_001 End  2020/02/12
         Public GenuineType As Integer
     End Structure
 #End Region
@@ -281,10 +279,8 @@ Module mdlCommonTable
 
     Public glbWaitMsgNo As Integer    '要求された待機メッセージ
     Public glbPMSCheck As Boolean = False 'PMS機能使用中かチェック
-    'UPGRADE_001 Start  2020/02/12
     Public glbCallFromWorkFlow As Integer = 0
     Public glbAutoImportFromShipList As Boolean = False
-    'UPGRADE_001 End  2020/02/12
 #End Region
     Public gclsMessageBox As ButtonTextCustomizableMessageBox
 #Region "PMS Argument"

@@ -138,12 +138,10 @@ Module mdlHistoryTab
                 LabelFrom.Text = DECODE_Date(getShipDelivery(), 6)
             End If
         End If
-        'HIST_005 Add Start
         CType(spr.Sheets(0).ColumnHeader.Cells(0, HIST1Clm.Category).CellType, ButtonCellType).Text = getControlValue("CONTROL_VAL1")
         ' This must run before the "Rule" check in the Japanese block, which decides the stock
         ' label from the text set here.
         spr.Sheets(0).ColumnHeader.Cells(0, HIST1Clm.STD).Text = getControlValue("CONTROL_VAL2")
-        'HIST_005 Add End
 
         'Add Start 2013/04/22021 V1.3.0.3
         If getOptionValue("OPTION_FLAG19") = "1" Then
@@ -155,7 +153,6 @@ Module mdlHistoryTab
         'Add End 2013/04/22021 V1.3.0.3
 
         If glbAppInfo.LANG = 1 Then
-            'Add Start HIST_001 2013/08/28
             If glbAppInfo.SYSMODE = 0 Then
                 spr = frmMain_DALTETEC.sprHISTORY
             Else
@@ -163,7 +160,6 @@ Module mdlHistoryTab
                 spr = frmMain_HQS.sprHISTORY
                 setJText(frmMain_HQS.btnHistoryDetail, "部品詳細データ", True, 0.0F)
             End If
-            'Add End   HIST_001 2013/08/28
             '--- Label
             setJText(IIf(glbAppInfo.SYSMODE = 1, frmMain_HQS.lblHISTORYTitle, frmMain_DALTETEC.lblHISTORYTitle), "- 履歴 -", True, 0.0F)
             '--- Button
@@ -227,18 +223,15 @@ Module mdlHistoryTab
             End With
         End If
 
-        'HIST_008 Add Start
         setHistoryList()
 
         setColumnWidth(6, 1, False)
 
-        'HIST_008 Add End
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 
     '-----------------------------------------------------------------------------
-    'HIST_008
     '   処 理 名:   履歴表示処理
     '   関 数 名:   setHistoryList
     '   機    能:   消費履歴、要求履歴および受領履歴の一覧表示を行う
@@ -266,7 +259,6 @@ Module mdlHistoryTab
         Dim blDELIV As Boolean
         Dim TotalAsses As Double = 0
 
-        '4.0.0.0-47
         Dim OdrSupRate As Double = 0
         Dim tmpSuppNo As Integer = 0
         Dim UnitPrice As Double = 0
@@ -276,10 +268,10 @@ Module mdlHistoryTab
         Dim strStoresCode As String = ""
         Dim strRemarks As String = ""
 
-        Dim strCNFw1 As String = ""
-        Dim strCNFw2 As String = ""
+        Dim strEquipCode As String = ""
+        Dim strPartsCode As String = ""
 
-        Dim SortObect As SortInfo() = New SortInfo(5) {}    'HIST_011 Add
+        Dim SortObect As SortInfo() = New SortInfo(5) {}
         Dim where_filter As String = ""
 
         If glbAppInfo.SYSMODE = 0 Then
@@ -326,7 +318,6 @@ Module mdlHistoryTab
             ' with code 3 and formatted with a different DECODE_Date code than the lower bound.
             strSQL &= "AND CSMD_List.Consumed_Date BETWEEN " & DECODE_Date(DBPeriodFrom, 8) & " AND " & DECODE_Date(convDate(DBPeriodTo, 3), 10) & " "
 
-            'HIST_011 Add Start
             If glbFilter.Enable = True Then
                 ' glbFilter.StrWhere uses "?." where the table name belongs. Outside the derived
                 ' table CODE_CONV is no longer in scope, because its CUSTOM_ column is exposed
@@ -336,7 +327,6 @@ Module mdlHistoryTab
                 where_filter = Replace(where_filter, " CODE_CONV", "CSMD_History")
                 strSQL += "AND " + where_filter + " "
             End If
-            'HIST_011 Add End
 
             '1.2.0.2 Change Start
             strSQL += "ORDER BY CSMD_List.Consumed_Date DESC, CSMD_List.Maintenance_Code ASC"
@@ -360,13 +350,11 @@ Module mdlHistoryTab
             strSQL += "AND ORDER_History.DEPT_CODE=ORDER_List.DEPT_CODE "
             strSQL &= "AND ORDER_List.Made_On BETWEEN " & DECODE_Date(DBPeriodFrom, 8) & " AND " & DECODE_Date(convDate(DBPeriodTo, 3), 10) & " "
 
-            'HIST_011 Add Start
             If glbFilter.Enable = True Then
                 where_filter = Replace(glbFilter.StrWhere, "?.", "ORDER_History.")
                 where_filter = Replace(where_filter, " CODE_CONV", "ORDER_History")
                 strSQL += "AND " + where_filter + " "
             End If
-            'HIST_011 Add End
 
             '1.2.0.2 Change Start
             strSQL += "ORDER BY ORDER_List.Made_On DESC, ORDER_List.Requisition_No ASC"
@@ -393,13 +381,11 @@ Module mdlHistoryTab
             strSQL += "AND DELIV_History.cbox = TRUE "          '3.4.0 Add
             strSQL &= "AND DELIV_List.Delivered_Date BETWEEN " & DECODE_Date(DBPeriodFrom, 8) & " AND " & DECODE_Date(convDate(DBPeriodTo, 3), 10) & " "
 
-            'HIST_011 Add Start
             If glbFilter.Enable = True Then
                 where_filter = Replace(glbFilter.StrWhere, "?.", "DELIV_History.")
                 where_filter = Replace(where_filter, " CODE_CONV", "DELIV_History")
                 strSQL += "AND " + where_filter + " "
             End If
-            'HIST_011 Add End
 
             '1.2.0.2 Change Start
             strSQL += "ORDER BY DELIV_List.Delivered_Date DESC, DELIV_List.Port ASC"
@@ -486,9 +472,9 @@ Module mdlHistoryTab
                 SheetView.Cells(rowCnt, HIST1Clm.EquipName).ForeColor = Color.Black
             End If
 
-            GetCustomCode(rdsHist.Item("Equip_Code"), getFormatPartsCode(rdsHist.Item(glbPartsCodeFieldName)), strCNFw1, strCNFw2)
-            SheetView.SetValue(rowCnt, HIST1Clm.EquipCode, strCNFw1)           '機器コード
-            SheetView.SetValue(rowCnt, HIST1Clm.PartsCode, strCNFw2)           '部品コード
+            GetCustomCode(rdsHist.Item("Equip_Code"), getFormatPartsCode(rdsHist.Item(glbPartsCodeFieldName)), strEquipCode, strPartsCode)
+            SheetView.SetValue(rowCnt, HIST1Clm.EquipCode, strEquipCode)           '機器コード
+            SheetView.SetValue(rowCnt, HIST1Clm.PartsCode, strPartsCode)           '部品コード
 
             SheetView.SetValue(rowCnt, HIST1Clm.EquipName, DECODE_Str(rdsHist.Item("Equip_Name")))      '機器名称
             SheetView.SetValue(rowCnt, HIST1Clm.PartsName, DECODE_Str(rdsHist.Item("Parts_Name")))      '部品名称
@@ -530,11 +516,9 @@ Module mdlHistoryTab
                 UnitPrice = 0
 
                 '--------------------------------------------+
-                ' Change Start RT-CMN-002 2015.22.26
                 ' 消費履歴のとき備考を表示
                 strRemarks = DECODE_Str(rdsHist.Item("Remarks"))
 
-                ' Change End RT-CMN-002 2015.22.26
 
             ElseIf blORDER = True Then                          '発注履歴選択時
                 '項目開始位置のずれ分は全てのセルを1つずらす(EquNameの次行はCSMD)
@@ -593,14 +577,12 @@ Module mdlHistoryTab
                     TotalAsses += SheetView.Cells(rowCnt, HORDERClm.ASSESS).Text
                 End If
                 '--------------------------------------------+
-                ' Change Start RT-CMN-002 2015.22.26
                 ' 発注履歴のとき備考を表示
                 If glbAppInfo.DB_TYPE = 0 Then
                     strRemarks = DECODE_Str(rdsHist.Item("Order_History.Remarks"))
                 Else
                     strRemarks = DECODE_Str(rdsHist.Item("Remarks"))
                 End If
-                ' Change End RT-CMN-002 2015.22.26
 
 
             ElseIf blDELIV = True Then                          '受領履歴選択時
@@ -611,14 +593,12 @@ Module mdlHistoryTab
                 SheetView.SetValue(rowCnt, HDELIVClm.DELIV, NULLToZERO(rdsHist.Item("deliv")))           '受領数
 
                 '--------------------------------------------+
-                ' Change Start RT-CMN-002 2015.22.26
 
                 SheetView.SetValue(rowCnt, HDELIVClm.Empty3, "")        '保守コード
                 SheetView.SetValue(rowCnt, HDELIVClm.Empty4, "")        '保守作業内容
 
                 SheetView.SetValue(rowCnt, HDELIVClm.RequisitionNo, DECODE_Str(rdsHist.Item("Requisition_No")))        '要求番号
 
-                ' Change End RT-CMN-002 2015.22.26
                 '--------------------------------------------+
 
                 SheetView.SetValue(rowCnt, HDELIVClm.Port, DECODE_Str(rdsHist.Item("Port")))       '受領港
@@ -649,7 +629,7 @@ Module mdlHistoryTab
             SheetView.SetValue(rowCnt, HIST2Clm.StoresName, strStoresName)
             'Add End 4.0.0.5 
 
-            SheetView.SetValue(rowCnt, HIST2Clm.Remarks, strRemarks)            'RT-CMN-002 2015.22.26
+            SheetView.SetValue(rowCnt, HIST2Clm.Remarks, strRemarks)
             SheetView.SetValue(rowCnt, HIST2Clm.DwgNo1, DECODE_Str(rdsHist.Item("Dwg_No1")))         ''図面番号1
             SheetView.SetValue(rowCnt, HIST2Clm.DwgNo2, DECODE_Str(rdsHist.Item("Dwg_No2")))         ''図面番号2
             SheetView.SetValue(rowCnt, HIST2Clm.MakerName, DECODE_Str(rdsHist.Item("Maker_Name")))         ''メーカー名
@@ -711,7 +691,7 @@ Module mdlHistoryTab
 
             'HISTORYタブには、Supplier No.（仕入業者）欄が表示されていないので追加していただけないでしょうか。（特定メーカー様のみ）
             sprCrnt.Sheets(0).Columns(HDELIVClm.Port).Width = 120   'Add
-            sprCrnt.Sheets(0).Columns(HDELIVClm.Port).Resizable = False '2014/03/11 EL-017
+            sprCrnt.Sheets(0).Columns(HDELIVClm.Port).Resizable = False '2014/03/11
 
             sprCrnt.Sheets(0).Columns(HORDERClm.MadeOn).Visible = True
             sprCrnt.Sheets(0).Columns(HORDERClm.Empty1).Visible = False
@@ -742,7 +722,7 @@ Module mdlHistoryTab
             sprCrnt.Sheets(0).ColumnHeader.Cells(0, HDELIVClm.DelivDate).Text = IIf(glbAppInfo.LANG = 1, "受領日", "Date")
             sprCrnt.Sheets(0).ColumnHeader.Cells(0, HDELIVClm.Port).Text = IIf(glbAppInfo.LANG = 1, "受領港", "Port")
             sprCrnt.Sheets(0).Columns(HDELIVClm.Port).Width = 150   '2013/08/30 Change Start
-            sprCrnt.Sheets(0).Columns(HDELIVClm.Port).Resizable = True '2014/03/11 EL-017
+            sprCrnt.Sheets(0).Columns(HDELIVClm.Port).Resizable = True '2014/03/11
             ' HORDERClm indices are used here because they coincide with the delivery layout.
             ' MadeOn is DelivDate (12), ORDR (14) is hidden, Empty2 is DELIV (15) and is shown,
             ' and RequisitionNo (18) is hidden.
@@ -840,12 +820,10 @@ Module mdlHistoryTab
                 If blORDER = True Then
                     frmMain_HQS.lblHISTORYGTotal.Visible = True
                     frmMain_HQS.lbltHISTORYGTotal.Visible = True
-                    'HIST_002
                     frmMain_HQS.lbltHISTORYGTotal.Text = Format(TotalAsses, chgCurrencyFmtStr(GetCurrencyFmt()))
                 Else
                     frmMain_HQS.lblHISTORYGTotal.Visible = True
                     frmMain_HQS.lbltHISTORYGTotal.Visible = True
-                    'HIST_002
                     frmMain_HQS.lbltHISTORYGTotal.Text = Format(TotalAsses, chgCurrencyFmtStr(GetCurrencyFmt()))
                 End If
             End If

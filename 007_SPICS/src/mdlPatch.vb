@@ -579,7 +579,6 @@ Partial Module mdlPatch
             '-------------------------------------------------------------------------------
         Else
             '更新内容記述
-            'Address48
             'SPECSデータ連動による項目追加
             iCount = iCount + 1
             ' MODIFY COLUMN replaces the whole column definition, which is why type, NOT NULL and

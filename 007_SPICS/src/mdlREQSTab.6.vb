@@ -32,7 +32,7 @@ Partial Module mdlREQSTab
                 w_SqlStr = w_SqlStr & "Made_by='" & Replace(glbAppInfo.USER, "'", "''") & "',"
                 ' With option 14 on, the list is marked assessed as well as made, and the history
                 ' rows below also get ASSES.
-                If getOptionValue("OPTION_FLAG14") = "1" Then  '  SHV019 REQS履歴の承認者表示追加
+                If getOptionValue("OPTION_FLAG14") = "1" Then  '  REQS履歴の承認者表示追加
                     w_SqlStr = w_SqlStr & "Asses=True, "
                     w_SqlStr = w_SqlStr & "ORDER_STATUS=" & OrderStatus.ASSESSED & ","
                 Else
@@ -92,7 +92,7 @@ Partial Module mdlREQSTab
                     ''  ORDER_History 更新
                     ''
                     w_SqlStr = "UPDATE ORDER_History SET "
-                    If getOptionValue("OPTION_FLAG14") = "1" Then  '  SHV019 REQS履歴の承認者表示追加
+                    If getOptionValue("OPTION_FLAG14") = "1" Then  '  REQS履歴の承認者表示追加
                         ' ASSES is set to the same quantity as ONODR.
                         w_SqlStr = w_SqlStr & "ASSES=" & w_OnODR & ", "
                         w_SqlStr = w_SqlStr & "ONODR=" & w_OnODR & ", "
@@ -189,7 +189,6 @@ Partial Module mdlREQSTab
 
     Public Function getOrderHistoryRecNum2(ByVal p_Flag As String, Optional ByVal pID As Long = 0) As Integer
         Dim w_Rt As Integer = 0
-        Dim w_Ct As Integer
         Dim conn As Object = Nothing
         Dim comm As Object = Nothing
         Dim da As Object = Nothing
@@ -221,8 +220,7 @@ Partial Module mdlREQSTab
                 ' CLOSE. An ORDER_List_ID with no history rows returns 0.
                 rows = w_dtHistoryRecNum.Select("ORDER_List_ID=" & pID)
                 If rows.GetLength(0) > 0 Then
-                    w_Ct = NULLToZERO(rows(0).Item("CT"))
-                    w_Rt = w_Ct
+                    w_Rt = NULLToZERO(rows(0).Item("CT"))
                 End If
             Case "CLOSE"
                 Call subDispose(w_dtHistoryRecNum)

@@ -85,10 +85,10 @@ Partial Module mdlREQSTab
             Dim sREMARKS As String
             sREMARKS = DECODE_Str(objRec2("Remarks"))
             ' Remarks are cut to their first 128 characters before encoding.
-            If sREMARKS.Length > 128 Then '#I010
-                sSQL = sSQL & "'" & DECODE_Str2(sREMARKS.Substring(0, 128)) & "',"
+            If sREMARKS.Length > LMT_128 Then
+                sSQL = sSQL & "'" & DECODE_Str2(sREMARKS.Substring(0, LMT_128)) & "',"
             Else
-                sSQL = sSQL & "'" & DECODE_Str2(sREMARKS) & "'," '#I001
+                sSQL = sSQL & "'" & DECODE_Str2(sREMARKS) & "',"
             End If
             sSQL = sSQL & objRec2("Unit_Price") & "," 'PARTS_NO
             'Insert ORDER_History on File Server
@@ -189,7 +189,6 @@ Partial Module mdlREQSTab
             log.InfoFormat("[DB] SQL Write Command : {0}", sSQL)
             objCmd2.ExecuteNonQuery()
 
-            'usp139
             p_HID = nID
 
         End If
