@@ -176,10 +176,8 @@ Public Class arHistoryORDR
         txtPeriodFrom.Text = My.Forms.frmMain_HQS.lblHISTORYPeriodFrom.Text
         txtPeriodTo.Text = My.Forms.frmMain_HQS.lblHISTORYPeriodTo.Text
 
-        Dim sUnitPriceFmt As String = "#,##0.00"
-        Dim sTotalPriceFmt As String = chgCurrencyFmtStr(GetCurrencyFmt)
-        txtUnitPrice.OutputFormat = sUnitPriceFmt
-        txtTotalPrice.OutputFormat = sTotalPriceFmt
+        txtUnitPrice.OutputFormat = "#,##0.00"
+        txtTotalPrice.OutputFormat = chgCurrencyFmtStr(GetCurrencyFmt)
 
         If glbAppInfo.LANG = 1 Then
             lblGrandTotal.Text = "総額 (" & GetCurrencyCode() & ")"
@@ -327,8 +325,8 @@ Public Class arHistoryORDR
         ' wH in half.
         If wH1 + wH2 < wH Then
             If wH1 = wH2 Then
-                wH1 = CSng(wH / 2)
-                wH2 = CSng(wH / 2)
+                wH1 = wH / 2
+                wH2 = wH / 2
             ElseIf wH1 > wH2 Then
                 wH2 = wH - wH1
             Else

@@ -195,7 +195,7 @@ Public Class arMasterEquipment
 
 #End Region
 
-#Region "UnboundModeからFarx帳票印刷"
+#Region "UnboundModeからActiveReports帳票印刷"
 
     Private Function MakeUnBoundData() As Boolean
         Dim sheet As FarPoint.Win.Spread.SheetView = Nothing

@@ -159,23 +159,22 @@ Public Class arMasterSupplier
         ' データの設定
         '**********************************************
         sheet = frmMain_HQS.sprMasterSupplier.Sheets(0)
-        Dim SP As SheetView = sheet
         ' ReDim sets the upper bound, so this gives RowCount + 1 slots and the last stays empty.
         ' Only the first arFCnt are read, so an empty grid gives no rows.
-        ReDim arField(SP.RowCount)
-        For sNo = 0 To SP.RowCount - 1
+        ReDim arField(sheet.RowCount)
+        For sNo = 0 To sheet.RowCount - 1
             ' The code value is taken as it is, while the other six columns go through DECODE_Str.
             ' Grid columns 0 to 6 must keep this order.
-            arField(arFCnt).Code = SP.GetValue(sNo, 0)
-            arField(arFCnt).Name = DECODE_Str(SP.GetValue(sNo, 1))
-            arField(arFCnt).PIC = DECODE_Str(SP.GetValue(sNo, 2))
-            arField(arFCnt).Email = DECODE_Str(SP.GetValue(sNo, 3))
-            arField(arFCnt).TEL = DECODE_Str(SP.GetValue(sNo, 4))
-            arField(arFCnt).FAX = DECODE_Str(SP.GetValue(sNo, 5))
-            arField(arFCnt).ADDR = DECODE_Str(SP.GetValue(sNo, 6))
+            arField(arFCnt).Code = sheet.GetValue(sNo, 0)
+            arField(arFCnt).Name = DECODE_Str(sheet.GetValue(sNo, 1))
+            arField(arFCnt).PIC = DECODE_Str(sheet.GetValue(sNo, 2))
+            arField(arFCnt).Email = DECODE_Str(sheet.GetValue(sNo, 3))
+            arField(arFCnt).TEL = DECODE_Str(sheet.GetValue(sNo, 4))
+            arField(arFCnt).FAX = DECODE_Str(sheet.GetValue(sNo, 5))
+            arField(arFCnt).ADDR = DECODE_Str(sheet.GetValue(sNo, 6))
             arFCnt += 1
         Next
-        SP = Nothing
+        sheet = Nothing
 
         Return True
     End Function

@@ -44,7 +44,7 @@ Public Class dlgCSMDPeriod
 
         sql = "SELECT TOP 1 Consumed_Date FROM CSMD_List "
         sql += "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-        ' Ascending order with TOP 1 yields the earliest consumption date; the query at 191 sorts
+        ' Ascending order with TOP 1 yields the earliest consumption date; the next query sorts
         ' descending for the latest.
         sql += "ORDER BY Consumed_Date;"
         If (glbAppInfo.INIT_DEPT = 0) Then

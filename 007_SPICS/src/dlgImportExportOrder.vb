@@ -27,9 +27,9 @@ Public Class dlgImportExportOrder
             If ExportImportType Then
                 OK_Button.Enabled = True
             Else
-                ' In import mode, auto is allowed only when DataStatus is 21; otherwise OK is
-                ' disabled. At 21, OK keeps whatever enabled state it had.
-                If DataStatus <> 21 Then OK_Button.Enabled = False
+                ' In import mode, auto is allowed only when DataStatus is Ready; otherwise OK is
+                ' disabled. At Ready, OK keeps whatever enabled state it had.
+                If DataStatus <> ExchangeDataAccessLib.DataStatus.Ready Then OK_Button.Enabled = False
             End If
         End If
     End Sub

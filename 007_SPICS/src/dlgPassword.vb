@@ -328,15 +328,15 @@ Public Class dlgPassword
                 .Sheets(0).RowCount = xrow + 1
                 With .Sheets(0)
                     .Rows(xrow).Resizable = False
-                    .SetValue(CInt(xrow), 0, dtr.Item("USER_PASSWORD"))
-                    .SetValue(CInt(xrow), 1, dtr.Item("USER_NAME"))
+                    .SetValue(xrow, 0, dtr.Item("USER_PASSWORD"))
+                    .SetValue(xrow, 1, dtr.Item("USER_NAME"))
                     If (NULLToZERO(dtr.Item("USER_RIGHT")) < 2 Or _
                         NULLToZERO(dtr.Item("USER_RIGHT")) > 5) Then
-                        .SetValue(CInt(xrow), 2, "5")
+                        .SetValue(xrow, 2, "5")
                     Else
-                        .SetValue(CInt(xrow), 2, CStr(dtr.Item("USER_RIGHT")))
+                        .SetValue(xrow, 2, CStr(dtr.Item("USER_RIGHT")))
                     End If
-                    .SetValue(CInt(xrow), 3, CStr(dtr.Item("USER_ID")))
+                    .SetValue(xrow, 3, CStr(dtr.Item("USER_ID")))
                 End With
                 xrow = xrow + 1
             End While

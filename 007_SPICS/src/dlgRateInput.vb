@@ -20,8 +20,7 @@ Public Class dlgRateInput
     ''' <summary>レート設定プロパティ</summary>
     Property Rate() As Double
         Get
-            Dim rtnResult As Double = numtxtRate.Value
-            Return rtnResult
+            Return CDbl(numtxtRate.Value)
         End Get
         Set(ByVal Value As Double)
             ' NumericUpDown throws ArgumentOutOfRangeException for values outside 0 to 10000,

@@ -122,7 +122,7 @@ Public Class frmDELIVList
     Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click
         ' glbDELIVReqsMode is set before frmDELIVReqNo opens. Cancelling there leaves the list
         ' unchanged.
-        glbDELIVReqsMode = 2
+        glbDELIVReqsMode = EditMode.DELIV_Change
         If (frmDELIVReqNo.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel) Then Exit Sub
         ' Edit mode 1 marks a new record. prvEditChange starts True, so Cancel always asks before
         ' discarding.

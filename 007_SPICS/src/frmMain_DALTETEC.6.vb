@@ -555,7 +555,7 @@ Partial Public Class frmMain_DALTETEC
                     wHWD = FindWindow(Nothing, myprocess(0).MainWindowTitle)
                     If wHWD > 0 Then
                         If IsIconic(CType(wHWD, IntPtr)) Then
-                            ShowWindowAsync(CType(wHWD, IntPtr), CType(9, IntPtr))
+                            ShowWindowAsync(CType(wHWD, IntPtr), CType(SW_RESTORE, IntPtr))
                         End If
                         SetForegroundWindow(CType(wHWD, IntPtr))
                     End If

@@ -30,7 +30,7 @@ Public Class frmShipEdit
         If (glbAppInfo.LANG = 1) Then
 
             ' フォームのタイトル
-            setJText(CType(Me, Control), "船舶", True, 0)
+            setJText(Me, "船舶", True, 0)
 
             ' ラベル＆ボタン
             setJText(lblCode, "コード", True, 0)

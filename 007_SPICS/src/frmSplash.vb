@@ -22,7 +22,7 @@ Public NotInheritable Class frmSplash
         glbAdminMode = False
         ' 国名の取得
         Dim sLang As System.Text.StringBuilder = New System.Text.StringBuilder(256)
-        GetLocaleInfo(2048, 4098, sLang, sLang.Capacity)
+        GetLocaleInfo(LOCALE_SYSTEM_DEFAULT, LOCALE_SENGCOUNTRY, sLang, sLang.Capacity)
         glbLCL = sLang.ToString()
         If Not IO.File.Exists(Application.StartupPath & "\SPICSC.ini") Then
             If glbLCL = "Japan" Then

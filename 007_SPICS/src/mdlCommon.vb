@@ -38,14 +38,12 @@ Module mdlCommon
     '   戻り値    : 値（キーが無いときは ""）
     Public Function GetINIValue(ByVal Section As String, ByVal KEY As String, Optional ByVal pINIPath As String = "") As String
         Dim ReturnStringBuffer As New StringBuilder(1024)
-        Dim Rtn As String
 
         If pINIPath = EMPTY Then pINIPath = glbINIPATH & "\" & glbINIFILE
 
         GetPrivateProfileString(Section, KEY, "", ReturnStringBuffer, Convert.ToUInt32(ReturnStringBuffer.Capacity), pINIPath)
-        Rtn = ReturnStringBuffer.ToString
 
-        GetINIValue = Rtn
+        Return ReturnStringBuffer.ToString
     End Function
 
     '   機能      : INI ファイルに値を書く

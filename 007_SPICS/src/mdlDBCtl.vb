@@ -650,7 +650,7 @@ Module mdlDBCtl
 
         ' streams.exe is looked for only under %SystemRoot%. Without it the sub silently does
         ' nothing.
-        FilePath = CStr(Environment.GetEnvironmentVariable("SystemRoot") & "\streams.exe")
+        FilePath = Environment.GetEnvironmentVariable("SystemRoot") & "\streams.exe"
 
         If (System.IO.File.Exists(FilePath) = True) Then
 

@@ -553,9 +553,9 @@ Partial Module mdlExcelFunction
                     If (glbAppInfo.SYSMODE <> 0) Then
                         strSQL = "UPDATE ORDER_List SET "
                         If frmMain_HQS.tabORDER.SelectedIndex = 1 Then
-                            strSQL = strSQL & "ORDER_STATUS=" & 30 & " "
+                            strSQL = strSQL & "ORDER_STATUS=" & OrderStatus.QUOTATION_EXPORTED & " "
                         Else
-                            strSQL = strSQL & "ORDER_STATUS=" & 40 & " "
+                            strSQL = strSQL & "ORDER_STATUS=" & OrderStatus.ORDER_EXPORTED & " "
                         End If
                         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                         strSQL = strSQL & "AND ORDER_List_ID=" & glbORDERListId & ";"

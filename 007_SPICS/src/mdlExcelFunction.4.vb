@@ -47,7 +47,7 @@ Partial Module mdlExcelFunction
         If (aAutoMode = True) Then
             data = GetOrderImportData(
                     frmMain_HQS.txtREQSNo.Text,
-                    CType(IIf(frmMain_HQS.tabORDER.SelectedIndex = 1, CType(0, OrderType), CType(1, OrderType)), OrderType)
+                    CType(IIf(frmMain_HQS.tabORDER.SelectedIndex = 1, OrderType.kind_sales, OrderType.kind_order), OrderType)
             )
             If (IsNothing(data) = True) Then
                 log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -220,7 +220,7 @@ Partial Module mdlExcelFunction
                 strSQL = "UPDATE ORDER_List SET "
                 ' Every import that reaches this point sets status 31, whatever the status was
                 ' before.
-                strSQL = strSQL & "ORDER_STATUS=" & 31 & ","
+                strSQL = strSQL & "ORDER_STATUS=" & OrderStatus.QUOTATION_IMPORTED & ","
                 ' Column names are built from the supplier number padded to two digits, for
                 ' example Supplier_03_Currency.
                 strSQL = strSQL & "Supplier_" & supNo.ToString("00") & "_Currency='" & DECODE_Str2(tmpCurrency) & "',"

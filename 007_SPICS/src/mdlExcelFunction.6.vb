@@ -208,11 +208,11 @@ Partial Module mdlExcelFunction
             Dim item As String
 
             '*****　ORDER_listのExport *****
-            For iREQ As Long = 0 To CInt(drREQ.Rows.Count - 1)
+            For iREQ As Long = 0 To drREQ.Rows.Count - 1
                 '1行目 - Column name
                 sheet1.SetValue(iR, 0, "L")
                 sheet1.SetValue(iR, 1, "0")
-                For C As Integer = 0 To CInt(drREQ.Columns.Count - 1)
+                For C As Integer = 0 To drREQ.Columns.Count - 1
                     With drREQ.Columns.Item(C)
                         ' The header shows po_code in place of po_master_id, and the data row
                         ' carries the code from getPOCode. When that code is 0 or less, both this
@@ -229,7 +229,7 @@ Partial Module mdlExcelFunction
                 '2行目 - DataRows
                 sheet1.SetValue(iR, 0, "L")
                 sheet1.SetValue(iR, 1, "1")
-                For C As Integer = 0 To CInt(drREQ.Columns.Count - 1)
+                For C As Integer = 0 To drREQ.Columns.Count - 1
                     With drREQ.Columns.Item(C)
                         If UCase(.ColumnName) = UCase("po_master_id") Then
                             Dim poCode As Long = getPOCode(drREQ.Rows(iREQ).Item("po_master_id"), drPO)
@@ -263,7 +263,7 @@ Partial Module mdlExcelFunction
                 ' ii stays on the H header row for the whole requisition while iR moves down
                 ' through the data rows.
                 Dim ii As Integer = iR
-                For iORDER As Integer = 0 To CInt(drORDER.Rows.Count - 1)
+                For iORDER As Integer = 0 To drORDER.Rows.Count - 1
                     If iORDER = 0 Then
                         '1行目 - Column name
                         sheet1.SetValue(ii, 0, "H")
@@ -320,7 +320,7 @@ Partial Module mdlExcelFunction
                     '2行目 - DataRows
                     sheet1.SetValue(iR, 0, "H")
                     sheet1.SetValue(iR, 1, "1")
-                    For C As Integer = 0 To CInt(drORDER.Columns.Count - 1)
+                    For C As Integer = 0 To drORDER.Columns.Count - 1
                         ' Data cells are filled by looking up the column name written in the
                         ' header row ii. Every non-empty header up to Equip_Type must exist in
                         ' ORDER_History, or Item throws and the export ends at ErrorHandler.

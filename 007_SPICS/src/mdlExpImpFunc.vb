@@ -713,7 +713,7 @@ Module mdlExpImpFunc
         Dim sqlstr As String
         sqlstr = "SELECT MAX(Parts_Master_ID) FROM Parts_Master "
         sqlstr = sqlstr + "WHERE COMPANY_ID=" & CStr(glbCompanyID) & " AND SHIP_ID=" & CStr(glbAppInfo.SHIP_ID) & " AND DEPT_CODE='E' "
-        sqlstr = sqlstr & "AND Equip_Code='" & chkEscapeStringACCESS(CStr(glbTempEquipCode)) & "';"
+        sqlstr = sqlstr & "AND Equip_Code='" & chkEscapeStringACCESS(glbTempEquipCode) & "';"
         If (glbAppInfo.INIT_DEPT = 0) Then
             sqlstr = Replace(sqlstr, "='E'", "<>'E'")
         End If

@@ -62,8 +62,8 @@ Module mdlMainMenuTab
 
         With CType(getMainCtl("sprSHIP"), FarPoint.Win.Spread.FpSpread).Sheets(0)
             For row As Integer = 0 To .RowCount - 1
-                blnData = glbAutoImpFlg AndAlso checkImportDataNoMsg(DECODE_Str(.GetValue(row, 2)))
-                .SetValue(row, 5, IIf(blnData, strMark, ""))
+                blnData = glbAutoImpFlg AndAlso checkImportDataNoMsg(DECODE_Str(.GetValue(row, SHIP_COL.SHIP_CODE)))
+                .SetValue(row, SHIP_COL.IMPORT_DATA, IIf(blnData, strMark, ""))
             Next
         End With
 

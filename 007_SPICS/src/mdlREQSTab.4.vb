@@ -210,7 +210,7 @@ Partial Module mdlREQSTab
 
 		strSQL = strSQL & "Null,"
 		strSQL = strSQL & "False,"
-		strSQL = strSQL & 10 & ","
+		strSQL = strSQL & OrderStatus.MADE & ","
 		strSQL = strSQL & "0,"
 		strSQL = strSQL & "Null,"
 

@@ -33,7 +33,7 @@ Partial Module mdlREQSTab
         SQLcmd = SQLcmd & "'',"
         SQLcmd = SQLcmd & "Null,"                               'OrderDate
         SQLcmd = SQLcmd & "False,"
-        SQLcmd = SQLcmd & 10 & ","
+        SQLcmd = SQLcmd & OrderStatus.MADE & ","
         SQLcmd = SQLcmd & "0,"                                  'Asses
         SQLcmd = SQLcmd & "Null,"                               'Assessed_on
         SQLcmd = SQLcmd & "'',"                               'Assessed_by
@@ -164,8 +164,8 @@ Partial Module mdlREQSTab
                     SQLcmd = SQLcmd & NULLToZERO(dd.Rows(0)("working")) & ","
 
                     Dim strRemarks As String = DECODE_Str(dd.Rows(0)("Remarks"))
-                    If (strRemarks.Length > 128) Then
-                        SQLcmd = SQLcmd & "'" & DECODE_Str2(strRemarks.Substring(0, 128)) & "',"
+                    If (strRemarks.Length > LMT_128) Then
+                        SQLcmd = SQLcmd & "'" & DECODE_Str2(strRemarks.Substring(0, LMT_128)) & "',"
                     Else
                         SQLcmd = SQLcmd & "'" & DECODE_Str2(strRemarks) & "',"
                     End If
