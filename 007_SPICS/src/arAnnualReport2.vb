@@ -215,18 +215,18 @@ Public Class arAnnualReport2
     Private Function MakeUnBoundData() As Boolean
         '
         Dim i As Long
-        Dim mAnT As FarPoint.Win.Spread.SheetView = Nothing
+        Dim sh As FarPoint.Win.Spread.SheetView = Nothing
         '
         If glbAppInfo.SYSMODE = 0 Then
             ' SYSMODE 0 reads the sheet on frmMain_DALTETEC; any other value reads frmMain_HQS.
-            mAnT = frmMain_DALTETEC.sprAnnualRep.Sheets(0)
+            sh = frmMain_DALTETEC.sprAnnualRep.Sheets(0)
         Else
-            mAnT = frmMain_HQS.sprAnnualRep.Sheets(0)
+            sh = frmMain_HQS.sprAnnualRep.Sheets(0)
         End If
         '
         arFCnt = 0
         '
-        With mAnT
+        With sh
             ' This allocates RowCount + 1 slots. Only the first arFCnt are filled, and FetchData
             ' never reads past arFCnt.
             ReDim arField(.RowCount)

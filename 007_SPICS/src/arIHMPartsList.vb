@@ -69,7 +69,7 @@ Public Class arIHMPartsList
     ''' These names must match the DataField of the detail controls. Note that "Parts_Where_Used"
     ''' differs from the structure member PartsWhereUsed.
     ''' </summary>
-    Private Sub arPartsList_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
+    Private Sub arIHMPartsList_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
         Fields.Add("Equipment")
         Fields.Add("Parts")
         Fields.Add("Equipment_Name")

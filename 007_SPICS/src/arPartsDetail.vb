@@ -207,7 +207,7 @@ Public Class arPartsDetail
     ''' frmMain_DALTETEC, any other mode reads frmMain_HQS, and nSprName picks which column map to use.
     ''' </summary>
     Private Function MakeUnBoundData() As Boolean
-        Dim sprARPT As FarPoint.Win.Spread.SheetView = Nothing
+        Dim sprWork As FarPoint.Win.Spread.SheetView = Nothing
         Dim nSprName As Integer = 0
         Dim nFNo As Long
         Dim strTabName As String
@@ -219,16 +219,16 @@ Public Class arPartsDetail
             strTabName = frmMain_DALTETEC.tabMain.SelectedTab.Name
             Select Case strTabName
                 Case S_Tab.Parts
-                    sprARPT = frmMain_DALTETEC.sprParts.Sheets(0)
+                    sprWork = frmMain_DALTETEC.sprParts.Sheets(0)
                     nSprName = 1
                 Case S_Tab.CSMD
-                    sprARPT = frmMain_DALTETEC.sprCSMD.Sheets(0)
+                    sprWork = frmMain_DALTETEC.sprCSMD.Sheets(0)
                     nSprName = 2
                 Case S_Tab.REQS
-                    sprARPT = frmMain_DALTETEC.sprREQS.Sheets(0)
+                    sprWork = frmMain_DALTETEC.sprREQS.Sheets(0)
                     nSprName = 3
                 Case S_Tab.DELIV
-                    sprARPT = frmMain_DALTETEC.sprDELIV.Sheets(0)
+                    sprWork = frmMain_DALTETEC.sprDELIV.Sheets(0)
                     nSprName = 6
                 Case Else
                     ' The 0 becomes False, so ReportStart cancels the report when another tab is
@@ -246,28 +246,28 @@ Public Class arPartsDetail
                     ' the same column layout.
                     Select Case frmMain_HQS.tabORDER.SelectedIndex
                         Case 0
-                            sprARPT = frmMain_HQS.sprORDERAssess.Sheets(0)
+                            sprWork = frmMain_HQS.sprORDERAssess.Sheets(0)
                             nSprName = 4
                         Case 1
-                            sprARPT = frmMain_HQS.sprORDERQuotation.Sheets(0)
+                            sprWork = frmMain_HQS.sprORDERQuotation.Sheets(0)
                             nSprName = 5
                         Case 2
-                            sprARPT = frmMain_HQS.sprORDEROrder.Sheets(0)
+                            sprWork = frmMain_HQS.sprORDEROrder.Sheets(0)
                             nSprName = 5
                     End Select
                 ' DELIV uses map 6 in both system modes, so the delivery grids on both main forms
                 ' must match column for column.
                 Case S_Tab.DELIV
-                    sprARPT = frmMain_HQS.sprDELIV.Sheets(0)
+                    sprWork = frmMain_HQS.sprDELIV.Sheets(0)
                     nSprName = 6
                 Case S_Tab.Parts
-                    sprARPT = frmMain_HQS.sprParts.Sheets(0)
+                    sprWork = frmMain_HQS.sprParts.Sheets(0)
                     nSprName = 1
                 Case S_Tab.History
-                    sprARPT = frmMain_HQS.sprHISTORY.Sheets(0)
+                    sprWork = frmMain_HQS.sprHISTORY.Sheets(0)
                     nSprName = 7
                 Case S_Tab.ARPT
-                    sprARPT = frmMain_HQS.sprAnnualRep.Sheets(0)
+                    sprWork = frmMain_HQS.sprAnnualRep.Sheets(0)
                     nSprName = 8
                 Case Else
             End Select
@@ -276,10 +276,10 @@ Public Class arPartsDetail
 
         ' arField gets RowCount + 1 slots, but arFCnt, not the array length, is what FetchData
         ' checks against, so only indexes below arFCnt are ever read.
-        ReDim arField(0 To sprARPT.RowCount)
+        ReDim arField(0 To sprWork.RowCount)
         ' With zero rows, the loop is skipped and arFCnt stays 0. The first FetchData then ends
         ' the report with no detail pages.
-        For nFNo = 0 To sprARPT.RowCount - 1
+        For nFNo = 0 To sprWork.RowCount - 1
 
             ' Every column number below is a position in that grid's first sheet, so if a grid's
             ' column order changes, its case here must change with it. Only case 1 fills
@@ -288,141 +288,141 @@ Public Class arPartsDetail
                 Case 1
                     ' Equipment is taken with CType, not DECODE_Str like the other text fields, so
                     ' an empty cell stays Nothing.
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 3), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 25))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 4))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 23))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 24))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 6))                                'TMSA
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 3), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 25))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 4))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 23))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 24))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 6))                                'TMSA
                     ' CType turns an empty cell into 0. Text that cannot be read as a number
                     ' throws here, and the report does not start.
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 11), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 10))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 19))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 20))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 18))
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 11), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 10))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 19))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 20))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 18))
                     ' The barcode's CODE field joins two cells with no separator, for example
                     ' "E01" and "000000010" give "E01000000010". The designer turns off the
                     ' barcode checksum, so the joined text is the whole content.
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 1)) & DECODE_Str(sprARPT.GetValue(nFNo, 2))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 21))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 16))                           '16=PRODUCCTNO
-                    Me.arField(arFCnt).FinishedPlan = DECODE_Str(sprARPT.GetValue(nFNo, 8))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 1)) & DECODE_Str(sprWork.GetValue(nFNo, 2))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 21))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 16))                           '16=PRODUCCTNO
+                    Me.arField(arFCnt).FinishedPlan = DECODE_Str(sprWork.GetValue(nFNo, 8))
                 Case 2
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 3), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 24))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 4))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 25))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 26))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 6))                                'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 11), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 9))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 18))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 19))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 17))
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 1)) & DECODE_Str(sprARPT.GetValue(nFNo, 2))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 20))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 15))                           '15=PRODUCCTNO
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 3), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 24))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 4))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 25))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 26))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 6))                                'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 11), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 9))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 18))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 19))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 17))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 1)) & DECODE_Str(sprWork.GetValue(nFNo, 2))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 20))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 15))                           '15=PRODUCCTNO
                 Case 3
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 3), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 25))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 4))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 23))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 24))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 6))                                'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 11), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 9))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 26))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 27))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 28))
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 1)) & DECODE_Str(sprARPT.GetValue(nFNo, 2))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 19))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 17))                           '17=PRODUCCTNO
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 3), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 25))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 4))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 23))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 24))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 6))                                'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 11), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 9))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 26))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 27))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 28))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 1)) & DECODE_Str(sprWork.GetValue(nFNo, 2))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 19))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 17))                           '17=PRODUCCTNO
                 Case 4
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 3), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 25))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 4))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 23))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 24))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 6))                                'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 11), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 9))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 26))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 27))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 28))
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 1)) & DECODE_Str(sprARPT.GetValue(nFNo, 2))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 19))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 17))                           '17=PRODUCCTNO
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 3), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 25))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 4))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 23))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 24))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 6))                                'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 11), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 9))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 26))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 27))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 28))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 1)) & DECODE_Str(sprWork.GetValue(nFNo, 2))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 19))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 17))                           '17=PRODUCCTNO
                 Case 5
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 3), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 37))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 4))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 31))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 35))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 36))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 30))                               'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 26), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 27))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 32))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 33))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 39))
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 1)) & DECODE_Str(sprARPT.GetValue(nFNo, 2))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 34))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 38))
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 3), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 37))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 4))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 31))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 35))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 36))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 30))                               'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 26), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 27))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 32))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 33))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 39))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 1)) & DECODE_Str(sprWork.GetValue(nFNo, 2))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 34))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 38))
                 Case 6
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 3), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 28))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 4))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 26))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 27))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 6))                                'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 11), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 9))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 24))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 25))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 23))
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 1)) & DECODE_Str(sprARPT.GetValue(nFNo, 2))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 19))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 17))
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 3), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 28))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 4))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 26))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 27))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 6))                                'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 11), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 9))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 24))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 25))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 23))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 1)) & DECODE_Str(sprWork.GetValue(nFNo, 2))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 19))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 17))
                 Case 7
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 2), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 28))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 3))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 5))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 26))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 27))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 4))                                'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 9), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 23))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 24))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 22))
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 2), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 28))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 3))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 5))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 26))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 27))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 4))                                'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 9), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 23))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 24))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 22))
                     ' The History and annual-report grids start one column earlier, so Code joins
                     ' columns 0 and 1 here instead of 1 and 2.
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 0)) & DECODE_Str(sprARPT.GetValue(nFNo, 1))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 25))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 20))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 0)) & DECODE_Str(sprWork.GetValue(nFNo, 1))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 25))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 20))
                 Case 8
-                    Me.arField(arFCnt).Equipment = CType(sprARPT.GetValue(nFNo, 2), String)
-                    Me.arField(arFCnt).Maker = DECODE_Str(sprARPT.GetValue(nFNo, 29))
-                    Me.arField(arFCnt).Parts = DECODE_Str(sprARPT.GetValue(nFNo, 3))
-                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprARPT.GetValue(nFNo, 19))
-                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprARPT.GetValue(nFNo, 27))
-                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprARPT.GetValue(nFNo, 28))
-                    Me.arField(arFCnt).TMSA = DECODE_Str(sprARPT.GetValue(nFNo, 4))                                'TMSA
-                    Me.arField(arFCnt).Spare = CType(sprARPT.GetValue(nFNo, 9), Long)
-                    Me.arField(arFCnt).Unit = DECODE_Str(sprARPT.GetValue(nFNo, 7))
-                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprARPT.GetValue(nFNo, 21))
-                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprARPT.GetValue(nFNo, 22))
-                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprARPT.GetValue(nFNo, 20))
-                    Me.arField(arFCnt).Code = DECODE_Str(sprARPT.GetValue(nFNo, 0)) & DECODE_Str(sprARPT.GetValue(nFNo, 1))
-                    Me.arField(arFCnt).Remarks = DECODE_Str(sprARPT.GetValue(nFNo, 23))
-                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprARPT.GetValue(nFNo, 18))
+                    Me.arField(arFCnt).Equipment = CType(sprWork.GetValue(nFNo, 2), String)
+                    Me.arField(arFCnt).Maker = DECODE_Str(sprWork.GetValue(nFNo, 29))
+                    Me.arField(arFCnt).Parts = DECODE_Str(sprWork.GetValue(nFNo, 3))
+                    Me.arField(arFCnt).Part_Code = DECODE_Str(sprWork.GetValue(nFNo, 19))
+                    Me.arField(arFCnt).Drawing_No1 = DECODE_Str(sprWork.GetValue(nFNo, 27))
+                    Me.arField(arFCnt).Drawing_No2 = DECODE_Str(sprWork.GetValue(nFNo, 28))
+                    Me.arField(arFCnt).TMSA = DECODE_Str(sprWork.GetValue(nFNo, 4))                                'TMSA
+                    Me.arField(arFCnt).Spare = CType(sprWork.GetValue(nFNo, 9), Long)
+                    Me.arField(arFCnt).Unit = DECODE_Str(sprWork.GetValue(nFNo, 7))
+                    Me.arField(arFCnt).Store_Code = DECODE_Str(sprWork.GetValue(nFNo, 21))
+                    Me.arField(arFCnt).Store_Name = DECODE_Str(sprWork.GetValue(nFNo, 22))
+                    Me.arField(arFCnt).Unit_Price = NULLToZERO(sprWork.GetValue(nFNo, 20))
+                    Me.arField(arFCnt).Code = DECODE_Str(sprWork.GetValue(nFNo, 0)) & DECODE_Str(sprWork.GetValue(nFNo, 1))
+                    Me.arField(arFCnt).Remarks = DECODE_Str(sprWork.GetValue(nFNo, 23))
+                    Me.arField(arFCnt).Item_Code = DECODE_Str(sprWork.GetValue(nFNo, 18))
             End Select
 
             ' Every grid row is copied, not just the selected ones, so the sheet count equals the

@@ -41,11 +41,11 @@ Partial Public Class arREQSQuotOrdrList
 
         '定型文の取得
 
-        Dim R63 As String
-        Dim R64 As String
+        Dim wUrgent As String
+        Dim wRoutine As String
 
-        R63 = optlUrgent.Text
-        R64 = optlRoutine.Text
+        wUrgent = optlUrgent.Text
+        wRoutine = optlRoutine.Text
 
 
         txtCodeNo.Text = frmMain_HQS.cmbREQSCodeNo.Text
@@ -60,11 +60,11 @@ Partial Public Class arREQSQuotOrdrList
         ' other label receives optlRoutine's. Both texts are captured above before either label is
         ' overwritten.
         If frmMain_HQS.optREQSRoutine.Checked = True Then
-            optlRoutine.Text = R63
-            optlUrgent.Text = R64
+            optlRoutine.Text = wUrgent
+            optlUrgent.Text = wRoutine
         Else
-            optlRoutine.Text = R64
-            optlUrgent.Text = R63
+            optlRoutine.Text = wRoutine
+            optlUrgent.Text = wUrgent
         End If
 
         chkDockUse.Checked = frmMain_HQS.chkREQSDockUse.Checked
@@ -178,8 +178,6 @@ Partial Public Class arREQSQuotOrdrList
             Case 2 : Grid = frmMain_HQS.sprORDEROrder
         End Select
 
-        'ドメスティックからのデータを保存する処理に置き換え
-        Dim DomestData As FarPoint.Win.Spread.FpSpread = Grid
         Dim i As Long
         Dim I1 As Integer
 
@@ -187,9 +185,9 @@ Partial Public Class arREQSQuotOrdrList
         arFCnt = 0
 
 
-        ReDim arField(DomestData.Sheets(0).RowCount - 1)
+        ReDim arField(Grid.Sheets(0).RowCount - 1)
 
-        With DomestData
+        With Grid
             ' The last grid row is skipped here because it holds the per-supplier totals, which
             ' are read separately below. arField is sized to RowCount, so its final element is
             ' never filled, and arFCnt ends at RowCount - 1.
@@ -235,7 +233,7 @@ Partial Public Class arREQSQuotOrdrList
         End With
 
         '供給者名の設定
-        With DomestData
+        With Grid
             ' The supplier names come from header row 0 in the odd columns 11 to 29. Currencies
             ' come from header row 1 in the even columns 10 to 28, and rates from header row 1 in
             ' the odd columns 11 to 29.
@@ -276,7 +274,7 @@ Partial Public Class arREQSQuotOrdrList
         Dim OutputFormat As String = chgCurrencyFmtStr(GetCurrencyFmt)
         Me.lblTotalT.Text = "Total Price (" & GetCurrencyCode() & ") :"
 
-        With DomestData
+        With Grid
             ' In the totals row the per-supplier totals sit in the even columns 10 to 28, which
             ' are the same columns that hold check values in the detail rows.
             Me.lblTPrice1.Text = Format(.Sheets(0).GetValue(.Sheets(0).RowCount - 1, 10), OutputFormat)
@@ -292,7 +290,7 @@ Partial Public Class arREQSQuotOrdrList
         End With
 
         ' This only drops the local reference; the grid on the form is left as is.
-        DomestData = Nothing
+        Grid = Nothing
         Return True
 
     End Function

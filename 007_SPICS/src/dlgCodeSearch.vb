@@ -206,9 +206,9 @@ Public Class dlgCodeSearch
     ' ﾂﾘｰﾋﾞｭｰ設定
     Private Sub SetTreeView()
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Dim sITMCD As String
+        Dim sEQNM As String
         Dim sprObj As FpSpread = Nothing
-        Dim oldITMCD As String = ""
+        Dim oldEQCD As String = ""
         Dim strText As String
         Dim strBuff As String
         Dim lngEQCDCol As Integer = 1
@@ -277,17 +277,17 @@ Public Class dlgCodeSearch
             Case 1  'マスタ以外で使用
                 lngPCnt = 0
                 lngCCnt = 0
-                oldITMCD = ""
+                oldEQCD = ""
                 For lngRowCnt = 0 To sprObj.Sheets(0).RowCount - 1
                     ' A new root starts each time the equipment code differs from the previous
                     ' row, so the sheet must be ordered by equipment code. For example, codes A,
                     ' A, B, A give three roots: A, B, A.
-                    If oldITMCD <> sprObj.Sheets(0).GetValue(lngRowCnt, lngEQCDCol) Then
-                        oldITMCD = sprObj.Sheets(0).GetValue(lngRowCnt, lngEQCDCol)
+                    If oldEQCD <> sprObj.Sheets(0).GetValue(lngRowCnt, lngEQCDCol) Then
+                        oldEQCD = sprObj.Sheets(0).GetValue(lngRowCnt, lngEQCDCol)
                         'デコード関数に変更　クロスサイトスクリプティング対策 20170203
-                        sITMCD = DECODE_Str(sprObj.Sheets(0).GetValue(lngRowCnt, lngEQCDCol + 2))
+                        sEQNM = DECODE_Str(sprObj.Sheets(0).GetValue(lngRowCnt, lngEQCDCol + 2))
                         lngPCnt += 1
-                        trvSearch.Nodes.Add("R" & lngPCnt, oldITMCD & " | " & sITMCD)
+                        trvSearch.Nodes.Add("R" & lngPCnt, oldEQCD & " | " & sEQNM)
                         lngCCnt = 0
                     End If
                     strText = sprObj.Sheets(0).GetValue(lngRowCnt, lngITMCDCol)
@@ -331,16 +331,16 @@ Public Class dlgCodeSearch
                 ' データの作成
                 lngPCnt = 0
                 lngCCnt = 0
-                oldITMCD = ""
+                oldEQCD = ""
                 ' Pairs keep their first-seen order, so roots still split when the same equipment
                 ' code is not contiguous.
                 For i = 0 To lngMaxCnt - 1
-                    If oldITMCD <> aryEQCD(i) Then
-                        oldITMCD = sprObj.Sheets(0).GetValue(aryGyo(i), lngEQCDCol)
+                    If oldEQCD <> aryEQCD(i) Then
+                        oldEQCD = sprObj.Sheets(0).GetValue(aryGyo(i), lngEQCDCol)
                         'デコード関数に変更　クロスサイトスクリプティング対策 20170203
-                        sITMCD = DECODE_Str(sprObj.Sheets(0).GetValue(aryGyo(i), lngEQCDCol + 2))
+                        sEQNM = DECODE_Str(sprObj.Sheets(0).GetValue(aryGyo(i), lngEQCDCol + 2))
                         lngPCnt += 1
-                        trvSearch.Nodes.Add("R" & lngPCnt, oldITMCD & " | " & sITMCD)
+                        trvSearch.Nodes.Add("R" & lngPCnt, oldEQCD & " | " & sEQNM)
                         lngCCnt = 0
                     End If
                     strText = sprObj.Sheets(0).GetValue(aryGyo(i), lngITMCDCol)

@@ -32,24 +32,24 @@ Partial Public Class dlgImport_DALTETEC
         Dim tran As Object = Nothing
 
         Dim col As DataColumn
-        Dim strCnn, RecNo, ErrDetail As String
+        Dim strCnn, strSQL, ErrDetail As String
 
         Dim intr, inti, intc, cnt As Integer
         ErrDetail = ""
 
-        Dim chkAccount As String
-        Dim chkAssessed As String
+        Dim chkCategory As String
+        Dim chkSTD As String
+        Dim chkWorking As String
         Dim chkBudget As String
-        Dim chkAppStatus As String
 
         ' Each of these flags turns its part of the PARTS_Master update on when it is 0.
         ' OPTION_FLAG1 turns on the category columns, OPTION_FLAG2 STD and REQD, OPTION_FLAG17
         ' WORKING and OPTION_FLAG13 Budget_Code.
-        chkAccount = getOptionValue("OPTION_FLAG1")
-        chkAssessed = getOptionValue("OPTION_FLAG2")
-        chkBudget = getOptionValue("OPTION_FLAG17")
+        chkCategory = getOptionValue("OPTION_FLAG1")
+        chkSTD = getOptionValue("OPTION_FLAG2")
+        chkWorking = getOptionValue("OPTION_FLAG17")
 
-        chkAppStatus = getOptionValue("OPTION_FLAG13")
+        chkBudget = getOptionValue("OPTION_FLAG13")
 
         ' Without a PARTS_Master table in the export file, the parts section is skipped and
         ' Master_Data is written as NULL.
@@ -99,18 +99,18 @@ Partial Public Class dlgImport_DALTETEC
         tran = setTransaction(cnODBC, cmODBC)
 
         '対象データを取得
-        RecNo = "SELECT * FROM ORDER_List "
-        RecNo = RecNo & "WHERE DEPT_CODE='E' AND Asses=True "
+        strSQL = "SELECT * FROM ORDER_List "
+        strSQL = strSQL & "WHERE DEPT_CODE='E' AND Asses=True "
         ' BETWEEN includes both ends. The upper bound goes through convDate with DateFromTo.To
         ' before it is formatted, unlike the lower bound.
-        RecNo = RecNo & "AND Assessed_On BETWEEN " & DECODE_Date(convStrDate(lblAssessdFrom.Text), 8) & " AND " & DECODE_Date(convDate(convStrDate(lblAssessdTo.Text), DateFromTo.To), 10) & ";"
+        strSQL = strSQL & "AND Assessed_On BETWEEN " & DECODE_Date(convStrDate(lblAssessdFrom.Text), 8) & " AND " & DECODE_Date(convDate(convStrDate(lblAssessdTo.Text), DateFromTo.To), 10) & ";"
         ' Replace changes every "='E'" in the text, so department conditions must be written
         ' exactly as "='E'" for this switch to reach them.
         If glbAppInfo.INIT_DEPT = 0 Then
             'SBSの事務所が母港のデータを参照
-            RecNo = Replace(RecNo, "='E'", "<>'E'")
+            strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
-        Call setCommandObjOLEDB(cmOLEDB, Nothing, RecNo)
+        Call setCommandObjOLEDB(cmOLEDB, Nothing, strSQL)
         daOLEDB = setDataAdapterOLEDB(cmOLEDB, tbData)
 
         ' Automatic imports run with no progress bar and no message boxes.
@@ -130,15 +130,15 @@ Partial Public Class dlgImport_DALTETEC
                 '臨時部品
 
                 '更新対象データか調査
-                RecNo = "SELECT * FROM ORDER_List "
-                RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+                strSQL = "SELECT * FROM ORDER_List "
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                 ' A NULL exported ID is looked up as 0.
-                RecNo = RecNo & "AND ORDER_List_ID=" & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("ORDER_List_ID"))) & ";"
+                strSQL = strSQL & "AND ORDER_List_ID=" & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("ORDER_List_ID"))) & ";"
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    RecNo = Replace(RecNo, "='E'", "<>'E'")
+                    strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
                 daODBC = setDataAdapter(cmODBC, tbData2)
 
                 ' The column list comes from the local table, and each value is read from the
@@ -148,17 +148,17 @@ Partial Public Class dlgImport_DALTETEC
                 If tbData2.Rows.Count = 0 Then
                     'データがない場合
                     'SQL文：Insert
-                    RecNo = "INSERT INTO ORDER_List ("
+                    strSQL = "INSERT INTO ORDER_List ("
                     'フィールド
                     For intc = 0 To tbData2.Columns.Count - 1
                         col = tbData2.Columns(intc)
                         If col.ColumnName.ToUpper <> "ORDER_L_ID" Then
                             col = tbData2.Columns(intc)
-                            RecNo = RecNo & col.ColumnName & ","
+                            strSQL = strSQL & col.ColumnName & ","
                         End If
                     Next
                     ' Drops the trailing comma left by the loop.
-                    RecNo = RecNo.Substring(0, RecNo.Length - 1) & ")" & " VALUES ("
+                    strSQL = strSQL.Substring(0, strSQL.Length - 1) & ")" & " VALUES ("
                     '値
                     For intc = 0 To tbData2.Columns.Count - 1
                         col = tbData2.Columns(intc)
@@ -166,64 +166,64 @@ Partial Public Class dlgImport_DALTETEC
                             Case "ORDER_L_ID"
                                 'AutoIncrementのため処理なし
                             Case "COMPANY_ID"
-                                RecNo = RecNo & glbCompanyID & ","
+                                strSQL = strSQL & glbCompanyID & ","
                             Case "SHIP_ID"
-                                RecNo = RecNo & glbAppInfo.SHIP_ID & ","
+                                strSQL = strSQL & glbAppInfo.SHIP_ID & ","
                             Case Else
                                 ' Strings go through DECODE_Str2 and dates through DECODE_Date.
                                 ' Any other type is a number or Null.
                                 If col.DataType Is GetType(System.String) Then
-                                    RecNo = RecNo & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
+                                    strSQL = strSQL & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
                                 ElseIf col.DataType Is GetType(System.DateTime) Then
-                                    RecNo = RecNo & " " & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
+                                    strSQL = strSQL & " " & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
                                 Else
                                     If IsDBNull(tbData.Rows(intr).Item(col.ColumnName)) Then
-                                        RecNo = RecNo & " Null,"
+                                        strSQL = strSQL & " Null,"
                                     Else
-                                        RecNo = RecNo & " " & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & " " & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
                                     End If
                                 End If
                         End Select
                     Next
-                    RecNo = RecNo.Substring(0, RecNo.Length - 1) & ");"
+                    strSQL = strSQL.Substring(0, strSQL.Length - 1) & ");"
                 Else
                     'データがある場合
                     'SQL文：Update
-                    RecNo = "UPDATE ORDER_List SET "
+                    strSQL = "UPDATE ORDER_List SET "
                     'フィールド
                     For intc = 0 To tbData2.Columns.Count - 1
                         col = tbData2.Columns(intc)
                         Select Case col.ColumnName.ToUpper
                             Case "COMPANY_ID"
-                                RecNo = RecNo & "COMPANY_ID=" & glbCompanyID & ","
+                                strSQL = strSQL & "COMPANY_ID=" & glbCompanyID & ","
                             Case "SHIP_ID"
-                                RecNo = RecNo & "SHIP_ID=" & glbAppInfo.SHIP_ID & ","
+                                strSQL = strSQL & "SHIP_ID=" & glbAppInfo.SHIP_ID & ","
                             Case "ORDER_L_ID"
                                 '更新しない
                             Case Else
-                                RecNo = RecNo & col.ColumnName & "="
+                                strSQL = strSQL & col.ColumnName & "="
                                 If col.DataType Is GetType(System.String) Then
-                                    RecNo = RecNo & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
+                                    strSQL = strSQL & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
                                 ElseIf col.DataType Is GetType(System.DateTime) Then
-                                    RecNo = RecNo & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
+                                    strSQL = strSQL & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
                                 Else
                                     If IsDBNull(tbData.Rows(intr).Item(col.ColumnName)) Then
-                                        RecNo = RecNo & "Null,"
+                                        strSQL = strSQL & "Null,"
                                     Else
-                                        RecNo = RecNo & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
                                     End If
                                 End If
                         End Select
                     Next
 
                     ' The SET list ends with a comma whichever column came last.
-                    RecNo = RecNo.TrimEnd(","c)
+                    strSQL = strSQL.TrimEnd(","c)
 
-                    RecNo &= " WHERE DEPT_CODE='E' AND ORDER_List_ID=" & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("ORDER_List_ID"))) & ";"
+                    strSQL &= " WHERE DEPT_CODE='E' AND ORDER_List_ID=" & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("ORDER_List_ID"))) & ";"
                     ' Updates switch to ='D', while lookups use <>'E'.
                     If glbAppInfo.INIT_DEPT = 0 Then
                         'SBSの事務所が母港のデータを参照
-                        RecNo = Replace(RecNo, "='E'", "='D'")
+                        strSQL = Replace(strSQL, "='E'", "='D'")
                     End If
 
                     '先に#を変数に格納
@@ -244,7 +244,7 @@ Partial Public Class dlgImport_DALTETEC
                         '更新が行われた
                         Dim REQNO As String = DECODE_Str(tbData.Rows(intr).Item("Requisition_No"))
                         ' UpdateDeliveAsses gets cmODBC. The statement for this row is kept in
-                        ' RecNo and set on the command again just before it runs.
+                        ' strSQL and set on the command again just before it runs.
                         Dim Id As Object = NULLToZERO(tbData.Rows(intr).Item("ORDER_List_ID"))
 
                         'ODRをASSESをもとに計算しなおす必要がある
@@ -253,14 +253,14 @@ Partial Public Class dlgImport_DALTETEC
                 End If
             Else
                 '更新対象データか調査
-                RecNo = "SELECT * FROM ORDER_List "
-                RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-                RecNo = RecNo & "AND Linking_ID='" & Replace(CStr(NULLToZERO(tbData.Rows(intr).Item("Linking_ID"))), "'", "''") & "';"
+                strSQL = "SELECT * FROM ORDER_List "
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+                strSQL = strSQL & "AND Linking_ID='" & Replace(CStr(NULLToZERO(tbData.Rows(intr).Item("Linking_ID"))), "'", "''") & "';"
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    RecNo = Replace(RecNo, "='E'", "<>'E'")
+                    strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
                 daODBC = setDataAdapter(cmODBC, tbData2)
 
                 If tbData2.Rows.Count = 0 Then
@@ -272,16 +272,16 @@ Partial Public Class dlgImport_DALTETEC
                     orderListID.Add(NULLToZERO(tbData.Rows(intr).Item("ORDER_LIST_ID")), newListID)
 
                     'SQL文：Insert
-                    RecNo = "INSERT INTO ORDER_List ("
+                    strSQL = "INSERT INTO ORDER_List ("
                     'フィールド
                     For intc = 0 To tbData2.Columns.Count - 1
                         col = tbData2.Columns(intc)
                         If col.ColumnName.ToUpper <> "ORDER_L_ID" Then
                             col = tbData2.Columns(intc)
-                            RecNo = RecNo & col.ColumnName & ","
+                            strSQL = strSQL & col.ColumnName & ","
                         End If
                     Next
-                    RecNo = RecNo.Substring(0, RecNo.Length - 1) & ")" & " VALUES ("
+                    strSQL = strSQL.Substring(0, strSQL.Length - 1) & ")" & " VALUES ("
                     '値
                     For intc = 0 To tbData2.Columns.Count - 1
                         col = tbData2.Columns(intc)
@@ -289,65 +289,65 @@ Partial Public Class dlgImport_DALTETEC
                             Case "ORDER_L_ID"
                                 'AutoIncrementのため処理なし
                             Case "COMPANY_ID"
-                                RecNo = RecNo & glbCompanyID & ","
+                                strSQL = strSQL & glbCompanyID & ","
                             Case "SHIP_ID"
-                                RecNo = RecNo & glbAppInfo.SHIP_ID & ","
+                                strSQL = strSQL & glbAppInfo.SHIP_ID & ","
                             ' Only this path renumbers ORDER_LIST_ID. Unlinked rows keep the
                             ' exported value.
                             Case "ORDER_LIST_ID"
-                                RecNo = RecNo & newListID & ","
+                                strSQL = strSQL & newListID & ","
                             Case Else
                                 If col.DataType Is GetType(System.String) Then
-                                    RecNo = RecNo & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
+                                    strSQL = strSQL & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
                                 ElseIf col.DataType Is GetType(System.DateTime) Then
-                                    RecNo = RecNo & " " & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
+                                    strSQL = strSQL & " " & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
                                 Else
                                     If IsDBNull(tbData.Rows(intr).Item(col.ColumnName)) Then
-                                        RecNo = RecNo & " Null,"
+                                        strSQL = strSQL & " Null,"
                                     Else
-                                        RecNo = RecNo & " " & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & " " & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
                                     End If
                                 End If
                         End Select
                     Next
-                    RecNo = RecNo.Substring(0, RecNo.Length - 1) & ");"
+                    strSQL = strSQL.Substring(0, strSQL.Length - 1) & ");"
                 Else
                     'データがある場合
                     'SQL文：Update
-                    RecNo = "UPDATE ORDER_List SET "
+                    strSQL = "UPDATE ORDER_List SET "
                     'フィールド
                     For intc = 0 To tbData2.Columns.Count - 1
                         col = tbData2.Columns(intc)
                         Select Case col.ColumnName.ToUpper
                             Case "COMPANY_ID"
-                                RecNo = RecNo & "COMPANY_ID=" & glbCompanyID & ","
+                                strSQL = strSQL & "COMPANY_ID=" & glbCompanyID & ","
                             Case "SHIP_ID"
-                                RecNo = RecNo & "SHIP_ID=" & glbAppInfo.SHIP_ID & ","
+                                strSQL = strSQL & "SHIP_ID=" & glbAppInfo.SHIP_ID & ","
                             Case "ORDER_L_ID", "ORDER_LIST_ID", "Linking_ID"
                                 '更新しない
                             Case Else
-                                RecNo = RecNo & col.ColumnName & "="
+                                strSQL = strSQL & col.ColumnName & "="
                                 If col.DataType Is GetType(System.String) Then
-                                    RecNo = RecNo & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
+                                    strSQL = strSQL & "'" & DECODE_Str2(tbData.Rows(intr).Item(col.ColumnName)) & "',"
                                 ElseIf col.DataType Is GetType(System.DateTime) Then
-                                    RecNo = RecNo & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
+                                    strSQL = strSQL & DECODE_Date(tbData.Rows(intr).Item(col.ColumnName), 8) & ","
                                 Else
                                     If IsDBNull(tbData.Rows(intr).Item(col.ColumnName)) Then
-                                        RecNo = RecNo & "Null,"
+                                        strSQL = strSQL & "Null,"
                                     Else
-                                        RecNo = RecNo & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & SqlNumber(tbData.Rows(intr).Item(col.ColumnName)) & ","
                                     End If
                                 End If
                         End Select
                     Next
 
-                    RecNo = RecNo.TrimEnd(","c)
+                    strSQL = strSQL.TrimEnd(","c)
 
                     ' Single quotes are doubled so the Linking_ID can sit inside a string literal.
-                    RecNo &= " WHERE DEPT_CODE='E' AND Linking_ID='" & Replace(CStr(NULLToZERO(tbData.Rows(intr).Item("Linking_ID"))), "'", "''") & "';"
+                    strSQL &= " WHERE DEPT_CODE='E' AND Linking_ID='" & Replace(CStr(NULLToZERO(tbData.Rows(intr).Item("Linking_ID"))), "'", "''") & "';"
                     If glbAppInfo.INIT_DEPT = 0 Then
                         'SBSの事務所が母港のデータを参照
-                        RecNo = Replace(RecNo, "='E'", "='D'")
+                        strSQL = Replace(strSQL, "='E'", "='D'")
                     End If
 
                     '先に#を変数に格納
@@ -370,11 +370,11 @@ Partial Public Class dlgImport_DALTETEC
             End If
 
             'SQL実行
-            Call setCommandObj(cmODBC, Nothing, RecNo)
+            Call setCommandObj(cmODBC, Nothing, strSQL)
             ' Every write step follows this pattern: log it, roll back, keep the message for the
             ' error box, and leave through Exit_SUB.
             Try
-                log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                 cmODBC.ExecuteNonQuery()
             Catch ex As Exception
                 log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -386,16 +386,16 @@ Partial Public Class dlgImport_DALTETEC
             End Try
 
             'Import_Order_HistoryからORDER_Historyへ
-            RecNo = "SELECT * FROM ORDER_History "
-            RecNo = RecNo & "WHERE DEPT_CODE='E' "
+            strSQL = "SELECT * FROM ORDER_History "
+            strSQL = strSQL & "WHERE DEPT_CODE='E' "
             ' A NULL ORDER_List_ID becomes "=Null", which matches no rows, so that order gets no
             ' histories.
-            RecNo = RecNo & "AND ORDER_List_ID=" & SqlNumber(tbData.Rows(intr).Item("ORDER_List_ID")) & ";"
+            strSQL = strSQL & "AND ORDER_List_ID=" & SqlNumber(tbData.Rows(intr).Item("ORDER_List_ID")) & ";"
             If glbAppInfo.INIT_DEPT = 0 Then
                 'SBSの事務所が母港のデータを参照
-                RecNo = Replace(RecNo, "='E'", "<>'E'")
+                strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
-            Call setCommandObjOLEDB(cmOLEDB, Nothing, RecNo)
+            Call setCommandObjOLEDB(cmOLEDB, Nothing, strSQL)
             daOLEDB = setDataAdapterOLEDB(cmOLEDB, tbHistory)
 
             For inti = 0 To tbHistory.Rows.Count - 1
@@ -403,20 +403,20 @@ Partial Public Class dlgImport_DALTETEC
                 ' ORDER_History_ID.
                 If orderListID.ContainsKey(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_List_ID"))) = False Then
                     '更新対象データか調査
-                    RecNo = "SELECT * FROM ORDER_History "
-                    RecNo = RecNo & "WHERE DEPT_CODE='E' "
-                    RecNo = RecNo & "AND ORDER_History_ID=" & SqlNumber(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_History_ID"))) & ";"
+                    strSQL = "SELECT * FROM ORDER_History "
+                    strSQL = strSQL & "WHERE DEPT_CODE='E' "
+                    strSQL = strSQL & "AND ORDER_History_ID=" & SqlNumber(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_History_ID"))) & ";"
                     If glbAppInfo.INIT_DEPT = 0 Then
                         'SBSの事務所が母港のデータを参照
-                        RecNo = Replace(RecNo, "='E'", "<>'E'")
+                        strSQL = Replace(strSQL, "='E'", "<>'E'")
                     End If
-                    Call setCommandObj(cmODBC, Nothing, RecNo)
+                    Call setCommandObj(cmODBC, Nothing, strSQL)
                     daODBC = setDataAdapter(cmODBC, tbHistory2)
 
                     If tbHistory2.Rows.Count = 0 Then
                         'データがない場合
                         'SQL文：Insert
-                        RecNo = "INSERT INTO ORDER_History ("
+                        strSQL = "INSERT INTO ORDER_History ("
                         'フィールド
                         For intc = 0 To tbHistory2.Columns.Count - 1
                             col = tbHistory2.Columns(intc)
@@ -424,25 +424,25 @@ Partial Public Class dlgImport_DALTETEC
                                 Case "MIN"
                                     'Accessの予約語のため[]を付けてフィールド名とする
                                     If glbAppInfo.DB_TYPE = 0 Then
-                                        RecNo = RecNo & "[" & col.ColumnName & "],"
+                                        strSQL = strSQL & "[" & col.ColumnName & "],"
                                     Else
-                                        RecNo = RecNo & col.ColumnName & ","
+                                        strSQL = strSQL & col.ColumnName & ","
                                     End If
                                 Case "ORDER_H_ID"
                                     'AutoIncrementのため処理なし
                                 Case Else
-                                    RecNo = RecNo & col.ColumnName & ","
+                                    strSQL = strSQL & col.ColumnName & ","
                             End Select
                         Next
-                        RecNo = RecNo.Substring(0, RecNo.Length - 1) & ")" & " VALUES ("
+                        strSQL = strSQL.Substring(0, strSQL.Length - 1) & ")" & " VALUES ("
                         'VALUES
                         For intc = 0 To tbHistory2.Columns.Count - 1
                             col = tbHistory2.Columns(intc)
                             Select Case col.ColumnName.ToUpper()
                                 Case "COMPANY_ID"
-                                    RecNo = RecNo & glbCompanyID & ","
+                                    strSQL = strSQL & glbCompanyID & ","
                                 Case "SHIP_ID"
-                                    RecNo = RecNo & glbAppInfo.SHIP_ID & ","
+                                    strSQL = strSQL & glbAppInfo.SHIP_ID & ","
                                 ' On insert, ORDER_History_ID is always renumbered and never
                                 ' copied from the export. + binds tighter than &, so a maximum of
                                 ' 57 writes 58, not 571.
@@ -450,80 +450,80 @@ Partial Public Class dlgImport_DALTETEC
                                     'AutoIncrementのため処理なし
                                 Case "ORDER_HISTORY_ID"
                                     'INSERT先のORDER_History_IDの最大値を取得してセット
-                                    RecNo = RecNo & NULLToZERO(getMaxOrderHistoryID(cmODBC)) + 1 & ","
+                                    strSQL = strSQL & NULLToZERO(getMaxOrderHistoryID(cmODBC)) + 1 & ","
                                 ' For temporary parts, the local ID from getPartsMasterID replaces
                                 ' the exported PARTS_Master_ID.
                                 Case "PARTS_MASTER_ID"
                                     '取込データの部品コード
                                     If DECODE_Str(tbHistory.Rows(inti).Item("Equip_Code")) = glbTempEquipCode Then
                                         'PARTS_MASTERは臨時部品
-                                        RecNo = RecNo & " " & NULLToZERO(getPartsMasterID(cmODBC)) & ","
+                                        strSQL = strSQL & " " & NULLToZERO(getPartsMasterID(cmODBC)) & ","
                                     Else
-                                        RecNo = RecNo & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
                                     End If
                                 Case Else
                                     If col.DataType Is GetType(System.String) Then
-                                        RecNo = RecNo & "'" & DECODE_Str2(tbHistory.Rows(inti).Item(col.ColumnName)) & "',"
+                                        strSQL = strSQL & "'" & DECODE_Str2(tbHistory.Rows(inti).Item(col.ColumnName)) & "',"
                                     ElseIf col.DataType Is GetType(System.DateTime) Then
-                                        RecNo = RecNo & " " & DECODE_Date(tbHistory.Rows(inti).Item(col.ColumnName), 8) & ","
+                                        strSQL = strSQL & " " & DECODE_Date(tbHistory.Rows(inti).Item(col.ColumnName), 8) & ","
                                     Else
                                         If IsDBNull(tbHistory.Rows(inti).Item(col.ColumnName)) Then
-                                            RecNo = RecNo & " Null,"
+                                            strSQL = strSQL & " Null,"
                                         Else
-                                            RecNo = RecNo & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
+                                            strSQL = strSQL & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
                                         End If
                                     End If
                             End Select
                         Next
-                        RecNo = RecNo.Substring(0, RecNo.Length - 1) & ");"
+                        strSQL = strSQL.Substring(0, strSQL.Length - 1) & ");"
                     Else
                         'データがある場合
                         'SQL文：Update
-                        RecNo = "UPDATE ORDER_History SET "
+                        strSQL = "UPDATE ORDER_History SET "
                         'フィールド
                         For intc = 0 To tbHistory2.Columns.Count - 1
                             col = tbHistory2.Columns(intc)
                             Select Case col.ColumnName.ToUpper
                                 Case "COMPANY_ID"
-                                    RecNo = RecNo & "COMPANY_ID=" & glbCompanyID & ","
+                                    strSQL = strSQL & "COMPANY_ID=" & glbCompanyID & ","
                                 Case "SHIP_ID"
-                                    RecNo = RecNo & "SHIP_ID=" & glbAppInfo.SHIP_ID & ","
+                                    strSQL = strSQL & "SHIP_ID=" & glbAppInfo.SHIP_ID & ","
                                 Case "ORDER_H_ID"
                                     'その他はUPDATEしない
                                 Case "PARTS_MASTER_ID"
                                     '取込データの部品コード
                                     If DECODE_Str(tbHistory.Rows(inti).Item("Equip_Code")) = glbTempEquipCode Then
                                         'PARTS_MASTERは臨時部品
-                                        RecNo = RecNo & "PARTS_Master_ID=" & NULLToZERO(getPartsMasterID(cmODBC)) & ","
+                                        strSQL = strSQL & "PARTS_Master_ID=" & NULLToZERO(getPartsMasterID(cmODBC)) & ","
                                     Else
-                                        RecNo = RecNo & "PARTS_Master_ID=" & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & "PARTS_Master_ID=" & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
                                     End If
                                 Case Else
                                     If col.ColumnName = "MIN" Then
                                         'Accessの予約語のため[]を付けてフィールド名とする
-                                        RecNo = RecNo & "[" & col.ColumnName & "]="
+                                        strSQL = strSQL & "[" & col.ColumnName & "]="
                                     Else
-                                        RecNo = RecNo & col.ColumnName & "="
+                                        strSQL = strSQL & col.ColumnName & "="
                                     End If
                                     If col.DataType Is GetType(System.String) Then
-                                        RecNo = RecNo & "'" & DECODE_Str2(tbHistory.Rows(inti).Item(col.ColumnName)) & "',"
+                                        strSQL = strSQL & "'" & DECODE_Str2(tbHistory.Rows(inti).Item(col.ColumnName)) & "',"
                                     ElseIf col.DataType Is GetType(System.DateTime) Then
-                                        RecNo = RecNo & DECODE_Date(tbHistory.Rows(inti).Item(col.ColumnName), 8) & ","
+                                        strSQL = strSQL & DECODE_Date(tbHistory.Rows(inti).Item(col.ColumnName), 8) & ","
                                     Else
                                         If IsDBNull(tbHistory.Rows(inti).Item(col.ColumnName)) Then
-                                            RecNo = RecNo & "Null,"
+                                            strSQL = strSQL & "Null,"
                                         Else
-                                            RecNo = RecNo & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
+                                            strSQL = strSQL & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
                                         End If
                                     End If
                             End Select
                         Next
                         '文字列の再作成
-                        RecNo = RecNo.TrimEnd(","c)
-                        RecNo = RecNo & " WHERE DEPT_CODE='E' AND ORDER_History_ID=" & SqlNumber(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_History_ID"))) & ";"
+                        strSQL = strSQL.TrimEnd(","c)
+                        strSQL = strSQL & " WHERE DEPT_CODE='E' AND ORDER_History_ID=" & SqlNumber(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_History_ID"))) & ";"
                         If glbAppInfo.INIT_DEPT = 0 Then
                             'SBSの事務所が母港のデータを参照（ShipChangeの場合にここに入れる）
-                            RecNo = Replace(RecNo, "='E'", "='D'")
+                            strSQL = Replace(strSQL, "='E'", "='D'")
                         End If
                     End If
                 Else
@@ -534,7 +534,7 @@ Partial Public Class dlgImport_DALTETEC
                     daODBC = setDataAdapter(cmODBC, tbHistory2)
 
                     'SQL文：Insert
-                    RecNo = "INSERT INTO ORDER_History ("
+                    strSQL = "INSERT INTO ORDER_History ("
                     'フィールド
                     For intc = 0 To tbHistory2.Columns.Count - 1
                         col = tbHistory2.Columns(intc)
@@ -542,65 +542,65 @@ Partial Public Class dlgImport_DALTETEC
                             Case "MIN"
                                 'Accessの予約語のため[]を付けてフィールド名とする
                                 If glbAppInfo.DB_TYPE = 0 Then
-                                    RecNo = RecNo & "[" & col.ColumnName & "],"
+                                    strSQL = strSQL & "[" & col.ColumnName & "],"
                                 Else
-                                    RecNo = RecNo & col.ColumnName & ","
+                                    strSQL = strSQL & col.ColumnName & ","
                                 End If
                             Case "ORDER_H_ID"
                                 'AutoIncrementのため処理なし
                             Case Else
-                                RecNo = RecNo & col.ColumnName & ","
+                                strSQL = strSQL & col.ColumnName & ","
                         End Select
                     Next
-                    RecNo = RecNo.Substring(0, RecNo.Length - 1) & ")" & " VALUES ("
+                    strSQL = strSQL.Substring(0, strSQL.Length - 1) & ")" & " VALUES ("
                     'VALUES
                     For intc = 0 To tbHistory2.Columns.Count - 1
                         col = tbHistory2.Columns(intc)
                         Select Case col.ColumnName.ToUpper()
                             Case "COMPANY_ID"
-                                RecNo = RecNo & glbCompanyID & ","
+                                strSQL = strSQL & glbCompanyID & ","
                             Case "SHIP_ID"
-                                RecNo = RecNo & glbAppInfo.SHIP_ID & ","
+                                strSQL = strSQL & glbAppInfo.SHIP_ID & ","
                             Case "ORDER_H_ID"
                                 'AutoIncrementのため処理なし
                             Case "ORDER_HISTORY_ID"
                                 'INSERT先のORDER_History_IDの最大値を取得してセット
-                                RecNo = RecNo & NULLToZERO(getMaxOrderHistoryID(cmODBC)) + 1 & ","
+                                strSQL = strSQL & NULLToZERO(getMaxOrderHistoryID(cmODBC)) + 1 & ","
                             ' This branch runs only when ContainsKey was True, so the lookup
                             ' cannot miss.
                             Case "ORDER_LIST_ID"
                                 '新規登録したORDER_List_IDをセット
-                                RecNo = RecNo & orderListID(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_LIST_ID"))) & ","
+                                strSQL = strSQL & orderListID(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_LIST_ID"))) & ","
                             Case "PARTS_MASTER_ID"
                                 '取込データの部品コード
                                 If DECODE_Str(tbHistory.Rows(inti).Item("Equip_Code")) = glbTempEquipCode Then
                                     'PARTS_MASTERは臨時部品
-                                    RecNo = RecNo & " " & NULLToZERO(getPartsMasterID(cmODBC)) & ","
+                                    strSQL = strSQL & " " & NULLToZERO(getPartsMasterID(cmODBC)) & ","
                                 Else
-                                    RecNo = RecNo & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
+                                    strSQL = strSQL & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
                                 End If
                             Case Else
                                 If col.DataType Is GetType(System.String) Then
-                                    RecNo = RecNo & "'" & DECODE_Str2(tbHistory.Rows(inti).Item(col.ColumnName)) & "',"
+                                    strSQL = strSQL & "'" & DECODE_Str2(tbHistory.Rows(inti).Item(col.ColumnName)) & "',"
                                 ElseIf col.DataType Is GetType(System.DateTime) Then
-                                    RecNo = RecNo & " " & DECODE_Date(tbHistory.Rows(inti).Item(col.ColumnName), 8) & ","
+                                    strSQL = strSQL & " " & DECODE_Date(tbHistory.Rows(inti).Item(col.ColumnName), 8) & ","
                                 Else
                                     If IsDBNull(tbHistory.Rows(inti).Item(col.ColumnName)) Then
-                                        RecNo = RecNo & " Null,"
+                                        strSQL = strSQL & " Null,"
                                     Else
-                                        RecNo = RecNo & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
+                                        strSQL = strSQL & " " & SqlNumber(tbHistory.Rows(inti).Item(col.ColumnName)) & ","
                                     End If
                                 End If
                         End Select
                     Next
-                    RecNo = RecNo.Substring(0, RecNo.Length - 1) & ");"
+                    strSQL = strSQL.Substring(0, strSQL.Length - 1) & ");"
 
                 End If
 
                 'SQL実行
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
                 Try
-                    log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                    log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                     cmODBC.ExecuteNonQuery()
                 Catch ex As Exception
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -612,13 +612,13 @@ Partial Public Class dlgImport_DALTETEC
                 End Try
 
                 '在庫数の更新
-                RecNo = "SELECT ONODR FROM PARTS_Master "
-                RecNo = RecNo & "WHERE DEPT_CODE='E' AND PARTS_Master_ID=" & SqlNumber(tbHistory.Rows(inti).Item("PARTS_Master_ID")) & ";"
+                strSQL = "SELECT ONODR FROM PARTS_Master "
+                strSQL = strSQL & "WHERE DEPT_CODE='E' AND PARTS_Master_ID=" & SqlNumber(tbHistory.Rows(inti).Item("PARTS_Master_ID")) & ";"
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    RecNo = Replace(RecNo, "='E'", "='D'")
+                    strSQL = Replace(strSQL, "='E'", "='D'")
                 End If
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
 
                 ' Assigning Nothing to an Integer gives 0 when no part matches. A NULL ONODR
                 ' cannot convert and throws here.
@@ -632,23 +632,23 @@ Partial Public Class dlgImport_DALTETEC
                 End If
 
                 'SQL文：Update
-                RecNo = "UPDATE PARTS_Master SET "
+                strSQL = "UPDATE PARTS_Master SET "
                 'フィールド
-                RecNo = RecNo & "UNIT_PRICE=" & SqlNumber(tbHistory.Rows(inti).Item("UNIT_PRICE")) & ","
+                strSQL = strSQL & "UNIT_PRICE=" & SqlNumber(tbHistory.Rows(inti).Item("UNIT_PRICE")) & ","
                 ' UNIT_PRICE is overwritten with the price on each imported history row, so the
                 ' last row for a part wins.
-                RecNo = RecNo & "ONODR=" & cnt & " "
+                strSQL = strSQL & "ONODR=" & cnt & " "
                 'WHERE
-                RecNo = RecNo & "WHERE DEPT_CODE='E' AND PARTS_Master_ID=" & SqlNumber(tbHistory.Rows(inti).Item("PARTS_Master_ID")) & ";"
+                strSQL = strSQL & "WHERE DEPT_CODE='E' AND PARTS_Master_ID=" & SqlNumber(tbHistory.Rows(inti).Item("PARTS_Master_ID")) & ";"
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    RecNo = Replace(RecNo, "='E'", "='D'")
+                    strSQL = Replace(strSQL, "='E'", "='D'")
                 End If
 
                 'SQL実行
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
                 Try
-                    log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                    log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                     cmODBC.ExecuteNonQuery()
                 Catch ex As Exception
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -674,12 +674,12 @@ Partial Public Class dlgImport_DALTETEC
             'PARTS_Masterテーブルのインポート
 
             '対象データを取得
-            RecNo = "SELECT * FROM Parts_Master WHERE DEPT_CODE='E';"
+            strSQL = "SELECT * FROM Parts_Master WHERE DEPT_CODE='E';"
             If glbAppInfo.INIT_DEPT = 0 Then
                 'SBSの事務所が母港のデータを参照
-                RecNo = Replace(RecNo, "='E'", "<>'E'")
+                strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
-            Call setCommandObjOLEDB(cmOLEDB, Nothing, RecNo)
+            Call setCommandObjOLEDB(cmOLEDB, Nothing, strSQL)
             ' tbData is reused here, so the order list rows are gone from this point on.
             daOLEDB = setDataAdapterOLEDB(cmOLEDB, tbData)
 
@@ -694,13 +694,13 @@ Partial Public Class dlgImport_DALTETEC
 
             For intr = 0 To tbData.Rows.Count - 1
                 '更新対象データか調査
-                RecNo = "SELECT * FROM PARTS_Master "
-                RecNo = RecNo & "WHERE DEPT_CODE='E' AND PARTS_Master_ID=" & SqlNumber(tbData.Rows(intr).Item("PARTS_Master_ID")) & ";"
+                strSQL = "SELECT * FROM PARTS_Master "
+                strSQL = strSQL & "WHERE DEPT_CODE='E' AND PARTS_Master_ID=" & SqlNumber(tbData.Rows(intr).Item("PARTS_Master_ID")) & ";"
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    RecNo = Replace(RecNo, "='E'", "<>'E'")
+                    strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
                 daODBC = setDataAdapter(cmODBC, tbData2)
                 Dim ass, app As String
                 ass = " "
@@ -715,12 +715,12 @@ Partial Public Class dlgImport_DALTETEC
                 app = IIf(IsDBNull(tbData.Rows(intr).Item("APPLICATION_FLAG")), "", tbData.Rows(intr).Item("APPLICATION_FLAG"))
 
                 'SQL文：Update
-                RecNo = "UPDATE PARTS_Master SET "
+                strSQL = "UPDATE PARTS_Master SET "
                 ' STD is written whenever OPTION_FLAG2 is 0. REQD is written only when the part
                 ' exists locally.
-                If chkAssessed = 0 Then
+                If chkSTD = 0 Then
                     'フィールド
-                    RecNo = RecNo & " STD=" & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("STD"))) & ","
+                    strSQL = strSQL & " STD=" & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("STD"))) & ","
 
                     '仕入数（REQD)の計算
                     If tbData2.Rows.Count > 0 Then
@@ -737,59 +737,59 @@ Partial Public Class dlgImport_DALTETEC
                             WREQD = 0
                         End If
 
-                        RecNo = RecNo & " REQD=" & WREQD.ToString & ","
+                        strSQL = strSQL & " REQD=" & WREQD.ToString & ","
                     End If
                 End If
 
                 ' MIN is always set, so the SET list is never empty.
-                RecNo = RecNo & IIf(glbAppInfo.DB_TYPE = 0, " [MIN]=", " MIN=") & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("MIN"))) & ","
-                If chkAppStatus = 0 Then
-                    '予算コードがある場合は処理
-                    RecNo = RecNo & " Budget_Code=" & IIf(IsDBNull(tbData.Rows(intr).Item("Budget_Code")), "Null", "'" & Replace(tbData.Rows(intr).Item("Budget_Code").ToString(), "'", "''") & "'") & ","
-                End If
-
-                If chkAccount = 0 Then
-                    'カテゴリーコードがある場合は処理
-                    RecNo = RecNo & " Category_ID=" & If(IsDBNull(tbData.Rows(intr).Item("Category_ID")), "Null", SqlNumber(tbData.Rows(intr).Item("Category_ID"))) & ","
-                    '予備2
-                    RecNo = RecNo & " Category_ID2=" & If(IsDBNull(tbData.Rows(intr).Item("Category_ID2")), "Null", SqlNumber(tbData.Rows(intr).Item("Category_ID2"))) & ","
-                    '予備3
-                    RecNo = RecNo & " Category_ID3=" & If(IsDBNull(tbData.Rows(intr).Item("Category_ID3")), "Null", SqlNumber(tbData.Rows(intr).Item("Category_ID3"))) & ","
-                End If
-
+                strSQL = strSQL & IIf(glbAppInfo.DB_TYPE = 0, " [MIN]=", " MIN=") & SqlNumber(NULLToZERO(tbData.Rows(intr).Item("MIN"))) & ","
                 If chkBudget = 0 Then
+                    '予算コードがある場合は処理
+                    strSQL = strSQL & " Budget_Code=" & IIf(IsDBNull(tbData.Rows(intr).Item("Budget_Code")), "Null", "'" & Replace(tbData.Rows(intr).Item("Budget_Code").ToString(), "'", "''") & "'") & ","
+                End If
+
+                If chkCategory = 0 Then
+                    'カテゴリーコードがある場合は処理
+                    strSQL = strSQL & " Category_ID=" & If(IsDBNull(tbData.Rows(intr).Item("Category_ID")), "Null", SqlNumber(tbData.Rows(intr).Item("Category_ID"))) & ","
+                    '予備2
+                    strSQL = strSQL & " Category_ID2=" & If(IsDBNull(tbData.Rows(intr).Item("Category_ID2")), "Null", SqlNumber(tbData.Rows(intr).Item("Category_ID2"))) & ","
+                    '予備3
+                    strSQL = strSQL & " Category_ID3=" & If(IsDBNull(tbData.Rows(intr).Item("Category_ID3")), "Null", SqlNumber(tbData.Rows(intr).Item("Category_ID3"))) & ","
+                End If
+
+                If chkWorking = 0 Then
                     'Working
-                    RecNo = RecNo & " WORKING=" & IIf(IsDBNull(tbData.Rows(intr).Item("WORKING")), "Null", "'" & Replace(tbData.Rows(intr).Item("WORKING").ToString(), "'", "''") & "'") & ","
+                    strSQL = strSQL & " WORKING=" & IIf(IsDBNull(tbData.Rows(intr).Item("WORKING")), "Null", "'" & Replace(tbData.Rows(intr).Item("WORKING").ToString(), "'", "''") & "'") & ","
 
                 End If
 
                 ' The exported flag is copied only when it is "H" and the local flag is none of A,
                 ' D or M. A local "A" therefore stays "A".
                 If app = "H" AndAlso (ass <> "A" And ass <> "D" And ass <> "M") Then
-                    RecNo = RecNo & " APPLICATION_FLAG=" & _
+                    strSQL = strSQL & " APPLICATION_FLAG=" & _
                         IIf(IsDBNull(tbData.Rows(intr).Item("APPLICATION_FLAG")), _
                         "Null", "'" & Replace(tbData.Rows(intr).Item("APPLICATION_FLAG").ToString(), "'", "''") & "'")
                 End If
 
                 'WHERE
-                RecNo = RecNo.TrimEnd(","c)
+                strSQL = strSQL.TrimEnd(","c)
 
                 ' The row is matched by Equip_Code and the parts-code column, while tbData2 was
                 ' read by PARTS_Master_ID.
-                RecNo = RecNo & " WHERE DEPT_CODE='E' AND Equip_Code='" & _
+                strSQL = strSQL & " WHERE DEPT_CODE='E' AND Equip_Code='" & _
                     Replace(tbData.Rows(intr).Item("Equip_Code").ToString(), "'", "''") & "' AND " & _
                     glbPartsCodeFieldName & "=" & getPartsCodeValue(tbData.Rows(intr).Item(glbPartsCodeFieldName), True) & ";"
 
                 ' Same department switch as the other updates.
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    RecNo = Replace(RecNo, "='E'", "='D'")
+                    strSQL = Replace(strSQL, "='E'", "='D'")
                 End If
 
                 'SQL実行
-                Call setCommandObj(cmODBC, Nothing, RecNo)
+                Call setCommandObj(cmODBC, Nothing, strSQL)
                 Try
-                    log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                    log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                     cmODBC.ExecuteNonQuery()
                 Catch ex As Exception
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -824,38 +824,38 @@ Partial Public Class dlgImport_DALTETEC
         If isExistsTable(cnOLEDB, "M_CATEGORY") Then
 
             '対象データを取得
-            RecNo = "SELECT * FROM M_CATEGORY ORDER BY CATEGORY_CODE;"
-            Call setCommandObjOLEDB(cmOLEDB, Nothing, RecNo)
+            strSQL = "SELECT * FROM M_CATEGORY ORDER BY CATEGORY_CODE;"
+            Call setCommandObjOLEDB(cmOLEDB, Nothing, strSQL)
             daOLEDB = setDataAdapterOLEDB(cmOLEDB, tbData)
             Call setCommandObj(cmCMN, cnCMN, "")
             For intr = 0 To tbData.Rows.Count - 1
-                RecNo = "SELECT COUNT(*) FROM M_CATEGORY "
-                RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND CATEGORY_CODE='" & Replace(tbData.Rows(intr).Item("CATEGORY_CODE").ToString(), "'", "''") & "';"
-                Call setCommandObj(cmCMN, Nothing, RecNo)
+                strSQL = "SELECT COUNT(*) FROM M_CATEGORY "
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND CATEGORY_CODE='" & Replace(tbData.Rows(intr).Item("CATEGORY_CODE").ToString(), "'", "''") & "';"
+                Call setCommandObj(cmCMN, Nothing, strSQL)
                 ' Matched by company and CATEGORY_CODE. Existing rows get only their names
                 ' refreshed, and CATEGORY_NO is set only on insert.
                 If NULLToZERO(cmCMN.ExecuteScalar()) <= 0 Then
                     'データ数=0 でINSERT
-                    RecNo = "INSERT INTO M_CATEGORY (COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) "
-                    RecNo = RecNo & "VALUES (" & glbCompanyID & ","
-                    RecNo = RecNo & SqlNumber(tbData.Rows(intr).Item("CATEGORY_NO")) & ","
-                    RecNo = RecNo & "'" & Replace(tbData.Rows(intr).Item("CATEGORY_CODE").ToString(), "'", "''") & "',"
-                    RecNo = RecNo & "'" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_E")) & "',"
-                    RecNo = RecNo & "'" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_J")) & "');"
+                    strSQL = "INSERT INTO M_CATEGORY (COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) "
+                    strSQL = strSQL & "VALUES (" & glbCompanyID & ","
+                    strSQL = strSQL & SqlNumber(tbData.Rows(intr).Item("CATEGORY_NO")) & ","
+                    strSQL = strSQL & "'" & Replace(tbData.Rows(intr).Item("CATEGORY_CODE").ToString(), "'", "''") & "',"
+                    strSQL = strSQL & "'" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_E")) & "',"
+                    strSQL = strSQL & "'" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_J")) & "');"
                 Else
                     'データがある場合
                     'SQL文：Update
-                    RecNo = "UPDATE M_CATEGORY SET "
+                    strSQL = "UPDATE M_CATEGORY SET "
                     'フィールド
-                    RecNo = RecNo & "CATEGORY_NAME_E='" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_E")) & "',"
-                    RecNo = RecNo & "CATEGORY_NAME_J='" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_J")) & "' "
+                    strSQL = strSQL & "CATEGORY_NAME_E='" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_E")) & "',"
+                    strSQL = strSQL & "CATEGORY_NAME_J='" & DECODE_Str2OLEDB(tbData.Rows(intr).Item("CATEGORY_NAME_J")) & "' "
                     'WHERE
-                    RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND CATEGORY_CODE='" & Replace(tbData.Rows(intr).Item("CATEGORY_CODE").ToString(), "'", "''") & "';"
+                    strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND CATEGORY_CODE='" & Replace(tbData.Rows(intr).Item("CATEGORY_CODE").ToString(), "'", "''") & "';"
                 End If
 
-                Call setCommandObj(cmCMN, Nothing, RecNo)
+                Call setCommandObj(cmCMN, Nothing, strSQL)
                 Try
-                    log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                    log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                     cmCMN.ExecuteNonQuery()
                 Catch ex As Exception
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -872,25 +872,25 @@ Partial Public Class dlgImport_DALTETEC
         End If
 
         '対象データを取得
-        RecNo = "SELECT * FROM M_SHIP;"
-        Call setCommandObjOLEDB(cmOLEDB, Nothing, RecNo)
+        strSQL = "SELECT * FROM M_SHIP;"
+        Call setCommandObjOLEDB(cmOLEDB, Nothing, strSQL)
         daOLEDB = setDataAdapterOLEDB(cmOLEDB, tbData)
 
         ' Only the first exported M_SHIP row is used, and it updates this ship only.
         If tbData.Rows.Count > 0 Then
             'データが取得できた場合
             'SQL文：Update
-            RecNo = "UPDATE M_SHIP SET "
+            strSQL = "UPDATE M_SHIP SET "
             'フィールド
-            RecNo = RecNo & "SHIP_NAME='" & Replace(tbData.Rows(0).Item("SHIP_NAME").ToString(), "'", "''") & "',"
-            RecNo = RecNo & "SHIP_DELIV=" & DECODE_Date(tbData.Rows(0).Item("SHIP_DELIV"), 8) & " "
+            strSQL = strSQL & "SHIP_NAME='" & Replace(tbData.Rows(0).Item("SHIP_NAME").ToString(), "'", "''") & "',"
+            strSQL = strSQL & "SHIP_DELIV=" & DECODE_Date(tbData.Rows(0).Item("SHIP_DELIV"), 8) & " "
             'WHERE
-            RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & ";"
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & ";"
             ' The connection is passed again because cmCMN is not set up yet when the export file
             ' has no M_CATEGORY.
-            Call setCommandObj(cmCMN, cnCMN, RecNo)
+            Call setCommandObj(cmCMN, cnCMN, strSQL)
             Try
-                log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                 cmCMN.ExecuteNonQuery()
             Catch ex As Exception
                 log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -921,38 +921,38 @@ Partial Public Class dlgImport_DALTETEC
         If getOptionValue("OPTION_FLAG8") <> "0" Then
             'M_SHIP2の取り込み
             '対象データを取得
-            RecNo = "SELECT * FROM M_SHIP2;"
+            strSQL = "SELECT * FROM M_SHIP2;"
             ' Runs only when OPTION_FLAG8 is anything but "0". Keeps one SHIP_CODE2 row per
             ' company and ship code.
-            Call setCommandObjOLEDB(cmOLEDB, Nothing, RecNo)
+            Call setCommandObjOLEDB(cmOLEDB, Nothing, strSQL)
             daOLEDB = setDataAdapterOLEDB(cmOLEDB, tbData)
 
             If tbData.Rows.Count > 0 Then
                 'データが取得できた場合
 
-                RecNo = "SELECT COUNT(*) FROM M_SHIP2 "
-                RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & glbAppInfo.SHIP_CODE & "';"
-                Call setCommandObj(cmCMN, cnCMN, RecNo)
+                strSQL = "SELECT COUNT(*) FROM M_SHIP2 "
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & glbAppInfo.SHIP_CODE & "';"
+                Call setCommandObj(cmCMN, cnCMN, strSQL)
                 ' No matching row leads to an INSERT, and an existing row is updated in place.
                 If NULLToZERO(cmCMN.ExecuteScalar()) > 0 Then
                     'データがある場合
                     'SQL文：Update
-                    RecNo = "UPDATE M_SHIP2 SET "
+                    strSQL = "UPDATE M_SHIP2 SET "
                     'フィールド
-                    RecNo = RecNo & "SHIP_CODE2='" & Replace(tbData.Rows(0).Item("SHIP_CODE2").ToString(), "'", "''") & "' "
+                    strSQL = strSQL & "SHIP_CODE2='" & Replace(tbData.Rows(0).Item("SHIP_CODE2").ToString(), "'", "''") & "' "
                     'WHERE
-                    RecNo = RecNo & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & glbAppInfo.SHIP_CODE & "';"
+                    strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & glbAppInfo.SHIP_CODE & "';"
                 Else
                     'データ数=0 でINSERT
-                    RecNo = "INSERT INTO M_SHIP2 (COMPANY_ID, SHIP_CODE, SHIP_CODE2) VALUES ("
-                    RecNo = RecNo & glbCompanyID & ","
-                    RecNo = RecNo & "'" & glbAppInfo.SHIP_CODE & "',"
-                    RecNo = RecNo & "'" & Replace(tbData.Rows(0).Item("SHIP_CODE2").ToString(), "'", "''") & "');"
+                    strSQL = "INSERT INTO M_SHIP2 (COMPANY_ID, SHIP_CODE, SHIP_CODE2) VALUES ("
+                    strSQL = strSQL & glbCompanyID & ","
+                    strSQL = strSQL & "'" & glbAppInfo.SHIP_CODE & "',"
+                    strSQL = strSQL & "'" & Replace(tbData.Rows(0).Item("SHIP_CODE2").ToString(), "'", "''") & "');"
                 End If
 
-                Call setCommandObj(cmCMN, cnCMN, RecNo)
+                Call setCommandObj(cmCMN, cnCMN, strSQL)
                 Try
-                    log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+                    log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                     cmCMN.ExecuteNonQuery()
                 Catch ex As Exception
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
@@ -972,27 +972,27 @@ Partial Public Class dlgImport_DALTETEC
         Call closeDatabase(cnCMN)
 
         'Insert
-        RecNo = "INSERT INTO ImpExp_History (COMPANY_ID, SHIP_ID, DEPT_CODE, Import, ImpExp_Date, Assess_From, Assess_To, Master_Data) "
+        strSQL = "INSERT INTO ImpExp_History (COMPANY_ID, SHIP_ID, DEPT_CODE, Import, ImpExp_Date, Assess_From, Assess_To, Master_Data) "
         ' Written inside the transaction, so a failure here also undoes the order and parts
         ' writes.
-        RecNo = RecNo & "VALUES (" & glbCompanyID & ","
-        RecNo = RecNo & glbAppInfo.SHIP_ID & ","
+        strSQL = strSQL & "VALUES (" & glbCompanyID & ","
+        strSQL = strSQL & glbAppInfo.SHIP_ID & ","
         ' The department written here follows the same INIT_DEPT switch as the queries.
-        RecNo = RecNo & IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
-        RecNo = RecNo & "True,"
-        RecNo = RecNo & DECODE_Date(Now, 8) & ","
+        strSQL = strSQL & IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
+        strSQL = strSQL & "True,"
+        strSQL = strSQL & DECODE_Date(Now, 8) & ","
         ' The labels are stored as shown. The To date does not go through convDate as it did in
         ' the selection query.
-        RecNo = RecNo & DECODE_Date(convStrDate(lblAssessdFrom.Text), 8) & ","
-        RecNo = RecNo & DECODE_Date(convStrDate(lblAssessdTo.Text), 8) & ","
+        strSQL = strSQL & DECODE_Date(convStrDate(lblAssessdFrom.Text), 8) & ","
+        strSQL = strSQL & DECODE_Date(convStrDate(lblAssessdTo.Text), 8) & ","
 
         ' Example: a PARTS_Master table with 250 rows stamps the current time, while a missing or
         ' empty table leaves NULL.
-        RecNo = RecNo & IIf(PriceTbl = True And intHEAD > 0, DECODE_Date(Now, 8), "NULL") & ");"
+        strSQL = strSQL & IIf(PriceTbl = True And intHEAD > 0, DECODE_Date(Now, 8), "NULL") & ");"
 
-        Call setCommandObj(cmODBC, Nothing, RecNo)
+        Call setCommandObj(cmODBC, Nothing, strSQL)
         Try
-            log.InfoFormat("[DB] SQL Write Command : {0}", RecNo)
+            log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
             cmODBC.ExecuteNonQuery()
         Catch ex As Exception
             log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)

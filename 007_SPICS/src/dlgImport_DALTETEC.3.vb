@@ -15,7 +15,7 @@ Partial Public Class dlgImport_DALTETEC
     '
     Private Sub UpdateDeliveAsses(ByVal aSrcConn As Object, ByVal aDestCmd As Object, ByVal aRequisitionNo As String, ByVal aOrderListID As Integer)
         Dim srcCmd = Nothing
-        Dim srcAdapter = Nothing
+        Dim srcTable = Nothing
         '----------------------------------------------------------------------------------------------
         '   履歴テーブルよりASSES, ONDORおよび部品IDの取得
         '----------------------------------------------------------------------------------------------
@@ -35,14 +35,14 @@ Partial Public Class dlgImport_DALTETEC
         End If
 
         mdlDBCtl.setCommandObjOLEDB(srcCmd, aSrcConn, commandText)
-        mdlDBCtl.setDataAdapterOLEDB(srcCmd, srcAdapter)
+        mdlDBCtl.setDataAdapterOLEDB(srcCmd, srcTable)
 
         '   対象出庫データの存在チェック
         For Each delivno In delivnos
             ' Every history row is written to every delivery list of the requisition, matched on
             ' the part ID, so the number of updates is deliveries times parts. If either list is
             ' empty, nothing is updated.
-            For i = 0 To srcAdapter.Rows.Count - 1 Step 1
+            For i = 0 To srcTable.Rows.Count - 1 Step 1
                 '----------------------------------------------------------------------------------------------
                 '   履歴テーブル(DELIV_History)のアップデート
                 '----------------------------------------------------------------------------------------------
@@ -59,9 +59,9 @@ Partial Public Class dlgImport_DALTETEC
                 ' The command is shared with the caller, so parameters left from earlier use are
                 ' cleared first.
                 aDestCmd.Parameters.Clear()
-                aDestCmd.Parameters.AddWithValue("@ASSES", srcAdapter.Rows(i).Item("ASSES"))
-                aDestCmd.Parameters.AddWithValue("@ONODR", srcAdapter.Rows(i).Item("ONODR"))
-                aDestCmd.Parameters.AddWithValue("@PARTS_Master_ID", srcAdapter.Rows(i).Item("PARTS_Master_ID"))
+                aDestCmd.Parameters.AddWithValue("@ASSES", srcTable.Rows(i).Item("ASSES"))
+                aDestCmd.Parameters.AddWithValue("@ONODR", srcTable.Rows(i).Item("ONODR"))
+                aDestCmd.Parameters.AddWithValue("@PARTS_Master_ID", srcTable.Rows(i).Item("PARTS_Master_ID"))
                 aDestCmd.ExecuteNonQuery()
                 ' Leaves the command without parameters for the caller's next use.
                 aDestCmd.Parameters.Clear()

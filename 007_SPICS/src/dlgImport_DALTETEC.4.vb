@@ -20,9 +20,9 @@ Partial Public Class dlgImport_DALTETEC
         Dim intColumn As Long
         Dim intStartRow1 As Long
 
+        Dim intAsses As Long
         Dim intOnodr As Long
         Dim intReqd As Long
-        Dim intWork As Long
         Dim intBLNK As Long
 
         Dim vRtn As Boolean
@@ -353,7 +353,7 @@ Partial Public Class dlgImport_DALTETEC
 
                     Else
 
-                        intOnodr = 0
+                        intAsses = 0
 
                         intColumn = 3
                         Do
@@ -361,7 +361,7 @@ Partial Public Class dlgImport_DALTETEC
                             Select Case (UCase(MySheet.Cells(intStartRow1, intColumn).Value))
 
                                 Case UCase("asses")
-                                    intOnodr = NULLToZERO(MySheet.Cells(intRowE, intColumn).Value)
+                                    intAsses = NULLToZERO(MySheet.Cells(intRowE, intColumn).Value)
 
                                     Exit Do
                             End Select
@@ -398,10 +398,10 @@ Partial Public Class dlgImport_DALTETEC
                             strSQL = strSQL & glbAppInfo.SHIP_ID & ","
                             strSQL = strSQL & IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
                             strSQL = strSQL & strRowID & ","
-                            strSQL = strSQL & intOnodr & ");"
+                            strSQL = strSQL & intAsses & ");"
                         Else
                             strSQL = "UPDATE ORDER_History SET "
-                            strSQL = strSQL & "asses=" & intOnodr & " "
+                            strSQL = strSQL & "asses=" & intAsses & " "
                             strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                             strSQL = strSQL & "AND ORDER_History_ID=" & strRowID & ";"
 
@@ -453,27 +453,27 @@ Partial Public Class dlgImport_DALTETEC
 
                             If objDataSet.Rows.Count > 0 Then
 
-                                intReqd = NULLToZERO(objDataSet.Rows(0).Item("ONODR")) + (NULLToZERO(objDataSet.Rows(0).Item("asses")) - NULLToZERO(objDataSet.Rows(0).Item("ORDR")))
+                                intOnodr = NULLToZERO(objDataSet.Rows(0).Item("ONODR")) + (NULLToZERO(objDataSet.Rows(0).Item("asses")) - NULLToZERO(objDataSet.Rows(0).Item("ORDR")))
 
                                 If (NULLToZERO(objDataSet.Rows(0).Item("ONHND")) + _
                                         NULLToZERO(objDataSet.Rows(0).Item("ONODR"))) < _
                                             NULLToZERO(objDataSet.Rows(0).Item("STD")) Then
 
-                                    intWork = (NULLToZERO(objDataSet.Rows(0).Item("STD")) - _
+                                    intReqd = (NULLToZERO(objDataSet.Rows(0).Item("STD")) - _
                                             (NULLToZERO(objDataSet.Rows(0).Item("ONHND")) + _
-                                                intReqd))
+                                                intOnodr))
 
-                                    If intWork < 0 Then
-                                        intWork = 0
+                                    If intReqd < 0 Then
+                                        intReqd = 0
                                     End If
 
                                 Else
-                                    intWork = 0
+                                    intReqd = 0
                                 End If
 
                                 strSQL = "UPDATE PARTS_Master SET "
-                                strSQL = strSQL & "ONODR=" & intReqd & ","
-                                strSQL = strSQL & "REQD=" & intWork & " "
+                                strSQL = strSQL & "ONODR=" & intOnodr & ","
+                                strSQL = strSQL & "REQD=" & intReqd & " "
                                 strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                                 strSQL = strSQL & "AND PARTS_Master_ID=" & objDataSet.Rows(0).Item("PARTS_Master_ID")
 

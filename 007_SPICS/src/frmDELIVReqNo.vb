@@ -71,7 +71,7 @@ Public Class frmDELIVReqNo
 		' DockUse and Urgent come from hidden columns that setREQSList fills for each row.
 		Dim rowSelof As Integer = sprDELIVReqsNoList.Sheets(0).ActiveRowIndex
 		Dim flgComp As Boolean = False
-		Dim findsDelivL As Boolean = False
+		Dim flgNewDeliv As Boolean = False
 		Dim reqNo As String = CStr(sprDELIVReqsNoList.Sheets(0).GetValue(rowSelof, DELIVLClm.ReqsNo))
 		Dim flgAsses As Boolean = CBool(sprDELIVReqsNoList.Sheets(0).GetValue(rowSelof, DELIVLClm.Assess))
 		' Read as a string here and turned into a Boolean only when passed to makeNewDelivered.
@@ -90,8 +90,8 @@ Public Class frmDELIVReqNo
 		End If
 
 		' Mode 1 creates a delivery record only when none exists yet for this requisition, so
-		' findsDelivL is set when the query returns no rows.
-		If glbDELIVReqsMode = 1 Then
+		' flgNewDeliv is set when the query returns no rows.
+		If glbDELIVReqsMode = EditMode.DELIV_New Then
 			'新規作成画面から呼ばれた場合には、
 			'入庫すべき発注部品（特に、発注部品中のNo.3項）が入庫ずみの場合には、
 			'新しい入庫データを作る必要はない。
@@ -106,7 +106,7 @@ Public Class frmDELIVReqNo
 			setCommandObj(odrList, cnn, sql)
 			odrHst = setDataReader(odrList)
 			If Not odrHst.HasRows Then
-				findsDelivL = True
+				flgNewDeliv = True
 			End If
 			closeDataReader(odrHst)
 			closeDatabase(cnn)
@@ -145,10 +145,10 @@ Public Class frmDELIVReqNo
 			End If
 			closeDatabase(cnn)
 			' Once the checks pass, this mode always makes a new delivery record.
-			findsDelivL = True
+			flgNewDeliv = True
 		End If
 
-		If findsDelivL Then
+		If flgNewDeliv Then
 			makeNewDelivered(reqNo, CBool(flgDock), flgUrgent)
 		End If
 
@@ -183,7 +183,7 @@ Public Class frmDELIVReqNo
 
 		' Picks the input flow: latest record complete gives flow 3, a record with no history
 		' lines gives flow 1, and anything else gives flow 2.
-		If glbDELIVReqsMode = 1 Then
+		If glbDELIVReqsMode = EditMode.DELIV_New Then
 			'詳細設定
 			setDELIVList(1)
 			If flgComp Then
@@ -329,7 +329,7 @@ Public Class frmDELIVReqNo
 		Dim odrData As Object = Nothing
 		Dim sql As String
 		Dim lngTmp As Long
-		Dim asses As Short = 0
+		Dim delivCnt As Short = 0
 
 		'ケース（３）入庫リストのNo.は発注のNo.と等しいので
 		' 新しいDELIV_List_IDをかみ出す。
@@ -349,7 +349,7 @@ Public Class frmDELIVReqNo
 		setCommandObj(odrList, cnn, sql)
 		' Counted before the UPDATE below stamps the new row with this requisition number. A
 		' result of 0 therefore means no earlier delivery record for it.
-		asses = CShort(NULLToZERO(odrList.ExecuteScalar))
+		delivCnt = CShort(NULLToZERO(odrList.ExecuteScalar))
 
 		'このStatusをfalseにすることで有効とする
 		sql = "SELECT DELIV_List_ID FROM DELIV_List "
@@ -428,7 +428,7 @@ Public Class frmDELIVReqNo
 			sql &= NULLToZERO(odrData.Item("ONHND")) & ", "
 			' For the first delivery of a requisition, the ONODR column takes the assessed
 			' quantity. Later deliveries copy ONODR as ordered.
-			If asses = 0 Then
+			If delivCnt = 0 Then
 				sql &= NULLToZERO(odrData.Item("asses")) & ", "
 			Else
 				sql &= NULLToZERO(odrData.Item("ONODR")) & ", "

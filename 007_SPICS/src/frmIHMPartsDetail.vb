@@ -60,7 +60,7 @@ Public Class frmIHMPartsDetail
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 
-    Private Sub frmPartsDetail_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmIHMPartsDetail_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
         '=== max length of equip code
@@ -804,11 +804,11 @@ InputErr:
     Private Function SaveIHM() As Boolean
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim ans As String
+        Dim strSQL As String
         Dim cn1 As Object
         Dim cm1 As Object = Nothing
         Dim da1 As Object = Nothing
-        Dim tmsMode As Object
+        Dim tmpAppFlg As Object
         Dim fxUPD As Boolean
         Dim spIHM As FpSpread = Nothing
         Dim iBackcolumn As Long
@@ -817,85 +817,85 @@ InputErr:
 
         '========================================================================================
         '=== Main->Database Update Start
-        tmsMode = IIf(cmnIHMEditMode = 1, "M", "A")
+        tmpAppFlg = IIf(cmnIHMEditMode = 1, "M", "A")
         fxUPD = True
 
         Select Case cmnIHMEditMode
             Case 1
-                ans = "UPDATE IHM_Master SET "
-                ans &= "PARTS_NAME='" & DECODE_Str2(txtPartsName.Text) & "',"
-                ans &= "Mfg_Code='" & DECODE_Str2(txtMFGCode.Text) & "',"
-                ans &= "Finished_Plan='" & DECODE_Str2(txtFinishedPlan.Text) & "',"
-                ans &= "Dwg_No1='" & DECODE_Str2(txtDrawingNo1.Text) & "',"
-                ans &= "Dwg_No2='" & DECODE_Str2(txtDrawingNo2.Text) & "',"
-                ans &= "MATERIALS='" & DECODE_Str2(txtMaterials.Text) & "',"
-                ans &= "Category_ID=" & NULLToZERO(cmbTMSA1.SelectedValue) & ","
-                ans &= "Category_ID2=" & NULLToZERO(cmbTMSA2.SelectedValue) & ","
-                ans &= "Category_ID3=" & NULLToZERO(cmbTMSA3.SelectedValue) & ","
-                ans &= "UNIT='" & DECODE_Str2(txtUnit.Text) & "',"
-                ans &= "WORKING=" & CLng(NULLToZERO(txtWork.Text)) & ","
-                ans &= "STD=" & CLng(NULLToZERO(txtSTD.Text)) & ","
-                ans &= "ONHND=" & CLng(NULLToZERO(txtONHND.Text)) & ","
-                ans &= "Stores_master_id=" & NULLToZERO(cmbStore.SelectedValue) & ","
-                ans &= "Stores_Code2='" & DECODE_Str2(txtStoreCode2.Text) & "',"
-                ans &= "PARTS_WHERE_USED='" & DECODE_Str2(txtPWU.Text) & "',"
-                ans &= "IHM_PART_ID=" & NULLToZERO(cmbIHMPart.SelectedValue) & ","
-                ans &= "IHM_TABLE_ID=" & NULLToZERO(cmbIHMTable.SelectedValue) & ","
-                ans &= "SMD=" & chkSMD.Checked & ","
-                ans &= "MD=" & chkMD.Checked & ","
-                ans &= "SDoc=" & chkSDoc.Checked & ","
-                ans &= "Remarks='" & DECODE_Str2(txtRemarks.Text) & "',"
-                ans &= "application_flag='" & tmsMode & "',"
-                ans &= "UPDATE_DATE=" & DECODE_Date(Now, 10) & ","
-                ans &= "UPDATE_USER='" & glbAppInfo.USER & "' "
+                strSQL = "UPDATE IHM_Master SET "
+                strSQL &= "PARTS_NAME='" & DECODE_Str2(txtPartsName.Text) & "',"
+                strSQL &= "Mfg_Code='" & DECODE_Str2(txtMFGCode.Text) & "',"
+                strSQL &= "Finished_Plan='" & DECODE_Str2(txtFinishedPlan.Text) & "',"
+                strSQL &= "Dwg_No1='" & DECODE_Str2(txtDrawingNo1.Text) & "',"
+                strSQL &= "Dwg_No2='" & DECODE_Str2(txtDrawingNo2.Text) & "',"
+                strSQL &= "MATERIALS='" & DECODE_Str2(txtMaterials.Text) & "',"
+                strSQL &= "Category_ID=" & NULLToZERO(cmbTMSA1.SelectedValue) & ","
+                strSQL &= "Category_ID2=" & NULLToZERO(cmbTMSA2.SelectedValue) & ","
+                strSQL &= "Category_ID3=" & NULLToZERO(cmbTMSA3.SelectedValue) & ","
+                strSQL &= "UNIT='" & DECODE_Str2(txtUnit.Text) & "',"
+                strSQL &= "WORKING=" & CLng(NULLToZERO(txtWork.Text)) & ","
+                strSQL &= "STD=" & CLng(NULLToZERO(txtSTD.Text)) & ","
+                strSQL &= "ONHND=" & CLng(NULLToZERO(txtONHND.Text)) & ","
+                strSQL &= "Stores_master_id=" & NULLToZERO(cmbStore.SelectedValue) & ","
+                strSQL &= "Stores_Code2='" & DECODE_Str2(txtStoreCode2.Text) & "',"
+                strSQL &= "PARTS_WHERE_USED='" & DECODE_Str2(txtPWU.Text) & "',"
+                strSQL &= "IHM_PART_ID=" & NULLToZERO(cmbIHMPart.SelectedValue) & ","
+                strSQL &= "IHM_TABLE_ID=" & NULLToZERO(cmbIHMTable.SelectedValue) & ","
+                strSQL &= "SMD=" & chkSMD.Checked & ","
+                strSQL &= "MD=" & chkMD.Checked & ","
+                strSQL &= "SDoc=" & chkSDoc.Checked & ","
+                strSQL &= "Remarks='" & DECODE_Str2(txtRemarks.Text) & "',"
+                strSQL &= "application_flag='" & tmpAppFlg & "',"
+                strSQL &= "UPDATE_DATE=" & DECODE_Date(Now, 10) & ","
+                strSQL &= "UPDATE_USER='" & glbAppInfo.USER & "' "
 
-                ans &= "WHERE COMPANY_ID=" & glbCompanyID & " AND Ship_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-                ans &= "AND IHM_PARTS_Master_ID='" & cmnSerial & "';"
+                strSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND Ship_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+                strSQL &= "AND IHM_PARTS_Master_ID='" & cmnSerial & "';"
 
                 If glbAppInfo.INIT_DEPT = 0 Then                'if ship_dock mode
-                    ans = Replace(ans, "='E'", "<>'E'")
+                    strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
 
             Case 2
                 cmnSerial = "S_" & glbCompanyCODE.ToString & "_" & glbAppInfo.SHIP_CODE.ToString & "_" & System.Guid.NewGuid().ToString()
 
-                ans = "INSERT INTO IHM_Master (COMPANY_ID,Ship_ID,DEPT_CODE,IHM_PARTS_Master_ID,IHM_PARTS_Code,PARTS_NAME"
-                ans &= ",Equip_Code,Equip_Name,Mfg_Code,Finished_Plan,Dwg_No1,Dwg_No2,Materials,Category_ID,Category_ID2,Category_ID3,UNIT"
-                ans &= ",Working,STD,ONHND,STORES_Master_ID,Stores_Code2,Parts_Where_Used,IHM_PART_ID,IHM_TABLE_ID,SMD,MD,SDoc,REMARKS,APPLICATION_FLAG,APPEND_DATE,APPEND_USER) "
-                ans &= "VALUES ("
-                ans &= glbCompanyID.ToString & ","
-                ans &= glbAppInfo.SHIP_ID.ToString & ","
-                ans &= IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
-                ans &= "'" & cmnSerial & "',"
-                ans &= "'" & DECODE_Str2(txtIHMPartsCode.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtPartsName.Text) & "',"
-                ans &= "'" & DECODE_Str2(cmbEquipCode.SelectedValue) & "',"
-                ans &= "'" & DECODE_Str2(lbltEquipment.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtMFGCode.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtFinishedPlan.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtDrawingNo1.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtDrawingNo2.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtMaterials.Text) & "',"
-                ans &= NULLToZERO(cmbTMSA1.SelectedValue) & ","
-                ans &= NULLToZERO(cmbTMSA2.SelectedValue) & ","
-                ans &= NULLToZERO(cmbTMSA3.SelectedValue) & ","
-                ans &= "'" & DECODE_Str2(txtUnit.Text) & "',"
-                ans &= CLng(NULLToZERO(txtWork.Text)) & ","
-                ans &= CLng(NULLToZERO(txtSTD.Text)) & ","
-                ans &= CLng(NULLToZERO(txtONHND.Text)) & ","
-                ans &= NULLToZERO(cmbStore.SelectedValue) & ","
-                ans &= "'" & DECODE_Str2(txtStoreCode2.Text) & "',"
-                ans &= "'" & DECODE_Str2(txtPWU.Text) & "',"
-                ans &= NULLToZERO(cmbIHMPart.SelectedValue) & ","
-                ans &= NULLToZERO(cmbIHMTable.SelectedValue) & ","
-                ans &= chkSMD.Checked & ","
-                ans &= chkMD.Checked & ","
-                ans &= chkSDoc.Checked & ","
-                ans &= "'" & DECODE_Str2(txtRemarks.Text) & "',"
-                ans &= "'" & tmsMode & "',"
-                ans &= DECODE_Date(Now, 10) & ","
-                ans &= "'" & glbAppInfo.USER & "'"
-                ans &= ");"
+                strSQL = "INSERT INTO IHM_Master (COMPANY_ID,Ship_ID,DEPT_CODE,IHM_PARTS_Master_ID,IHM_PARTS_Code,PARTS_NAME"
+                strSQL &= ",Equip_Code,Equip_Name,Mfg_Code,Finished_Plan,Dwg_No1,Dwg_No2,Materials,Category_ID,Category_ID2,Category_ID3,UNIT"
+                strSQL &= ",Working,STD,ONHND,STORES_Master_ID,Stores_Code2,Parts_Where_Used,IHM_PART_ID,IHM_TABLE_ID,SMD,MD,SDoc,REMARKS,APPLICATION_FLAG,APPEND_DATE,APPEND_USER) "
+                strSQL &= "VALUES ("
+                strSQL &= glbCompanyID.ToString & ","
+                strSQL &= glbAppInfo.SHIP_ID.ToString & ","
+                strSQL &= IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
+                strSQL &= "'" & cmnSerial & "',"
+                strSQL &= "'" & DECODE_Str2(txtIHMPartsCode.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtPartsName.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(cmbEquipCode.SelectedValue) & "',"
+                strSQL &= "'" & DECODE_Str2(lbltEquipment.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtMFGCode.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtFinishedPlan.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtDrawingNo1.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtDrawingNo2.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtMaterials.Text) & "',"
+                strSQL &= NULLToZERO(cmbTMSA1.SelectedValue) & ","
+                strSQL &= NULLToZERO(cmbTMSA2.SelectedValue) & ","
+                strSQL &= NULLToZERO(cmbTMSA3.SelectedValue) & ","
+                strSQL &= "'" & DECODE_Str2(txtUnit.Text) & "',"
+                strSQL &= CLng(NULLToZERO(txtWork.Text)) & ","
+                strSQL &= CLng(NULLToZERO(txtSTD.Text)) & ","
+                strSQL &= CLng(NULLToZERO(txtONHND.Text)) & ","
+                strSQL &= NULLToZERO(cmbStore.SelectedValue) & ","
+                strSQL &= "'" & DECODE_Str2(txtStoreCode2.Text) & "',"
+                strSQL &= "'" & DECODE_Str2(txtPWU.Text) & "',"
+                strSQL &= NULLToZERO(cmbIHMPart.SelectedValue) & ","
+                strSQL &= NULLToZERO(cmbIHMTable.SelectedValue) & ","
+                strSQL &= chkSMD.Checked & ","
+                strSQL &= chkMD.Checked & ","
+                strSQL &= chkSDoc.Checked & ","
+                strSQL &= "'" & DECODE_Str2(txtRemarks.Text) & "',"
+                strSQL &= "'" & tmpAppFlg & "',"
+                strSQL &= DECODE_Date(Now, 10) & ","
+                strSQL &= "'" & glbAppInfo.USER & "'"
+                strSQL &= ");"
 
             Case Else
                 log.DebugFormat("[TRACE] Return {0} : {1}", 1, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -903,14 +903,14 @@ InputErr:
         End Select
 
         If glbAppInfo.DB_TYPE = 1 Then      'if Accessdb
-            ans = Replace(ans, "[", "`")
-            ans = Replace(ans, "]", "`")
+            strSQL = Replace(strSQL, "[", "`")
+            strSQL = Replace(strSQL, "]", "`")
         End If
 
         cn1 = openDatabase(glbCNN_SHPDB)
         Try
-            setCommandObj(cm1, cn1, ans)
-            log.InfoFormat("[DB] SQL Write Command : {0}", ans)
+            setCommandObj(cm1, cn1, strSQL)
+            log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
             cm1.ExecuteNonQuery()
         Catch ex As Exception
             fxUPD = False
@@ -921,7 +921,7 @@ InputErr:
         End Try
 
         If fxUPD = False Then
-            glbMSG = "DB ERROR:" & ans
+            glbMSG = "DB ERROR:" & strSQL
             GoTo UpdateErr
         End If
 
@@ -929,16 +929,16 @@ InputErr:
         Dim OrgEquipCode As String = ""
         GetOrgEquipCode(cmbEquipCode.SelectedValue, OrgEquipCode)           '現在のEquip_Codeに切り替え
         cn1 = openDatabase(glbCNN_CMNDB)
-        ans = "UPDATE M_EQUIPMENT SET SPICS_USE=TRUE "
-        ans &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-        ans &= "AND Equip_Code='" & OrgEquipCode & "';"
+        strSQL = "UPDATE M_EQUIPMENT SET SPICS_USE=TRUE "
+        strSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+        strSQL &= "AND Equip_Code='" & OrgEquipCode & "';"
 
         If glbAppInfo.INIT_DEPT = 0 Then                'if ship_dock mode
-            ans = Replace(ans, "='E'", "<>'E'")
+            strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
         Try
-            setCommandObj(cm1, cn1, ans)
-            log.InfoFormat("[DB] SQL Write Command : {0}", ans)
+            setCommandObj(cm1, cn1, strSQL)
+            log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
             cm1.ExecuteNonQuery()
         Catch ex As Exception
             fxUPD = False
@@ -951,7 +951,7 @@ InputErr:
         subDispose(cm1)
 
         If fxUPD = False Then
-            glbMSG = "DB ERROR:" & ans
+            glbMSG = "DB ERROR:" & strSQL
             GoTo UpdateErr
         End If
 

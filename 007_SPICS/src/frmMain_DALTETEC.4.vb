@@ -708,7 +708,7 @@ Partial Public Class frmMain_DALTETEC
 
         ' The mode global is set before the modal dialog opens. ShowDialog blocks, so the default
         ' cursor returns only after the dialog closes.
-        glbDELIVReqsMode = 1
+        glbDELIVReqsMode = EditMode.DELIV_New
 
         Cursor = Cursors.WaitCursor
 

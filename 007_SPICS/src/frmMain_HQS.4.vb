@@ -326,7 +326,7 @@ Partial Public Class frmMain_HQS
 
 		Dim spr As FpSpread = DirectCast(sender, FpSpread)
 		Dim gridColumn(2) As Short
-		Dim clearStr As String
+		Dim sPrevKey As String
 
 		Select Case spr.Name
 
@@ -373,20 +373,20 @@ Partial Public Class frmMain_HQS
 
 		' Rows are assumed sorted, so equal first keys sit next to each other. With first-key
 		' values A, A, B, row 1 is greyed and rows 0 and 2 keep the normal color.
-		clearStr = ""
+		sPrevKey = ""
 
 		' Layout is suspended while every row is recolored and resumed once at the end.
 		spr.SuspendLayout()
 
-		For rowCount As Integer = 0 To spr.Sheets(0).RowCount - 1
+		For iRow As Integer = 0 To spr.Sheets(0).RowCount - 1
 
-			If clearStr = spr.Sheets(0).Cells(rowCount, gridColumn(0)).Value Then
-				spr.Sheets(0).Cells(rowCount, gridColumn(0)).ForeColor = Color.Gray
-				spr.Sheets(0).Cells(rowCount, gridColumn(1)).ForeColor = Color.Gray
+			If sPrevKey = spr.Sheets(0).Cells(iRow, gridColumn(0)).Value Then
+				spr.Sheets(0).Cells(iRow, gridColumn(0)).ForeColor = Color.Gray
+				spr.Sheets(0).Cells(iRow, gridColumn(1)).ForeColor = Color.Gray
 			Else
-				spr.Sheets(0).Cells(rowCount, gridColumn(0)).ForeColor = SystemColors.ControlText
-				spr.Sheets(0).Cells(rowCount, gridColumn(1)).ForeColor = SystemColors.ControlText
-				clearStr = CStr(spr.Sheets(0).Cells(rowCount, gridColumn(0)).Value)
+				spr.Sheets(0).Cells(iRow, gridColumn(0)).ForeColor = SystemColors.ControlText
+				spr.Sheets(0).Cells(iRow, gridColumn(1)).ForeColor = SystemColors.ControlText
+				sPrevKey = CStr(spr.Sheets(0).Cells(iRow, gridColumn(0)).Value)
 			End If
 
 		Next

@@ -181,8 +181,8 @@ Partial Public Class frmPartsDetail
         Dim kensaku As Integer
         Dim foundRow As Integer
         Dim foundCol As Integer
-        Dim MYSHEET As Integer
-        Dim readData As String
+        Dim activeRow As Integer
+        Dim strTabName As String
 
         'OPTION_FLAG19=1の場合、SHIP(TMSA=999)については、在庫数＝0の場合のみ登録可能
         If getOptionValue("OPTION_FLAG19") = "1" AndAlso cmbEquipCode.SelectedValue.Substring(0, 3) = "999" AndAlso CDbl(txtONHND.Text) <> 0 Then
@@ -204,24 +204,24 @@ Partial Public Class frmPartsDetail
         ' If the check or the save fails, the form stays in edit mode with the entered values.
         If checkPartsEdit() Then
             If SaveParts() Then
-                Dim equipSYSMODE As String
+                Dim strDept As String
                 ' The folder name is equipment code, parts code and department joined. For
                 ' example, "101", "A-01" and INIT_DEPT 0 give "101A-01Deck".
                 If glbAppInfo.INIT_DEPT = 0 Then
-                    equipSYSMODE = "Deck"
+                    strDept = "Deck"
                 Else
-                    equipSYSMODE = "Engine"
+                    strDept = "Engine"
                 End If
                 If glbAppInfo.SYSMODE = 0 Then
                     Dim strEquipCode As String = orgEquipCode
                     Dim strPartsCode As String = orgPartsCode
-                    If Not System.IO.Directory.Exists(glbImagePATH & "\" & strEquipCode & strPartsCode & equipSYSMODE) Then
-                        System.IO.Directory.CreateDirectory(glbImagePATH & "\" & strEquipCode & strPartsCode & equipSYSMODE)
+                    If Not System.IO.Directory.Exists(glbImagePATH & "\" & strEquipCode & strPartsCode & strDept) Then
+                        System.IO.Directory.CreateDirectory(glbImagePATH & "\" & strEquipCode & strPartsCode & strDept)
                     End If
 
                     ' The file list is read before any copy, so the delete pass below only sees
                     ' files that were already in the folder.
-                    Dim files() As String = System.IO.Directory.GetFiles(glbImagePATH & "\" & strEquipCode & strPartsCode & equipSYSMODE, "*.*")
+                    Dim files() As String = System.IO.Directory.GetFiles(glbImagePATH & "\" & strEquipCode & strPartsCode & strDept, "*.*")
                     ' Keyed by each item's Tag, with its checked state as the value. The list file
                     ' itself is left out so it is neither deleted nor copied.
                     Dim attachfile As New Hashtable
@@ -242,7 +242,7 @@ Partial Public Class frmPartsDetail
                     Dim imshashtable As Hashtable = Deserialize(Of Hashtable)(Serialize(attachfile))
 
                     For Each allitems As String In attachfile.Keys
-                        Dim savename As String = glbImagePATH & "\" & strEquipCode & strPartsCode & equipSYSMODE & "\" & System.IO.Path.GetFileName(allitems)
+                        Dim savename As String = glbImagePATH & "\" & strEquipCode & strPartsCode & strDept & "\" & System.IO.Path.GetFileName(allitems)
                         ' Only files not yet in the folder are copied. Their entry is then
                         ' re-keyed from the source path to the bare name, so the list file holds
                         ' names relative to the folder.
@@ -256,7 +256,7 @@ Partial Public Class frmPartsDetail
                     Next
                     ' Written last, after all copies, so it lists exactly the files now in the
                     ' folder with their checked states.
-                    Call WriteHashTable(glbImagePATH & "\" & strEquipCode & strPartsCode & equipSYSMODE & "\" & glbAttachFileList, imshashtable)
+                    Call WriteHashTable(glbImagePATH & "\" & strEquipCode & strPartsCode & strDept & "\" & glbAttachFileList, imshashtable)
 
                 End If
                 '編集不可にする
@@ -267,33 +267,33 @@ Partial Public Class frmPartsDetail
                 ' parts code column: 0 and 1 for History and the annual report, 1 and 2 for the
                 ' others.
                 If glbAppInfo.SYSMODE = 0 Then
-                    readData = frmMain_DALTETEC.tabMain.SelectedTab.Name
+                    strTabName = frmMain_DALTETEC.tabMain.SelectedTab.Name
 
-                    If readData = S_Tab.Parts Then
+                    If strTabName = S_Tab.Parts Then
                         Spr = frmMain_DALTETEC.sprParts
                         k = 1
                         kensaku = 2
 
-                    ElseIf readData = S_Tab.CSMD Then
+                    ElseIf strTabName = S_Tab.CSMD Then
                         Spr = frmMain_DALTETEC.sprCSMD
                         k = 1
                         kensaku = 2
 
-                    ElseIf readData = S_Tab.REQS Then
+                    ElseIf strTabName = S_Tab.REQS Then
                         Spr = frmMain_DALTETEC.sprREQS
                         k = 1
                         kensaku = 2
 
-                    ElseIf readData = S_Tab.ARPT Then
+                    ElseIf strTabName = S_Tab.ARPT Then
                         Spr = frmMain_DALTETEC.sprAnnualRep
                         k = 0
                         kensaku = 1
                     End If
                 Else
                     '一覧内容を選択行の内容に応じて更新
-                    readData = frmMain_HQS.tabMain.SelectedTab.Name
+                    strTabName = frmMain_HQS.tabMain.SelectedTab.Name
 
-                    If readData = S_Tab.ORDR Then
+                    If strTabName = S_Tab.ORDR Then
                         Select Case frmMain_HQS.tabORDER.SelectedIndex
                             Case 0
                                 Spr = frmMain_HQS.sprORDERAssess
@@ -313,22 +313,22 @@ Partial Public Class frmPartsDetail
                             Case Else
                                 Exit Select
                         End Select
-                    ElseIf readData = S_Tab.DELIV Then
+                    ElseIf strTabName = S_Tab.DELIV Then
                         Spr = frmMain_HQS.sprDELIV
                         k = 1
                         kensaku = 2
 
-                    ElseIf readData = S_Tab.Parts Then
+                    ElseIf strTabName = S_Tab.Parts Then
                         Spr = frmMain_HQS.sprParts
                         k = 1
                         kensaku = 2
 
-                    ElseIf readData = S_Tab.History Then
+                    ElseIf strTabName = S_Tab.History Then
                         Spr = frmMain_HQS.sprHISTORY
                         k = 0
                         kensaku = 1
 
-                    ElseIf readData = S_Tab.ARPT Then
+                    ElseIf strTabName = S_Tab.ARPT Then
                         Spr = frmMain_HQS.sprAnnualRep
                         k = 0
                         kensaku = 1
@@ -338,7 +338,7 @@ Partial Public Class frmPartsDetail
 
                 With Spr.Sheets(0)
                     row = Spr.Sheets(0).RowCount
-                    MYSHEET = Spr.Sheets(0).ActiveRowIndex
+                    activeRow = Spr.Sheets(0).ActiveRowIndex
 
                     ' The second search starts at the row found by the first. The row selected is
                     ' the first one at or below the equipment match whose parts code column
@@ -360,7 +360,7 @@ Partial Public Class frmPartsDetail
                     End If
 
                     '再表示
-                    If MYSHEET <> foundRow Then
+                    If activeRow <> foundRow Then
                         Call setPartsDetail()
                     End If
                 End With
@@ -377,28 +377,28 @@ Partial Public Class frmPartsDetail
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
 
         Dim Spr As FarPoint.Win.Spread.FpSpread = Nothing
-        Dim readData As String
+        Dim strTabName As String
 
         If glbAppInfo.SYSMODE = 0 Then
-            readData = frmMain_DALTETEC.tabMain.SelectedTab.Name
+            strTabName = frmMain_DALTETEC.tabMain.SelectedTab.Name
 
-            If readData = S_Tab.Parts Then
+            If strTabName = S_Tab.Parts Then
                 Spr = frmMain_DALTETEC.sprParts
 
-            ElseIf readData = S_Tab.CSMD Then
+            ElseIf strTabName = S_Tab.CSMD Then
                 Spr = frmMain_DALTETEC.sprCSMD
 
-            ElseIf readData = S_Tab.REQS Then
+            ElseIf strTabName = S_Tab.REQS Then
                 Spr = frmMain_DALTETEC.sprREQS
 
-            ElseIf readData = S_Tab.ARPT Then
+            ElseIf strTabName = S_Tab.ARPT Then
                 Spr = frmMain_DALTETEC.sprAnnualRep
             End If
         Else
             '一覧内容を選択行の内容に応じて更新
-            readData = frmMain_HQS.tabMain.SelectedTab.Name
+            strTabName = frmMain_HQS.tabMain.SelectedTab.Name
 
-            If readData = S_Tab.ORDR Then
+            If strTabName = S_Tab.ORDR Then
                 Select Case frmMain_HQS.tabORDER.SelectedIndex
                     Case 0
                         Spr = frmMain_HQS.sprORDERAssess
@@ -412,16 +412,16 @@ Partial Public Class frmPartsDetail
                     Case Else
                         Exit Select
                 End Select
-            ElseIf readData = S_Tab.DELIV Then
+            ElseIf strTabName = S_Tab.DELIV Then
                 Spr = frmMain_HQS.sprDELIV
 
-            ElseIf readData = S_Tab.Parts Then
+            ElseIf strTabName = S_Tab.Parts Then
                 Spr = frmMain_HQS.sprParts
 
-            ElseIf readData = S_Tab.History Then
+            ElseIf strTabName = S_Tab.History Then
                 Spr = frmMain_HQS.sprHISTORY
 
-            ElseIf readData = S_Tab.ARPT Then
+            ElseIf strTabName = S_Tab.ARPT Then
                 Spr = frmMain_HQS.sprAnnualRep
 
             End If
@@ -468,23 +468,23 @@ Partial Public Class frmPartsDetail
     Private Sub btnPrevious_Click(sender As Object, e As EventArgs) Handles btnPrevious.Click
 
         Dim Spr As FarPoint.Win.Spread.FpSpread = Nothing
-        Dim readData As String
+        Dim strTabName As String
 
         Dim Y As Integer
 
         If glbAppInfo.SYSMODE = 0 Then
-            readData = frmMain_DALTETEC.tabMain.SelectedTab.Name
+            strTabName = frmMain_DALTETEC.tabMain.SelectedTab.Name
 
-            If readData = S_Tab.Parts Then
+            If strTabName = S_Tab.Parts Then
                 Spr = frmMain_DALTETEC.sprParts
 
-            ElseIf readData = S_Tab.CSMD Then
+            ElseIf strTabName = S_Tab.CSMD Then
                 Spr = frmMain_DALTETEC.sprCSMD
 
-            ElseIf readData = S_Tab.REQS Then
+            ElseIf strTabName = S_Tab.REQS Then
                 Spr = frmMain_DALTETEC.sprREQS
 
-            ElseIf readData = S_Tab.ARPT Then
+            ElseIf strTabName = S_Tab.ARPT Then
                 Spr = frmMain_DALTETEC.sprAnnualRep
 
             End If
@@ -529,9 +529,9 @@ Partial Public Class frmPartsDetail
             End If
         Else
             '一覧内容を選択行の内容に応じて更新
-            readData = frmMain_HQS.tabMain.SelectedTab.Name
+            strTabName = frmMain_HQS.tabMain.SelectedTab.Name
 
-            If readData = S_Tab.ORDR Then
+            If strTabName = S_Tab.ORDR Then
                 Y = frmMain_HQS.tabORDER.SelectedIndex
 
                 Select Case Y
@@ -548,16 +548,16 @@ Partial Public Class frmPartsDetail
                         Exit Select
                 End Select
 
-            ElseIf readData = S_Tab.DELIV Then
+            ElseIf strTabName = S_Tab.DELIV Then
                 Spr = frmMain_HQS.sprDELIV
 
-            ElseIf readData = S_Tab.Parts Then
+            ElseIf strTabName = S_Tab.Parts Then
                 Spr = frmMain_HQS.sprParts
 
-            ElseIf readData = S_Tab.History Then
+            ElseIf strTabName = S_Tab.History Then
                 Spr = frmMain_HQS.sprHISTORY
 
-            ElseIf readData = S_Tab.ARPT Then
+            ElseIf strTabName = S_Tab.ARPT Then
                 Spr = frmMain_HQS.sprAnnualRep
 
             End If
@@ -603,23 +603,23 @@ Partial Public Class frmPartsDetail
 
         Dim max_row As Long
         Dim Spr As FarPoint.Win.Spread.FpSpread = Nothing
-        Dim readData As String
-        Dim RowIndex As Integer
+        Dim strTabName As String
+        Dim iTabIdx As Integer
 
         If glbAppInfo.SYSMODE = 0 Then
             '一覧内容を選択行の内容に応じて更新
-            readData = frmMain_DALTETEC.tabMain.SelectedTab.Name
+            strTabName = frmMain_DALTETEC.tabMain.SelectedTab.Name
 
-            If readData = S_Tab.Parts Then
+            If strTabName = S_Tab.Parts Then
                 Spr = frmMain_DALTETEC.sprParts
 
-            ElseIf readData = S_Tab.CSMD Then
+            ElseIf strTabName = S_Tab.CSMD Then
                 Spr = frmMain_DALTETEC.sprCSMD
 
-            ElseIf readData = S_Tab.REQS Then
+            ElseIf strTabName = S_Tab.REQS Then
                 Spr = frmMain_DALTETEC.sprREQS
 
-            ElseIf readData = S_Tab.ARPT Then
+            ElseIf strTabName = S_Tab.ARPT Then
                 Spr = frmMain_DALTETEC.sprAnnualRep
 
             End If
@@ -663,11 +663,11 @@ Partial Public Class frmPartsDetail
             End If
         Else
             '一覧内容を選択行の内容に応じて更新
-            readData = frmMain_HQS.tabMain.SelectedTab.Name
+            strTabName = frmMain_HQS.tabMain.SelectedTab.Name
 
-            If readData = S_Tab.ORDR Then
-                RowIndex = frmMain_HQS.tabORDER.SelectedIndex
-                Select Case RowIndex
+            If strTabName = S_Tab.ORDR Then
+                iTabIdx = frmMain_HQS.tabORDER.SelectedIndex
+                Select Case iTabIdx
                     Case 0
                         Spr = frmMain_HQS.sprORDERAssess
                         ' Assess, Delivery, Parts, History and the annual report allow every row.
@@ -687,19 +687,19 @@ Partial Public Class frmPartsDetail
                         Exit Select
                 End Select
 
-            ElseIf readData = S_Tab.DELIV Then
+            ElseIf strTabName = S_Tab.DELIV Then
                 Spr = frmMain_HQS.sprDELIV
                 max_row = Spr.Sheets(0).RowCount
 
-            ElseIf readData = S_Tab.Parts Then
+            ElseIf strTabName = S_Tab.Parts Then
                 Spr = frmMain_HQS.sprParts
                 max_row = Spr.Sheets(0).RowCount
 
-            ElseIf readData = S_Tab.History Then
+            ElseIf strTabName = S_Tab.History Then
                 Spr = frmMain_HQS.sprHISTORY
                 max_row = Spr.Sheets(0).RowCount
 
-            ElseIf readData = S_Tab.ARPT Then
+            ElseIf strTabName = S_Tab.ARPT Then
                 Spr = frmMain_HQS.sprAnnualRep
                 max_row = Spr.Sheets(0).RowCount
 

@@ -147,8 +147,8 @@ Partial Public Class frmPartsDetail
         '=========================================
         'コンボデータセット（IHM Part/IHM Table)
         '=========================================
-        Dim wkYMColumn As String = CStr(IIf(glbAppInfo.LANG = 0, "DESCRIPTION", "DESCRIPTION_J"))
-        Sql = "SELECT IHM_PART_ID, PART_TYPE, " & wkYMColumn & " FROM M_IHM_Part "
+        Dim wkLangColumn As String = CStr(IIf(glbAppInfo.LANG = 0, "DESCRIPTION", "DESCRIPTION_J"))
+        Sql = "SELECT IHM_PART_ID, PART_TYPE, " & wkLangColumn & " FROM M_IHM_Part "
         Sql = Sql & "ORDER BY IHM_PART_ID;"
         setCommandObj(cmdCMN, Nothing, Sql)
         adpCMN = setDataAdapter(cmdCMN, cmbDT5)
@@ -161,7 +161,7 @@ Partial Public Class frmPartsDetail
         newRow("PART_TYPE") = ""
         ' The blank row must fill the same language column that the query selected, or the column
         ' name will not be found.
-        newRow(wkYMColumn) = ""
+        newRow(wkLangColumn) = ""
         cmbDT5.Rows.InsertAt(newRow, 0)
         cmbIHMPart.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
@@ -173,7 +173,7 @@ Partial Public Class frmPartsDetail
         haba5(2).Width += 4
         cmbIHMPart.DropDownWidth = upGetHabaTotal(3, haba5)
 
-        Sql = "SELECT IHM_TABLE_ID, TABLE_TYPE, " & wkYMColumn & " FROM M_IHM_Table "
+        Sql = "SELECT IHM_TABLE_ID, TABLE_TYPE, " & wkLangColumn & " FROM M_IHM_Table "
         Sql = Sql & "ORDER BY IHM_TABLE_ID;"
         setCommandObj(cmdCMN, Nothing, Sql)
         adpCMN = setDataAdapter(cmdCMN, cmbDT6)
@@ -184,7 +184,7 @@ Partial Public Class frmPartsDetail
         newRow = cmbDT6.NewRow
         newRow("IHM_TABLE_ID") = 0
         newRow("TABLE_TYPE") = ""
-        newRow(wkYMColumn) = ""
+        newRow(wkLangColumn) = ""
         cmbDT6.Rows.InsertAt(newRow, 0)
         cmbIHMTable.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
@@ -327,18 +327,18 @@ Partial Public Class frmPartsDetail
         chkMD.TabStop = False
         chkSDoc.TabStop = False
 
-        Dim treeflg As Boolean = False
-        treeflg = False
+        Dim fxAUTH As Boolean = False
+        fxAUTH = False
 
         ' AUTHOR 5 hides Append, Modify and Delete whatever SYSMODE is.
         If glbAppInfo.AUTHOR = 5 Then '2024.11.15
-            treeflg = True
+            fxAUTH = True
         End If
 
         '権限が閲覧者の場合、ボタンを非表示
         btnPrevious.Visible = True '編集不可の時は常に表示
         btnNext.Visible = True '編集不可の時は常に表示
-        If treeflg Then
+        If fxAUTH Then
             btnAppend.Visible = False
             btnModify.Visible = False
             btnDelete.Visible = False

@@ -20,7 +20,7 @@ Partial Public Class frmPartsDetail
         '***************************************************************
         'SQL生成用文字列配列の宣言
         '***************************************************************
-        Dim userSQL As String
+        Dim strSQL As String
         Dim tmpAppFlg As Object
 
         'アプリケーションフラグ取得
@@ -43,87 +43,87 @@ Partial Public Class frmPartsDetail
                 '***************************************************************
                 'SQL生成
                 '***************************************************************
-                userSQL = "UPDATE PARTS_Master SET "
-                userSQL = userSQL & "Equip_Name='" & DECODE_Str2(lbltEquipment.Text) & "',"
-                userSQL = userSQL & "Budget_Code='" & DECODE_Str2(txtCost.Text) & "',"
-                userSQL = userSQL & "Maker_Name='" & DECODE_Str2(txtMaker.Text) & "',"
-                userSQL = userSQL & "Parts_Name='" & DECODE_Str2(txtPartsName.Text) & "',"
-                userSQL = userSQL & "Mfg_Code='" & DECODE_Str2(txtMFGCode.Text) & "',"
-                userSQL = userSQL & "Dwg_No1='" & DECODE_Str2(txtDrawingNo1.Text) & "',"
-                userSQL = userSQL & "Dwg_No2='" & DECODE_Str2(txtDrawingNo2.Text) & "',"
-                userSQL = userSQL & "FinishedPlan='" & DECODE_Str2(txtFinishedPlan.Text) & "',"
-                userSQL = userSQL & "[Unit]='" & DECODE_Str2(cmbUNIT.SelectedItem) & "',"
-                userSQL = userSQL & "Category_ID=" & NULLToZERO(cmbTMSA1.SelectedValue) & ","
-                userSQL = userSQL & "Category_ID2=" & NULLToZERO(cmbTMSA2.SelectedValue) & ","
-                userSQL = userSQL & "Category_ID3=" & NULLToZERO(cmbTMSA3.SelectedValue) & ","
-                userSQL = userSQL & "Item_Code='" & DECODE_Str2(txtItemCode.Text) & "',"
-                userSQL = userSQL & "WORKING=" & CStr(CLng(NULLToZERO(txtWork.Text))) & ","
-                userSQL = userSQL & "STD=" & CStr(CLng(NULLToZERO(txtSTD.Text))) & ","
-                userSQL = userSQL & "ONHND=" & CStr(CLng(NULLToZERO(txtONHND.Text))) & ","
-                userSQL = userSQL & "ONODR=" & CStr(CLng(NULLToZERO(txtONODR.Text))) & ","
-                userSQL = userSQL & "REQD=" & CStr(CLng(NULLToZERO(txtREQD.Text))) & ","
-                userSQL = userSQL & "Stores_master_id=" & NULLToZERO(cmbStore.SelectedValue) & ","
-                userSQL = userSQL & "Stores_Code2='" & DECODE_Str2(txtStoreCode2.Text) & "',"
-                userSQL = userSQL & "Unit_Price=" & CDbl(NULLToZERO(txtUnitPrice.Text)) & ","
-                userSQL = userSQL & "MATERIALS='" & DECODE_Str2(txtMaterials.Text) & "',"
-                userSQL = userSQL & "PARTS_WHERE_USED='" & DECODE_Str2(txtPWU.Text) & "',"
-                userSQL = userSQL & "IHM_PART_ID=" & NULLToZERO(cmbIHMPart.SelectedValue) & ","
-                userSQL = userSQL & "IHM_TABLE_ID=" & NULLToZERO(cmbIHMTable.SelectedValue) & ","
-                userSQL = userSQL & "SMD=" & CStr(chkSMD.Checked) & ","
-                userSQL = userSQL & "MD=" & CStr(chkMD.Checked) & ","
-                userSQL = userSQL & "SDoc=" & CStr(chkSDoc.Checked) & ","
-                userSQL = userSQL & "Remarks='" & DECODE_Str2(txtRemarks.Text) & "',"
-                userSQL = userSQL & "application_flag='" & tmpAppFlg & "' "
-                userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-                userSQL = userSQL & "AND PARTS_Master_ID=" & cmnSerial & ";"
+                strSQL = "UPDATE PARTS_Master SET "
+                strSQL = strSQL & "Equip_Name='" & DECODE_Str2(lbltEquipment.Text) & "',"
+                strSQL = strSQL & "Budget_Code='" & DECODE_Str2(txtCost.Text) & "',"
+                strSQL = strSQL & "Maker_Name='" & DECODE_Str2(txtMaker.Text) & "',"
+                strSQL = strSQL & "Parts_Name='" & DECODE_Str2(txtPartsName.Text) & "',"
+                strSQL = strSQL & "Mfg_Code='" & DECODE_Str2(txtMFGCode.Text) & "',"
+                strSQL = strSQL & "Dwg_No1='" & DECODE_Str2(txtDrawingNo1.Text) & "',"
+                strSQL = strSQL & "Dwg_No2='" & DECODE_Str2(txtDrawingNo2.Text) & "',"
+                strSQL = strSQL & "FinishedPlan='" & DECODE_Str2(txtFinishedPlan.Text) & "',"
+                strSQL = strSQL & "[Unit]='" & DECODE_Str2(cmbUNIT.SelectedItem) & "',"
+                strSQL = strSQL & "Category_ID=" & NULLToZERO(cmbTMSA1.SelectedValue) & ","
+                strSQL = strSQL & "Category_ID2=" & NULLToZERO(cmbTMSA2.SelectedValue) & ","
+                strSQL = strSQL & "Category_ID3=" & NULLToZERO(cmbTMSA3.SelectedValue) & ","
+                strSQL = strSQL & "Item_Code='" & DECODE_Str2(txtItemCode.Text) & "',"
+                strSQL = strSQL & "WORKING=" & CStr(CLng(NULLToZERO(txtWork.Text))) & ","
+                strSQL = strSQL & "STD=" & CStr(CLng(NULLToZERO(txtSTD.Text))) & ","
+                strSQL = strSQL & "ONHND=" & CStr(CLng(NULLToZERO(txtONHND.Text))) & ","
+                strSQL = strSQL & "ONODR=" & CStr(CLng(NULLToZERO(txtONODR.Text))) & ","
+                strSQL = strSQL & "REQD=" & CStr(CLng(NULLToZERO(txtREQD.Text))) & ","
+                strSQL = strSQL & "Stores_master_id=" & NULLToZERO(cmbStore.SelectedValue) & ","
+                strSQL = strSQL & "Stores_Code2='" & DECODE_Str2(txtStoreCode2.Text) & "',"
+                strSQL = strSQL & "Unit_Price=" & CDbl(NULLToZERO(txtUnitPrice.Text)) & ","
+                strSQL = strSQL & "MATERIALS='" & DECODE_Str2(txtMaterials.Text) & "',"
+                strSQL = strSQL & "PARTS_WHERE_USED='" & DECODE_Str2(txtPWU.Text) & "',"
+                strSQL = strSQL & "IHM_PART_ID=" & NULLToZERO(cmbIHMPart.SelectedValue) & ","
+                strSQL = strSQL & "IHM_TABLE_ID=" & NULLToZERO(cmbIHMTable.SelectedValue) & ","
+                strSQL = strSQL & "SMD=" & CStr(chkSMD.Checked) & ","
+                strSQL = strSQL & "MD=" & CStr(chkMD.Checked) & ","
+                strSQL = strSQL & "SDoc=" & CStr(chkSDoc.Checked) & ","
+                strSQL = strSQL & "Remarks='" & DECODE_Str2(txtRemarks.Text) & "',"
+                strSQL = strSQL & "application_flag='" & tmpAppFlg & "' "
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+                strSQL = strSQL & "AND PARTS_Master_ID=" & cmnSerial & ";"
 
                 If glbAppInfo.INIT_DEPT = 0 Then
-                    userSQL = Replace(userSQL, "='E'", "<>'E'")
+                    strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
 
             Case 2
                 '新規作成
-                userSQL = "INSERT INTO PARTS_Master (COMPANY_ID,Ship_ID,DEPT_CODE,Equip_Code," & _
+                strSQL = "INSERT INTO PARTS_Master (COMPANY_ID,Ship_ID,DEPT_CODE,Equip_Code," & _
                           glbPartsCodeFieldName & ",Equip_Name,Budget_Code,Maker_Name,Parts_Name,"
-                userSQL = userSQL & "Mfg_Code,Dwg_No1,Dwg_No2,FinishedPlan,[Unit],Category_ID,Category_ID2,Category_ID3,Item_Code,WORKING,STD,"
-                userSQL = userSQL & "ONHND,ONODR,REQD,Stores_master_id,Stores_Code2,Unit_Price,MATERIALS,Parts_Where_Used,IHM_PART_ID,IHM_TABLE_ID,SMD,MD,SDoc,Remarks,application_flag) "
-                userSQL = userSQL & "VALUES ("
-                userSQL = userSQL & glbCompanyID.ToString & ","
-                userSQL = userSQL & glbAppInfo.SHIP_ID.ToString & ","
-                userSQL = userSQL & IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
-                userSQL = userSQL & "'" & orgEquipCode & "',"
-                userSQL = userSQL & getPartsCodeValue(orgPartsCode, True) & ","
-                userSQL = userSQL & "'" & DECODE_Str2(lbltEquipment.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtCost.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtMaker.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtPartsName.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtMFGCode.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtDrawingNo1.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtDrawingNo2.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtFinishedPlan.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(cmbUNIT.SelectedItem) & "',"
-                userSQL = userSQL & NULLToZERO(cmbTMSA1.SelectedValue) & ","
-                userSQL = userSQL & NULLToZERO(cmbTMSA2.SelectedValue) & ","
-                userSQL = userSQL & NULLToZERO(cmbTMSA3.SelectedValue) & ","
-                userSQL = userSQL & "'" & DECODE_Str2(txtItemCode.Text) & "',"
-                userSQL = userSQL & CStr(CLng(NULLToZERO(txtWork.Text))) & ","
-                userSQL = userSQL & CStr(CLng(NULLToZERO(txtSTD.Text))) & ","
-                userSQL = userSQL & CStr(CLng(NULLToZERO(txtONHND.Text))) & ","
-                userSQL = userSQL & CStr(CLng(NULLToZERO(txtONODR.Text))) & ","
-                userSQL = userSQL & CStr(CLng(NULLToZERO(txtREQD.Text))) & ","
-                userSQL = userSQL & NULLToZERO(cmbStore.SelectedValue) & ","
-                userSQL = userSQL & "'" & DECODE_Str2(txtStoreCode2.Text) & "',"
-                userSQL = userSQL & CDbl(NULLToZERO(txtUnitPrice.Text)) & ","
-                userSQL = userSQL & "'" & DECODE_Str2(txtMaterials.Text) & "',"
-                userSQL = userSQL & "'" & DECODE_Str2(txtPWU.Text) & "',"
-                userSQL = userSQL & NULLToZERO(cmbIHMPart.SelectedValue) & ","
-                userSQL = userSQL & NULLToZERO(cmbIHMTable.SelectedValue) & ","
-                userSQL = userSQL & CStr(chkSMD.Checked) & ","
-                userSQL = userSQL & CStr(chkMD.Checked) & ","
-                userSQL = userSQL & CStr(chkSDoc.Checked) & ","
-                userSQL = userSQL & "'" & DECODE_Str2(txtRemarks.Text) & "',"
-                userSQL = userSQL & "'" & tmpAppFlg & "'"
-                userSQL = userSQL & ");"
+                strSQL = strSQL & "Mfg_Code,Dwg_No1,Dwg_No2,FinishedPlan,[Unit],Category_ID,Category_ID2,Category_ID3,Item_Code,WORKING,STD,"
+                strSQL = strSQL & "ONHND,ONODR,REQD,Stores_master_id,Stores_Code2,Unit_Price,MATERIALS,Parts_Where_Used,IHM_PART_ID,IHM_TABLE_ID,SMD,MD,SDoc,Remarks,application_flag) "
+                strSQL = strSQL & "VALUES ("
+                strSQL = strSQL & glbCompanyID.ToString & ","
+                strSQL = strSQL & glbAppInfo.SHIP_ID.ToString & ","
+                strSQL = strSQL & IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
+                strSQL = strSQL & "'" & orgEquipCode & "',"
+                strSQL = strSQL & getPartsCodeValue(orgPartsCode, True) & ","
+                strSQL = strSQL & "'" & DECODE_Str2(lbltEquipment.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtCost.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtMaker.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtPartsName.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtMFGCode.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtDrawingNo1.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtDrawingNo2.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtFinishedPlan.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(cmbUNIT.SelectedItem) & "',"
+                strSQL = strSQL & NULLToZERO(cmbTMSA1.SelectedValue) & ","
+                strSQL = strSQL & NULLToZERO(cmbTMSA2.SelectedValue) & ","
+                strSQL = strSQL & NULLToZERO(cmbTMSA3.SelectedValue) & ","
+                strSQL = strSQL & "'" & DECODE_Str2(txtItemCode.Text) & "',"
+                strSQL = strSQL & CStr(CLng(NULLToZERO(txtWork.Text))) & ","
+                strSQL = strSQL & CStr(CLng(NULLToZERO(txtSTD.Text))) & ","
+                strSQL = strSQL & CStr(CLng(NULLToZERO(txtONHND.Text))) & ","
+                strSQL = strSQL & CStr(CLng(NULLToZERO(txtONODR.Text))) & ","
+                strSQL = strSQL & CStr(CLng(NULLToZERO(txtREQD.Text))) & ","
+                strSQL = strSQL & NULLToZERO(cmbStore.SelectedValue) & ","
+                strSQL = strSQL & "'" & DECODE_Str2(txtStoreCode2.Text) & "',"
+                strSQL = strSQL & CDbl(NULLToZERO(txtUnitPrice.Text)) & ","
+                strSQL = strSQL & "'" & DECODE_Str2(txtMaterials.Text) & "',"
+                strSQL = strSQL & "'" & DECODE_Str2(txtPWU.Text) & "',"
+                strSQL = strSQL & NULLToZERO(cmbIHMPart.SelectedValue) & ","
+                strSQL = strSQL & NULLToZERO(cmbIHMTable.SelectedValue) & ","
+                strSQL = strSQL & CStr(chkSMD.Checked) & ","
+                strSQL = strSQL & CStr(chkMD.Checked) & ","
+                strSQL = strSQL & CStr(chkSDoc.Checked) & ","
+                strSQL = strSQL & "'" & DECODE_Str2(txtRemarks.Text) & "',"
+                strSQL = strSQL & "'" & tmpAppFlg & "'"
+                strSQL = strSQL & ");"
             Case Else
                 ' 実行はされない
                 log.DebugFormat("[TRACE] Return {0} : {1}", 1, System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -131,8 +131,8 @@ Partial Public Class frmPartsDetail
         End Select
 
         If glbAppInfo.DB_TYPE = 1 Then
-            userSQL = Replace(userSQL, "[", "`")
-            userSQL = Replace(userSQL, "]", "`")
+            strSQL = Replace(strSQL, "[", "`")
+            strSQL = Replace(strSQL, "]", "`")
         End If
 
         Dim cnn As Object = Nothing
@@ -140,9 +140,9 @@ Partial Public Class frmPartsDetail
         Dim drs As Object = Nothing
 
         cnn = openDatabase(glbCNN_SHPDB)
-        setCommandObj(cmd, cnn, userSQL)
+        setCommandObj(cmd, cnn, strSQL)
 
-        log.InfoFormat("[DB] SQL Write Command : {0}", userSQL)
+        log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
         cmd.ExecuteNonQuery()
 
         '***************************************************************
@@ -154,65 +154,65 @@ Partial Public Class frmPartsDetail
             End If
         ElseIf cmnPartsEditMode = 2 Then
 
-            userSQL = "SELECT PARTS_ID FROM PARTS_Master "
-            userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-            userSQL = userSQL & "AND PARTS_MASTER_ID=0;"
+            strSQL = "SELECT PARTS_ID FROM PARTS_Master "
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+            strSQL = strSQL & "AND PARTS_MASTER_ID=0;"
 
             If glbAppInfo.INIT_DEPT = 0 Then
-                userSQL = Replace(userSQL, "='E'", "<>'E'")
+                strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
-            setCommandObj(cmd, Nothing, userSQL)
+            setCommandObj(cmd, Nothing, strSQL)
             Dim rcnt As Long
             rcnt = NULLToZERO(cmd.ExecuteScalar)
 
             Dim MAXVAL As Long
             MAXVAL = rcnt
 
-            userSQL = "SELECT Count(*) FROM PARTS_Master "
-            userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-            userSQL = userSQL & "AND PARTS_MASTER_ID=" & rcnt & ";"
+            strSQL = "SELECT Count(*) FROM PARTS_Master "
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+            strSQL = strSQL & "AND PARTS_MASTER_ID=" & rcnt & ";"
 
             If glbAppInfo.INIT_DEPT = 0 Then
-                userSQL = Replace(userSQL, "='E'", "<>'E'")
+                strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
-            setCommandObj(cmd, Nothing, userSQL)
+            setCommandObj(cmd, Nothing, strSQL)
             If NULLToZERO(cmd.ExecuteScalar) > 0 Then
-                userSQL = "SELECT MAX(PARTS_Master_ID) FROM PARTS_Master "
-                userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"
+                strSQL = "SELECT MAX(PARTS_Master_ID) FROM PARTS_Master "
+                strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"
 
                 If glbAppInfo.INIT_DEPT = 0 Then
-                    userSQL = Replace(userSQL, "='E'", "<>'E'")
+                    strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
 
-                setCommandObj(cmd, Nothing, userSQL)
+                setCommandObj(cmd, Nothing, strSQL)
                 MAXVAL = NULLToZERO(cmd.ExecuteScalar) + 1
 
             End If
-            userSQL = "UPDATE PARTS_Master SET PARTS_Master_ID=" & MAXVAL & " "
-            userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-            userSQL = userSQL & "AND PARTS_MASTER_ID=0;"
+            strSQL = "UPDATE PARTS_Master SET PARTS_Master_ID=" & MAXVAL & " "
+            strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+            strSQL = strSQL & "AND PARTS_MASTER_ID=0;"
 
             If glbAppInfo.INIT_DEPT = 0 Then
-                userSQL = Replace(userSQL, "='E'", "<>'E'")
+                strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
 
-            setCommandObj(cmd, Nothing, userSQL)
+            setCommandObj(cmd, Nothing, strSQL)
 
-            log.InfoFormat("[DB] SQL Write Command : {0}", userSQL)
+            log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
             cmd.ExecuteNonQuery()
 
         End If
 
-        userSQL = "SELECT * FROM PARTS_Master "
+        strSQL = "SELECT * FROM PARTS_Master "
 
-        userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-        userSQL = userSQL & "AND Equip_Code='" & orgEquipCode & "' AND " & glbPartsCodeFieldName & "=" & getPartsCodeValue(orgPartsCode, True) & ";"
+        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+        strSQL = strSQL & "AND Equip_Code='" & orgEquipCode & "' AND " & glbPartsCodeFieldName & "=" & getPartsCodeValue(orgPartsCode, True) & ";"
 
         If glbAppInfo.INIT_DEPT = 0 Then
-            userSQL = Replace(userSQL, "='E'", "<>'E'")
+            strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
 
-        setCommandObj(cmd, Nothing, userSQL)
+        setCommandObj(cmd, Nothing, strSQL)
         drs = setDataReader(cmd)
 
         If drs.Read() Then
@@ -225,17 +225,17 @@ Partial Public Class frmPartsDetail
 
         cnn = openDatabase(glbCNN_CMNDB)
 
-        userSQL = "UPDATE M_EQUIPMENT SET SPICS_USE=TRUE "
-        userSQL = userSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-        userSQL = userSQL & "AND Equip_Code='" & orgEquipCode & "';"
+        strSQL = "UPDATE M_EQUIPMENT SET SPICS_USE=TRUE "
+        strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+        strSQL = strSQL & "AND Equip_Code='" & orgEquipCode & "';"
 
         If glbAppInfo.INIT_DEPT = 0 Then
-            userSQL = Replace(userSQL, "='E'", "<>'E'")
+            strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
 
-        setCommandObj(cmd, cnn, userSQL)
+        setCommandObj(cmd, cnn, strSQL)
 
-        log.InfoFormat("[DB] SQL Write Command : {0}", userSQL)
+        log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
         cmd.ExecuteNonQuery()
 
         closeDatabase(cnn)
@@ -245,20 +245,20 @@ Partial Public Class frmPartsDetail
         '****************************************************************
         'パーツフォーム設定処理
         Dim spr As FarPoint.Win.Spread.FpSpread = Nothing
-        Dim IsEvent As Boolean = True
+        Dim fxEnable As Boolean = True
         Dim SetSerialCol As Long
         If glbAppInfo.SYSMODE = 0 Then
             Select Case frmMain_DALTETEC.tabMain.SelectedTab.Name
                 Case S_Tab.Parts
                     setPartsList()
-                    If frmMain_DALTETEC.sprParts.Sheets(0).RowCount <= 0 Then IsEvent = False
-                    frmMain_DALTETEC.btnPartsDetail.Enabled = IsEvent
-                    frmMain_DALTETEC.btnPartsModify.Enabled = IsEvent
-                    frmMain_DALTETEC.btnPartsDelete.Enabled = IsEvent
-                    frmMain_DALTETEC.btnPartsPrint.Enabled = IsEvent
-                    frmMain_DALTETEC.btnPartsPreview.Enabled = IsEvent
-                    frmMain_DALTETEC.btnPartsFilter.Enabled = IsEvent
-                    frmMain_DALTETEC.btnPartsSerch.Enabled = IsEvent
+                    If frmMain_DALTETEC.sprParts.Sheets(0).RowCount <= 0 Then fxEnable = False
+                    frmMain_DALTETEC.btnPartsDetail.Enabled = fxEnable
+                    frmMain_DALTETEC.btnPartsModify.Enabled = fxEnable
+                    frmMain_DALTETEC.btnPartsDelete.Enabled = fxEnable
+                    frmMain_DALTETEC.btnPartsPrint.Enabled = fxEnable
+                    frmMain_DALTETEC.btnPartsPreview.Enabled = fxEnable
+                    frmMain_DALTETEC.btnPartsFilter.Enabled = fxEnable
+                    frmMain_DALTETEC.btnPartsSerch.Enabled = fxEnable
                     spr = frmMain_DALTETEC.sprParts
                     SetSerialCol = 29
 
@@ -312,14 +312,14 @@ Partial Public Class frmPartsDetail
 
                 Case S_Tab.Parts
                     setPartsList()
-                    If frmMain_HQS.sprParts.Sheets(0).RowCount <= 0 Then IsEvent = False
-                    frmMain_HQS.btnPartsDetail.Enabled = IsEvent
-                    frmMain_HQS.btnPartsModify.Enabled = IsEvent
-                    frmMain_HQS.btnPartsPrint.Enabled = IsEvent
-                    frmMain_HQS.btnPartsPreview.Enabled = IsEvent
-                    frmMain_HQS.btnPartsFilter.Enabled = IsEvent
-                    frmMain_HQS.btnPartsSerch.Enabled = IsEvent
-                    frmMain_HQS.btnPartsConfirm.Enabled = IsEvent
+                    If frmMain_HQS.sprParts.Sheets(0).RowCount <= 0 Then fxEnable = False
+                    frmMain_HQS.btnPartsDetail.Enabled = fxEnable
+                    frmMain_HQS.btnPartsModify.Enabled = fxEnable
+                    frmMain_HQS.btnPartsPrint.Enabled = fxEnable
+                    frmMain_HQS.btnPartsPreview.Enabled = fxEnable
+                    frmMain_HQS.btnPartsFilter.Enabled = fxEnable
+                    frmMain_HQS.btnPartsSerch.Enabled = fxEnable
+                    frmMain_HQS.btnPartsConfirm.Enabled = fxEnable
 
                     spr = frmMain_HQS.sprParts
                     SetSerialCol = 29

@@ -64,7 +64,7 @@ Public Class frmTempPartsDetail
 
   End Sub
 
-  Private Sub frmPartsDetail_Load(sender As Object, e As EventArgs) Handles Me.Load
+  Private Sub frmTempPartsDetail_Load(sender As Object, e As EventArgs) Handles Me.Load
 
     log.DebugFormat("[TRACE] BEGIN : {0}", Reflection.MethodBase.GetCurrentMethod.Name)
 
@@ -84,7 +84,7 @@ Public Class frmTempPartsDetail
 
   End Sub
 
-  Private Sub frmPartsDetail_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+  Private Sub frmTempPartsDetail_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
     Me.Dispose()
 
@@ -351,7 +351,7 @@ Public Class frmTempPartsDetail
         strSQL = strSQL & glbCompanyID.ToString & ","
         strSQL = strSQL & glbAppInfo.SHIP_ID.ToString & ","
         strSQL = strSQL & IIf(glbAppInfo.INIT_DEPT = 0, "'D'", "'E'") & ","
-        strSQL = strSQL & "'" & CStr(m_OrderListID) & "',"
+        strSQL = strSQL & "'" & m_OrderListID & "',"
         strSQL = strSQL & "0,"
 
         'BASIC

@@ -43,13 +43,13 @@ Module mdlAddIni
                         Dim strKeyValues As New String(CChar(vbNullChar), 5120)
                         'セクション内の情報を取得
                         GetPrivateProfileSection(wSectionName, strKeyValues, Convert.ToUInt32(strKeyValues.Length), strAddIniFilePath)
-                        Dim wKeyValue As String() = strKeyValues.Split(CType(vbNullChar, Char()), StringSplitOptions.RemoveEmptyEntries)
-                        For Each wKeyValues As String In wKeyValue
+                        Dim wKeyValues As String() = strKeyValues.Split(CType(vbNullChar, Char()), StringSplitOptions.RemoveEmptyEntries)
+                        For Each wKeyValue As String In wKeyValues
                             'キー名取得
-                            wIndex = wKeyValues.IndexOf("=")
-                            strKey = wKeyValues.Substring(0, wIndex)
+                            wIndex = wKeyValue.IndexOf("=")
+                            strKey = wKeyValue.Substring(0, wIndex)
                             '値取得
-                            strValue = wKeyValues.Substring(wIndex + 1)
+                            strValue = wKeyValue.Substring(wIndex + 1)
                             'INIにValueが登録されているか確認
                             If GetINIValue(wSectionName, strKey, strIniFilePathName) = "" Then
                                 'されていない場合、値を追記

@@ -178,7 +178,7 @@ Module mdlAnnualReport
     setAnnualRepList()
 
     '///// 年次報告書の制御関連
-    setColumnWidth(ARPTClm.GenuineType, 1, False)
+    setColumnWidth(DispNo.ANNUAL, 1, False)
     If glbCallFromWorkFlow = False Then
         If spr.Sheets(0).RowCount = 0 Then
             ' Mode 0 disables period, search, print and filter while no rows are shown.
@@ -249,8 +249,8 @@ Module mdlAnnualReport
     '///// 2017/03/02 ----------
 
     Dim DBRowCounter As Long = 0                                '////// 2010.09.17 ADD
-    Dim sDWGNo1 As String = ""                                  '////// 2010.09.17 ADD
-    Dim sDWGNo2 As String = ""                                  '////// 2010.09.17 ADD
+    Dim sEquipCode As String = ""                                  '////// 2010.09.17 ADD
+    Dim sPartsCode As String = ""                                  '////// 2010.09.17 ADD
 
     Dim decTotalValue As Double = 0                             '////// 2012.06.28 ADD
 
@@ -442,9 +442,9 @@ Module mdlAnnualReport
     DBRowCounter = 0                                    '///// 2010/09/17 データ取得数を保持
     Do While objCmdSHP_R.Read
         '///// Category Codeに変換する。
-        GetCustomCode(objCmdSHP_R.Item("Equip_Code"), getFormatPartsCode(objCmdSHP_R.Item(glbPartsCodeFieldName)), sDWGNo1, sDWGNo2)
-        StrVal(DBRowCounter, 0) = sDWGNo1                                           'CustomCodeから
-        StrVal(DBRowCounter, 1) = sDWGNo2                                           'CustomCodeから
+        GetCustomCode(objCmdSHP_R.Item("Equip_Code"), getFormatPartsCode(objCmdSHP_R.Item(glbPartsCodeFieldName)), sEquipCode, sPartsCode)
+        StrVal(DBRowCounter, 0) = sEquipCode                                           'CustomCodeから
+        StrVal(DBRowCounter, 1) = sPartsCode                                           'CustomCodeから
 
         StrVal(DBRowCounter, 2) = DECODE_Str(objCmdSHP_R.Item("Equip_Name"))       'Name of ship's equipment
         StrVal(DBRowCounter, 3) = DECODE_Str(objCmdSHP_R.Item("Parts_Name"))       'Name of parts

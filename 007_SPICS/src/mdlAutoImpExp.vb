@@ -202,19 +202,19 @@ Module mdlAutoImpExp
                                   ByVal aExpFrom As DateTime, _
                                   ByVal aExpTo As DateTime) As String
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Dim exporter As String = ""
+        Dim receiver As String = ""
 
         Dim data As New ExchangeDataAccessLib.ExchangeData
         If glbAppInfo.SYSMODE = SystemMode.HQ Then
-            exporter = "DALTETEC"
+            receiver = "DALTETEC"
             data.DIRECTION = ExchangeDataAccessLib.DataDirection.HQS_To_DALTETEC
         ElseIf glbAppInfo.SYSMODE = SystemMode.SP Then
-            exporter = "HQS"
+            receiver = "HQS"
             data.DIRECTION = ExchangeDataAccessLib.DataDirection.DALTETEC_To_HQS
         End If
         ' Example ID: "<guid>_<company>_<ship>_DALTETEC". The last part is the receiving side, DALTETEC in
         ' HQ mode, matching HQS_To_DALTETEC.
-        data.ID = Guid.NewGuid().ToString() & "_" & glbCompanyCODE & "_" & glbAppInfo.SHIP_CODE & "_" & exporter
+        data.ID = Guid.NewGuid().ToString() & "_" & glbCompanyCODE & "_" & glbAppInfo.SHIP_CODE & "_" & receiver
         data.COMPANY_CODE = glbCompanyCODE
         data.SHIP_CODE = glbAppInfo.SHIP_CODE
         data.DEPT_CODE = IIf(glbAppInfo.INIT_DEPT = DepartCode.Dept_D, "D", "E")

@@ -472,29 +472,29 @@ Module mdlCSMDTab
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim sprite As FarPoint.Win.Spread.FpSpread = Nothing
+        Dim spr As FarPoint.Win.Spread.FpSpread = Nothing
         Dim cnn As Object = Nothing
         Dim cmd As Object = Nothing
         Dim rd As Object = Nothing
         Dim rw As DataRow = Nothing
         Dim mark As String = frmMain_DALTETEC.lblCMark.Text  ' 「ドット」で表示できる文字を取得
-        Dim cellNo As String
-        Dim cellName As String
+        Dim equipCode As String
+        Dim partsCode As String
         Dim strSQL As String  'sql文
         Dim rowCnt As Integer
         Dim data(,) As Object 'スプレッドへ設定する値を一時的に保管する配列
 
         '検索文字列
         '初期化
-        cellNo = ""
-        cellName = ""
+        equipCode = ""
+        partsCode = ""
 
         ' 処理中
         frmMain_DALTETEC.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         If glbAppInfo.SYSMODE = 0 Then
             'スプレッド定義
-            sprite = frmMain_DALTETEC.sprCSMD
+            spr = frmMain_DALTETEC.sprCSMD
 
             '行見出し文字指定
             'パラメータpModeの値
@@ -517,15 +517,15 @@ Module mdlCSMDTab
         gCSMDDispMode = pMode
 
         'スプレッドの表示を停止する
-        sprite.SuspendLayout()
+        spr.SuspendLayout()
         'プロテクト解除
         Select Case pMode
             Case 1
-                sprite.Sheets(0).ColumnHeader.Cells(0, 0).Text = "⇩"
-                sprite.Sheets(0).Columns(0).CellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType
+                spr.Sheets(0).ColumnHeader.Cells(0, 0).Text = "⇩"
+                spr.Sheets(0).Columns(0).CellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType
             Case Else
-                sprite.Sheets(0).ColumnHeader.Cells(0, 0).Text = ""
-                sprite.Sheets(0).Columns(CSMDClm.TOP).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType
+                spr.Sheets(0).ColumnHeader.Cells(0, 0).Text = ""
+                spr.Sheets(0).Columns(CSMDClm.TOP).CellType = New FarPoint.Win.Spread.CellType.GeneralCellType
         End Select
 
         'カウントして行数をセットする
@@ -548,7 +548,7 @@ Module mdlCSMDTab
         'SQLからデータを取得するSQLコマンドの設定
         Call setCommandObj(cmd, cnn, strSQL)
 
-        sprite.Sheets(0).RowCount = cmd.ExecuteScalar()
+        spr.Sheets(0).RowCount = cmd.ExecuteScalar()
 
         'データを読み込む
         '20130606
@@ -569,7 +569,7 @@ Module mdlCSMDTab
         'データリーダーの生成
         rd = setDataReader(cmd)
 
-        data = New Object(sprite.Sheets(0).RowCount, sprite.Sheets(0).ColumnCount) {}
+        data = New Object(spr.Sheets(0).RowCount, spr.Sheets(0).ColumnCount) {}
         '[Category Master & CSMD]
         '2013/11/07
         Call makeCategoryCode("OPEN", Nothing)
@@ -585,9 +585,9 @@ Module mdlCSMDTab
                     '[Category Master & CSMD]
                     If DECODE_Str(rd("APPLICATION_FLAG")) <> "D" Then
                         data(rowCnt, 0) = findCSMDHistory("GET", rd("PARTS_Master_ID"), rw)
-                        Call GetCustomCode(rd("Equip_Code"), getFormatPartsCode(rd(glbPartsCodeFieldName)), cellNo, cellName)
-                        data(rowCnt, CSMDClm.EquipCode) = cellNo
-                        data(rowCnt, CSMDClm.PartsCode) = cellName
+                        Call GetCustomCode(rd("Equip_Code"), getFormatPartsCode(rd(glbPartsCodeFieldName)), equipCode, partsCode)
+                        data(rowCnt, CSMDClm.EquipCode) = equipCode
+                        data(rowCnt, CSMDClm.PartsCode) = partsCode
                         data(rowCnt, CSMDClm.EquipName) = DECODE_Str(rd("Equip_Name"))
                         data(rowCnt, CSMDClm.PartsName) = DECODE_Str(rd("Parts_Name"))
                         If NULLToZERO(rd("REQD")) > 0 Then
@@ -642,9 +642,9 @@ Module mdlCSMDTab
                     If findCSMDHistory("GET", rd("PARTS_Master_ID"), rw) = True Then
                         'CSMD_Historyに存在する場合（まだパーツは消費されていない。オーヴァレイをかけない）
                         data(rowCnt, 0) = ""
-                        Call GetCustomCode(rw("Equip_Code"), getFormatPartsCode(rw(glbPartsCodeFieldName)), cellNo, cellName)
-                        data(rowCnt, CSMDClm.EquipCode) = cellNo
-                        data(rowCnt, CSMDClm.PartsCode) = cellName
+                        Call GetCustomCode(rw("Equip_Code"), getFormatPartsCode(rw(glbPartsCodeFieldName)), equipCode, partsCode)
+                        data(rowCnt, CSMDClm.EquipCode) = equipCode
+                        data(rowCnt, CSMDClm.PartsCode) = partsCode
                         data(rowCnt, CSMDClm.EquipName) = DECODE_Str(rw("Equip_Name"))
                         data(rowCnt, CSMDClm.PartsName) = DECODE_Str(rw("Parts_Name"))
                         data(rowCnt, CSMDClm.Shortage) = ""
@@ -699,14 +699,14 @@ Module mdlCSMDTab
 
         ' Sheetビューの取得
         Dim sheet As FarPoint.Win.Spread.SheetView
-        sheet = sprite.Sheets(0)
+        sheet = spr.Sheets(0)
 
         '行数行数をカウントして設定する
         sheet.RowCount = rowCnt
         'スプレッド定義
         CType(sheet.Models.Data, FarPoint.Win.Spread.Model.DefaultSheetDataModel).SetArray(0, 0, data)
         'キーごとにソート
-        Call ReSort(sprite, CSMDClm.EquipCode, CSMDClm.PartsCode, CSMDClm.ItemCode)
+        Call ReSort(spr, CSMDClm.EquipCode, CSMDClm.PartsCode, CSMDClm.ItemCode)
         'A,Bを表示するかどうか
         For i As Integer = 0 To sheet.RowCount - 1
             If i > 0 Then
@@ -752,7 +752,7 @@ Module mdlCSMDTab
         sheet = Nothing
 
         'スプレッドの表示を有効にする
-        sprite.ResumeLayout(True)
+        spr.ResumeLayout(True)
 
         '----------------------------------------
         '総件数表示
@@ -766,21 +766,21 @@ Module mdlCSMDTab
         End If
         '空白の場合は「0」を表示させる
 
-        If sprite.Sheets(0).RowCount = 0 Then
+        If spr.Sheets(0).RowCount = 0 Then
             sts.Text = "0 / 0"
         Else
-            sts.Text = "1 / " & sprite.Sheets(0).RowCount.ToString()
+            sts.Text = "1 / " & spr.Sheets(0).RowCount.ToString()
         End If
 
         'A列に戻す
-        sprite.Sheets(0).ActiveRowIndex = 0
-        sprite.Sheets(0).ActiveColumnIndex = 0
-        sprite.Sheets(0).AddSelection(0, 0, 1, 1)
+        spr.Sheets(0).ActiveRowIndex = 0
+        spr.Sheets(0).ActiveColumnIndex = 0
+        spr.Sheets(0).AddSelection(0, 0, 1, 1)
 
-        sprite.SetViewportTopRow(0, 0)
+        spr.SetViewportTopRow(0, 0)
 
         'フォーカスを移動する
-        sprite.Select()
+        spr.Select()
 
         ' カーソルをもとに戻す
         frmMain_DALTETEC.Cursor = System.Windows.Forms.Cursors.Default
@@ -1708,8 +1708,8 @@ Module mdlCSMDTab
         cmd.ExecuteNonQuery()
 
         '新規作成レコードの先頭をレコード指示子の初期値とする
-        Dim wklIntId As Long        'レコード数を保持する(一時カウント項目)
-        Dim stracID As Long        '連番用のID(挿入ID)ステータスON
+        Dim csmdLId As Long        'レコード数を保持する(一時カウント項目)
+        Dim newCSMDListID As Long        '連番用のID(挿入ID)ステータスON
 
         strSQL = "SELECT CSMD_L_ID FROM CSMD_List "
         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
@@ -1721,12 +1721,12 @@ Module mdlCSMDTab
         Call setCommandObj(cmd, Nothing, strSQL)
 
         'SQL実行
-        wklIntId = NULLToZERO(cmd.ExecuteScalar())
-        stracID = wklIntId
+        csmdLId = NULLToZERO(cmd.ExecuteScalar())
+        newCSMDListID = csmdLId
 
         strSQL = "SELECT Count(*) FROM CSMD_List "
         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-        strSQL = strSQL & "AND CSMD_List_ID=" & wklIntId & ";"
+        strSQL = strSQL & "AND CSMD_List_ID=" & csmdLId & ";"
         If glbAppInfo.INIT_DEPT = 0 Then
             strSQL = Replace(strSQL, "='E'", "<>'E'")
         End If
@@ -1745,10 +1745,10 @@ Module mdlCSMDTab
             Call setCommandObj(cmd, Nothing, strSQL)
 
             'SQL実行
-            stracID = NULLToZERO(cmd.ExecuteScalar()) + 1
+            newCSMDListID = NULLToZERO(cmd.ExecuteScalar()) + 1
         End If
 
-        strSQL = "UPDATE CSMD_List SET CSMD_LIST_ID=" & stracID & " "
+        strSQL = "UPDATE CSMD_List SET CSMD_LIST_ID=" & newCSMDListID & " "
         strSQL = strSQL & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
         strSQL = strSQL & "AND CSMD_LIST_ID=0;"    'デフォルト値は0
         If glbAppInfo.INIT_DEPT = 0 Then

@@ -148,11 +148,11 @@ Partial Module mdlDELIVTab
                         If bFlg = True Then
                             .btnDELIVComplete.Enabled = False
                         Else
-                            Dim DELIL As Long = getDelivHistoryckNum(glbDELIVListId)
+                            Dim lngDelivCnt As Long = getDelivHistoryckNum(glbDELIVListId)
                             ' Timer1 is restarted only when Complete is enabled. Otherwise
                             ' glbBrinkMode, glbTimerCnt and Timer1 keep what the previous call
                             ' left.
-                            If (DELIL <= 0) Then
+                            If (lngDelivCnt <= 0) Then
                                 .btnDELIVComplete.Enabled = False
                             Else
                                 .btnDELIVComplete.Enabled = True

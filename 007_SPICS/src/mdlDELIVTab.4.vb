@@ -103,10 +103,10 @@ Proc_End:
         log.DebugFormat("[TRACE] BEGIN : {0}", MethodBase.GetCurrentMethod.Name)
         With frmMain_DALTETEC.sprDELIV.Sheets(0)
             ' Deliv Tab SPREAD列:アサスモードボタン取得
-            Dim spcol12 As ButtonCellType = CType(.ColumnHeader.Cells(0, 14).CellType, ButtonCellType)
+            Dim spcol14 As ButtonCellType = CType(.ColumnHeader.Cells(0, 14).CellType, ButtonCellType)
             ' The header button's style doubles as the mode flag: False means assessment mode is
             ' on (set when entering, below), so this branch leaves the mode.
-            If spcol12.UseVisualStyleBackColor = False Then
+            If spcol14.UseVisualStyleBackColor = False Then
                 ' Edit mode ends whether or not the changes are saved.
                 p_edit = False
                 If p_update = True Then
@@ -272,7 +272,7 @@ Proc_End:
                     End If
                 End If
                 ' Assessボタン　ロック 
-                spcol12.UseVisualStyleBackColor = True
+                spcol14.UseVisualStyleBackColor = True
                 ' Leaving the mode locks the assessed column 14 and reopens column 15 for
                 ' delivered input; the Else branch does the reverse.
                 .Cells(0, 14, .RowCount - 1, 14).BackColor = .Columns(14).BackColor
@@ -286,8 +286,8 @@ Proc_End:
                 ' is set True again while in this mode.
                 p_update = False
                 ' Assessボタン　アンロック
-                spcol12.UseVisualStyleBackColor = False
-                spcol12.ButtonColor = Color.PaleGreen
+                spcol14.UseVisualStyleBackColor = False
+                spcol14.ButtonColor = Color.PaleGreen
                 .Cells(0, 14, .RowCount - 1, 14).BackColor = Color.PaleGreen
                 .Columns(14).Locked = False
                 .Cells(0, 15, .RowCount - 1, 15).BackColor = .Columns(15).BackColor

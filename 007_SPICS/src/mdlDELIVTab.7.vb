@@ -7,17 +7,17 @@ Partial Module mdlDELIVTab
 
 #Region "受領タブの列番号（sprDELIV）"
     Public Const TAB_DELIV_C_SEL As Integer = 0                 '選択チェック／コメント
-    Public Const TAB_DELIV_C_SYSTEM_NAME As Integer = 1         '機器コード
+    Public Const TAB_DELIV_C_EQUIP_CODE As Integer = 1         '機器コード
     Public Const TAB_DELIV_C_PARTS_CODE As Integer = 2          '部品コード
-    Public Const TAB_DELIV_C_SHIP_NAME As Integer = 3           '機器名称
-    Public Const TAB_DELIV_C_KIND_PARTS As Integer = 4          '部品名称
+    Public Const TAB_DELIV_C_EQUIP_NAME As Integer = 3           '機器名称
+    Public Const TAB_DELIV_C_PARTS_NAME As Integer = 4          '部品名称
     Public Const TAB_DELIV_C_KOKI As Integer = 6                'カテゴリー
     Public Const TAB_DELIV_C_MAKER_CODE As Integer = 7          'メーカーコード
     Public Const TAB_DELIV_C_MFG_CODE As Integer = 7            'メーカーコード（ソート）
     Public Const TAB_DELIV_C_DWG_NO As Integer = 8              '図面番号
     Public Const TAB_DELIV_C_UNIT As Integer = 9                '単位
     Public Const TAB_DELIV_C_WORKING_PARTS As Integer = 10      '稼働数
-    Public Const TAB_DELIV_C_DELIV_PARTS As Integer = 11        '標準在庫数
+    Public Const TAB_DELIV_C_STD As Integer = 11        '標準在庫数
     Public Const TAB_DELIV_C_CHANGE_ONHND As Integer = 12       '実在庫数
     Public Const TAB_DELIV_C_CHANGE_ONODR As Integer = 13       '発注数
     Public Const TAB_DELIV_C_IMPORT_ASSES As Integer = 14       '査定数
@@ -54,7 +54,7 @@ Partial Module mdlDELIVTab
             .dtpDELIVDate.CustomFormat = glbAppOpt.strDATE_FMT
             .dtptDELIVDate.Mask = glbAppOpt.strDATE_MSK
             '在庫数の種類
-            .sprDELIV.Sheets(0).ColumnHeader.Cells(0, TAB_DELIV_C_DELIV_PARTS).Text = getControlValue("CONTROL_VAL2")
+            .sprDELIV.Sheets(0).ColumnHeader.Cells(0, TAB_DELIV_C_STD).Text = getControlValue("CONTROL_VAL2")
 
             '日本語モード
             If glbAppInfo.LANG = eLANG.JP Then

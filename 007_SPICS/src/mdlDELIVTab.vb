@@ -24,8 +24,8 @@ Partial Module mdlDELIVTab
         Dim cmd As Object
         Dim rs As Object
         Dim blkData(,) As Object
-        Dim strItem_Code As String
-        Dim strBudget_Code As String
+        Dim strEquipCode As String
+        Dim strPartsCode As String
 
         Dim strStoreItem1 As String
         Dim strStoreItem2 As String
@@ -39,8 +39,8 @@ Partial Module mdlDELIVTab
         lblCir = frmMain_DALTETEC.lblCMark.Text
         strStoreItem1 = ""
         strStoreItem2 = ""
-        strItem_Code = ""
-        strBudget_Code = ""
+        strEquipCode = ""
+        strPartsCode = ""
 
         If glbAppInfo.SYSMODE = SystemMode.SP Then
             frm = frmMain_DALTETEC
@@ -116,12 +116,12 @@ Partial Module mdlDELIVTab
         ' department and list filters. Changing the WHERE clause above changes both.
         sqlSTR = Replace(sqlSTR, "Count(*)", "*")
 
-        If glbAppOpt.valSortType = PartsCodeFieldName.Format1 Then                              '-React-2790 ADD START 
+        If glbAppOpt.valSortType = PartsCodeFieldName.Format1 Then
             '' 行番号順
             sqlSTR = sqlSTR & " ORDER BY Equip_Code, " & glbPartsCodeFieldName & ";"
         Else
             ' 項目コード順
-            sqlSTR = sqlSTR & " ORDER BY Item_Code, Equip_Code, " & glbPartsCodeFieldName & ";" '-React-2790 ADD END 
+            sqlSTR = sqlSTR & " ORDER BY Item_Code, Equip_Code, " & glbPartsCodeFieldName & ";"
         End If
 
         Call setCommandObj(cmd, Nothing, sqlSTR)
@@ -143,11 +143,11 @@ Partial Module mdlDELIVTab
             Select Case p_Mode
                 Case DispMODE.UNDELIV
                     blkData(rowCnt, TAB_DELIV_C_SEL) = rs.Item("cbox")                           'チェックボックス
-                    Call GetCustomCode(rs.Item("Equip_Code"), getFormatPartsCode(rs.Item(glbPartsCodeFieldName)), strItem_Code, strBudget_Code)
-                    blkData(rowCnt, 1) = strItem_Code                                           '項目コード
-                    blkData(rowCnt, 2) = strBudget_Code                                         '科目コード
-                    blkData(rowCnt, TAB_DELIV_C_SHIP_NAME) = DECODE_Str(rs.Item("Equip_Name"))
-                    blkData(rowCnt, TAB_DELIV_C_KIND_PARTS) = DECODE_Str(rs.Item("Parts_Name"))
+                    Call GetCustomCode(rs.Item("Equip_Code"), getFormatPartsCode(rs.Item(glbPartsCodeFieldName)), strEquipCode, strPartsCode)
+                    blkData(rowCnt, 1) = strEquipCode                                           '機器コード
+                    blkData(rowCnt, 2) = strPartsCode                                         '部品コード
+                    blkData(rowCnt, TAB_DELIV_C_EQUIP_NAME) = DECODE_Str(rs.Item("Equip_Name"))
+                    blkData(rowCnt, TAB_DELIV_C_PARTS_NAME) = DECODE_Str(rs.Item("Parts_Name"))
                     ' Marks column 5 when the standard quantity exceeds on-hand plus on-order,
                     ' with nulls counted as zero. Example: STD 5, ONHND 2, ONODR 1 gives 2, so the
                     ' mark is set; STD 3 with the same stock gives 0 and no mark.
@@ -160,7 +160,7 @@ Partial Module mdlDELIVTab
                     blkData(rowCnt, TAB_DELIV_C_DWG_NO) = strCatDWGNo(rs)   '図面番号
                     blkData(rowCnt, TAB_DELIV_C_UNIT) = DECODE_Str(rs.Item("UNIT"))
                     blkData(rowCnt, TAB_DELIV_C_WORKING_PARTS) = NULLToZERO(rs.Item("WORKING"))
-                    blkData(rowCnt, TAB_DELIV_C_DELIV_PARTS) = NULLToZERO(rs.Item("STD"))
+                    blkData(rowCnt, TAB_DELIV_C_STD) = NULLToZERO(rs.Item("STD"))
                     blkData(rowCnt, TAB_DELIV_C_CHANGE_ONHND) = NULLToZERO(rs.Item("ONHND"))
                     blkData(rowCnt, TAB_DELIV_C_CHANGE_ONODR) = NULLToZERO(rs.Item("ONODR"))      '発注数
                     blkData(rowCnt, TAB_DELIV_C_IMPORT_ASSES) = NULLToZERO(rs.Item("asses"))
@@ -196,13 +196,13 @@ Partial Module mdlDELIVTab
                         Else
                             blkData(rowCnt, TAB_DELIV_C_SEL) = ""                          'チェックボックス
                         End If
-                        Call GetCustomCode(rs.Item("Equip_Code"), getFormatPartsCode(rs.Item(glbPartsCodeFieldName)), strItem_Code, strBudget_Code)
-                        blkData(rowCnt, 1) = strItem_Code                                       '項目コード
-                        blkData(rowCnt, 2) = strBudget_Code                                     '科目コード
+                        Call GetCustomCode(rs.Item("Equip_Code"), getFormatPartsCode(rs.Item(glbPartsCodeFieldName)), strEquipCode, strPartsCode)
+                        blkData(rowCnt, 1) = strEquipCode                                       '機器コード
+                        blkData(rowCnt, 2) = strPartsCode                                     '部品コード
 
-                        blkData(rowCnt, TAB_DELIV_C_SHIP_NAME) = DECODE_Str(rs.Item("Equip_Name"))
+                        blkData(rowCnt, TAB_DELIV_C_EQUIP_NAME) = DECODE_Str(rs.Item("Equip_Name"))
 
-                        blkData(rowCnt, TAB_DELIV_C_KIND_PARTS) = DECODE_Str(rs.Item("Parts_Name"))
+                        blkData(rowCnt, TAB_DELIV_C_PARTS_NAME) = DECODE_Str(rs.Item("Parts_Name"))
                         If CLng(NULLToZERO(rs.Item("STD")) - (NULLToZERO(rs.Item("ONHND")) + NULLToZERO(rs.Item("ONODR")))) > 0 Then              '-- 20150519 泥縄①
                             blkData(rowCnt, 5) = lblCir
                         End If
@@ -212,7 +212,7 @@ Partial Module mdlDELIVTab
                         blkData(rowCnt, TAB_DELIV_C_DWG_NO) = strCatDWGNo(rs)   '図面番号
                         blkData(rowCnt, TAB_DELIV_C_UNIT) = DECODE_Str(rs.Item("UNIT"))
                         blkData(rowCnt, TAB_DELIV_C_WORKING_PARTS) = NULLToZERO(rs.Item("WORKING"))
-                        blkData(rowCnt, TAB_DELIV_C_DELIV_PARTS) = NULLToZERO(rs.Item("STD"))
+                        blkData(rowCnt, TAB_DELIV_C_STD) = NULLToZERO(rs.Item("STD"))
                         blkData(rowCnt, TAB_DELIV_C_CHANGE_ONHND) = NULLToZERO(rs.Item("ONHND"))
                         blkData(rowCnt, TAB_DELIV_C_CHANGE_ONODR) = NULLToZERO(rs.Item("ONODR"))      '発注数
                         blkData(rowCnt, TAB_DELIV_C_IMPORT_ASSES) = NULLToZERO(rs.Item("asses"))     '判定数
@@ -279,7 +279,7 @@ Partial Module mdlDELIVTab
                     .ColumnHeader.Columns(j).SortIndicator = Model.SortIndicator.None
                 End If
             Next
-            .Columns(TAB_DELIV_C_SYSTEM_NAME).AllowAutoSort = True
+            .Columns(TAB_DELIV_C_EQUIP_CODE).AllowAutoSort = True
             .Columns(3).AllowAutoSort = True
             .Columns(TAB_DELIV_C_PARTS_CODE).AllowAutoSort = True
             .Columns(TAB_DELIV_C_MFG_CODE).AllowAutoSort = True

@@ -171,9 +171,9 @@ Partial Module mdlExcelFunction
             End If
         End If
 
-        Dim FlagDlgProgress As New clsProgress
-        FlagDlgProgress.msgType = 2
-        FlagDlgProgress.dlgProgress_Start()
+        Dim dlgProgress As New clsProgress
+        dlgProgress.msgType = 2
+        dlgProgress.dlgProgress_Start()
 
         'フォームの利用可能性を無効にする
         frmMain_HQS.Enabled = False
@@ -193,7 +193,7 @@ Partial Module mdlExcelFunction
         If Not sprINPUT_TMP.OpenExcel(fs, ExcelOpenFlags.NoFlagsSet) Then
             fs.Close()
             fs.Dispose()
-            FlagDlgProgress.dlgProgress_End()
+            dlgProgress.dlgProgress_End()
             'フォームの利用可能性を有効にする
             frmMain_HQS.Enabled = True
             'マウスポインタの形状を変える
@@ -515,7 +515,7 @@ Partial Module mdlExcelFunction
         'EXCEL出力のインスタンス
         subDispose(objRequisCtrl)
 
-        FlagDlgProgress.dlgProgress_End()
+        dlgProgress.dlgProgress_End()
         frmMain_HQS.Cursor = Cursors.Default
         frmMain_HQS.Enabled = True
         frmMain_HQS.Activate()
@@ -538,7 +538,7 @@ ExportCleanup:
         subDispose(objTable)
         subDispose(adpREQS)
 
-        FlagDlgProgress.dlgProgress_End()
+        dlgProgress.dlgProgress_End()
         frmMain_HQS.Cursor = Cursors.Default
         frmMain_HQS.Enabled = True
         frmMain_HQS.Activate()

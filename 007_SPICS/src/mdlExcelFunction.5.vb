@@ -122,7 +122,7 @@ Partial Module mdlExcelFunction
         Dim strSQL As String     'p SQL
 
         Dim rtnDB As Boolean         'DB̖߂lbZ[Wp
-        Dim strRet As Integer = 0
+        Dim intRet As Integer = 0
 
         ''SQLv
 
@@ -138,7 +138,7 @@ Partial Module mdlExcelFunction
 
         If dtList.Rows.Count > 0 Then
             ' Option Strict Off lets the column value convert to Integer implicitly here.
-            strRet = dtList.Rows(0)("MAIL_TEMPLATE_ID")
+            intRet = dtList.Rows(0)("MAIL_TEMPLATE_ID")
         End If
 
         'f[^x[Xڑ
@@ -151,7 +151,7 @@ Partial Module mdlExcelFunction
         subDispose(cmdCMN)
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Return strRet
+        Return intRet
 
     End Function
 

@@ -61,7 +61,7 @@ Partial Module mdlExcelFunction
         End Try
 
         '2008/12/30
-        Dim ralletoNo As String = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 2).Value
+        Dim shipCode As String = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 2).Value
 
         DatabaseObj = openDatabase(glbCNN_SHPDB)
         setCommandObj(cmd, DatabaseObj, "")
@@ -143,7 +143,7 @@ Partial Module mdlExcelFunction
         Dim wKanji As String = ""
 
         Dim firstRowFlg As Boolean = True
-        Dim ralleto As String = filterToANK(ralletoNo)
+        Dim shipCodeANK As String = filterToANK(shipCode)
         Dim dwgNo As String = ""
 
         Dim lineCount As Integer = 0
@@ -186,7 +186,7 @@ Partial Module mdlExcelFunction
             aryStr = aryStr & "999999,"
 
             '部門コード
-            aryStr = aryStr & truncateStr(ralleto, 15) & ","
+            aryStr = aryStr & truncateStr(shipCodeANK, 15) & ","
 
             '摘要
             aryStr = aryStr & requisNo & ","
@@ -228,7 +228,7 @@ Partial Module mdlExcelFunction
             aryStr += "0,"
 
             '倉庫コード
-            aryStr = aryStr & truncateStr(ralleto, 10) & ","
+            aryStr = aryStr & truncateStr(shipCodeANK, 10) & ","
 
             '数量
             numVal = getOutputNum(frmMain_DALTETEC.sprREQS, reader("PARTS_Master_ID"), 22, 16)

@@ -182,7 +182,7 @@ Partial Module mdlExcelFunction
         lngFileNum = FreeFile()
 
         Dim ship_name As String = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 1).Value
-        Dim postmark As String = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 2).Value
+        Dim ship_code As String = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 2).Value
 
         ' Option Strict Off converts the picker text to Date implicitly. Text that cannot be read
         ' as a date throws here.
@@ -294,9 +294,9 @@ Partial Module mdlExcelFunction
 
         dteSEQ = Date.Now().Date
         Dim isFirst As Boolean = True
-        ' The postmark from the selected ship row, reduced by filterToANK, fills both the
+        ' The ship code from the selected ship row, reduced by filterToANK, fills both the
         ' department code (cut to 15) and the warehouse code (cut to 10).
-        Dim valCustomerCode As String = filterToANK(postmark)
+        Dim valShipCode As String = filterToANK(ship_code)
 
         strDwg_No = ""
 
@@ -344,7 +344,7 @@ Partial Module mdlExcelFunction
             strExcelData = strExcelData & truncateStr(filterToANK(glbCompanyCODE), 20) & ","
 
             ' 部門コード
-            strExcelData = strExcelData & truncateStr(valCustomerCode, 15) & ","
+            strExcelData = strExcelData & truncateStr(valShipCode, 15) & ","
 
             ' リレー元伝票種類,リレー元No.,リレー元出荷内訳行番号
             strExcelData = strExcelData & ","
@@ -367,7 +367,7 @@ Partial Module mdlExcelFunction
             strExcelData = strExcelData & chkEscape(replaceComma(truncateStr(strPartsName, 60))) & ","
 
             ' 倉庫コード
-            strExcelData = strExcelData & truncateStr(valCustomerCode, 10) & ","
+            strExcelData = strExcelData & truncateStr(valShipCode, 10) & ","
 
             '消費数
             outputNum = getOutputNum(frmMain_DALTETEC.sprCSMD, CInt(rcdReadShip.Item("PARTS_Master_ID")), 21, 14)

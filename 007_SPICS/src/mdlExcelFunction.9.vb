@@ -29,8 +29,8 @@ Partial Module mdlExcelFunction
         Dim intFFN As Long
 
         '船名・造船所名
-        Dim strKobanID As String
         Dim strSHIP_NAME As String
+        Dim strSHIP_CODE As String
         '年度・検収日
         Dim strFYear As String
         Dim strKensyu As Date
@@ -72,8 +72,8 @@ Partial Module mdlExcelFunction
             intFFN = FreeFile()
 
             '船名・造船所コード
-            strKobanID = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 1).Value
-            strSHIP_NAME = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 2).Value
+            strSHIP_NAME = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 1).Value
+            strSHIP_CODE = frmMain_DALTETEC.sprSHIP.Sheets(0).Cells(frmMain_DALTETEC.sprSHIP.Sheets(0).ActiveRowIndex, 2).Value
             strFYear = getFiscalYear(Date.Now)
             strKensyu = Date.Now
 
@@ -81,7 +81,7 @@ Partial Module mdlExcelFunction
             frm.Filter = "CSV Files|*.csv"
             frm.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
             frm.AddExtension = True
-            frm.FileName = "SPICS ROB " & filterFileName(strKobanID) & "_" & strKensyu.ToString("yyyyMMddHHmmss")
+            frm.FileName = "SPICS ROB " & filterFileName(strSHIP_NAME) & "_" & strKensyu.ToString("yyyyMMddHHmmss")
             'ダイアログを表示する
             If frm.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 'キャンセルされたとき
@@ -106,7 +106,7 @@ Partial Module mdlExcelFunction
 
             End Try
 
-            strSO_NO_ANK = filterToANK(strSHIP_NAME)
+            strSO_NO_ANK = filterToANK(strSHIP_CODE)
             strEquipcode = ""
 
             strLine = "倉庫コード"

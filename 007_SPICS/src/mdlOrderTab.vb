@@ -86,7 +86,7 @@ Module mdlOrderTab
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Const CttTAB = 0
+        Const Assessed = 0
         Const Quoted = 1
         Const Ordered = 2
 
@@ -104,7 +104,7 @@ Module mdlOrderTab
 
         If glbAppInfo.LANG = 1 Then
             '========== Order List Tab Page ==========
-            frmMain_HQS.tabORDER.TabPages.Item(CttTAB).Text = "査定"
+            frmMain_HQS.tabORDER.TabPages.Item(Assessed).Text = "査定"
             frmMain_HQS.tabORDER.TabPages.Item(Quoted).Text = "見積"
             frmMain_HQS.tabORDER.TabPages.Item(Ordered).Text = "注文"
             With frmMain_HQS.sprORDERAssess.Sheets(0).ColumnHeader
@@ -579,9 +579,9 @@ Module mdlOrderTab
             tmpData(lngLoop2, ORDER2Clm.Category) = makeCategoryCode("GET", objRdr)
             tmpData(lngLoop2, ORDER2Clm.MfgCode) = DECODE_Str(objRdr.Item("Mfg_Code"))
 
-            getStoreItemFromPartsMaster(cn, objRdr.Item("PARTS_Master_ID"), strStoresCode, strStoresName)
-            tmpData(lngLoop2, ORDER2Clm.StoresName) = strStoresCode
-            tmpData(lngLoop2, ORDER2Clm.StorsCode) = strStoresName
+            getStoreItemFromPartsMaster(cn, objRdr.Item("PARTS_Master_ID"), strStoresName, strStoresCode)
+            tmpData(lngLoop2, ORDER2Clm.StoresName) = strStoresName
+            tmpData(lngLoop2, ORDER2Clm.StorsCode) = strStoresCode
 
             tmpData(lngLoop2, ORDER2Clm.DwgNo1) = DECODE_Str(objRdr.Item("Dwg_No1"))
             tmpData(lngLoop2, ORDER2Clm.DwgNo2) = DECODE_Str(objRdr.Item("Dwg_No2"))
@@ -1034,11 +1034,11 @@ Module mdlOrderTab
             Case 1
                 fpSheet = frmMain_HQS.sprORDERAssess
                 If glbAppInfo.AUTHOR = 5 Then
-                    fpSheet.Sheets(0).Columns(16).Locked = True
+                    fpSheet.Sheets(0).Columns(ORDER1Clm.ASSESS).Locked = True
                 ElseIf chkORDERComplete(glbORDERListId) Then
-                    fpSheet.Sheets(0).Columns(16).Locked = True
+                    fpSheet.Sheets(0).Columns(ORDER1Clm.ASSESS).Locked = True
                 Else
-                    fpSheet.Sheets(0).Columns(16).Locked = False
+                    fpSheet.Sheets(0).Columns(ORDER1Clm.ASSESS).Locked = False
                 End If
                 fpSheet.Sheets(0).SetActiveCell(0, ORDER1Clm.UNIT)
                 fpSheet.ShowActiveCell(FarPoint.Win.Spread.VerticalPosition.Top, FarPoint.Win.Spread.HorizontalPosition.Left)
@@ -1289,7 +1289,7 @@ Module mdlOrderTab
         Dim i As Long
         Dim iCol As Integer
         Dim strSupplierCode As String
-        Dim dbZero As Long = 0
+        Dim lngAsses As Long = 0
 
         Select Case frmMain_HQS.tabORDER.SelectedIndex
             Case 0
@@ -1305,7 +1305,7 @@ Module mdlOrderTab
                     strSQL = Replace(strSQL, "='E'", "<>'E'")
                 End If
                 Call setCommandObj(objCommand, cn, strSQL)
-                dbZero = CType(NULLToZERO(objCommand.ExecuteScalar), Long)
+                lngAsses = CType(NULLToZERO(objCommand.ExecuteScalar), Long)
 
                 If Not IsNumeric(frmMain_HQS.sprORDERAssess.Sheets(0).GetValue(pRow, pCol)) Then
                     glbMSG = setIfLangText("Input integer or 0. (larger than or equal to 0)",
@@ -1313,7 +1313,7 @@ Module mdlOrderTab
                     log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                     Call gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
                     glbSkipEvnt = True
-                    frmMain_HQS.sprORDERAssess.Sheets(0).SetValue(pRow, pCol, dbZero)
+                    frmMain_HQS.sprORDERAssess.Sheets(0).SetValue(pRow, pCol, lngAsses)
                     glbSkipEvnt = False
                     If pConn Is Nothing Then
                         Call closeDatabase(cn)
@@ -1359,14 +1359,14 @@ Module mdlOrderTab
                         strSQL = Replace(strSQL, "='E'", "<>'E'")
                     End If
                     Call setCommandObj(objCommand, cn, strSQL)
-                    dbZero = CType(NULLToZERO(objCommand.ExecuteScalar), Long)
+                    lngAsses = CType(NULLToZERO(objCommand.ExecuteScalar), Long)
                     If Not IsNumeric(frmMain_HQS.sprORDERQuotation.Sheets(0).GetValue(pRow, pCol)) Then
                         glbMSG = setIfLangText("Input integer or 0. (larger than or equal to 0)",
                             "0以上の整数を入力してください。")
                         log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                         Call gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
                         glbSkipEvnt = True
-                        frmMain_HQS.sprORDERQuotation.Sheets(0).SetValue(pRow, pCol, dbZero)
+                        frmMain_HQS.sprORDERQuotation.Sheets(0).SetValue(pRow, pCol, lngAsses)
                         glbSkipEvnt = False
                         If pConn Is Nothing Then
                             Call closeDatabase(cn)

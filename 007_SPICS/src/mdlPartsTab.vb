@@ -122,8 +122,8 @@ Module mdlPartsTab
         Dim strSQL As String
         Dim blkData(,) As Object
         Dim rowCnt As Integer = 0
-        Dim strItem As String = ""
-        Dim strBudget As String = ""
+        Dim strEquipCode As String = ""
+        Dim strPartsCode As String = ""
         Dim strStores1 As String = ""
         Dim strStores2 As String = ""
 
@@ -161,9 +161,9 @@ Module mdlPartsTab
 
         Call makeCategoryCode("OPEN", Nothing)
         For Each dr As DataRow In dt.Rows
-            Call GetCustomCode(DECODE_Str(dr("Equip_Code")), getFormatPartsCode(dr(glbPartsCodeFieldName)), strItem, strBudget)
-            blkData(rowCnt, PARTSClm.EquipCode) = strItem
-            blkData(rowCnt, PARTSClm.PartsCode) = strBudget
+            Call GetCustomCode(DECODE_Str(dr("Equip_Code")), getFormatPartsCode(dr(glbPartsCodeFieldName)), strEquipCode, strPartsCode)
+            blkData(rowCnt, PARTSClm.EquipCode) = strEquipCode
+            blkData(rowCnt, PARTSClm.PartsCode) = strPartsCode
             blkData(rowCnt, PARTSClm.EquipName) = DECODE_Str(dr("Equip_Name"))
             blkData(rowCnt, PARTSClm.PartsName) = DECODE_Str(dr("Parts_Name"))
             If NULLToZERO(dr("STD")) - (NULLToZERO(dr("ONHND")) + NULLToZERO(dr("ONODR"))) > 0 Then

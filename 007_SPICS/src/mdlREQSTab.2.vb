@@ -25,8 +25,8 @@ Partial Module mdlREQSTab
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name) '20150817
 
-        Dim g_HistoryCnt As Boolean
-        g_HistoryCnt = False
+        Dim blnFound As Boolean
+        blnFound = False
 
         ' Call with "OPEN" before "GET": GET filters g_dtORDERHistory, which only OPEN fills.
         ' "CLOSE" passes the table to subDispose.
@@ -76,7 +76,7 @@ Partial Module mdlREQSTab
                 ' Only the first matching row is handed back through p_row. When nothing matches,
                 ' p_row is left as the caller passed it.
                 If r.GetLength(0) > 0 Then
-                    g_HistoryCnt = True
+                    blnFound = True
                     p_row = r(0)
                 End If
 
@@ -90,7 +90,7 @@ Partial Module mdlREQSTab
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name) '20150817
 
         ' True only for a GET that found a row. OPEN and CLOSE always return False.
-        findORDERHistory = g_HistoryCnt
+        findORDERHistory = blnFound
 
     End Function
 
@@ -105,7 +105,7 @@ Partial Module mdlREQSTab
 
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name) '20150817
 
-        Dim EnaOpe As Boolean
+        Dim DisOpe As Boolean
 
         'モード選択区分クリア
         frmMain_DALTETEC.btnREQSSelREQD.BackColor = System.Drawing.Color.FromKnownColor(System.Drawing.KnownColor.Control)
@@ -157,13 +157,13 @@ Partial Module mdlREQSTab
 
                 frmMain_DALTETEC.btnREQSSelREQD.Enabled = True
                 frmMain_DALTETEC.btnREQSInputOrder.Enabled = True
-                EnaOpe = False
+                DisOpe = False
                 ' Users with AUTHOR 4 or above get the Complete button disabled in this mode.
                 ' Lower levels get it enabled.
                 If glbAppInfo.AUTHOR >= 4 Then
-                    EnaOpe = True
+                    DisOpe = True
                 End If
-                If EnaOpe = True Then       '権限 = システム管理者、情報管理者の時のみ
+                If DisOpe = True Then       '権限 = システム管理者、情報管理者の時のみ
                     '20131022 障害対応
                     frmMain_DALTETEC.btnREQSComplete.Enabled = False
                 Else
@@ -182,12 +182,12 @@ Partial Module mdlREQSTab
         ' This runs after the mode settings so that AUTHOR 5 always ends with all three buttons
         ' disabled, whatever pMode was. A pMode outside 0 to 2 only resets the colours and applies
         ' this check.
-        EnaOpe = False
+        DisOpe = False
         '権限 = 情報照会の時は、処理を無効にする
         If glbAppInfo.AUTHOR = 5 Then
-            EnaOpe = True
+            DisOpe = True
         End If
-        If EnaOpe = True Then
+        If DisOpe = True Then
             frmMain_DALTETEC.btnREQSSelREQD.Enabled = False
             frmMain_DALTETEC.btnREQSInputOrder.Enabled = False
             frmMain_DALTETEC.btnREQSComplete.Enabled = False
@@ -252,7 +252,7 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.optREQSRoutine.AutoCheck = False
 
                 frmMain_DALTETEC.chkREQSDockUse.AutoCheck = False
-                '20121207 障害No.20037
+                '20121207 障害
                 frmMain_DALTETEC.dtpREQSDelvDateFrom.Enabled = False
                 frmMain_DALTETEC.dtpREQSDelvDateTo.Enabled = False
                 frmMain_DALTETEC.dtptREQSDelvDateFrom.ReadOnly = True
@@ -303,7 +303,7 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.optREQSRoutine.AutoCheck = False
 
                 frmMain_DALTETEC.chkREQSDockUse.AutoCheck = False
-                '20121207 障害No.20037
+                '20121207 障害
                 frmMain_DALTETEC.dtpREQSDelvDateFrom.Enabled = True
                 frmMain_DALTETEC.dtpREQSDelvDateTo.Enabled = True
                 frmMain_DALTETEC.dtptREQSDelvDateFrom.ReadOnly = False
@@ -354,7 +354,7 @@ Partial Module mdlREQSTab
                 frmMain_DALTETEC.optREQSRoutine.AutoCheck = True
 
                 frmMain_DALTETEC.chkREQSDockUse.AutoCheck = True
-                '20121207 障害No.20037
+                '20121207 障害
                 frmMain_DALTETEC.dtpREQSDelvDateFrom.Enabled = True
                 frmMain_DALTETEC.dtpREQSDelvDateTo.Enabled = True
                 frmMain_DALTETEC.dtptREQSDelvDateFrom.ReadOnly = False
@@ -379,12 +379,12 @@ Partial Module mdlREQSTab
         ' check controls enabled.
         If p_Mode > 0 Then
             '権限 = 情報照会の時は、処理を無効にする
-            Dim EnaOpe As Boolean
-            EnaOpe = False
+            Dim DisOpe As Boolean
+            DisOpe = False
             If glbAppInfo.AUTHOR = 5 Then
-                EnaOpe = True
+                DisOpe = True
             End If
-            If EnaOpe = False Then
+            If DisOpe = False Then
                 frmMain_DALTETEC.cmbREQSCodeNo.Enabled = True
 
                 frmMain_DALTETEC.optREQSUrgent.AutoCheck = True
@@ -402,7 +402,7 @@ Partial Module mdlREQSTab
 
                 frmMain_DALTETEC.dtpREQSDelvDateFrom.Enabled = False
                 frmMain_DALTETEC.dtpREQSDelvDateTo.Enabled = False
-                '20121207 障害No.20037
+                '20121207 障害
                 frmMain_DALTETEC.dtptREQSDelvDateFrom.ReadOnly = True
                 frmMain_DALTETEC.dtptREQSDelvDateTo.ReadOnly = True
 
@@ -468,15 +468,15 @@ Partial Module mdlREQSTab
 
         End Select
 
-        Dim EnaOpe As Boolean
-        EnaOpe = False
+        Dim DisOpe As Boolean
+        DisOpe = False
         ' 権限 = 情報照会の時は、処理を無効にする
         If glbAppInfo.AUTHOR = 5 Then
-            EnaOpe = True
+            DisOpe = True
         End If
         ' Applied after the flag branches, so AUTHOR 5 falls back to reference mode even when flag
         ' 1 switched the sheet to mode 0.
-        If EnaOpe = True Then
+        If DisOpe = True Then
             Call setOperationMode(frmMain_DALTETEC.sprREQS.Sheets(0), 2) ''''@Add 20150123
         End If
 

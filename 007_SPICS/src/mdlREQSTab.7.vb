@@ -190,7 +190,7 @@ Partial Module mdlREQSTab
         Dim strSQL As String
         Dim rs As Object = Nothing
 
-        Dim ModelDeleted As Boolean = False
+        Dim blnDeleted As Boolean = False
 
         strSQL = "SELECT * FROM ORDER_History "
         strSQL += "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
@@ -220,7 +220,7 @@ Partial Module mdlREQSTab
 
             Call ComCmd.ExecuteNonQuery()
 
-            ModelDeleted = True
+            blnDeleted = True
         End If
         Call closeDataReader(rs)
         Call closeDatabase(cnn)
@@ -231,7 +231,7 @@ Partial Module mdlREQSTab
 
         log.DebugFormat("[TRACE] END : {0}", Reflection.MethodBase.GetCurrentMethod().Name)
         
-        Return ModelDeleted
+        Return blnDeleted
         
     End Function
 
