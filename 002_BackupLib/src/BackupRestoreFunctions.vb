@@ -109,8 +109,8 @@ Module BackupRestoreFunctions
             End Select
             'ADMAX_DBcommand
             DatabaseControl.setCommandObj(_objCommand_ADMAX_DB, Nothing, strSQL)
-            ' A failure on one master table is only written to the console. The loop goes on
-            ' and the progress still advances, so the copy may lack that table's rows. Finally
+            ' A failure on one master table is written to the console and thrown again, so
+            ' the backup stops instead of finishing without that table's rows. Finally
             ' closes the reader so the next table can reuse _objCommand_ADMAX_DB.
             Try
                 'ADMAX_DBreader
@@ -119,6 +119,7 @@ Module BackupRestoreFunctions
                 DatabaseControl.insertDataMDB(strM_Table(i), _objReader_ADMAX_DB, _objCommand_CMDB)
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+                Throw
             Finally
                 DatabaseControl.closeDataReader(_objReader_ADMAX_DB)
             End Try
@@ -157,7 +158,7 @@ Module BackupRestoreFunctions
                 'M_DBcommand
                 DatabaseControl.setCommandObj(_objCommand_M_DB, Nothing, strSQL)
                 ' As with the master tables, a failing table is logged to the console and
-                ' skipped, and the remaining tables and ships are still copied.
+                ' thrown again, so the backup stops.
                 Try
                     'M_DBreader
                     _objReader_M_DB = DatabaseControl.setDataReader(_objCommand_M_DB)
@@ -165,6 +166,7 @@ Module BackupRestoreFunctions
                     DatabaseControl.insertDataMDB(strHeader(i), _objReader_M_DB, _objCommand_CMDB)
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                    Throw
                 Finally
                     DatabaseControl.closeDataReader(_objReader_M_DB)
                 End Try
@@ -325,7 +327,7 @@ Module BackupRestoreFunctions
             DatabaseControl.setCommandObj(_objCommandMVRBM_DB, Nothing, _strSQL)
             _objCommandMVRBM_DB.ExecuteNonQuery()
             ''INSERT
-            _strSQL = "SELECT * FROM M_OPTION WHERE SYSTEM_NO=1;"
+            _strSQL = "SELECT * FROM M_OPTION WHERE SYSTEM_NO=5;"
             DatabaseControl.setCommandObjOLEDB(_objCommandADMAXC_DB, Nothing, _strSQL)
             _objReader = DatabaseControl.setDataReaderOLEDB(_objCommandADMAXC_DB)
             ' Only the first row read is copied. If there is none, nothing is inserted after
@@ -354,7 +356,7 @@ Module BackupRestoreFunctions
                 _strSQL = _strSQL.Substring(0, _strSQL.Length - 1) & ") VALUES ("
 
                 _strSQL &= CStr(glbCompanyID) & ","
-                _strSQL &= "1,"
+                _strSQL &= "5,"
                 For i = 1 To 20
                     strCOLUMN = "OPTION_FLAG" & CStr(i)
                     ' IIf evaluates both branches, so numericLiteral runs even when the value
@@ -648,11 +650,9 @@ Module BackupRestoreFunctions
                         glbDlg.lblCountR.Text = "0"
                         glbDlg.lblCountR.Refresh()
 
-                        ' Only rows whose Company_ID and SHIP_ID already equal the current
-                        ' company and the ADMAX_DB ship are copied. Any other rows in the file
-                        ' are ignored.
-                        _strSQL = "SELECT * FROM " & strHeader(j) & " WHERE Company_ID=" & CStr(glbCompanyID) & " AND SHIP_ID="
-                        _strSQL &= _dtShips.Rows(i).Item("SHIP_ID") & ";"
+                        ' Every row in the ship's file is copied; the file holds only that ship's
+                        ' rows, and the IDs are set from the ADMAX_DB ship row below.
+                        _strSQL = "SELECT * FROM " & strHeader(j) & ";"
 
                         'MVRBMC_DBSQL
                         DatabaseControl.setCommandObjOLEDB(_objCommand, Nothing, _strSQL)
@@ -669,7 +669,7 @@ Module BackupRestoreFunctions
                             ' are always taken from the current values, never from the file.
                             For k As Int16 = 0 To _objReader.FieldCount - 1
                                 Select Case _objReader.GetName(k).ToString().ToUpper()
-                                    Case "COMPANY_ID", "SHIP_ID", "Analysis_ID", "Comp_ID", "Equip_ID", "InspectionD_ID", "InspectionR_ID"
+                                    Case "COMPANY_ID", "SHIP_ID", "ANALYSIS_ID", "COMP_ID", "EQUIP_ID", "INSPECTIOND_ID", "INSPECTIONR_ID"
                                     Case Else
                                         _strSQL &= ","
                                         _strSQL &= quoteColumnName(_objReader.GetName(k).ToString(), 1)
@@ -681,7 +681,7 @@ Module BackupRestoreFunctions
 
                             For k As Int16 = 0 To _objReader.FieldCount - 1
                                 Select Case _objReader.GetName(k).ToString().ToUpper()
-                                    Case "COMPANY_ID", "SHIP_ID", "Analysis_ID", "Comp_ID", "Equip_ID", "InspectionD_ID", "InspectionR_ID"
+                                    Case "COMPANY_ID", "SHIP_ID", "ANALYSIS_ID", "COMP_ID", "EQUIP_ID", "INSPECTIOND_ID", "INSPECTIONR_ID"
                                     Case Else
                                         If _flgFirst Then
                                             _strSQL &= ", "
