@@ -346,7 +346,7 @@ Module DatabaseControl
 
         ' The compacted copy replaces the target, and then the temporary file is removed.
         If System.IO.File.Exists(comp_TMP) Then
-            System.IO.File.Copy(comp_TMP, TargetMDB, True)
+            If pIsRet Then System.IO.File.Copy(comp_TMP, TargetMDB, True)
             System.IO.File.Delete(comp_TMP)
         End If
 
@@ -405,7 +405,7 @@ Module DatabaseControl
             pIsRet = False
         End Try
 
-        closeDatabase(l_Conn)
+        closeDatabaseOLEDB(l_Conn)
         subDispose(l_cmd)
 
         Return pIsRet
