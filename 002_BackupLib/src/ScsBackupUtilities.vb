@@ -41,6 +41,7 @@ Module ScsBackupUtilities
 
         admaxcConn = openDatabase(admaxcStrConn)
         setCommandObj(admaxcComm, admaxcConn, "")
+        Try
 
         'SYSTEM_FLAG6=TRUEの船の数を取得する
         Dim cntstrSQL As String = "SELECT Count(*) FROM M_SHIP WHERE COMPANY_ID=" & glbCompanyID & " AND SYSTEM_FLAG6=TRUE;"
@@ -83,9 +84,10 @@ Module ScsBackupUtilities
                 insertDataMDB(io_COMPANY_db(inCnt), admaxcdr, acsComm)
 
             Catch ex As Exception
-                ' A failed table is only logged and the loop goes on, so the backup can finish
-                ' without that table.
+                ' A failed table is logged and thrown again, so the backup stops instead of
+                ' finishing without that table.
                 WriteTraceLog("mdlfuncSCS -> backupMySQL_SCS() " & ex.ToString, Nothing)
+                Throw
             Finally
                 closeDataReader(admaxcdr)
             End Try
@@ -126,8 +128,9 @@ Module ScsBackupUtilities
                     insertDataMDB(io_SHIP_db(iInCnt), scscdr, acsComm)
                     Console.WriteLine("backupMySQL_SCS-2 " & io_SHIP_db(iInCnt))
                 Catch ex As Exception
-                    ' Errors here go only to the console, not to the trace log.
+                    ' Errors here go to the console and then to the caller.
                     Console.WriteLine("backupMySQL_SCS-2 " & ex.Message)
+                    Throw
                 Finally
                     closeDataReader(scscdr)
                 End Try
@@ -137,12 +140,15 @@ Module ScsBackupUtilities
             'MSAccessファイル(xxx.mdb)クローズ
             closeDatabaseOLEDB(acsConn)
         Loop
-        closeDataReader(admaxcdr)
+        Finally
+        If (admaxcdr IsNot Nothing) Then closeDataReader(admaxcdr)
+        If (acsConn IsNot Nothing) Then closeDatabaseOLEDB(acsConn)
 
         'adMAX(scsC)クローズ
-        closeDatabase(scscConn)
+        If (scscConn IsNot Nothing) Then closeDatabase(scscConn)
         'adMAX(scs)クローズ
         closeDatabase(admaxcConn)
+        End Try
 
     End Sub
 
@@ -420,6 +426,7 @@ Module ScsBackupUtilities
 
         acsConn_mst = openDatabaseOLEDB(setStrConn(glbDBPATH & "ADMAXC_DB.mdb", 0))
         setCommandObjOLEDB(acsComm_mst, acsConn_mst, "")
+        Try
 
         'SYSTEM_FLAG6=TRUEの船舶を取得する
         strSQL = "SELECT * FROM M_SHIP "
@@ -444,6 +451,7 @@ Module ScsBackupUtilities
 
             acsConn = openDatabaseOLEDB(setStrConn(glbDBPATH & "SCSC_DB_" & acsdr_mst.Rows(k).Item("SHIP_CODE") & ".mdb", 0))
             setCommandObjOLEDB(acsComm, acsConn, "")
+            Try
 
             For inCnt As Short = 0 To io_SHIP_db.Count - 1
                 ' There is no WHERE clause, so every row in each table of the file gets this
@@ -453,12 +461,16 @@ Module ScsBackupUtilities
                 acsComm.ExecuteNonQuery()
             Next
 
+            Finally
             subDispose(acsComm)
             closeDatabaseOLEDB(acsConn)
+            End Try
         Next
         deleteM_SHIP(acsComm_mst, 0)
+        Finally
         subDispose(acsComm_mst)
         closeDatabaseOLEDB(acsConn_mst)
+        End Try
 
     End Sub
 
@@ -491,6 +503,7 @@ Module ScsBackupUtilities
         Dim strSQL As String = ""
         Dim strVal As String = ""
         Dim bRet As Boolean = False
+        Dim committed As Boolean = False
 
         'トランザクション開始
         Dim transComm As Object = Nothing
@@ -563,9 +576,9 @@ Module ScsBackupUtilities
 
                     'SHIP_ID単位毎
                     strSQL = "SELECT * FROM " & io_SHIP_db(inCnt) & " "
-                    ' Only rows whose Company_ID and SHIP_ID already equal the central ship's
-                    ' IDs are copied. Rows in the file with other IDs are skipped.
-                    strSQL &= "WHERE Company_ID=" & glbCompanyID & " AND SHIP_ID=" & mysqldr_admaxc.Rows(inCntSHIP).Item("SHIP_ID") & ";"
+                    ' Every row in the ship's file is copied; the file holds only that ship's
+                    ' rows, and the IDs are set from the central ship row below.
+                    strSQL &= ";"
                     setCommandObjOLEDB(acsComm, Nothing, strSQL)
                     acsdr = setDataReaderOLEDB(acsComm)
                     'MSAccessからMySQLへコピー
@@ -640,6 +653,7 @@ Module ScsBackupUtilities
 
             '登録成功 ------------------------------------------------
             transComm.Commit()
+            committed = True
             subDispose(mysqlComm_scs)
             closeDatabase(mysqlConn_scs)
 
@@ -647,7 +661,7 @@ Module ScsBackupUtilities
 
             bRet = True
         Catch ex As Exception
-            transComm.RollBack()
+            If Not committed Then transComm.RollBack()
             WriteTraceLog("mdlfuncSCS -> restore_SCSC_DB_SCS() " & ex.ToString, Nothing)
             glbMSG = "SYSTEM Error !! " & vbCrLf & ex.Message
             gclsMessageBox.Show(glbMSG, glbAPPTITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
