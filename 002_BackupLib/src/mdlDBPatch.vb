@@ -173,17 +173,9 @@ Module mdlDBPatch
 
         End If
 
-        If isExistsTableMDB(conn, "SUPPLIER_Master") Then
-            ' This is queued whenever the table exists, so every call drops SUPPLIER_Master with
-            ' its rows and rebuilds it empty from the CREATE below. The DROP must stay ahead of
-            ' the CREATE in the list.
-            sqls((J)) = "DROP TABLE SUPPLIER_Master ;"
-            J += 1
-        End If
-
-        ' The CREATE is queued on every call. If the DROP above fails, this CREATE meets the
-        ' existing table and its error is logged. The SET DEFAULT statements that follow then act
-        ' on the old table.
+        ' The CREATE is queued only when SUPPLIER_Master is missing, so an existing table keeps
+        ' its rows. The SET DEFAULT statements that follow act on the new or the existing table.
+        If Not isExistsTableMDB(conn, "SUPPLIER_Master") Then
         sqls((J)) = "CREATE TABLE SUPPLIER_Master ("
 
         sqls((J)) = sqls((J)) & "COMPANY_ID int not null, "
@@ -207,6 +199,7 @@ Module mdlDBPatch
         sqls((J)) = sqls((J)) & "TNID varchar(20));"
 
         J += 1
+        End If
 
         ' Defaults are set by separate ALTER statements, one per column. Each one needs its column
         ' to exist, so they must stay after the CREATE in the list.
@@ -246,8 +239,8 @@ Module mdlDBPatch
         J += 1
 
         If (Not HasField(conn, "SUPPLIER_Master", "MAIL_TEMPLATE_ID")) Then
-            ' HasField here looks at SUPPLIER_Master as it stood before the DROP and CREATE above,
-            ' because those are only queued and have not run yet. This J += 1 leaves one slot
+            ' HasField here looks at SUPPLIER_Master as it stood before the CREATE above, because
+            ' that is only queued and has not run yet. This J += 1 leaves one slot
             ' empty, and the run loop skips it.
             J += 1
             sqls((J)) = "ALTER TABLE SUPPLIER_Master ADD COLUMN MAIL_TEMPLATE_ID int not null;"
@@ -256,13 +249,8 @@ Module mdlDBPatch
         End If
         J += 1
 
-        If isExistsTableMDB(conn, "PO_Master") Then
-            ' PO_Master follows the same rule as SUPPLIER_Master: it is dropped and rebuilt empty
-            ' on every call where it exists.
-            sqls((J)) = "DROP TABLE PO_Master ;"
-            J += 1
-        End If
-
+        If Not isExistsTableMDB(conn, "PO_Master") Then
+            ' PO_Master follows the same rule as SUPPLIER_Master: it is created only when missing.
         sqls((J)) = "CREATE TABLE PO_Master ("
         ' Here the defaults are written inside CREATE TABLE rather than as separate ALTER
         ' statements. The Jet OLE DB provider accepts the DEFAULT clause in DDL.
@@ -272,6 +260,7 @@ Module mdlDBPatch
         sqls((J)) = sqls((J)) & "po_CODE int not null DEFAULT 0, "
         sqls((J)) = sqls((J)) & "po_name varchar(50) DEFAULT """");"
         J += 1
+        End If
 
         If (Not isExistsTableMDB(conn, "M_EQUIP_CONV")) Then
 
@@ -781,7 +770,7 @@ Module mdlDBPatch
         Call setCommandObjOLEDB(cmd, conn, "")
 
         If Not HasField(conn, "M_REPORT", "WORK_RESULT_CODE") Then
-            sqls((J)) = "ALTER TABLE M_REPORT ALTER COLUMN WORK_RESULT_CODE TEXT(10) NOT NULL ;"
+            sqls((J)) = "ALTER TABLE M_REPORT ADD COLUMN WORK_RESULT_CODE TEXT(10) NOT NULL ;"
             J += 1
         End If
 
@@ -1008,6 +997,7 @@ Module mdlDBPatch
 
         J += 1
         sqls((J)) = "ALTER TABLE CSMD_History ALTER FinishedPlan SET DEFAULT  """" ;"
+        J += 1
 
         '2008/04/11 納品
         '納品No追加
@@ -1062,6 +1052,7 @@ Module mdlDBPatch
 
         J += 1
         sqls((J)) = "ALTER TABLE DELIV_History ALTER FinishedPlan SET DEFAULT  """" ;"
+        J += 1
 
 
 
@@ -1135,6 +1126,7 @@ Module mdlDBPatch
 
         J += 1
         sqls((J)) = "ALTER TABLE ORDER_History ALTER FinishedPlan SET DEFAULT  """" ;"
+        J += 1
 
         '計画にはに品名が存在する為計画についてはそのままでよい
 
@@ -1211,6 +1203,7 @@ Module mdlDBPatch
 
         End If
         'End 2009/09/07
+        J += 1
 
 
         If Not isExistsTableMDB(conn, "M_CATEGORY") Then
@@ -1327,8 +1320,6 @@ Module mdlDBPatch
 
         End If
 
-        J = 0
-
         If Not isExistsTableMDB(conn, "FL_DATA") Then
 
             sqls((J)) = "CREATE TABLE FL_DATA (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
@@ -1422,8 +1413,6 @@ Module mdlDBPatch
 
         End If
 
-        J = 0
-
         If Not isExistsTableMDB(conn, "FL_DEFRECTION") Then
 
             sqls((J)) = "CREATE TABLE FL_DEFRECTION (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
@@ -1473,8 +1462,6 @@ Module mdlDBPatch
             sqls((J)) = "ALTER TABLE FL_DEFRECTION ALTER Liner_T SET DEFAULT 0 ;"
             J += 1
         End If
-
-        J = 0
 
         If Not isExistsTableMDB(conn, "FL_PRESS") Then
 
@@ -1600,8 +1587,6 @@ Module mdlDBPatch
 
         End If
 
-        J = 0
-
         If Not isExistsTableMDB(conn, "FL_TrendItem") Then
 
             sqls((J)) = "CREATE TABLE FL_TrendItem (COMPANY_ID long not null, SHIP_ID long not null, ID counter primary key, " & _
@@ -1622,8 +1607,6 @@ Module mdlDBPatch
 
         End If
         '===== 2014/01/06 ﾛｸﾞｼｰﾄ新型対応 ↑
-
-        J = 0
 
         '2016/04/08.s
         If Not HasField(conn, "BASES", "CRl") Then
