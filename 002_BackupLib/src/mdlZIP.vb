@@ -67,6 +67,7 @@ Module mdlZIP
         'ファイル解凍または圧縮の実行状況の変化の時に発生するイベントを消す
         RemoveHandler m_zip.SaveProgress, AddressOf zip_SaveProgress
 
+        m_zip.Dispose()
         m_zip = Nothing
     End Sub
 
@@ -163,8 +164,8 @@ Module mdlZIP
                 Select Case glbZIPFromForm
                     Case 2
                         If Not glbDlg Is Nothing Then
-                            glbDlg.ProgressBarB.Maximum = CType(CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer, Integer)
-                            glbDlg.ProgressBarB.Value = CType(CType(e, Ionic.Zip.ZipProgressEventArgs).BytesTransferred, Integer)
+                            glbDlg.ProgressBarB.Maximum = ScaleProgress(CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer, CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer)
+                            glbDlg.ProgressBarB.Value = ScaleProgress(CType(e, Ionic.Zip.ZipProgressEventArgs).BytesTransferred, CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer)
                         End If
                 End Select
 
@@ -181,8 +182,8 @@ Module mdlZIP
                 Select Case glbZIPFromForm
                     Case 3
                         If Not glbDlg Is Nothing Then
-                            glbDlg.ProgressBarR.Maximum = CType(CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer, Integer)
-                            glbDlg.ProgressBarR.Value = CType(CType(e, Ionic.Zip.ZipProgressEventArgs).BytesTransferred, Integer)
+                            glbDlg.ProgressBarR.Maximum = ScaleProgress(CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer, CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer)
+                            glbDlg.ProgressBarR.Value = ScaleProgress(CType(e, Ionic.Zip.ZipProgressEventArgs).BytesTransferred, CType(e, Ionic.Zip.ZipProgressEventArgs).TotalBytesToTransfer)
                         End If
                 End Select
 
@@ -190,5 +191,9 @@ Module mdlZIP
                 Exit Sub
         End Select
     End Sub
+
+    Private Function ScaleProgress(ByVal value As Long, ByVal total As Long) As Integer
+        Return CInt(value \ (total \ Integer.MaxValue + 1))
+    End Function
 
 End Module
