@@ -65,6 +65,8 @@ Module mdlfuncPMS
         Dim L_DataReaderP As Object = Nothing 'データリーダーオブジェクト
         Dim L_SHIP_COUNT As Short
 
+        Try
+
         '1つのMySQLサーバーとの接続をオープン
         LcnADmax = openDatabase(L_StrConn_admax)
 
@@ -115,6 +117,7 @@ Module mdlfuncPMS
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
                 WriteTraceLog("backupMySQL_PMS() ex1 " & L_SQL, Nothing)
+                Throw
             Finally
                 closeDataReader(L_DataReaderA)
             End Try
@@ -176,6 +179,7 @@ Module mdlfuncPMS
                         Console.WriteLine(ex.Message)
 
                         WriteTraceLog("backupMySQL_PMS() ex2 " & L_SQL, Nothing)
+                        Throw
 
                     Finally
                         closeDataReader(L_DataReaderP)
@@ -258,6 +262,7 @@ Module mdlfuncPMS
                         Console.WriteLine(ex.Message)
 
                         WriteTraceLog("backupMySQL_PMS() ex3 " & L_SQL, Nothing)
+                        Throw
                     End Try
                 End If
 
@@ -270,11 +275,29 @@ Module mdlfuncPMS
 
         End While
 
-        closeDataReader(L_DataReaderA)
+        Finally
 
-        closeDatabase(LcnPms)
+            If L_DataReaderP IsNot Nothing Then
+                closeDataReader(L_DataReaderP)
+            End If
 
-        closeDatabase(LcnADmax)
+            If L_DataReaderA IsNot Nothing Then
+                closeDataReader(L_DataReaderA)
+            End If
+
+            If L_DB_Access IsNot Nothing Then
+                closeDatabaseOLEDB(L_DB_Access)
+            End If
+
+            If LcnPms IsNot Nothing Then
+                closeDatabase(LcnPms)
+            End If
+
+            If LcnADmax IsNot Nothing Then
+                closeDatabase(LcnADmax)
+            End If
+
+        End Try
 
     End Sub
 
@@ -530,7 +553,19 @@ Module mdlfuncPMS
 
                 L_SQL &= glbCompanyID & ", "
 
-                L_SQL &= L_DataReader.Item("SHIP_ID") & ", "
+                Dim L_ConvShipID As Object = L_DataReader.Item("SHIP_ID")
+                setCommandObjOLEDB(L_Com_ADmax_Access, Nothing, "SELECT SHIP_CODE FROM M_SHIP WHERE SHIP_ID=@SHIP_ID;")
+                L_Com_ADmax_Access.Parameters.AddWithValue("@SHIP_ID", L_ConvShipID)
+                Dim L_ConvShipCode As Object = L_Com_ADmax_Access.ExecuteScalar()
+                L_Com_ADmax_Access.Parameters.Clear()
+                If L_ConvShipCode IsNot Nothing AndAlso Not IsDBNull(L_ConvShipCode) Then
+                    setCommandObj(L_Com_ADmax, Nothing, "SELECT SHIP_ID FROM M_SHIP WHERE COMPANY_ID=@COMPANY_ID AND SHIP_CODE=@SHIP_CODE;")
+                    L_Com_ADmax.Parameters.AddWithValue("@COMPANY_ID", glbCompanyID)
+                    L_Com_ADmax.Parameters.AddWithValue("@SHIP_CODE", L_ConvShipCode.ToString())
+                    L_ConvShipID = L_Com_ADmax.ExecuteScalar()
+                    L_Com_ADmax.Parameters.Clear()
+                End If
+                L_SQL &= L_ConvShipID & ", "
                 L_SQL &= "'" & chkEscapeString(DECODE_Str(L_DataReader.Item("DEPT_CODE")), glbDBTYPE) & "', "
                 L_SQL &= "'" & chkEscapeString(DECODE_Str(L_DataReader.Item("EQUIP_CODE")), glbDBTYPE) & "', "
                 L_SQL &= "'" & chkEscapeString(DECODE_Str(L_DataReader.Item("CUSTOM_EQUIP_CODE")), glbDBTYPE) & "', "
@@ -745,14 +780,6 @@ Module mdlfuncPMS
                 glbDlg.lblCountR.Text = "0"
                 glbDlg.lblCountR.Refresh()
 
-                '削除
-                L_SQL = "DELETE FROM M_EQUIPMENT "
-                L_SQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & L_DataReader.Item("SHIP_ID") & " "
-                L_SQL &= "AND PMS_USE=TRUE AND SPICS_USE=FALSE;"
-
-                setCommandObj(L_Com_ADmax, Nothing, L_SQL)
-                L_Com_ADmax.ExecuteNonQuery()
-
                 L_SQL = "SELECT SHIP_ID FROM M_SHIP "
                 L_SQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & chkEscapeString(L_DataReader.Item("SHIP_CODE").ToString(), glbDBTYPE) & "';"
 
@@ -762,6 +789,14 @@ Module mdlfuncPMS
 
 
                 Dim L_ShipID As Integer = L_Com_ADmax.ExecuteScalar()
+
+                '削除
+                L_SQL = "DELETE FROM M_EQUIPMENT "
+                L_SQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & L_ShipID & " "
+                L_SQL &= "AND PMS_USE=TRUE AND SPICS_USE=FALSE;"
+
+                setCommandObj(L_Com_ADmax, Nothing, L_SQL)
+                L_Com_ADmax.ExecuteNonQuery()
 
                 L_SQL = "SELECT * FROM M_EQUIPMENT "
                 L_SQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & L_DataReader.Item("SHIP_ID") & ";"
@@ -969,6 +1004,8 @@ Module mdlfuncPMS
 
         Dim L_SQL As String = ""
 
+        Try
+
         ' ADMAXC_DB.mdb接続
         LcnADmax = openDatabaseOLEDB(setStrConn(glbDBPATH & "ADMAXC_DB.mdb", 0))
 
@@ -1031,11 +1068,22 @@ Module mdlfuncPMS
         '利用不可船を物理削除する (FULL,DIFFの場合)
         deleteM_SHIP(L_Com_ADmax_Access, 0)
 
+        Finally
+
+        If LcnPms IsNot Nothing Then
+            subDispose(L_Com_Pms_Access)
+            closeDatabaseOLEDB(LcnPms)
+        End If
+
         'データベースが開かれていた場合閉じる
         subDispose(L_Com_ADmax_Access)
 
         'ADMAXC_DB.mdbを閉じる
-        closeDatabaseOLEDB(LcnADmax)
+        If LcnADmax IsNot Nothing Then
+            closeDatabaseOLEDB(LcnADmax)
+        End If
+
+        End Try
 
 
     End Sub
@@ -1162,7 +1210,7 @@ Module mdlfuncPMS
                             Case "T_IMPORTLOG", "W_OVERDUE_RATE"
                                 L_SQL = "SELECT * FROM " & L_ARTICLE_PMS_MYSQL(j) & " WHERE Company_ID=" & glbCompanyID & " AND SHIP_CODE='" & chkEscapeString(L_DataReader_ADMAX.Rows(i).Item("SHIP_CODE").ToString(), 0) & "';"
                             Case Else
-                                L_SQL = "SELECT * FROM " & L_ARTICLE_PMS_MYSQL(j) & " WHERE Company_ID=" & glbCompanyID & " AND SHIP_ID=" & L_DataReader_ADMAX.Rows(i).Item("SHIP_ID") & ";"
+                                L_SQL = "SELECT * FROM " & L_ARTICLE_PMS_MYSQL(j) & ";"
 
                         End Select
 
@@ -1351,7 +1399,7 @@ Module mdlfuncPMS
                                                     If CBool(L_DataReader_ADMAX_ACCESS.GetValue(COL_COUNT)) Then
                                                         L_TSV_DATA.Append("1")
                                                     Else
-                                                        L_TSV_DATA.Append("NULL")
+                                                        L_TSV_DATA.Append("0")
                                                     End If
                                                 Case Else
                                                     If IsDBNull(L_DataReader_ADMAX_ACCESS.GetValue(COL_COUNT)) Then
@@ -1426,6 +1474,10 @@ Module mdlfuncPMS
 
                         L_Com_ADMAX_ACCESS.ExecuteNonQuery()
 
+                        If File.Exists(inDB & "PMSC_DB_" & L_DataReader_ADMAX.Rows(i).Item("SHIP_CODE") & ".mdb") = False Then
+                            Continue For
+                        End If
+
                         '船・テーブルごとのTSVファイルをインポート
                         Dim L_TSV_NAME As String = glbINIPATH & "\Temp\" & L_DataReader_ADMAX.Rows(i).Item("SHIP_CODE") & "_" & L_ARTICLE_PMS_MYSQL(j) & ".tsv"
 
@@ -1438,6 +1490,8 @@ Module mdlfuncPMS
 
                             L_Columns = L_SR_DATA.ReadLine        ' read First Row
                             L_SR_DATA.Close()
+
+                            If String.IsNullOrEmpty(L_Columns) = False Then
 
                             L_TSV_NAME = Replace(L_TSV_NAME, "\", "\\", 1, -1, CompareMethod.Text)  ' TSV fileName fullPath
                             L_TSV_NAME = Replace(L_TSV_NAME, "'", "''", 1, -1, CompareMethod.Text)
@@ -1459,6 +1513,8 @@ Module mdlfuncPMS
                             setCommandObj(L_Com_ADMAX_ACCESS, Nothing, L_SQL)
 
                             L_Com_ADMAX_ACCESS.ExecuteNonQuery()
+
+                            End If
 
                         End If
 
