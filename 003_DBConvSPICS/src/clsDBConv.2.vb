@@ -8,7 +8,8 @@ Partial Public Class clsDBConv
     Public Function Create_SPICS_DB() As Boolean
         Dim cnSQL, cnProv As Object
         Dim cnSQL2, cnProv2 As Object
-        Dim Cnt, R, I, J As Short
+        Dim Cnt As Integer
+        Dim R, I, J As Short
         Dim Cmd, Cmd2, Cmd3 As Object
         Dim CmdProv2, CmdSQL2 As Object
         Dim dtTemp, dtTemp2 As Object
@@ -165,11 +166,11 @@ Partial Public Class clsDBConv
                 Next J
                 For J = 1 To 5
                     s = GetINIValue("OPTION", "OPTION_STR" & J.ToString, Application.StartupPath & "\DBConvINST.ini")
-                    strSql = strSql & IIf(s = "ERROR", "''", "'" & s & "'") & ","
+                    strSql = strSql & IIf(s = "ERROR", "''", "'" & chkEscapeString(s) & "'") & ","
                 Next J
                 For J = 1 To 5
                     s = GetINIValue("OPTION", "CONTROL_VAL" & J.ToString, Application.StartupPath & "\DBConvINST.ini")
-                    strSql = strSql & IIf(s = "ERROR", "''", "'" & s & "'") & ","
+                    strSql = strSql & IIf(s = "ERROR", "''", "'" & chkEscapeString(s) & "'") & ","
                 Next J
                 strSql = strSql.Substring(0, strSql.Length - 1) & ");"
 
@@ -415,6 +416,10 @@ PO_Master_END:
             If m_BOOK.OpenExcel(MyStream, FarPoint.Excel.ExcelOpenFlags.NoFlagsSet) = False Then
                 MyStream.Close()
                 MyStream.Dispose()
+                subDispose(Cmd)
+                closeDatabaseOLEDB(cnProv)
+                subDispose(Cmd3)
+                closeDatabase(cnSQL)
                 Create_SPICS_DB = False
                 Exit Function
             End If
@@ -529,6 +534,7 @@ PO_Master_END:
             Else
                 strConn = setStrConn("SPICS_DB", 1)
             End If
+            If cnSQL2 IsNot Nothing Then closeDatabase(cnSQL2)
             cnSQL2 = openDatabase(strConn)
             setCommandObj(CmdSQL2, cnSQL2, "")
 
@@ -630,7 +636,7 @@ PO_Master_END:
                         For J = 0 To dtTemp2.FieldCount - 1
                             Select Case dtTemp2.GetName(J)
                                 Case "COMPANY_ID", "Ship_ID", "DEPT_CODE", "CSMD_L_ID"
-                                Case "spare1", "spare2", "spare3", "spare4", "spare5", "sapre6"
+                                Case "spare1", "spare2", "spare3", "spare4", "spare5", "spare6"
 
                                 Case Else
                                     strIns = strIns & "," & dtTemp2.GetName(J)
@@ -1265,10 +1271,10 @@ PO_Master_END:
                 closeDataReaderOLEDB(dtTemp2)
             Next I
 
-            ' Only the ship source is closed per ship, and cnSQL2 is opened again for the next
+            ' The ship source is closed per ship; cnSQL2 is closed and opened again for the next
             ' ship.
             closeDatabaseOLEDB(cnProv2)
-            WriteTraceLog("Create_SPICS_DB : [" & strShip_Code & "] End " & Format(Now, "yyyy/MM/dd hh:mm:ss"), Nothing)
+            WriteTraceLog("Create_SPICS_DB : [" & strShip_Code & "] End " & Format(Now, "yyyy/MM/dd HH:mm:ss"), Nothing)
             Application.DoEvents()
         End While
         closeDataReaderOLEDB(dtTemp)
