@@ -21,6 +21,7 @@ Partial Public Class clsDBConv
         Dim CAT1 As Integer = 0
         Dim CAT2 As Integer = 0
         Dim CAT3 As Integer = 0
+        Dim CATPOS(2) As Integer
         Dim wstr As String
 
         ' LCOUNT counts emitted values so commas go only between them.
@@ -32,7 +33,7 @@ Partial Public Class clsDBConv
                 Case "COMPANY_ID", "SHIP_ID", "DEPT_CODE", "IMPEXP_ID", "SERIAL", _
                     "SPARE1", "SPARE2", "SPARE3", "SPARE4", "SPARE5", "SPARE6", "SAPRE6"
 
-                Case "Annual_L_ID", "CSMD_H_ID", "CSMD_L_ID", "DELIV_H_ID", "DELIV_L_ID", _
+                Case "ANNUAL_L_ID", "CSMD_H_ID", "CSMD_L_ID", "DELIV_H_ID", "DELIV_L_ID", _
                      "ORDER_H_ID", "ORDER_L_ID", "EQUIP_ID", "PARTS_ID", "STORES_ID", "SPICS_USE"
                     'データ不要
                 Case "EQUIP_CODE"    '機器コードの場合は機器コード変換有りなら返還する
@@ -49,6 +50,7 @@ Partial Public Class clsDBConv
                     End If
                     ' Placeholders are written now because each category's final value depends on
                     ' all three columns; they are replaced after the loop.
+                    CATPOS(0) = Len(ret) + 1
                     ret = ret + "CAT1"
                     LCOUNT = LCOUNT + 1
                 Case "CATEGORY_ID2"  '品目区分2
@@ -56,6 +58,7 @@ Partial Public Class clsDBConv
                     If LCOUNT > 0 Then
                         ret = ret + ","
                     End If
+                    CATPOS(1) = Len(ret) + 1
                     ret = ret + "CAT2"
                     LCOUNT = LCOUNT + 1
                 Case "CATEGORY_ID3"  '品目区分3
@@ -63,6 +66,7 @@ Partial Public Class clsDBConv
                     If LCOUNT > 0 Then
                         ret = ret + ","
                     End If
+                    CATPOS(2) = Len(ret) + 1
                     ret = ret + "CAT3"
                     LCOUNT = LCOUNT + 1
                 Case Else
@@ -92,73 +96,84 @@ Partial Public Class clsDBConv
             End Select
 
         Next
-        ' Each Replace changes only the first placeholder occurrence.
+        ' Each placeholder is replaced at the position where it was written.
         If SUM_FLG = 1 Then
             If p_OLDNEW = True Then '旧・新データのINSERT文だったら
                 ' Old/new data keeps the raw category values.
-                ret = Replace(ret, "CAT1", CAT1, 1, 1)
-                ret = Replace(ret, "CAT2", CAT2, 1, 1)
-                ret = Replace(ret, "CAT3", CAT3, 1, 1)
+                ret = replaceCatSlot(ret, 0, CAT1, CATPOS)
+                ret = replaceCatSlot(ret, 1, CAT2, CATPOS)
+                ret = replaceCatSlot(ret, 2, CAT3, CATPOS)
             Else
                 ' Values of 1 become 0 and values above 4 become 4; e.g. 1,7,1 gives 1,4,0.
                 If CAT1 = 1 Then        'ｶﾃｺﾞﾘ１が１なら他は０か４
-                    ret = Replace(ret, "CAT1", "1", 1, 1)
+                    ret = replaceCatSlot(ret, 0, "1", CATPOS)
                     If CAT2 = 1 Then CAT2 = 0
                     If CAT2 > 4 Then CAT2 = 4
                     If CAT3 = 1 Then CAT3 = 0
                     If CAT3 > 4 Then CAT3 = 4
-                    ret = Replace(ret, "CAT2", CAT2, 1, 1)
-                    ret = Replace(ret, "CAT3", CAT3, 1, 1)
+                    ret = replaceCatSlot(ret, 1, CAT2, CATPOS)
+                    ret = replaceCatSlot(ret, 2, CAT3, CATPOS)
                 ElseIf CAT2 = 1 Then   'ｶﾃｺﾞﾘ2が１なら他は０か４
-                    ret = Replace(ret, "CAT1", "1", 1, 1)
+                    ret = replaceCatSlot(ret, 0, "1", CATPOS)
                     If CAT1 = 1 Then CAT1 = 0
                     If CAT1 > 4 Then CAT1 = 4
                     If CAT3 = 1 Then CAT3 = 0
                     If CAT3 > 4 Then CAT3 = 4
-                    ret = Replace(ret, "CAT2", CAT1, 1, 1)
-                    ret = Replace(ret, "CAT3", CAT3, 1, 1)
+                    ret = replaceCatSlot(ret, 1, CAT1, CATPOS)
+                    ret = replaceCatSlot(ret, 2, CAT3, CATPOS)
                 ElseIf CAT3 = 1 Then   'ｶﾃｺﾞﾘ3が１なら他は０か４
-                    ret = Replace(ret, "CAT1", "1", 1, 1)
+                    ret = replaceCatSlot(ret, 0, "1", CATPOS)
                     If CAT1 = 1 Then CAT1 = 0
                     If CAT1 > 4 Then CAT1 = 4
                     If CAT2 = 1 Then CAT2 = 0
                     If CAT2 > 4 Then CAT2 = 4
-                    ret = Replace(ret, "CAT2", CAT1, 1, 1)
-                    ret = Replace(ret, "CAT3", CAT2, 1, 1)
+                    ret = replaceCatSlot(ret, 1, CAT1, CATPOS)
+                    ret = replaceCatSlot(ret, 2, CAT2, CATPOS)
                 Else
                     ' With no category equal to 1, the first slot is 0 and the two nonzero
                     ' categories fill slots two and three in order; e.g. 0,2,5 gives 0,2,4. Fewer
                     ' than two nonzero gives 0,0,0.
-                    ret = Replace(ret, "CAT1", "0", 1, 1)    'ｶﾃｺﾞﾘー2,3,4どれかが１以外なら１は０
+                    ret = replaceCatSlot(ret, 0, "0", CATPOS)    'ｶﾃｺﾞﾘー2,3,4どれかが１以外なら１は０
                     If CAT1 <> 0 And CAT2 <> 0 Then   '２と３
                         If CAT1 = 1 Then CAT1 = 0
                         If CAT1 > 4 Then CAT1 = 4
                         If CAT2 = 1 Then CAT2 = 0
                         If CAT2 > 4 Then CAT2 = 4
-                        ret = Replace(ret, "CAT2", CAT1, 1, 1)
-                        ret = Replace(ret, "CAT3", CAT2, 1, 1)
+                        ret = replaceCatSlot(ret, 1, CAT1, CATPOS)
+                        ret = replaceCatSlot(ret, 2, CAT2, CATPOS)
                     ElseIf CAT1 <> 0 And CAT3 <> 0 Then '２と４
                         If CAT1 = 1 Then CAT1 = 0
                         If CAT1 > 4 Then CAT1 = 4
                         If CAT3 = 1 Then CAT3 = 0
                         If CAT3 > 4 Then CAT3 = 4
-                        ret = Replace(ret, "CAT2", CAT1, 1, 1)
-                        ret = Replace(ret, "CAT3", CAT3, 1, 1)
+                        ret = replaceCatSlot(ret, 1, CAT1, CATPOS)
+                        ret = replaceCatSlot(ret, 2, CAT3, CATPOS)
                     ElseIf CAT2 <> 0 And CAT3 <> 0 Then '３と4
                         If CAT2 = 1 Then CAT2 = 0
                         If CAT2 > 4 Then CAT2 = 4
                         If CAT3 = 1 Then CAT3 = 0
                         If CAT3 > 4 Then CAT3 = 4
-                        ret = Replace(ret, "CAT2", CAT2, 1, 1)
-                        ret = Replace(ret, "CAT3", CAT3, 1, 1)
+                        ret = replaceCatSlot(ret, 1, CAT2, CATPOS)
+                        ret = replaceCatSlot(ret, 2, CAT3, CATPOS)
                     Else
-                        ret = Replace(ret, "CAT2", "0", 1, 1)
-                        ret = Replace(ret, "CAT3", "0", 1, 1)
+                        ret = replaceCatSlot(ret, 1, "0", CATPOS)
+                        ret = replaceCatSlot(ret, 2, "0", CATPOS)
                     End If
                 End If
             End If
         End If
         makeINSQueryValue = ret
+    End Function
+
+    ' Replaces the four-character placeholder of slot p_slot at its recorded position and
+    ' shifts the recorded positions of the placeholders after it.
+    Private Function replaceCatSlot(ByVal p_str As String, ByVal p_slot As Integer, ByVal p_val As String, ByVal p_pos() As Integer) As String
+        Dim pos As Integer = p_pos(p_slot)
+        If pos = 0 Then Return p_str
+        For k As Integer = 0 To 2
+            If p_pos(k) > pos Then p_pos(k) = p_pos(k) + Len(p_val) - 4
+        Next
+        Return Left(p_str, pos - 1) & p_val & Mid(p_str, pos + 4)
     End Function
 
     ''' <summary>
