@@ -72,6 +72,7 @@ Partial Public Class clsDBConv
 
         '会社マスタ取得
         con = openDatabaseOLEDB(strCONN)
+        Try
         setCommandObjOLEDB(cmd, con, "")
         'SPICSマスタの会社情報取得
         If Flag = True Then
@@ -94,9 +95,11 @@ Partial Public Class clsDBConv
                 strFORMAT = dr.Item("CURRENCY_FORMAT")
             End If
         End If
-        closeDataReaderOLEDB(dr)
-        closeDatabaseOLEDB(con)
-        subDispose(cmd)
+        Finally
+            If dr IsNot Nothing Then closeDataReaderOLEDB(dr)
+            closeDatabaseOLEDB(con)
+            subDispose(cmd)
+        End Try
         '会社マスタに登録
         If g_DBType = 0 Then
             If Not File.Exists(m_OutPath & "\ADMAXC_DB.mdb") Then
@@ -143,6 +146,11 @@ Partial Public Class clsDBConv
                         Exit While
                     Else
                         MessageBox.Show("会社コードは１０文字以内で入力してください。", "会社コード入力", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        If g_RUNType <> 0 Then
+                            blnFlag = False
+                            Exit Try
+                        End If
+                        strCODE = ""
                     End If
                 End While
                 '登録
