@@ -69,9 +69,10 @@ Public Class frmInstDB
                 End If
             End If
         End If
-        ' Replaces the default set above; it is empty when SPICS7.ini is absent, and the convert
-        ' option then fails its folder check.
-        txtInDBPath.Text = strTmp
+        ' Replaces the default set above only when SPICS7.ini gave a path.
+        If strTmp <> "" Then
+            txtInDBPath.Text = strTmp
+        End If
         If g_InstDir.Length > 2 Then
             If g_InstDir.Substring(g_InstDir.Length - 1, 1) = """" Then
                 g_InstDir = g_InstDir.Substring(0, g_InstDir.Length - 1)
@@ -127,8 +128,8 @@ Public Class frmInstDB
         Dim msgIcon As MessageBoxIcon = MessageBoxIcon.None
         ' データベースフォルダが無ければメッセージを表示して中止
         If rbtnREPLDB.Checked = True Then
-            ' Only the convert option checks its source folder; the new-database option has no
-            ' folder check.
+            ' Only the convert option checks its source folder; the new-database option only
+            ' needs an output folder.
             If txtInDBPath.Text = "" OrElse Directory.Exists(txtInDBPath.Text) = False Then
                 If g_Lang = "Japan" Then
                     g_strMsg = "既存のデータベースフォルダが見つかりません。"
@@ -148,6 +149,15 @@ Public Class frmInstDB
                 MessageBox.Show(g_strMsg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+        End If
+        If txtOutDBPath.Text = "" Then
+            If g_Lang = "Japan" Then
+                g_strMsg = "データベースフォルダが見つかりません。"
+            Else
+                g_strMsg = "Database path is not found."
+            End If
+            MessageBox.Show(g_strMsg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End If
         If g_Lang = "Japan" Then
             g_strMsg = "この設定でよろしいですか?"
@@ -177,6 +187,7 @@ Public Class frmInstDB
         End If
 
         Dim ret As Boolean
+        Dim tmplOK As Boolean = True
         Dim appath As String
 
         If rbtnPATHDB.Checked = False Then
@@ -184,8 +195,7 @@ Public Class frmInstDB
             If Directory.Exists(g_TargetDir & "\Template") = False Then
                 Directory.CreateDirectory(g_TargetDir & "\Template")
             End If
-            ' Errors here are swallowed and do not affect ret, so a failed template copy still
-            ' reports success.
+            ' Errors here are recorded in tmplOK, so a failed template copy reports failure.
             Try
                 Dim cFileInfo() As IO.FileInfo = My.Computer.FileSystem.GetDirectoryInfo(g_InstDir & "\Template").GetFiles("*.*")
                 For i = 0 To cFileInfo.Length - 1
@@ -198,6 +208,7 @@ Public Class frmInstDB
                     End If
                 Next i
             Catch pEx As Exception
+                tmplOK = False
             End Try
         End If
         If rbtnNEWDB.Checked = True Then '新規
@@ -247,12 +258,12 @@ Public Class frmInstDB
                 m_clsDBConv.OutPath = txtOutDBPath.Text
 
                 g_RUNType = 1
-                ' ret stays True even when Create_CompanyREC returns False and no database is
+                ' ret is False when Create_CompanyREC returns False and no database is
                 ' created.
-                If m_clsDBConv.Create_CompanyREC = True Then
+                ret = m_clsDBConv.Create_CompanyREC
+                If ret = True Then
                     m_clsDBConv.Create_SPICS_DB()
                 End If
-                ret = True
             Catch pEx As Exception
                 ret = False
             End Try
@@ -262,6 +273,7 @@ Public Class frmInstDB
             SetINIValue("DB", "PATH", txtOutDBPath.Text & "\", g_TargetDir & "\SPICSC.ini")
             ret = True
         End If
+        ret = ret AndAlso tmplOK
         ' Any MODE other than "0" selects the HQS folder.
         If GetINIValue("SYSTEM", "MODE", g_TargetDir & "\SPICSC.ini") = "0" Then
             appath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\SPICS\DALTETEC"
