@@ -44,6 +44,7 @@ Module mdlTypeBRADAVIO
         ' date at row 4, column 12.
         sDate = Format(System.IO.File.GetCreationTime(p_Fname), p_DateFmt)
         Dim fs As FileStream = New FileStream(p_Fname, FileMode.Open, FileAccess.Read)
+        Try
         ' On a failed open, the stream is closed before returning False.
         If Not readfp.OpenExcel(fs, FarPoint.Excel.ExcelOpenFlags.NoFlagsSet) Then
             fs.Close()
@@ -51,6 +52,9 @@ Module mdlTypeBRADAVIO
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
             Return False
         End If
+        Finally
+            fs.Dispose()
+        End Try
         fs.Close()
         fs.Dispose()
         P_sheet = p_Book.Sheets(0)
@@ -80,9 +84,12 @@ Module mdlTypeBRADAVIO
         row = 10
         ' Part lines are written from row 7 downward.
         P_row = 7
-        ' Rows with no part number and no "E" mark are skipped. The loop ends only at an "E" row
-        ' that has no "S" row within the next five rows.
+        ' Rows with no part number and no "E" mark are skipped. The loop ends at an "E" row
+        ' that has no "S" row within the next five rows, or at the end of the sheet.
         While True
+            If row >= C_sheet.RowCount Then
+                Exit While
+            End If
             'データ行読込み
             If C_sheet.GetValue(row, 16) <> "" Then
                 P_sheet.SetValue(P_row, 0, "H")
@@ -360,8 +367,8 @@ Module mdlTypeBRADAVIO
                             big_pcnt = big_pcnt + 1
                             BIGTOT = BIGTOT + 1
                             ' A page holds MaxPcnt lines. A new page is added only when another
-                            ' part line follows; otherwise the block goes straight to totals and
-                            ' saving.
+                            ' part line follows; otherwise the block ends at the next row as on
+                            ' any other page.
                             If big_pcnt >= MaxPcnt Then
                                 If sheet2.Cells(row + 1, 1).Value = "1" Then
                                     'ページを作る
@@ -369,9 +376,9 @@ Module mdlTypeBRADAVIO
                                     p_sheet.Rows(my_row + 1).Visible = False
                                     p_sheet.Rows(my_row + 2).Visible = False
                                     ' Page 1 places the second copy of the template at row 76, and
-                                    ' page 2 places the third at row 151. The template block is
+                                    ' page 2 places the third at row 152. The template block is
                                     ' pasted at this row.
-                                    my_row = MaxRcnt * Page + 1
+                                    my_row = (MaxRcnt + 1) * Page
                                     Page = Page + 1     'ページカウンターup
                                     sheet1.ClipboardCopy(New FarPoint.Win.Spread.Model.CellRange(0, 0, MaxRcnt, 16), ClipboardCopyOptions.All)
                                     p_sheet.SetActiveCell(my_row, 0)
@@ -387,10 +394,10 @@ Module mdlTypeBRADAVIO
                                     pcnt = pcnt + 1     '実行数
                                     big_pcnt = 0
                                     iState = 3
+                                    Exit While
                                 Else
                                     iState = 6
                                 End If
-                                Exit While
                             End If
                         Else
                             While True
@@ -405,6 +412,7 @@ Module mdlTypeBRADAVIO
                                 p_sheet.SetValue(my_row, 1, "")
                                 my_row = my_row + 1
                             End While
+                            row = row - 1
                             iState = 6
                             Exit While
                         End If
