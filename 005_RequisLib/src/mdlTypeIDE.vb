@@ -71,6 +71,7 @@ Module mdlTypeIDE
       If Spd.OpenExcel(fs, ExcelOpenFlags.NoFlagsSet) = False Then
         fs.Close()
         fs.Dispose()
+        Spd.Dispose()
 
         log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
         Return False
@@ -140,6 +141,11 @@ Module mdlTypeIDE
 
         si = si + 1
         ri = ri + 13
+        If ri >= SheetS.RowCount Then
+          Spd.Dispose()
+          log.DebugFormat("[TRACE] Return {0} : {1}", 3, System.Reflection.MethodBase.GetCurrentMethod().Name)
+          Return False
+        End If
         If DECODE_Str(SheetS.Cells(ri, 12).Value) = "E" Then Exit Do
       Loop
     End With
@@ -242,6 +248,7 @@ Module mdlTypeIDE
             .SetFormula(barrR + 5, 2, """Spare Parts for "" & $C$19")
             .SetValue(barrR + 8, 0, SheetFrm.GetValue(1, 23))
             .SetValue(barrR + 8, 2, SheetFrm.GetValue(1, 4))
+            .SetValue(barrR + 9, 2, SheetFrm.GetValue(1, 24))
             .SetValue(barrR + 10, 2, SheetFrm.GetValue(1, 11))
             .SetValue(barrR + 10, 4, SheetFrm.GetValue(i, 4))
             .SetValue(barrR + 10, 6, SheetFrm.GetValue(i, 15))
@@ -607,6 +614,7 @@ Module mdlTypeIDE
             fs.Close()
             fs.Dispose()
           End Using
+          Spd.Dispose()
 
           ' Excel works on a copy with a random name in the temp folder. The result then
           ' overwrites newBookName and the copy is deleted. setOtherInfo reports its own errors,
