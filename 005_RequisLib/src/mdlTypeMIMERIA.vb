@@ -39,14 +39,17 @@ Module mdlTypeMIMERIA
 
         'エクセルを開く
         Dim fs As New FileStream(p_Fname, FileMode.Open, FileAccess.Read)
+        Try
         If (l_Book2.OpenExcel(fs) = False) Then
             fs.Close()
             fs.Dispose()
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
             Return False
         End If
+        Finally
         fs.Close()
         fs.Dispose()
+        End Try
 
         l_Sheet1 = p_Book.Sheets(0)
         l_Sheet2 = l_Book2.Sheets(0)
@@ -84,6 +87,7 @@ Module mdlTypeMIMERIA
             R = 16
             sR = 7
             Do
+                If R >= l_Sheet2.RowCount Then Exit Do
                 ' A row is an item only when both column 17 and column 19 are non-empty. So an "E"
                 ' row with a value in column 19 is copied as an item. And evaluates both sides.
                 If DECODE_Str(l_Sheet2.Cells(R, 17).Value) <> "" And DECODE_Str(l_Sheet2.Cells(R, 19).Value) <> "" Then
@@ -112,8 +116,8 @@ Module mdlTypeMIMERIA
                         End If
                     Next
 
-                    ' This is the only exit from the loop: an "E" with no "S" in the next five
-                    ' rows.
+                    ' Besides the end of the sheet, this is the only exit from the loop: an "E"
+                    ' with no "S" in the next five rows.
                     If DECODE_Str(l_Sheet2.Cells(R, 17).Value) <> "S" Then Exit Do
                 End If
                 ' After an "S" is found this step moves past it, so the "S" row itself is never
@@ -489,6 +493,10 @@ Module mdlTypeMIMERIA
                         i = i - 1 '一個戻す
                         ' After six items j is page start + 46, so adding 3 gives the next page
                         ' start. Example: 16 + 6 × 5 = 46, and 46 + 3 = 49.
+                        Do While sR < 6
+                            j = j + 5
+                            sR = sR + 1
+                        Loop
                         j = j + 3 'page切り替え
                         k = 1
                     Else
@@ -1033,6 +1041,10 @@ metc:
 
                         If l_Sheet1.Cells(i, 1).Value = 1 Then
                             i = i - 1 '一個戻す
+                            Do While sR < 6
+                                j = j + 5
+                                sR = sR + 1
+                            Loop
                             j = j + 3 'page切り替え
                             k = 1
 
@@ -1042,7 +1054,7 @@ metc:
                             If sR = 0 Then
                                 j = Grow - 3
 
-                                l_PageCnt = l_PageCnt - 1
+                                If s_Kind = 1 Then l_PageCnt = l_PageCnt - 1
 
                                 k = 6
 
