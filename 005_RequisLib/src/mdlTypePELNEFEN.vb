@@ -46,14 +46,17 @@ Module mdlTypePELNEFEN
         ' The stream is closed right after loading on both paths, and only the loaded copy is used
         ' after that.
         Dim l_FileStream As New System.IO.FileStream(p_Fname, IO.FileMode.Open, IO.FileAccess.Read)
+        Try
         If Not l_Source.OpenExcel(l_FileStream) Then
             l_FileStream.Close()
             l_FileStream.Dispose()
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod.Name)
             Return False
         End If
+        Finally
         l_FileStream.Close()
         l_FileStream.Dispose()
+        End Try
 
         l_Sheet1 = p_Book.Sheets(0)
         l_SheetI = l_Source.Sheets(0)
@@ -91,6 +94,7 @@ Module mdlTypePELNEFEN
             l_Cnt1 = 6
             l_Cnt2 = 7
             While True
+                If l_Cnt1 >= l_SheetI.RowCount Then Exit While
                 ' A row is copied only when columns 28 and 29 both hold text. This test runs
                 ' before the E check, so a row that passes it is copied even if it also carries a
                 ' marker.
@@ -140,7 +144,7 @@ Module mdlTypePELNEFEN
         ' This is a state machine over l_Flg1. State 0 starts a file and 2 fills the first page
         ' header. States 3 and 4 fill items on the first and later pages, and 1 pastes a new page
         ' block. State 5 chooses between a new page and the grand total. State 6 hides the helper
-        ' columns, sets up printing and saves once no rows remain.
+        ' columns, sets up printing and saves each file.
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod.Name)
 
         Dim l_Sheet0 As SheetView = p_Book.Sheets(0)
@@ -570,7 +574,7 @@ Module mdlTypePELNEFEN
                                         .ClipboardPaste()
                                         .ClearSelection()
 
-                                        For l_wcnt1 = 0 To 27
+                                        For l_wcnt1 = 0 To 1
                                             .Rows(l_Cnt1 + l_wcnt1).Height = .Rows(l_wcnt1).Height '2014.12.29
                                         Next
 
@@ -622,18 +626,18 @@ Module mdlTypePELNEFEN
                         .Protect = True
                     End With
 
+                    l_Book.Sheets(0).Protect = True
+                    '出力ファイル存在時、削除
+                    If System.IO.File.Exists(l_outFname) Then _
+                        System.IO.File.Delete(l_outFname)
+
+                    '出力ファイル書き込み・クローズ
+                    Dim l_FileStream As New System.IO.FileStream(l_outFname, IO.FileMode.CreateNew, IO.FileAccess.Write)
+                    l_Book.SaveExcel(l_FileStream)
+                    l_FileStream.Close()
+                    l_FileStream.Dispose()
                     '終了判定
                     If l_Sheet0.Cells(l_Cnt2 + 1, 0).Value = "" Then
-                        l_Book.Sheets(0).Protect = True
-                        '出力ファイル存在時、削除
-                        If System.IO.File.Exists(l_outFname) Then _
-                            System.IO.File.Delete(l_outFname)
-
-                        '出力ファイル書き込み・クローズ
-                        Dim l_FileStream As New System.IO.FileStream(l_outFname, IO.FileMode.CreateNew, IO.FileAccess.Write)
-                        l_Book.SaveExcel(l_FileStream)
-                        l_FileStream.Close()
-                        l_FileStream.Dispose()
                         Exit While
                     End If
 
@@ -644,6 +648,8 @@ Module mdlTypePELNEFEN
                     l_pagebreaktopp = 1
                     l_WkChar1 = ""
                     l_ItemNo = 1
+                    g_TotalFlg = False
+                    l_Book = New FpSpread
             End Select
         End While
 
