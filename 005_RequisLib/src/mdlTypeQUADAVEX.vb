@@ -39,14 +39,17 @@ Module mdlTypeQUADAVEX
         l_CreateDate = Format(File.GetCreationTime(p_Fname), p_DateFmt)
 
         Dim l_readFs As New FileStream(p_Fname, FileMode.Open, FileAccess.Read)
+        Try
         If l_FpSp.OpenExcel(l_readFs) = False Then
             l_readFs.Close()
             l_readFs.Dispose()
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
             Return (False)
         End If
+        Finally
         l_readFs.Close()
         l_readFs.Dispose()
+        End Try
 
         l_Book = p_Book.Sheets(0)
         l_Sheet = l_FpSp.Sheets(0)
@@ -87,9 +90,10 @@ Module mdlTypeQUADAVEX
             l_Sheet = l_FpSp.Sheets(i)
 
             With l_Book
-                ' l_SrcRow is used as a row index here. The only exit is an "E" row with no "S" row
-                ' within the next five rows.
+                ' l_SrcRow is used as a row index here. The loop ends at an "E" row with no "S" row
+                ' within the next five rows, or at the end of the sheet.
                 Do
+                    If l_SrcRow >= l_Sheet.RowCount Then Exit Do
                     ' A line row has both hidden key columns 15 and 16 filled. Other rows are
                     ' skipped unless column 15 holds "E".
                     If DECODE_Str(l_Sheet.Cells(l_SrcRow, 15).Value) <> "" And DECODE_Str(l_Sheet.Cells(l_SrcRow, 16).Value) <> "" Then
@@ -350,7 +354,7 @@ Module mdlTypeQUADAVEX
                                 ' linked to the first sheet's cells just before saving.
                                 If l_Cnt = 1 Then
                                     .SetValue(l_Rowi + 47, 7, l_Book.GetValue(l_Drow, 19 + (l_ColNo - 1) * 3))
-                                    .SetValue(l_Rowi + 47, 14, l_Book.GetValue(l_Drow, 20 + (l_ColNo - 1) * 3))
+                                    .SetValue(l_Rowi + 14, 14, l_Book.GetValue(l_Drow, 20 + (l_ColNo - 1) * 3))
                                 Else
                                     .Cells(l_Rowi + 47, 7).Locked = True
                                     .Cells(l_Rowi + 47, 14).Locked = True
