@@ -44,6 +44,7 @@ Module mdlTypeTELDARA
         Dim p_pcnt As Short
         Dim w_Pcnt As String
         Dim w_Fs As New IO.FileStream(p_Fname, IO.FileMode.Open, IO.FileAccess.Read)
+        Try
         ' The stream is only needed while OpenExcel reads it, so it is closed on both paths.
         If Not w_Book.OpenExcel(CType(w_Fs, IO.Stream), FarPoint.Excel.ExcelOpenFlags.NoFlagsSet) Then
             w_Fs.Close()
@@ -52,8 +53,10 @@ Module mdlTypeTELDARA
             Return False
         End If
 
+        Finally
         w_Fs.Close()
         w_Fs.Dispose()
+        End Try
         w_Sheet = p_Book.Sheets(0)
         v_Sheet = w_Book.Sheets(0)
 
@@ -72,8 +75,8 @@ Module mdlTypeTELDARA
             End If
             .SetValue(4, 3, v_Sheet.GetValue(2, 10))
             .SetValue(4, 2, v_Sheet.GetValue(3, 10))
-            .SetValue(4, 3, w_Date)
-            .SetValue(4, 2, "Headquarters")
+            .SetValue(4, 12, w_Date)
+            .SetValue(4, 13, "Headquarters")
             If p_pcnt > 0 Then
                 ' Each sales-rep count owns three adjacent columns starting at 18. A count of 1
                 ' uses columns 18, 19 and 20, and a count of 2 uses 21, 22 and 23.
@@ -88,9 +91,10 @@ Module mdlTypeTELDARA
             For w_Bcnt As Short = 0 To w_Book.Sheets.Count - 1
                 i = MaxPcnt
                 v_Sheet = w_Book.Sheets(w_Bcnt)
-                ' The only way out of this loop is an "E" row with no "S" row in the five rows
-                ' below it, so every source sheet must end that way.
+                ' The loop ends at an "E" row with no "S" row in the five rows below it, or at
+                ' the end of the sheet.
                 Do
+                    If i >= v_Sheet.RowCount Then Exit Do
                     If mdlCommon.DECODE_Str(v_Sheet.Cells(i, 10).Value) <> "" _
                         And mdlCommon.DECODE_Str(v_Sheet.Cells(i, 11).Value) <> "" Then
                         .SetValue(j, 0, "H")
