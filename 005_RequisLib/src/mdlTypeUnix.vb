@@ -46,14 +46,17 @@ Module mdlTypeUnix
 		dtFdate = Format(File.GetCreationTime(p_Fname), p_DateFmt)			'file datetime
 
 		Dim strm As New System.IO.FileStream(p_Fname, IO.FileMode.Open, IO.FileAccess.Read)
+		Try
 		If (Not rBook.OpenExcel(strm, FarPoint.Excel.ExcelOpenFlags.None)) Then
 			strm.Close()
 			strm.Dispose()
 			log.DebugFormat("[TRACE] Return {0} : {1}", 2, System.Reflection.MethodBase.GetCurrentMethod().Name)
 			Return False
 		End If
+		Finally
 		strm.Close()
 		strm.Dispose()
+		End Try
 
 		'-- 1‚Â–Ú‚Ì“üÍƒV[ƒg‚ÌŽæž
 		inSht = p_Book.Sheets(0)
@@ -103,6 +106,7 @@ Module mdlTypeUnix
 			Rpos = 7
 			' Source rows are read from row 10, and input lines are written from row 7.
 			Do
+				If Row >= rSht.RowCount Then Exit Do
 				If DECODE_Str(rSht.Cells(Row, 13).Value) <> "" And DECODE_Str(rSht.Cells(Row, 14).Value) <> "" Then
 					.SetValue(Rpos, 0, "H")
 					.SetValue(Rpos, 1, "1")
@@ -269,7 +273,7 @@ Module mdlTypeUnix
 					wSht.Cells(outRow + 1, 5).Locked = True
 					wSht.SetFormula(outRow + 2, 5, "T(F5)")
 					wSht.Cells(outRow + 2, 5).Locked = True
-					wSht.SetFormula(outRow + 80, 1, "T(F83)")
+					wSht.SetFormula(outRow + 80, 1, "T(B83)")
 					wSht.Cells(outRow + 80, 1).Locked = True
 					wSht.SetFormula(outRow + 80, 2, "T(C83)")
 					wSht.Cells(outRow + 80, 2).Locked = True
@@ -520,13 +524,13 @@ Module mdlTypeUnix
 							Else
 								outSht.SetValue(outRow, 9, 0)
 							End If
-							outSht.SetFormula(outRow, 10, "J" & outRow + 1 & "*I" & outRow + 1)
+							outSht.SetFormula(outRow, 10, "IF(AND(ISNUMBER(J" & outRow + 1 & "),ISNUMBER(I" & outRow + 1 & ")),J" & outRow + 1 & "*I" & outRow + 1 & ","""")")
 
 							outSht.Cells(outRow, 10).Locked = True '  K:“ú•tÀÒ»²°§ÏÝÄÞ¸Þ
-							outSht.SetFormula(outRow, 11, "J" & outRow + 1 & "*$M$7")
+							outSht.SetFormula(outRow, 11, "IF(AND(ISNUMBER(J" & outRow + 1 & "),ISNUMBER($M$7)),J" & outRow + 1 & "*$M$7,"""")")
 
 							outSht.Cells(outRow, 11).Locked = True '  L:¯Ì¨¿Î½Ø°Ä¸Þ
-							outSht.SetFormula(outRow, 12, "L" & outRow + 1 & "*I" & outRow + 1)
+							outSht.SetFormula(outRow, 12, "IF(AND(ISNUMBER(L" & outRow + 1 & "),ISNUMBER(I" & outRow + 1 & ")),L" & outRow + 1 & "*I" & outRow + 1 & ","""")")
 
 							outSht.Cells(outRow, 12).Locked = True '  M:°¼Ý¼À²½Ø°Ä¸Þ
 							outSht.SetValue(outRow, 13, inSht.GetValue(inRow, 6))  '  N:Ň½Äº³Ú
@@ -555,7 +559,7 @@ Module mdlTypeUnix
 							' The peek does not consume the row, because state 1 then state 4
 							' begin by advancing inRow to it again.
 							inRow = inRow - 1
-							outRow = outRow + 6
+							outRow = outRow + (MaxPcnt - outLfcnt) + 6
 							State = 1
 						Case Else
 							State = 6
