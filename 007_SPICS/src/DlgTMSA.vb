@@ -137,9 +137,12 @@ Partial Public Class dlgTMSA
             log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
 
             WriteTraceLog(Me.Name & " : btnSave_Click()" + vbCrLf + cm.CommandText, ex)
-            ' All updates are undone together. The grid is not reloaded here, so after a rollback
-            ' it still shows the edited text.
+            ' All updates are undone together, and the grid is reloaded so it shows the stored names.
             tr.Rollback()
+            glbMSG = setIfLangText("Save failed.", "保存に失敗しました。")
+            log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error, CType(-1, MessageBoxDefaultButton))
+            Call Set_TMSA()
         End Try
         Call closeDatabase(cn)
         Call subDispose(cm)
