@@ -242,7 +242,7 @@ Public Class arAnnualReport1
         txtCSMD.Visible = True
         txtORDR.Visible = True
         txtDELIV.Visible = True
-        txtGenuineType.Visible = True
+        txtGenuineType.Visible = (glbAppInfo.SYSMODE <> 0)
 
         txtDummy1.Visible = False
         txtDummy2.Visible = False
