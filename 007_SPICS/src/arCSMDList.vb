@@ -145,6 +145,7 @@ Public Class arCSMDList
             spObj = frmCSMDList.sprCSMDList.Sheets(0)
         End If
         arFCnt = 0
+        If spObj Is Nothing Then Exit Function
 
         With spObj
             ' ReDim to RowCount makes RowCount+1 slots. Only the first arFCnt are filled, and
