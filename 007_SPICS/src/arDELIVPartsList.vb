@@ -269,10 +269,10 @@ Public Class arDELIVPartsList
             ReDim arField(.RowCount)
 
             For vRow = 0 To .RowCount - 1
-                ' The comment column is copied only when the header note on the frmMain_DALTETEC sheet
-                ' is non-empty, whichever mode is in use. This matches the shortage-mark
-                ' visibility check in ReportStart.
-                If frmMain_DALTETEC.sprDELIV_Sheet1.ColumnHeader.Cells(0, 0).Note = "" Then
+                ' In mode 0 the comment column is copied only when the header note on the sheet
+                ' being read is non-empty, matching the shortage-mark visibility check in
+                ' ReportStart. Other modes always show that mark area and copy the column.
+                If glbAppInfo.SYSMODE = 0 AndAlso .ColumnHeader.Cells(0, 0).Note = "" Then
                     arField(arFCnt).Comment = ""
                 Else
                     arField(arFCnt).Comment = .GetValue(vRow, 0)
