@@ -271,6 +271,7 @@ Public Class arPartsDetail
                     nSprName = 8
                 Case Else
             End Select
+            If sprWork Is Nothing Then Return (0)
 
         End If
 
