@@ -203,6 +203,6 @@ Public Class arREQSList
             Next
         End With
 
-        Return True
+        Return arFCnt > 0
     End Function
 End Class
