@@ -119,6 +119,7 @@ Public Class dlgAnnualPeriod
                 Dim objCnn As Object = Nothing
                 Dim objCmd As Object = Nothing
                 Dim objTran As Object = Nothing
+                Dim blnUpdated As Boolean = False
                 Dim strSQL As String = ""
 
                 'SQL作成
@@ -146,6 +147,7 @@ Public Class dlgAnnualPeriod
                     objCmd.ExecuteNonQuery()
 
                     objTran.Commit()
+                    blnUpdated = True
 
                 Catch ex As Exception
 
@@ -166,10 +168,17 @@ Public Class dlgAnnualPeriod
                 'オブジェクト破棄
                 Call subDispose(objCmd)
 
-                ' The flag is cleared and the report list refreshed even when the update was
-                ' rolled back. The grid is not reloaded, so it keeps showing the edited values.
-                sprAnnualList.Sheets(0).SetValue(0, 5, 0)
-                Call setAnnualRepList(0)
+                ' On success the flag is cleared and the report list refreshed. When the update was
+                ' rolled back, the grid is reloaded from the database and the user is told.
+                If blnUpdated Then
+                    sprAnnualList.Sheets(0).SetValue(0, 5, 0)
+                    Call setAnnualRepList(0)
+                Else
+                    Call setAnnualList()
+                    glbMSG = setIfLangText("The period could not be updated.", "期間を更新できませんでした。")
+                    log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+                    gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error, CType(-1, MessageBoxDefaultButton))
+                End If
 
             End If
 
@@ -211,17 +220,29 @@ Public Class dlgAnnualPeriod
             'データベースオープン
             objCnn = openDatabase(glbCNN_SHPDB)
             ' The delete runs without a transaction, unlike the modify path.
-            Call setCommandObj(objCmd, objCnn, strSQL)
+            Try
+                Call setCommandObj(objCmd, objCnn, strSQL)
 
-            log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
+                log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
 
-            'SQL実行
-            objCmd.ExecuteNonQuery()
+                'SQL実行
+                objCmd.ExecuteNonQuery()
 
-            'データベースクローズ
-            Call closeDatabase(objCnn)
-            'オブジェクト破棄
-            Call subDispose(objCmd)
+            Catch ex As Exception
+
+                log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
+                log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
+
+                'トレースログ書き込み
+                Call WriteTraceLog(Me.Name & " : btnDelete_Click()", ex)
+                Exit Sub
+
+            Finally
+                'データベースクローズ
+                Call closeDatabase(objCnn)
+                'オブジェクト破棄
+                Call subDispose(objCmd)
+            End Try
 
             Call setAnnualList()
 
