@@ -379,10 +379,13 @@ Public Class dlgAttachment
 
         Dim db As Object = openDatabase(glbCNN_SHPDB)
         Dim cmd As Object = Nothing
-        Call setCommandObj(cmd, db, strSql)
-        log.InfoFormat("[DB] SQL Write Command : {0}", strSql)
-        cmd.ExecuteNonQuery()
-        Call closeDatabase(db)
+        Try
+            Call setCommandObj(cmd, db, strSql)
+            log.InfoFormat("[DB] SQL Write Command : {0}", strSql)
+            cmd.ExecuteNonQuery()
+        Finally
+            Call closeDatabase(db)
+        End Try
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodInfo.GetCurrentMethod.Name)
 
     End Sub
@@ -441,9 +444,10 @@ Public Class dlgAttachment
 
         ' ファイルのコピー
         lvrTempPath = glbINIPATH & "\Temp\" & lstAttachment.Items(lstAttachment.SelectedIndex)
-        If System.IO.File.Exists(lvrTempPath) = False Then
+        If System.IO.File.Exists(lvrTempPath) = False OrElse System.IO.File.GetLastWriteTime(lvrTempPath) <> System.IO.File.GetLastWriteTime(lvrFilePath) Then
             ' 一時フォルダにコピー
-            System.IO.File.Copy(lvrFilePath, lvrTempPath)
+            If System.IO.File.Exists(lvrTempPath) Then System.IO.File.SetAttributes(lvrTempPath, IO.FileAttributes.Normal)
+            System.IO.File.Copy(lvrFilePath, lvrTempPath, True)
             ' 添付したファイルを読み取り専用にする
             System.IO.File.SetAttributes(lvrTempPath, IO.FileAttributes.ReadOnly)
         End If
