@@ -159,6 +159,7 @@ Public Class dlgCodeFilter
 
         ' データベースOPEN
         cnn = openDatabase(glbCNN_CMNDB)
+        Try
 
         ' コマンドオブジェクトへの接続オブジェクトの設定
         setCommandObj(cmdDb, cnn, "")
@@ -216,10 +217,12 @@ Public Class dlgCodeFilter
 
 
         Me.tviewEquip.CheckBoxes = True
+        Finally
         Call closeDatabase(cnn)
 
         Call subDispose(cmdDr)
         Call subDispose(cmdDb)
+        End Try
 
         Me.tviewEquip.ResumeLayout(True)
 
