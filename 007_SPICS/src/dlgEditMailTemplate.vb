@@ -141,7 +141,7 @@ Public Class dlgEditMailTemplate
             End If
         Next
         If (templateList.Count > 0) Then
-            If (SelectedTemplateID = -1) Then
+            If (cmbTemplateList.SelectedIndex = -1) Then
                 cmbTemplateList.SelectedIndex = 0
             End If
         Else
@@ -230,23 +230,27 @@ Public Class dlgEditMailTemplate
                     ' Suppliers are unlinked only after the template row is deleted. If the update
                     ' below throws, the template delete has already happened.
                     If (mAccessor.DeleteOrderMailTemplate(currentData.ID)) Then
+                        Dim Connection As Object = Nothing
                         Try
                             '----- 会社IDで置き換え 2022/06/16 START
                             Dim Command As Object = Nothing
-                            Dim Connection As Object = openDatabase(glbCNN_CMNDB)
+                            Connection = openDatabase(glbCNN_CMNDB)
                             ' This unlinks suppliers by resetting them to 0, the same ID this
                             ' dialog gives unsaved templates. The update is scoped by
                             ' glbCompanyID, not by CompanyCode.
                             setCommandObj(Command, Connection, "UPDATE SUPPLIER_Master SET MAIL_TEMPLATE_ID=0 WHERE COMPANY_ID=" & glbCompanyID & " AND MAIL_TEMPLATE_ID=" & currentData.ID & ";")
                             '----- 会社IDで置き換え 2022/06/16 END
                             Command.ExecuteNonQuery()
-                            Call closeDatabase(Connection)
                             glbMSG = setIfLangText("Deleted successfully.", "削除に成功しました。")
                         Catch ex As Exception
                             log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
                             log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
                             WriteTraceLog(Me.Name & " : btnDelete_Click", ex)
                             glbMSG = setIfLangText("Deletion failed.", "削除に失敗しました。")
+                        Finally
+                            If Not IsNothing(Connection) Then
+                                Call closeDatabase(Connection)
+                            End If
                         End Try
                     Else
                         glbMSG = setIfLangText("Deletion failed.", "削除に失敗しました。")
