@@ -274,9 +274,9 @@ Partial Public Class dlgFilter
 
         If glbSkipEvnt Then Exit Sub
 
-        ' Only the text box is tested here. Emptying it unticks the box even when the combo holds
-        ' a selection.
-        If txtEquipCode.Text = "" Then
+        ' The box is unticked only when the text box is empty and the combo has no selection
+        ' beyond index 0.
+        If cmbEquipCode.SelectedIndex <= 0 And txtEquipCode.Text = "" Then
             chkEquipCode.Checked = False
         Else
             chkEquipCode.Checked = True
