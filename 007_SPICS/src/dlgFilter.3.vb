@@ -24,6 +24,7 @@ Partial Public Class dlgFilter
         ' Caps the upper bound before formatting: with From "1500" and To "200", To becomes
         ' "1500", then both show "1,500". Each Text assignment raises TextChanged again, which
         ' keeps chkWork ticked because both boxes stay non-blank.
+        If Microsoft.VisualBasic.Trim(txtWorkF.Text) = "" Or Microsoft.VisualBasic.Trim(txtWorkT.Text) = "" Then Exit Sub
         If CLng(txtWorkF.Text) > CLng(txtWorkT.Text) Then
             txtWorkT.Text = txtWorkF.Text
         End If
@@ -50,6 +51,7 @@ Partial Public Class dlgFilter
     Private Sub txtONHND_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtONHNDF.Leave, txtONHNDT.Leave
         ' Same ordering rule as the work range: the upper bound is raised to the lower one, then
         ' both are shown with thousands separators, so From 25, To 3 becomes 25 / 25.
+        If Microsoft.VisualBasic.Trim(txtONHNDF.Text) = "" Or Microsoft.VisualBasic.Trim(txtONHNDT.Text) = "" Then Exit Sub
         If CLng(txtONHNDF.Text) > CLng(txtONHNDT.Text) Then
             txtONHNDT.Text = txtONHNDF.Text
         End If
@@ -74,6 +76,7 @@ Partial Public Class dlgFilter
     Private Sub txtONORD_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtONORDF.Leave, txtONORDT.Leave
         ' Same ordering rule as the work range: when From is larger, To takes its value before
         ' both are formatted as "#,##0".
+        If Microsoft.VisualBasic.Trim(txtONORDF.Text) = "" Or Microsoft.VisualBasic.Trim(txtONORDT.Text) = "" Then Exit Sub
         If CLng(txtONORDF.Text) > CLng(txtONORDT.Text) Then
             txtONORDT.Text = txtONORDF.Text
         End If
@@ -83,10 +86,10 @@ Partial Public Class dlgFilter
 
 
     ''' <summary>
-    ''' Only a change to txtREQDF runs this. It ticks the filter only when both bounds hold
+    ''' A change to either bound runs this. It ticks the filter only when both bounds hold
     ''' non-blank text.
     ''' </summary>
-    Private Sub txtREQD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtREQDF.TextChanged
+    Private Sub txtREQD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtREQDF.TextChanged, txtREQDT.TextChanged
         If Not glbSkipEvnt Then
             If Microsoft.VisualBasic.Trim(txtREQDF.Text) <> "" And Microsoft.VisualBasic.Trim(txtREQDT.Text) <> "" Then
                 chkREQD.Checked = True
@@ -99,6 +102,7 @@ Partial Public Class dlgFilter
     Private Sub txtREQD_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtREQDF.Leave, txtREQDT.Leave
         ' Same ordering rule as the work range: To is raised to From, then both get thousands
         ' separators.
+        If Microsoft.VisualBasic.Trim(txtREQDF.Text) = "" Or Microsoft.VisualBasic.Trim(txtREQDT.Text) = "" Then Exit Sub
         If CLng(txtREQDF.Text) > CLng(txtREQDT.Text) Then
             txtREQDT.Text = txtREQDF.Text
         End If
@@ -119,18 +123,20 @@ Partial Public Class dlgFilter
             Else
                 chkStore.Checked = True
             End If
-            ' The store name column is copied into txtStore whatever the tick state, including for
-            ' the first entry.
-            drv = cmbStore.Items(cmbStore.SelectedIndex)
-            txtStore.Text = CStr(drv.Item("Stores_Name"))
+            ' When an entry is selected, the store name column is copied into txtStore whatever the
+            ' tick state, including for the first entry.
+            If cmbStore.SelectedIndex >= 0 Then
+                drv = cmbStore.Items(cmbStore.SelectedIndex)
+                txtStore.Text = CStr(drv.Item("Stores_Name"))
+            End If
         End If
     End Sub
 
-    Private Sub txtPrice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPriceF.TextChanged
+    Private Sub txtPrice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPriceF.TextChanged, txtPriceT.TextChanged
         If Not glbSkipEvnt Then
-            ' Unlike the other ranges, this ticks the price filter when either bound holds text.
-            ' Only a change to txtPriceF runs it.
-            If Microsoft.VisualBasic.Trim(txtPriceF.Text) <> "" Or Microsoft.VisualBasic.Trim(txtPriceT.Text) <> "" Then
+            ' Like the other ranges, this ticks the price filter only when both bounds hold text.
+            ' A change to either bound runs it.
+            If Microsoft.VisualBasic.Trim(txtPriceF.Text) <> "" And Microsoft.VisualBasic.Trim(txtPriceT.Text) <> "" Then
                 chkPrice.Checked = True
             Else
                 chkPrice.Checked = False
@@ -141,6 +147,7 @@ Partial Public Class dlgFilter
     Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPriceF.Leave, txtPriceT.Leave
         ' Same ordering rule as the work range: To is raised to From, then both get thousands
         ' separators, so 12000 / 500 becomes "12,000" / "12,000".
+        If Microsoft.VisualBasic.Trim(txtPriceF.Text) = "" Or Microsoft.VisualBasic.Trim(txtPriceT.Text) = "" Then Exit Sub
         If CLng(txtPriceF.Text) > CLng(txtPriceT.Text) Then
             txtPriceT.Text = txtPriceF.Text
         End If
@@ -358,8 +365,8 @@ Partial Public Class dlgFilter
         Else
             Select Case Asc(e.KeyChar)
                 ' These codes return with the key untouched, so they pass through to the box.
-                Case 27, 32, &H25, &H27
-                    '何もしない(回避コードをタイプから外す +ESC　 + Space +方向キー) 
+                Case 27
+                    '何もしない(回避コードをタイプから外す +ESC) 
                     Exit Sub
                 ' Digits and Backspace fall through unchanged.
                 Case 48 To 57 '0-9
@@ -402,7 +409,7 @@ Partial Public Class dlgFilter
         ' Free-text fields accept every character. Only Enter is changed, into a Tab that moves to
         ' the next field.
         Select Case Asc(e.KeyChar)
-            ' This range covers four codes, where the number handler lists only &H25 and &H27.
+            ' This range covers four codes, which the number handler does not pass through.
             Case 27, 32, &H25 To &H28
                 Exit Sub
             Case 8  '戻り（カーソルを一文字戻してその位置にある文字を削除）
