@@ -158,6 +158,7 @@ Partial Public Class dlgFilter
         Dim KeyCmd As Object = Nothing
         Dim KeyAdapter As Object
         Dim DB_STR As String
+        Dim habaGraphics As System.Drawing.Graphics = Me.CreateGraphics
 
         '商船DBに接続する
         KeyConnect = openDatabase(glbCNN_CMNDB)
@@ -199,9 +200,9 @@ Partial Public Class dlgFilter
         cmbEquipCode.DrawMode = DrawMode.OwnerDrawFixed
         ' The code column is sized for glbEquipLen wide "W" characters and the name column for 50
         ' "#"; each gets 4 pixels of padding. haba1 needs at least two elements.
-        haba1(0) = Me.CreateGraphics.MeasureString(StrDup(glbEquipLen, "W"), cmbEquipCode.Font)
+        haba1(0) = habaGraphics.MeasureString(StrDup(glbEquipLen, "W"), cmbEquipCode.Font)
         haba1(0).Width += 4
-        haba1(1) = Me.CreateGraphics.MeasureString(StrDup(50, "#"), cmbEquipCode.Font)
+        haba1(1) = habaGraphics.MeasureString(StrDup(50, "#"), cmbEquipCode.Font)
         haba1(1).Width += 4
         ' The first argument is the number of measured columns and must match the entries filled
         ' above.
@@ -212,6 +213,7 @@ Partial Public Class dlgFilter
         DB_STR = DB_STR & "ORDER BY CRITICAL_CODE;"
         setCommandObj(KeyCmd, Nothing, DB_STR)
         'データアダプタの生成
+        subDispose(KeyAdapter)
         KeyAdapter = setDataAdapter(KeyCmd, cmbDT2)
         '作成したデータアダプタの内容をコンボボックスに表示する
         cmbCRITICAL.DisplayMember = "CRITICAL_CODE"
@@ -226,13 +228,13 @@ Partial Public Class dlgFilter
 
         'コンボ幅の設定
         cmbCRITICAL.DrawMode = DrawMode.OwnerDrawFixed
-        haba2(0) = Me.CreateGraphics.MeasureString(StrDup(1, "#"), cmbCRITICAL.Font)
+        haba2(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbCRITICAL.Font)
         ' A width of 0 keeps the first column, the ID, out of the drop-down width total while
         ' keeping the measured height.
         haba2(0).Width = 0
-        haba2(1) = Me.CreateGraphics.MeasureString(StrDup(2, "#"), cmbCRITICAL.Font)
+        haba2(1) = habaGraphics.MeasureString(StrDup(2, "#"), cmbCRITICAL.Font)
         haba2(1).Width += 4
-        haba2(2) = Me.CreateGraphics.MeasureString(StrDup(50, "#"), cmbCRITICAL.Font)
+        haba2(2) = habaGraphics.MeasureString(StrDup(50, "#"), cmbCRITICAL.Font)
         haba2(2).Width += 4
         ' Three columns are measured here, so haba2 must have at least three elements.
         cmbCRITICAL.DropDownWidth = upGetHabaTotal(3, haba2)   'コンボボックスの幅
@@ -245,6 +247,7 @@ Partial Public Class dlgFilter
         DB_STR = DB_STR & "ORDER BY CATEGORY_CODE;"
         setCommandObj(KeyCmd, Nothing, DB_STR)
         'データアダプタの生成
+        subDispose(KeyAdapter)
         KeyAdapter = setDataAdapter(KeyCmd, cmbDT4)
         '作成したデータアダプタの内容をコンボボックスに表示する
         cmbTMSA.DisplayMember = "CATEGORY_CODE"
@@ -259,11 +262,11 @@ Partial Public Class dlgFilter
 
         'コンボ幅の設定
         cmbTMSA.DrawMode = DrawMode.OwnerDrawFixed
-        haba4(0) = Me.CreateGraphics.MeasureString(StrDup(1, "#"), cmbCRITICAL.Font)
+        haba4(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbCRITICAL.Font)
         haba4(0).Width = 0
-        haba4(1) = Me.CreateGraphics.MeasureString(StrDup(1, "#"), cmbCRITICAL.Font)
+        haba4(1) = habaGraphics.MeasureString(StrDup(1, "#"), cmbCRITICAL.Font)
         haba4(1).Width += 4
-        haba4(2) = Me.CreateGraphics.MeasureString(StrDup(50, "#"), cmbCRITICAL.Font)
+        haba4(2) = habaGraphics.MeasureString(StrDup(50, "#"), cmbCRITICAL.Font)
         haba4(2).Width += 4
         cmbTMSA.DropDownWidth = upGetHabaTotal(3, haba4)   'コンボボックスの幅
 
@@ -274,6 +277,7 @@ Partial Public Class dlgFilter
         DB_STR = DB_STR & "ORDER BY IHM_PART_ID;"
         setCommandObj(KeyCmd, Nothing, DB_STR)
         'データアダプタの生成
+        subDispose(KeyAdapter)
         KeyAdapter = setDataAdapter(KeyCmd, cmbDT5)
         '作成したデータアダプタの内容をコンボボックスに表示する
         cmbIHMPart.DisplayMember = "PART_TYPE"
@@ -288,13 +292,13 @@ Partial Public Class dlgFilter
 
         'コンボ幅の設定
         cmbIHMPart.DrawMode = DrawMode.OwnerDrawFixed
-        haba5(0) = Me.CreateGraphics.MeasureString(StrDup(1, "W"), cmbIHMPart.Font)
+        haba5(0) = habaGraphics.MeasureString(StrDup(1, "W"), cmbIHMPart.Font)
         haba5(0).Width = 0
-        haba5(1) = Me.CreateGraphics.MeasureString(StrDup(3, "W"), cmbIHMPart.Font)
+        haba5(1) = habaGraphics.MeasureString(StrDup(3, "W"), cmbIHMPart.Font)
         haba5(1).Width += 4
         ' The description column is sized for 35 "W" characters, narrower than the 50 used for the
         ' other names.
-        haba5(2) = Me.CreateGraphics.MeasureString(StrDup(35, "W"), cmbIHMPart.Font)
+        haba5(2) = habaGraphics.MeasureString(StrDup(35, "W"), cmbIHMPart.Font)
         haba5(2).Width += 4
         cmbIHMPart.DropDownWidth = upGetHabaTotal(3, haba5)   'コンボボックスの幅
 
@@ -303,6 +307,7 @@ Partial Public Class dlgFilter
         DB_STR = DB_STR & "ORDER BY IHM_TABLE_ID;"
         setCommandObj(KeyCmd, Nothing, DB_STR)
         'データアダプタの生成
+        subDispose(KeyAdapter)
         KeyAdapter = setDataAdapter(KeyCmd, cmbDT6)
         '作成したデータアダプタの内容をコンボボックスに表示する
         cmbIHMTable.DisplayMember = "TABLE_TYPE"
@@ -317,11 +322,11 @@ Partial Public Class dlgFilter
 
         'コンボ幅の設定
         cmbIHMTable.DrawMode = DrawMode.OwnerDrawFixed
-        haba6(0) = Me.CreateGraphics.MeasureString(StrDup(1, "#"), cmbIHMTable.Font)
+        haba6(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbIHMTable.Font)
         haba6(0).Width = 0
-        haba6(1) = Me.CreateGraphics.MeasureString(StrDup(3, "#"), cmbIHMTable.Font)
+        haba6(1) = habaGraphics.MeasureString(StrDup(3, "#"), cmbIHMTable.Font)
         haba6(1).Width += 4
-        haba6(2) = Me.CreateGraphics.MeasureString(StrDup(35, "W"), cmbIHMTable.Font)
+        haba6(2) = habaGraphics.MeasureString(StrDup(35, "W"), cmbIHMTable.Font)
         haba6(2).Width += 4
         cmbIHMTable.DropDownWidth = upGetHabaTotal(3, haba6)   'コンボボックスの幅
 
@@ -347,6 +352,7 @@ Partial Public Class dlgFilter
 
         setCommandObj(KeyCmd, Nothing, DB_STR)
         'データアダプタの生成
+        subDispose(KeyAdapter)
         KeyAdapter = setDataAdapter(KeyCmd, cmbDT3)
         '作成したデータアダプタの内容をコンボボックスに表示する
         cmbStore.DisplayMember = "Stores_Code"
@@ -363,11 +369,11 @@ Partial Public Class dlgFilter
 
         'コンボ幅の設定
         cmbStore.DrawMode = DrawMode.OwnerDrawFixed
-        haba3(0) = Me.CreateGraphics.MeasureString(StrDup(1, "#"), cmbStore.Font)
+        haba3(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbStore.Font)
         haba3(0).Width = 0
-        haba3(1) = Me.CreateGraphics.MeasureString(StrDup(5, "#"), cmbStore.Font)
+        haba3(1) = habaGraphics.MeasureString(StrDup(5, "#"), cmbStore.Font)
         haba3(1).Width += 4
-        haba3(2) = Me.CreateGraphics.MeasureString(StrDup(50, "#"), cmbStore.Font)
+        haba3(2) = habaGraphics.MeasureString(StrDup(50, "#"), cmbStore.Font)
         haba3(2).Width += 4
         cmbStore.DropDownWidth = upGetHabaTotal(3, haba3)   'コンボボックスの幅
 
@@ -376,6 +382,7 @@ Partial Public Class dlgFilter
 
         subDispose(KeyAdapter)
         subDispose(KeyCmd)
+        habaGraphics.Dispose()
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
