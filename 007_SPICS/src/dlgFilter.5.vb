@@ -328,7 +328,7 @@ Partial Public Class dlgFilter
         If (glbAppInfo.SYSMODE = SystemMode.SP AndAlso frmMain_DALTETEC.tabMain.SelectedTab.Name = S_Tab.REQS AndAlso frmMain_DALTETEC.optREQSCSMD.Checked = True) Then
             ' On the requisition tab with the consumed option selected, the placeholder becomes
             ' Parts_Master. instead of being dropped. Columns written without %. stay unqualified.
-            glbFilter.StrWhere = Replace(glbFilter.StrWhere, "%.", "Parts_Master.")
+            glbFilter.StrWhere = ReplacePlaceholder(glbFilter.StrWhere, "Parts_Master.")
             log.DebugFormat("[TRACE] Return {0} : {1}", 1, System.Reflection.MethodBase.GetCurrentMethod.Name)
             Exit Sub
         End If
@@ -337,7 +337,7 @@ Partial Public Class dlgFilter
         ' placeholder for the usage query; the early exit above skips this copy, so StrWhere2
         ' keeps whatever an earlier call left in it.
         glbFilter.StrWhere2 = glbFilter.StrWhere    'IN Usage 用に追加
-        glbFilter.StrWhere = Replace(glbFilter.StrWhere, "%.", "")
+        glbFilter.StrWhere = ReplacePlaceholder(glbFilter.StrWhere, "")
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod.Name)
     End Sub
 
@@ -347,6 +347,25 @@ Partial Public Class dlgFilter
         ' 10'' hose; % and _ typed by the user still act as LIKE wildcards.
         If value Is Nothing Then Return ""
         Return value.Replace("'", "''")
+    End Function
+
+    '文字列リテラルの外にある %. だけを置き換える
+    Friend Shared Function ReplacePlaceholder(ByVal sql As String, ByVal prefix As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        Dim inQuote As Boolean = False
+        Dim i As Integer = 0
+        While i < sql.Length
+            Dim c As Char = sql(i)
+            If c = "'"c Then inQuote = Not inQuote
+            If Not inQuote AndAlso c = "%"c AndAlso i + 1 < sql.Length AndAlso sql(i + 1) = "."c Then
+                sb.Append(prefix)
+                i += 2
+            Else
+                sb.Append(c)
+                i += 1
+            End If
+        End While
+        Return sb.ToString()
     End Function
 
     ''' <summary>
