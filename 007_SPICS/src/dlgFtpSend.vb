@@ -84,9 +84,17 @@ Public Class dlgFtpSend
 
         '=== ログオン情報 ===
         BasicFtpLogon = New BasicFtpLogon(ftpUser, ftpPwd)
-        ' FTP_PORT must be numeric text; CInt throws on an empty or non-numeric value and nothing
-        ' here catches it.
-        m_FtpClient = New FtpClient(BasicFtpLogon, ftpIP, CInt(ftpPort))
+        ' FTP_PORT must be numeric text; an empty or non-numeric value ends the connect attempt
+        ' here.
+        Dim portNo As Integer
+        Try
+            portNo = CInt(ftpPort)
+        Catch ex As Exception
+            log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
+            log.DebugFormat("[TRACE] Return {0} : {1}", 3, [System].Reflection.MethodBase.GetCurrentMethod().Name)
+            Return False
+        End Try
+        m_FtpClient = New FtpClient(BasicFtpLogon, ftpIP, portNo)
         m_FtpClient.ConnectionMode = ConnectionModes.Passive
         '=== リスト タイプの指定 ===
         m_FtpClient.ListType = ListType.Nlist
