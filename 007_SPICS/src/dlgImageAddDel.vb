@@ -42,10 +42,7 @@ Public Class dlgImageAddDel
 
         ' Only the first matching file is shown; with none there is nothing to delete.
         If LstFile.Length > 0 Then
-            Dim fs As New System.IO.FileStream(LstFile(0), IO.FileMode.Open, IO.FileAccess.Read)
-
-            Me.imageBefore.Image = System.Drawing.Bitmap.FromStream(fs)
-            fs.Close()
+            Me.imageBefore.Image = System.Drawing.Bitmap.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(LstFile(0))))
         Else
             btnDelete.Enabled = False
         End If
@@ -80,12 +77,10 @@ Public Class dlgImageAddDel
                 Exit Sub
             End If
         End With
-        Dim fs As New System.IO.FileStream(myPath, IO.FileMode.Open, IO.FileAccess.Read)
-
         Try
             ' A file that is not a readable picture throws here; imageAfter, lblDEL and
             ' glbImageExt then keep their previous values.
-            imageAfter.Image = System.Drawing.Bitmap.FromStream(fs)
+            imageAfter.Image = System.Drawing.Bitmap.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(myPath)))
             ' lblDEL marks the pending action, CHANGE or DELETE.
             Me.lblDEL.Text = "CHANGE"
         Catch ex As Exception
@@ -95,13 +90,11 @@ Public Class dlgImageAddDel
             glbMSG = setIfLangText("The selected file cannot be registered.", "選択したファイルは既に登録されています。")
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            fs.Close()
             Exit Sub
         End Try
 
         ' The extension is stored without its dot, taken after the last dot: "a.b.png" gives
         ' "png"; with no dot the whole path is kept.
-        fs.Close()
         '変更後の選択されたイメージファイルの拡張子を保存
         glbImageExt = myPath.Substring(myPath.LastIndexOf(".") + 1)
     End Sub
