@@ -46,4 +46,11 @@ Public Class dlgImageViewer
 
     End Sub
 
+    Private Sub dlgImageViewer_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If PictureBox1.Image IsNot Nothing Then
+            PictureBox1.Image.Dispose()
+            PictureBox1.Image = Nothing
+        End If
+    End Sub
+
 End Class
