@@ -126,7 +126,7 @@ Partial Public Class dlgImport_DALTETEC
         For intr = 0 To tbData.Rows.Count - 1
 
             'Import_Order_ListからORDER_Listへ
-            If tbData.Rows(intr).Item("Linking_ID") = "" Then
+            If IsDBNull(tbData.Rows(intr).Item("Linking_ID")) OrElse tbData.Rows(intr).Item("Linking_ID") = "" Then
                 '臨時部品
 
                 '更新対象データか調査
@@ -223,7 +223,7 @@ Partial Public Class dlgImport_DALTETEC
                     ' Updates switch to ='D', while lookups use <>'E'.
                     If glbAppInfo.INIT_DEPT = 0 Then
                         'SBSの事務所が母港のデータを参照
-                        strSQL = Replace(strSQL, "='E'", "='D'")
+                        strSQL = Replace(strSQL, " WHERE DEPT_CODE='E'", " WHERE DEPT_CODE='D'")
                     End If
 
                     '先に#を変数に格納
@@ -347,7 +347,7 @@ Partial Public Class dlgImport_DALTETEC
                     strSQL &= " WHERE DEPT_CODE='E' AND Linking_ID='" & Replace(CStr(NULLToZERO(tbData.Rows(intr).Item("Linking_ID"))), "'", "''") & "';"
                     If glbAppInfo.INIT_DEPT = 0 Then
                         'SBSの事務所が母港のデータを参照
-                        strSQL = Replace(strSQL, "='E'", "='D'")
+                        strSQL = Replace(strSQL, " WHERE DEPT_CODE='E'", " WHERE DEPT_CODE='D'")
                     End If
 
                     '先に#を変数に格納
@@ -523,7 +523,7 @@ Partial Public Class dlgImport_DALTETEC
                         strSQL = strSQL & " WHERE DEPT_CODE='E' AND ORDER_History_ID=" & SqlNumber(NULLToZERO(tbHistory.Rows(inti).Item("ORDER_History_ID"))) & ";"
                         If glbAppInfo.INIT_DEPT = 0 Then
                             'SBSの事務所が母港のデータを参照（ShipChangeの場合にここに入れる）
-                            strSQL = Replace(strSQL, "='E'", "='D'")
+                            strSQL = Replace(strSQL, " WHERE DEPT_CODE='E'", " WHERE DEPT_CODE='D'")
                         End If
                     End If
                 Else
@@ -621,8 +621,9 @@ Partial Public Class dlgImport_DALTETEC
                 Call setCommandObj(cmODBC, Nothing, strSQL)
 
                 ' Assigning Nothing to an Integer gives 0 when no part matches. A NULL ONODR
-                ' cannot convert and throws here.
-                cnt = cmODBC.ExecuteScalar()
+                ' is read as 0.
+                Dim onodr As Object = cmODBC.ExecuteScalar()
+                cnt = If(IsDBNull(onodr), 0, onodr)
                 ' Moves the ordered quantity from ORDR to the assessed ASSES and floors the result
                 ' at 0. Example: ONODR 10, ORDR 4, ASSES 6 gives 12. ONODR 2, ORDR 5, ASSES 0
                 ' gives -3, stored as 0.
@@ -783,7 +784,7 @@ Partial Public Class dlgImport_DALTETEC
                 ' Same department switch as the other updates.
                 If glbAppInfo.INIT_DEPT = 0 Then
                     'SBSの事務所が母港のデータを参照
-                    strSQL = Replace(strSQL, "='E'", "='D'")
+                    strSQL = Replace(strSQL, " WHERE DEPT_CODE='E'", " WHERE DEPT_CODE='D'")
                 End If
 
                 'SQL実行
@@ -1003,10 +1004,12 @@ Partial Public Class dlgImport_DALTETEC
             GoTo Exit_SUB
         End Try
 
-        ' Registered before Commit, so a failed registration throws before anything is committed.
+        ' Registered before Commit, so a failed registration rolls back before anything is committed.
         If glbAutoImpFlg = True Then
             If RegistImportResult(g_ImportTargetID, DataStatus.COMPLETE) = False Then
-                Throw New Exception
+                tran.Rollback()
+                ErrDetail = "Failed to register the import result."
+                GoTo Exit_SUB
             End If
         End If
 
@@ -1106,7 +1109,7 @@ Exit_SUB:
         End If
         ' A value that cannot be read as a number throws here. Example: 3 gives "3" and 2.5 gives
         ' "2.5".
-        Return Convert.ToDecimal(value).ToString()
+        Return Convert.ToDecimal(value).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
 #End Region
