@@ -108,6 +108,9 @@ Partial Public Class dlgImport_DALTETEC
         If spd.OpenExcel(strm, FarPoint.Excel.ExcelOpenFlags.NoFlagsSet) = False Then
             strm.Close()
             strm.Dispose()
+            subDispose(spd)
+            subDispose(xls)
+            Me.Cursor = Cursors.Default
 
             log.DebugFormat("[TRACE] Return {0} : {1}", _
                                         "3", MethodBase.GetCurrentMethod().Name)
@@ -126,6 +129,7 @@ Partial Public Class dlgImport_DALTETEC
                                                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation, CType(-1, MessageBoxDefaultButton))
                 subDispose(spd)
                 subDispose(xls)
+                Me.Cursor = Cursors.Default
 
                 log.DebugFormat("[TRACE] Return {0} : {1}", _
                                                 "4", MethodBase.GetCurrentMethod().Name)
