@@ -45,6 +45,7 @@ Partial Public Class dlgImport_DALTETEC
         End If
 
         '****　SQL文を実行（インポートファイルに）　****
+        Try
         Call mdlDBCtl.setCommandObjOLEDB(w_ComObj, w_ConnObj, w_Sql)
 
         If (NULLToZERO(w_ComObj.ExecuteScalar) = 0) Then
@@ -98,11 +99,13 @@ Partial Public Class dlgImport_DALTETEC
             End If
         End If
 
+        Finally
         ' The checks are nested If/Else with no early exit, so this cleanup runs on every path.
         mdlDBCtl.closeDatabase(w_ConnObj)
         Call mdlCommon.subDispose(w_DtTable)
         Call mdlCommon.subDispose(w_DaObj)
         Call mdlCommon.subDispose(w_ComObj)
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Function
