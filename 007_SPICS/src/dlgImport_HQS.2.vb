@@ -96,7 +96,7 @@ Partial Public Class dlgImport_HQS
             l_cmd &= " AND " & p_idxF & "=" & p_drS.Item(p_idxF) & ";"
             '   ASIGN/RCVの場合
             If glbAppInfo.INIT_DEPT = 0 Then
-                l_cmd = Replace(l_cmd, "='E'", "<>'E'")   '   Ship
+                l_cmd = Replace(l_cmd, " AND DEPT_CODE='E'", " AND DEPT_CODE<>'E'")   '   Ship
             End If
         End If
 
