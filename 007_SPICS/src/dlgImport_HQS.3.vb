@@ -32,6 +32,7 @@ Partial Public Class dlgImport_HQS
                 End Select
 
             Next l_iCNT
+            If l_sSQL.EndsWith(", ") Then l_sSQL = l_sSQL.Substring(0, l_sSQL.Length - 2) & ") VALUES ("
 
             For l_iCNT = 0 To p_drS.FieldCount - 1
                 l_sField = p_drS.GetName(l_iCNT)
