@@ -49,10 +49,10 @@ Partial Public Class dlgImport_HQS
 
         Dim Datasql As String = ""
         Dim Datasql2 As String = ""
-        Dim strMinDate As Date
-        Dim strMaxDate As Date
-        Dim strMinDate_DV As Date
-        Dim strMaxDate_DV As Date
+        Dim strMinDate As Object = Nothing
+        Dim strMaxDate As Object = Nothing
+        Dim strMinDate_DV As Object = Nothing
+        Dim strMaxDate_DV As Object = Nothing
 
         Dim constr As String
         constr = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
@@ -64,6 +64,8 @@ Partial Public Class dlgImport_HQS
             glbMSG = setIfLangText("This export file is made by old version. Please export after updating to the new version of Shipboard system.", "このファイルは古いバージョンで作成されています。本船システムをバージョンアップした後、エクスポートして下さい｡ ")
             log.WarnFormat("[MESSAGE] {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, CType(-1, MessageBoxDefaultButton))
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
             log.DebugFormat("[TRACE] Return {0} : {1}", 4, System.Reflection.MethodBase.GetCurrentMethod.Name)
             Return False
         End If
@@ -286,11 +288,11 @@ Partial Public Class dlgImport_HQS
                             setCommandObjOLEDB(cmdQUERY, Nothing, Datasql2)
                             log.InfoFormat("[DB] SQL Write Command : {0}", Datasql2)
                             cmdQUERY.ExecuteNonQuery()
+                            ProgBar.Value += 1
 
                         End While
                         closeDataReaderOLEDB(rdHIST)
 
-                        ProgBar.Value += 1
 
 
                         Application.DoEvents()
@@ -314,15 +316,17 @@ Partial Public Class dlgImport_HQS
                     strMaxDate = CDate(rdMDB.Item("Max_Date"))
                 Else
 
-                    Datasql = "SELECT MIN(Made_On) As Min_Date, MAX(Made_On) As Max_Date FROM ORDER_List WHERE DEPT_CODE='E';"
+                    Datasql = "SELECT MIN(Made_On) As Min_Date, MAX(Made_On) As Max_Date FROM ORDER_List WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"
                     If glbAppInfo.INIT_DEPT = 0 Then
                         Datasql = Replace(Datasql, "='E'", "<>'E'")
                     End If
                     setCommandObj(cmCMN, Nothing, Datasql)
                     rdCMN = setDataReader(cmCMN)
-                    rdCMN.Read()
-                    strMinDate = CDate(rdCMN.Item("Min_Date"))
-                    strMaxDate = CDate(rdCMN.Item("Max_Date"))
+                    If rdCMN.Read() AndAlso IsDBNull(rdCMN.Item("Min_Date")) = False Then
+                        strMinDate = CDate(rdCMN.Item("Min_Date"))
+                        strMaxDate = CDate(rdCMN.Item("Max_Date"))
+                    End If
+                    closeDataReader(rdCMN)
 
                 End If
             End If
@@ -436,7 +440,7 @@ DELIV_Import:
             setCommandObjOLEDB(cmMDB, Nothing, Datasql)
 
             rdMDB = setDataReaderOLEDB(cmMDB)
-            If rdMDB.Read Then
+            If rdMDB.Read AndAlso IsDBNull(rdMDB.Item("Min_Date")) = False Then
                 strMinDate_DV = CDate(rdMDB.Item("Min_Date"))
                 strMaxDate_DV = CDate(rdMDB.Item("Max_Date"))
 
@@ -851,6 +855,12 @@ PartsMaster_Import:
             Call closeDatabaseOLEDB(cnMDB)
             Call closeDatabaseOLEDB(cnHIST)
             Call closeDatabase(cnCMN)
+            If cnMASTER IsNot Nothing Then Call closeDatabase(cnMASTER)
+            If cmMASTER IsNot Nothing Then Call subDispose(cmMASTER)
+
+            ProgBar.Visible = False
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
 
             If glbAutoImpFlg = True Then
                 RegistImportResult(g_ImportTargetID, ExchangeDataAccessLib.DataStatus.Failed)
