@@ -161,6 +161,15 @@ Public Class dlgPassword
             WriteTraceLog(Me.Name & " : btnSave_Click()", ex)
             tran.Rollback()
 
+            closeDatabase(cnn)
+            subDispose(cmd)
+
+            glbMSG = setIfLangText("Failed to save the password list.", _
+                        "パスワードリストの保存に失敗しました。")
+            log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error, CType(-1, MessageBoxDefaultButton))
+            Exit Sub
+
         End Try
 
         closeDatabase(cnn)
