@@ -113,13 +113,13 @@ Public Class dlgPeriod
     End Sub
 
     Private Sub dtpPeriodFrom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dtpPeriodFrom.KeyDown
-        If Asc(CStr(e.KeyCode)) = 13 Then
+        If e.KeyCode = Keys.Enter Then
             dtpPeriodFrom.Select()
         End If
     End Sub
 
     Private Sub dtpPeriodTo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dtpPeriodTo.KeyDown
-        If Asc(CStr(e.KeyCode)) = 13 Then
+        If e.KeyCode = Keys.Enter Then
             dtpPeriodTo.Select()
         End If
     End Sub
