@@ -149,6 +149,7 @@ Public Class dlgREQSComment
             Dim dbSHPCn As Object
             Dim dbCmd1 As Object = Nothing
             Dim st As Object = Nothing
+            Dim blnFailed As Boolean = False
 
             Select Case glbCommentMode
 
@@ -191,11 +192,14 @@ Public Class dlgREQSComment
                     log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
                     WriteTraceLog(Me.Name & " : btnClose_Click()", ex)
                     st.Rollback()
+                    blnFailed = True
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
 
                 ' DataBase Close
                 closeDatabase(dbSHPCn)
                 subDispose(dbCmd1)
+                If blnFailed Then Exit Sub
             End If
         End If
 
