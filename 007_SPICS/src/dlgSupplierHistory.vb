@@ -71,8 +71,11 @@ Public Class dlgSupplierHistory
 
         Me.Cursor = Cursors.WaitCursor
 
-        Call SetlistView()
-        Me.Cursor = Cursors.Default
+        Try
+            Call SetlistView()
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
@@ -103,61 +106,64 @@ Public Class dlgSupplierHistory
         Dim varList As New ArrayList
         'オープンデータベース
         Dim vCNNDB As Object = openDatabase(glbCNN_SHPDB)
-        ' PartsCode must be numeric because it goes into the SQL unquoted after normalising, e.g.
-        ' " 0012 " becomes "12". An empty or non-numeric value throws here.
-        Dim vPartsCode As String = Decimal.Parse(PartsCode.Trim(), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
+        Dim vDTRDB As Object = Nothing
+        Try
+            ' PartsCode must be numeric because it goes into the SQL unquoted after normalising, e.g.
+            ' " 0012 " becomes "12". An empty or non-numeric value throws here.
+            Dim vPartsCode As String = Decimal.Parse(PartsCode.Trim(), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
 
-        ' SQL文の設定
-        If glbAppInfo.DB_TYPE = 0 Then      'SQLServer
-            ' 2018/11/27 Top10から直近10件までとする
-            vSQL &= "SELECT DISTINCT TOP 10 Order_Supplier_Code, Order_Date, ORDER_H_ID FROM ORDER_History "
-            vSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-            ' Each row is one order, so DISTINCT over date and header ID still lets the same
-            ' supplier appear more than once.
-            vSQL &= "AND Equip_Code='" & Replace(EquipCode, "'", "''") & "' AND Parts_Code=" & vPartsCode & " ORDER BY Order_Date DESC, ORDER_H_ID DESC;"
-        Else                                'MySQL
-            ' 2018/11/27 Top10から直近10件までとする
-            vSQL &= "SELECT DISTINCT Order_Supplier_Code, Order_Date, ORDER_H_ID FROM ORDER_History "
-            vSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
-            ' MySQL also treats backslash as an escape in string literals, so it is doubled before
-            ' the quotes are.
-            vSQL &= "AND Equip_Code='" & Replace(Replace(EquipCode, "\", "\\"), "'", "''") & "' AND Parts_Code=" & vPartsCode & " ORDER BY Order_Date DESC, ORDER_H_ID DESC Limit 10;"
-        End If
-
-        ' This rewrite matches the literal "='E'", so the department condition above must keep
-        ' exactly that spelling.
-        If glbAppInfo.INIT_DEPT = 0 Then
-            '部署で「0:部門の方が機器より優先する」の場合
-            vSQL = Replace(vSQL, "='E'", "<>'E'")
-        End If
-        log.DebugFormat("[SQL] SQL:{0}", vSQL)
-
-        setCommandObj(vCmdDB, vCNNDB, vSQL)
-        'データリーダーオブジェクトをセット
-        Dim vDTRDB As Object = vCmdDB.ExecuteReader()
-
-        ' 取得データをリストボックスにセット
-        lstSup.Items.Clear()
-
-        While vDTRDB.Read()
-            Dim Id As String = DECODE_Str(vDTRDB("Order_Supplier_Code"))
-            ' Orders with no supplier code are skipped, so fewer than ten lines may show.
-            If Not String.IsNullOrEmpty(Id) Then
-                Dim cName As String = getSupplierName(Id)
-                ' Pads or cuts the code to 15 characters so names line up in the fixed-width list
-                ' font, e.g. "AB1" plus 12 spaces, then " | " and the name.
-                Dim Value As String = Strings.Left(Id & StrDup(15, " "), 15) & " | " & cName
-                varList.Add(New DictionaryEntry(Id, Value))
+            ' SQL文の設定
+            If glbAppInfo.DB_TYPE = 0 Then      'SQLServer
+                ' 2018/11/27 Top10から直近10件までとする
+                vSQL &= "SELECT DISTINCT TOP 10 Order_Supplier_Code, Order_Date, ORDER_H_ID FROM ORDER_History "
+                vSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+                ' Each row is one order, so DISTINCT over date and header ID still lets the same
+                ' supplier appear more than once.
+                vSQL &= "AND Equip_Code='" & Replace(EquipCode, "'", "''") & "' AND Parts_Code=" & vPartsCode & " ORDER BY Order_Date DESC, ORDER_H_ID DESC;"
+            Else                                'MySQL
+                ' 2018/11/27 Top10から直近10件までとする
+                vSQL &= "SELECT DISTINCT Order_Supplier_Code, Order_Date, ORDER_H_ID FROM ORDER_History "
+                vSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
+                ' MySQL also treats backslash as an escape in string literals, so it is doubled before
+                ' the quotes are.
+                vSQL &= "AND Equip_Code='" & Replace(Replace(EquipCode, "\", "\\"), "'", "''") & "' AND Parts_Code=" & vPartsCode & " ORDER BY Order_Date DESC, ORDER_H_ID DESC Limit 10;"
             End If
-        End While
 
-        'データリーダーのクローズ
-        closeDataReader(vDTRDB)
-        'データベースのクローズ
-        closeDatabase(vCNNDB)
-        ' 2023/06/06 Dispose漏れ修正
-        subDispose(vDTRDB)
-        subDispose(vCmdDB)
+            ' This rewrite matches the literal "='E'", so the department condition above must keep
+            ' exactly that spelling.
+            If glbAppInfo.INIT_DEPT = 0 Then
+                '部署で「0:部門の方が機器より優先する」の場合
+                vSQL = Replace(vSQL, "='E'", "<>'E'")
+            End If
+            log.DebugFormat("[SQL] SQL:{0}", vSQL)
+
+            setCommandObj(vCmdDB, vCNNDB, vSQL)
+            'データリーダーオブジェクトをセット
+            vDTRDB = vCmdDB.ExecuteReader()
+
+            ' 取得データをリストボックスにセット
+            lstSup.Items.Clear()
+
+            While vDTRDB.Read()
+                Dim Id As String = DECODE_Str(vDTRDB("Order_Supplier_Code"))
+                ' Orders with no supplier code are skipped, so fewer than ten lines may show.
+                If Not String.IsNullOrEmpty(Id) Then
+                    Dim cName As String = getSupplierName(Id)
+                    ' Pads or cuts the code to 15 characters so names line up in the fixed-width list
+                    ' font, e.g. "AB1" plus 12 spaces, then " | " and the name.
+                    Dim Value As String = Strings.Left(Id & StrDup(15, " "), 15) & " | " & cName
+                    varList.Add(New DictionaryEntry(Id, Value))
+                End If
+            End While
+        Finally
+            'データリーダーのクローズ
+            If vDTRDB IsNot Nothing Then closeDataReader(vDTRDB)
+            'データベースのクローズ
+            closeDatabase(vCNNDB)
+            ' 2023/06/06 Dispose漏れ修正
+            If vDTRDB IsNot Nothing Then subDispose(vDTRDB)
+            If vCmdDB IsNot Nothing Then subDispose(vCmdDB)
+        End Try
 
         lstSup.DisplayMember = "Value"
         lstSup.ValueMember = "Key"
