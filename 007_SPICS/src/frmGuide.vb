@@ -75,7 +75,7 @@ Public Class frmGuide
         Else
             Dim formGuideChecked As String = GetINIValue("SYSTEM", "INIT_GUIDE", "")
             ' INIT_GUIDE is expected to hold a byte value; 1 means close automatically.
-            glbAppOpt.valGUID_VIEW = CByte(formGuideChecked)
+            glbAppOpt.valGUID_VIEW = CByte(If(String.IsNullOrEmpty(formGuideChecked), "0", formGuideChecked))
         End If
         '実行ユーザ名の設定
         lblPERSON.Text = "'" & glbAppInfo.USER & "'"
