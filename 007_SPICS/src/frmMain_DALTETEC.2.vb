@@ -60,7 +60,8 @@ Partial Public Class frmMain_DALTETEC
         ' Only mode 0 reads the department from the INI; other modes keep the current INIT_DEPT
         ' and start minimized.
         If glbPmsToSpics.Mode = 0 Then
-            glbAppInfo.INIT_DEPT = GetINIValue("SYSTEM", "INIT_DEPT", "")
+            Dim strInitDept As String = GetINIValue("SYSTEM", "INIT_DEPT", "")
+            If strInitDept <> "" Then glbAppInfo.INIT_DEPT = strInitDept
         Else
             Me.WindowState = FormWindowState.Minimized
         End If
@@ -369,6 +370,7 @@ Partial Public Class frmMain_DALTETEC
             glbFilter.Critical = True
             ' The condition is appended to any existing StrWhere, and Critical = True keeps it
             ' through the tab switch below; e.g. cid 3 adds " Category_ID=3 ".
+            If glbFilter.StrWhere.Trim() <> "" Then glbFilter.StrWhere += " AND "
             glbFilter.StrWhere += " Category_ID=" & cid & " "
 
             ' Changing the tab raises tabMain_Selected, which rebuilds the Parts tab with this
@@ -452,6 +454,7 @@ Partial Public Class frmMain_DALTETEC
             viewer.p_targetReport = New arImpExpHistory()
             viewer.p_preview = True
             viewer.ShowDialog(Me)
+            viewer.Dispose()
         Else
             ' 直接出力
 
@@ -459,6 +462,7 @@ Partial Public Class frmMain_DALTETEC
             viewer.p_targetReport = New arImpExpHistory()
             viewer.p_preview = False
             viewer.ShowDialog(Me)
+            viewer.Dispose()
         End If
     End Sub
 
@@ -672,6 +676,7 @@ Partial Public Class frmMain_DALTETEC
             viewer.p_preview = False
             viewer.ShowDialog(Me)
         End If
+        viewer.Dispose()
     End Sub
 
     Private Sub opt_ViewCheckedChanged(sender As Object, e As EventArgs) _
@@ -762,7 +767,7 @@ Partial Public Class frmMain_DALTETEC
             ' replaced with a null char.
             If (keyValue < 48 OrElse keyValue > 57) Then
                 Select Case keyValue
-                    Case Keys.Escape, Keys.Space, Keys.Left, Keys.Right
+                    Case Keys.Escape, Keys.Space
                     Case Keys.Back
                     Case Keys.Enter
                         e.Handled = True
