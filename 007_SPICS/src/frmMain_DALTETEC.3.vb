@@ -210,6 +210,7 @@ Partial Public Class frmMain_DALTETEC
         ' Preview is chosen only when the sender is the preview button. Any other sender prints.
         dlg.p_preview = c.Equals(btnCSMDPreview)
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     '---------------------------------------------------------------------------------
@@ -260,7 +261,7 @@ Partial Public Class frmMain_DALTETEC
         Select Case KeyAscii
             ' Keys values are compared with character codes here. D0 to D9 and A to Z match only
             ' digits and upper-case letters, so lower-case input is dropped by Case Else.
-            Case Keys.D0 To Keys.D9, Keys.A To Keys.Z, Keys.Escape, Keys.Space, Keys.Left, Keys.Right, Keys.Back
+            Case Keys.D0 To Keys.D9, Keys.A To Keys.Z, Keys.Escape, Keys.Space, Keys.Back
             Case Keys.Return
                 e.Handled = True
                 ' *****入力値チェック
@@ -455,7 +456,7 @@ Partial Public Class frmMain_DALTETEC
         Dim KeyAscii As Integer = Asc(e.KeyChar)
 
         Select Case KeyAscii
-            Case 48 To 57, Keys.Escape, Keys.Space, Keys.Back, Keys.Right, Keys.Left, Keys.Delete, Keys.Divide
+            Case 48 To 57, Keys.Escape, Keys.Space, Keys.Back, Keys.Delete, Asc("/"c)
 
             Case Keys.Return
                 ' Enter is not validated here. Checking happens in Validating.
@@ -603,7 +604,7 @@ Partial Public Class frmMain_DALTETEC
         Dim KeyAscii As Integer = Asc(e.KeyChar)
 
         Select Case KeyAscii
-            Case 48 To 57, Keys.Escape, Keys.Space, Keys.Left, Keys.Right, Keys.Back
+            Case 48 To 57, Keys.Escape, Keys.Space, Keys.Back
             Case Keys.Return
                 e.Handled = True
                 ' Enter moves down one row in the same column. On the last row the active cell
