@@ -318,6 +318,7 @@ Partial Public Class frmMain_DALTETEC
 
         ' ダイアログボックス表示
         Call dlgViewer.ShowDialog(Me)
+        Call dlgViewer.Dispose()
 
     End Sub
 
@@ -514,7 +515,7 @@ Partial Public Class frmMain_DALTETEC
         Dim KeyAscii As Integer = Asc(e.KeyChar)
 
         Select Case KeyAscii
-            Case 48 To 57, 27, 32, 37, 39, 8, 111 '0~9, ESC, SPACE, BackSpace
+            Case 48 To 57, 27, 32, 8, 47 '0~9, ESC, SPACE, BackSpace, "/"
                 '入力した文字をそのまま渡す
 
             Case 13 '「Enter」押下
@@ -644,7 +645,7 @@ Partial Public Class frmMain_DALTETEC
             Dim KeyAscii As Integer = Asc(e.KeyChar)
 
             Select Case KeyAscii
-                Case 48 To 57, 27, 32, 37, 39, 8 '0~9, ESC, SPACE, "%", "'", BackSpace
+                Case 48 To 57, 27, 32, 8 '0~9, ESC, SPACE, BackSpace
                     '入力した文字をそのまま渡す
 
                 Case 13 '「Enter」押下
@@ -666,7 +667,7 @@ Partial Public Class frmMain_DALTETEC
 
         Dim spr As FpSpread = CType(sender, FpSpread)
 
-        If (sprCSMD.EditModePermanent = True) Then
+        If (sprREQS.EditModePermanent = True) Then
             If (e.NewColumn <> 16) Then
                 e.NewColumn = 16
             End If
