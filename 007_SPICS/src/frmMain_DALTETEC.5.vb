@@ -5,7 +5,7 @@ Partial Public Class frmMain_DALTETEC
     Inherits System.Windows.Forms.Form
 
 #Region "variable"
-
+    Private m_TextTipFont As Font
 #End Region
 
 #Region "button function"
@@ -85,6 +85,7 @@ After selecting [Complete] button, data can not be corrected.",
         ' button.
         dlgViewer.p_preview = Button.Equals(btnDELIVPreview)
         dlgViewer.ShowDialog(Me)
+        dlgViewer.Dispose()
     End Sub
 
     Private Sub txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDELIVPort.KeyPress
@@ -119,10 +120,8 @@ After selecting [Complete] button, data can not be corrected.",
             Case System.Windows.Forms.Keys.D0 To System.Windows.Forms.Keys.D9,
                     System.Windows.Forms.Keys.Escape,
                     System.Windows.Forms.Keys.Space,
-                    System.Windows.Forms.Keys.Left,
-                    System.Windows.Forms.Keys.Right,
                     System.Windows.Forms.Keys.Back         ' Not allow full-size number('04.07.06)'
-            Case System.Windows.Forms.Keys.Divide     ' Allow character search('04.01.30)'
+            Case Asc("/"c)     ' Allow character search('04.01.30)'
             Case System.Windows.Forms.Keys.Enter
                 e.Handled = 1
                 ' Enter is swallowed and turned into Tab, so focus moves to the next control.
@@ -237,9 +236,9 @@ After selecting [Complete] button, data can not be corrected.",
         If sprDELIV.EditModePermanent Then
             Select Case Asc(e.KeyChar)
                 ' The same handler serves the grid and, in permanent edit mode, its editing
-                ' control. The empty case lets digits (48-57), Esc (27), space (32), 37, 39 and
+                ' control. The empty case lets digits (48-57), Esc (27), space (32) and
                 ' Backspace (8) through unchanged.
-                Case 48 To 57, 27, 32, 37, 39, 8 ' Add key buffer value as much in case
+                Case 48 To 57, 27, 32, 8 ' Add key buffer value as much in case
                 Case 13   ' 並びの順番が13ASC = 65(A）の順番にならないと２回正規表現の値が呼ばれる
                     e.Handled = 1
                     ' With a single row, Enter cannot move to another row, so the value is applied
@@ -357,6 +356,7 @@ After selecting [Complete] button, data can not be corrected.",
 
         dlgViewer.p_preview = Button.Equals(btnHISTORYPreview)
         dlgViewer.ShowDialog(Me)
+        dlgViewer.Dispose()
     End Sub
 
     Private Sub sprHISTORY_CellClick(sender As Object, e As CellClickEventArgs) Handles sprHISTORY.CellClick
@@ -431,6 +431,7 @@ After selecting [Complete] button, data can not be corrected.",
 
         dlgViewer.p_preview = Button.Equals(btnARPTPreview)
         dlgViewer.ShowDialog(Me)
+        dlgViewer.Dispose()
 
     End Sub
 
@@ -491,6 +492,7 @@ After selecting [Complete] button, data can not be corrected.",
             End Select
 
         End If
+        If sprObj Is Nothing Then Exit Sub
         ' The selection is cleared before the reload, and the cursor is put back on row 0
         ' afterwards.
         sprObj.Sheets(0).ClearSelection()
@@ -529,6 +531,7 @@ After selecting [Complete] button, data can not be corrected.",
 
         dlgViewer.p_preview = Button.Equals(btnMasterPreview)
         dlgViewer.ShowDialog(Me)
+        dlgViewer.Dispose()
     End Sub
 
     Private Sub sprMaster_CellClick(sender As Object, e As CellClickEventArgs) Handles sprMasterEquip.CellClick, sprMasterStore.CellClick
@@ -649,7 +652,8 @@ After selecting [Complete] button, data can not be corrected.",
         ' Grid tooltips are 200 wide, in navy bold 10 pt using the form's font family.
         e.TipWidth = 200
         e.View.TextTipAppearance.ForeColor = Color.Navy
-        e.View.TextTipAppearance.Font = New Font(Font.Name, 10, FontStyle.Bold)
+        If m_TextTipFont Is Nothing Then m_TextTipFont = New Font(Font.Name, 10, FontStyle.Bold)
+        e.View.TextTipAppearance.Font = m_TextTipFont
     End Sub
 
     Private Sub spr_MouseEnter(sender As Object, e As EventArgs) Handles sprParts.MouseEnter, sprREQS.MouseEnter, sprCSMD.MouseEnter, sprDELIV.MouseEnter, sprHISTORY.MouseEnter, sprMasterEquip.MouseEnter, sprMasterStore.MouseEnter, sprIHM.MouseEnter, sprIMPEXPH.MouseEnter, sprAnnualRep.MouseEnter
