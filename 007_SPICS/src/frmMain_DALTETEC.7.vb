@@ -282,6 +282,8 @@ BTN_HISTORY_EXCEL_CLICK_EXIT:
         reportViewer.p_preview = btn.Equals(btnIHMPreview)
 
         reportViewer.ShowDialog(Me)
+        Call reportViewer.p_targetReport.Dispose()
+        Call reportViewer.Dispose()
 
     End Sub
 #End Region
