@@ -226,7 +226,7 @@ Partial Public Class frmPartsDetail
         'ファイルダイアログをカスタマイズする
         With OpenFileDialog
             .Filter = "All File(*.*)|*.*"
-            .DefaultExt = (.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+            .InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
             .FileName = ""
 
             'ファイルダイアログを表示する
@@ -393,8 +393,9 @@ Partial Public Class frmPartsDetail
 
             ' Equipment whose code starts with "999" must have zero stock. This only warns; the
             ' entered value stays and focus still leaves.
-            If cmbEquipCode.SelectedValue.Substring(0, 3) = "999" Then
-                If CType(txtONHND.Text, Double) <> 0 Then
+            If cmbEquipCode.SelectedValue IsNot Nothing AndAlso cmbEquipCode.SelectedValue.Substring(0, 3) = "999" Then
+                Dim onhnd As Double
+                If Double.TryParse(txtONHND.Text, onhnd) AndAlso onhnd <> 0 Then
 
                     glbMSG = setIfLangText("Stock quantity cannot be registered as anything other than 0.", "在庫数は0以外登録できません。")
                     log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
