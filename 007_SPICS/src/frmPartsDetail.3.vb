@@ -747,9 +747,10 @@ Partial Public Class frmPartsDetail
         'レポートビューアの生成(ダイアログボックスを表示する為)
 
         Dim dlgViewer As New dlgReportViewer()
-        ' The row check always uses the ship-mode parts grid, whatever mode or tab is active. When
-        ' it is empty the viewer is released without being shown.
-        If frmMain_DALTETEC.sprParts.Sheets(0).Rows.Count = 0 Then
+        Dim activeSpr As FarPoint.Win.Spread.FpSpread = getActiveSpread()
+        ' The row check uses the grid of the active mode and tab. When it is empty the viewer is
+        ' released without being shown.
+        If activeSpr IsNot Nothing AndAlso activeSpr.Sheets(0).Rows.Count = 0 Then
             dlgViewer.Dispose()
         Else
             '表示レポート設定
@@ -757,8 +758,42 @@ Partial Public Class frmPartsDetail
             '印刷プレビュー設定
             dlgViewer.p_preview = localSender.Equals(btnPreview)
             dlgViewer.ShowDialog(Me)
+            dlgViewer.Dispose()
         End If
     End Sub
+
+    ''' <summary>
+    ''' 現在のモード・タブに対応する一覧を取得
+    ''' </summary>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Private Function getActiveSpread() As FarPoint.Win.Spread.FpSpread
+        Dim readData As String
+        If glbAppInfo.SYSMODE = 0 Then
+            readData = frmMain_DALTETEC.tabMain.SelectedTab.Name
+            If readData = S_Tab.Parts Then Return frmMain_DALTETEC.sprParts
+            If readData = S_Tab.CSMD Then Return frmMain_DALTETEC.sprCSMD
+            If readData = S_Tab.REQS Then Return frmMain_DALTETEC.sprREQS
+            If readData = S_Tab.ARPT Then Return frmMain_DALTETEC.sprAnnualRep
+        Else
+            readData = frmMain_HQS.tabMain.SelectedTab.Name
+            If readData = S_Tab.ORDR Then
+                Select Case frmMain_HQS.tabORDER.SelectedIndex
+                    Case 0
+                        Return frmMain_HQS.sprORDERAssess
+                    Case 1
+                        Return frmMain_HQS.sprORDERQuotation
+                    Case 2
+                        Return frmMain_HQS.sprORDEROrder
+                End Select
+            End If
+            If readData = S_Tab.DELIV Then Return frmMain_HQS.sprDELIV
+            If readData = S_Tab.Parts Then Return frmMain_HQS.sprParts
+            If readData = S_Tab.History Then Return frmMain_HQS.sprHISTORY
+            If readData = S_Tab.ARPT Then Return frmMain_HQS.sprAnnualRep
+        End If
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' コンボボックスの幅若干拡張
