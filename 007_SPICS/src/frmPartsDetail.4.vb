@@ -99,8 +99,8 @@ Partial Public Class frmPartsDetail
                 Case Asc("0") To Asc("9")
                     '押されたキーが 0～9 の範囲なら入力を受け付ける
 
-                Case Keys.Escape, Keys.Space, Keys.Left, Keys.Right
-                    'Esc, Space, ←, → キーの場合は入力を受け付ける
+                Case Keys.Escape
+                    'Esc キーの場合は入力を受け付ける
 
                 Case Asc(vbBack)
                     'Backspace キーの場合は入力を受け付ける
