@@ -110,12 +110,14 @@ Partial Public Class frmPartsDetail
         Dim drPARTS As Object = Nothing
 
         cnCSMDB = openDatabase(glbCNN_SHPDB)
+        Try
         Call setCommandObj(cmCSMD, cnCSMDB, strSQL)
         drPARTS = setDataReader(cmCSMD)
 
         If drPARTS.Read Then
             ' OPEN and CLOSE bracket the GET call below. Both happen only when a row was read.
             getStoresShortName("OPEN", 0L)
+            Try
             Call GetCustomCode(drPARTS.Item("Equip_Code"), getFormatPartsCode(drPARTS.Item(glbPartsCodeFieldName)), ctmEquipCode, ctmPartsCode)
             Me.cmbEquipCode.SelectedValue = ctmEquipCode
             If IsNothing(Me.cmbEquipCode.SelectedValue) Then
@@ -236,13 +238,16 @@ Partial Public Class frmPartsDetail
                 WriteHashTable(strPath & "\" & glbAttachFileList, getItem)
                 WriteHashTable(dirName & "\" & glbAttachFileList, getItem2)
             End If
+            Finally
             getStoresShortName("CLOSE", 0L)
+            End Try
         End If
-
-        Call closeDataReader(drPARTS)
+        Finally
+        If Not IsNothing(drPARTS) Then Call closeDataReader(drPARTS)
         Call closeDatabase(cnCSMDB)
         Call subDispose(drPARTS)
         Call subDispose(cmCSMD)
+        End Try
 
         ' Sorted once, after both the stored and the stray entries are added.
         Me.clbAttachFile.Sort()
