@@ -21,8 +21,8 @@ Partial Public Class frmPartsDetail
     Private Sub SetPartsHistory(pID As Long)
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
-        Dim cnHistory1 As Object
-        Dim cnHistory2 As Object
+        Dim cnHistory1 As Object = Nothing
+        Dim cnHistory2 As Object = Nothing
         Dim cmdHistory As Object = Nothing
         Dim cmdHistoryDetail As Object = Nothing
         Dim rsHistory As Object = Nothing
@@ -39,6 +39,7 @@ Partial Public Class frmPartsDetail
 
         ' The detail reader is opened while the history reader is still reading, so each runs on
         ' its own connection.
+        Try
         cnHistory1 = openDatabase(glbCNN_SHPDB)
         cnHistory2 = openDatabase(glbCNN_SHPDB)
         ''----- CSMD
@@ -210,6 +211,14 @@ Partial Public Class frmPartsDetail
         closeDataReader(rsHistory)
         ' This drops the trailing row that was added by an iteration that wrote nothing.
         sprHistory.Sheets(0).RowCount = intCount
+        Catch
+            If rsHistoryDetail IsNot Nothing AndAlso Not rsHistoryDetail.IsClosed Then closeDataReader(rsHistoryDetail)
+            If rsHistory IsNot Nothing AndAlso Not rsHistory.IsClosed Then closeDataReader(rsHistory)
+            If cnHistory1 IsNot Nothing Then closeDatabase(cnHistory1)
+            If cnHistory2 IsNot Nothing Then closeDatabase(cnHistory2)
+            sprHistory.ResumeLayout(True)
+            Throw
+        End Try
 
         closeDatabase(cnHistory1)
         closeDatabase(cnHistory2)
