@@ -29,6 +29,7 @@ Partial Public Class frmPartsDetail
         Dim adpCMN As Object = Nothing
         Dim Sql As String
         Dim newRow As DataRow = Nothing
+        Dim grp As Graphics = CreateGraphics()
 
 
         '=========================================
@@ -60,11 +61,11 @@ Partial Public Class frmPartsDetail
         cmbEquipCode.DataSource = cmbDT1
         cmbEquipCode.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
-        haba1(0) = CreateGraphics().MeasureString(StrDup(8, "W"), cmbEquipCode.Font)
+        haba1(0) = grp.MeasureString(StrDup(8, "W"), cmbEquipCode.Font)
         ' Each measured column gets 4 px of padding. The code column is sized for eight wide
         ' characters, the name column for fifty.
         haba1(0).Width += 4
-        haba1(1) = CreateGraphics().MeasureString(StrDup(50, "#"), cmbEquipCode.Font)
+        haba1(1) = grp.MeasureString(StrDup(50, "#"), cmbEquipCode.Font)
         haba1(1).Width += 4
         cmbEquipCode.DropDownWidth = upGetHabaTotal(2, haba1)
 
@@ -88,13 +89,13 @@ Partial Public Class frmPartsDetail
         cmbDT2.Rows.InsertAt(newRow, 0)
         cmbTMSA1.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
-        haba4(0) = CreateGraphics().MeasureString(StrDup(1, "#"), cmbTMSA1.Font)
+        haba4(0) = grp.MeasureString(StrDup(1, "#"), cmbTMSA1.Font)
         ' The ID column gets width 0, so only the code and name columns count toward the drop-down
         ' width.
         haba4(0).Width = 0
-        haba4(1) = CreateGraphics().MeasureString(StrDup(2, "#"), cmbTMSA1.Font)
+        haba4(1) = grp.MeasureString(StrDup(2, "#"), cmbTMSA1.Font)
         haba4(1).Width += 4
-        haba4(2) = CreateGraphics().MeasureString(StrDup(50, "#"), cmbTMSA1.Font)
+        haba4(2) = grp.MeasureString(StrDup(50, "#"), cmbTMSA1.Font)
         haba4(2).Width += 4
         cmbTMSA1.DropDownWidth = upGetHabaTotal(3, haba4)
 
@@ -134,11 +135,11 @@ Partial Public Class frmPartsDetail
         cmbTMSA2.DrawMode = DrawMode.OwnerDrawFixed
         cmbTMSA3.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
-        haba2(0) = CreateGraphics().MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
+        haba2(0) = grp.MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
         haba2(0).Width = 0
-        haba2(1) = CreateGraphics().MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
+        haba2(1) = grp.MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
         haba2(1).Width += 4
-        haba2(2) = CreateGraphics().MeasureString(StrDup(50, "#"), cmbTMSA2.Font)
+        haba2(2) = grp.MeasureString(StrDup(50, "#"), cmbTMSA2.Font)
         haba2(2).Width += 4
         cmbTMSA2.DropDownWidth = upGetHabaTotal(3, haba2)
         ' cmbTMSA3 lists the same category columns, so it reuses the widths measured for cmbTMSA2.
@@ -165,11 +166,11 @@ Partial Public Class frmPartsDetail
         cmbDT5.Rows.InsertAt(newRow, 0)
         cmbIHMPart.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
-        haba5(0) = CreateGraphics().MeasureString(StrDup(1, "W"), cmbIHMPart.Font)
+        haba5(0) = grp.MeasureString(StrDup(1, "W"), cmbIHMPart.Font)
         haba5(0).Width = 0
-        haba5(1) = CreateGraphics().MeasureString(StrDup(3, "W"), cmbIHMPart.Font)
+        haba5(1) = grp.MeasureString(StrDup(3, "W"), cmbIHMPart.Font)
         haba5(1).Width += 4
-        haba5(2) = CreateGraphics().MeasureString(StrDup(35, "W"), cmbIHMPart.Font)
+        haba5(2) = grp.MeasureString(StrDup(35, "W"), cmbIHMPart.Font)
         haba5(2).Width += 4
         cmbIHMPart.DropDownWidth = upGetHabaTotal(3, haba5)
 
@@ -188,11 +189,11 @@ Partial Public Class frmPartsDetail
         cmbDT6.Rows.InsertAt(newRow, 0)
         cmbIHMTable.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
-        haba6(0) = CreateGraphics().MeasureString(StrDup(1, "#"), cmbIHMTable.Font)
+        haba6(0) = grp.MeasureString(StrDup(1, "#"), cmbIHMTable.Font)
         haba6(0).Width = 0
-        haba6(1) = CreateGraphics().MeasureString(StrDup(3, "#"), cmbIHMTable.Font)
+        haba6(1) = grp.MeasureString(StrDup(3, "#"), cmbIHMTable.Font)
         haba6(1).Width += 4
-        haba6(2) = CreateGraphics().MeasureString(StrDup(35, "W"), cmbIHMTable.Font)
+        haba6(2) = grp.MeasureString(StrDup(35, "W"), cmbIHMTable.Font)
         haba6(2).Width += 4
         cmbIHMTable.DropDownWidth = upGetHabaTotal(3, haba6)
 
@@ -229,17 +230,18 @@ Partial Public Class frmPartsDetail
         cmbStore.DataSource = cmbDT5
         cmbStore.DrawMode = DrawMode.OwnerDrawFixed
         'ComboBoxサイズセット
-        haba3(0) = CreateGraphics().MeasureString(StrDup(1, "#"), cmbStore.Font)
+        haba3(0) = grp.MeasureString(StrDup(1, "#"), cmbStore.Font)
         haba3(0).Width = 0
-        haba3(1) = CreateGraphics().MeasureString(StrDup(6, "#"), cmbStore.Font)
+        haba3(1) = grp.MeasureString(StrDup(6, "#"), cmbStore.Font)
         haba3(1).Width += 4
-        haba3(2) = CreateGraphics().MeasureString(StrDup(50, "#"), cmbStore.Font)
+        haba3(2) = grp.MeasureString(StrDup(50, "#"), cmbStore.Font)
         haba3(2).Width += 4
         cmbStore.DropDownWidth = upGetHabaTotal(3, haba3)
         '切断
         Call closeDatabase(cnCMN)
         subDispose(adpCMN)
         subDispose(cmdCMN)
+        grp.Dispose()
 
         '2025.01.14 Upd
         ' 単位コンボに値をセット
