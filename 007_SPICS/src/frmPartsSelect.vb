@@ -14,6 +14,7 @@ Public Partial Class frmPartsSelect
         CType(sprREQS.Sheets(0).ColumnHeader.Cells(0, 6).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text = getControlValue("CONTROL_VAL1")
 
         Dim strSYTANI As String = getControlValue("CONTROL_VAL2")
+        sprREQS_Sheet1.ColumnHeader.Cells.Get(0, 12).Value = strSYTANI
 
         With Me
             ' With LANG 1 the designer's English captions are replaced; otherwise they stay.
@@ -55,8 +56,6 @@ Public Partial Class frmPartsSelect
 
             End If
         End With
-
-        sprREQS_Sheet1.ColumnHeader.Cells.Get(0, 12).Value = strSYTANI
 
         log.DebugFormat("[TRACE] END : {0}", MethodBase.GetCurrentMethod.Name)
     End Sub
@@ -192,9 +191,11 @@ Public Partial Class frmPartsSelect
                     Exit For
                 End If
             Next i
-            sprREQS.Sheets(0).ActiveRowIndex = i
-            sprREQS.Sheets(0).ActiveColumnIndex = 1
-            sprREQS.ShowActiveCell(FarPoint.Win.Spread.VerticalPosition.Top, FarPoint.Win.Spread.HorizontalPosition.Left)
+            If i < sprREQS.Sheets(0).RowCount Then
+                sprREQS.Sheets(0).ActiveRowIndex = i
+                sprREQS.Sheets(0).ActiveColumnIndex = 1
+                sprREQS.ShowActiveCell(FarPoint.Win.Spread.VerticalPosition.Top, FarPoint.Win.Spread.HorizontalPosition.Left)
+            End If
         End If
     End Sub
 End Class
