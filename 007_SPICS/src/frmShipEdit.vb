@@ -146,6 +146,9 @@ Public Class frmShipEdit
         Dim strSQL As String = ""
         Dim strSQL2 As String = ""
         Dim writeFlg As Boolean = False
+        Dim prevCnnShp As String = glbCNN_SHPDB
+        Dim prevShipCode As String = glbAppInfo.SHIP_CODE
+        Dim dlgResult As Windows.Forms.DialogResult = Windows.Forms.DialogResult.OK
 
         ' FindRow and FindCol are passed by reference to Search, which reports a hit through them.
         Dim FindRow As Integer = frmMain_HQS.sprSHIP.Sheets(0).ActiveRowIndex
@@ -202,6 +205,11 @@ Public Class frmShipEdit
             Select Case glbShipOpenMode
                 Case 1
                     If glbAppInfo.DB_TYPE = 0 Then
+                        ' The template's own code cannot be used for a new ship file.
+                        If String.Equals(txtCode.Text, "xxx", StringComparison.OrdinalIgnoreCase) Then
+                            txtCode.SelectAll()
+                            Exit Sub
+                        End If
                         ' An existing file with this code is deleted first, because File.Copy
                         ' throws if the target already exists.
                         If IO.File.Exists(glbAppInfo.DB_PATH & "SPICSC_DB_" & txtCode.Text & ".mdb") Then
@@ -330,11 +338,14 @@ Public Class frmShipEdit
                 '230424 END
 
                 tran.Rollback()
+                dlgResult = Windows.Forms.DialogResult.Cancel
 
                 ' After a failed add, the copied ship file is removed so that no database exists
                 ' without its M_SHIP row.
                 If glbAppInfo.DB_TYPE = 0 AndAlso glbShipOpenMode = 1 AndAlso IO.File.Exists(glbAppInfo.DB_PATH & "SPICSC_DB_" & txtCode.Text & ".mdb") Then
                     IO.File.Delete(glbAppInfo.DB_PATH & "SPICSC_DB_" & txtCode.Text & ".mdb")
+                    glbCNN_SHPDB = prevCnnShp
+                    glbAppInfo.SHIP_CODE = prevShipCode
                 End If
 
             End Try
@@ -347,8 +358,8 @@ Public Class frmShipEdit
         subDispose(cmd)
         subDispose(cnn)
 
-        '// OKで返す
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        '// 結果を返す
+        Me.DialogResult = dlgResult
         Me.Close()
     End Sub
 
