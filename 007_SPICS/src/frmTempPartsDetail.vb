@@ -197,6 +197,7 @@ Public Class frmTempPartsDetail
     If m_tempEquipCode = "" Then
 
       log.DebugFormat("[TRACE] Return : {0}", Reflection.MethodBase.GetCurrentMethod.Name)
+      Exit Sub
 
     End If
 
@@ -447,7 +448,7 @@ Public Class frmTempPartsDetail
       End Select
 
     Catch exp As Exception
-      dbTRN_SHPDB.Rollback()
+      If dbTRN_SHPDB IsNot Nothing Then dbTRN_SHPDB.Rollback()
       log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", exp.Message)
       log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", exp.StackTrace)
       glbMSG = Reflection.MethodBase.GetCurrentMethod.Name & ":" & exp.Message
