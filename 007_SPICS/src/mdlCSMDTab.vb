@@ -515,6 +515,7 @@ Module mdlCSMDTab
 
         '2013/11/07
         gCSMDDispMode = pMode
+        spr.Sheets(0).ColumnHeader.Cells(0, CSMDClm.Shortage).NoteStyle = CType(IIf(pMode = 1, 0, 1), FarPoint.Win.Spread.NoteStyle)
 
         'スプレッドの表示を停止する
         spr.SuspendLayout()
@@ -1033,6 +1034,7 @@ Module mdlCSMDTab
         End If
 
         If pFlag = 1 Then
+            stWorkCnt = glbPmsToSpics.csmd_list_id
             ' CSMD_History
             '------------------------------------------------------------------------------------------
             strSQL = "SELECT * FROM CSMD_History "
@@ -1068,9 +1070,9 @@ Module mdlCSMDTab
                 strSQL = strSQL & "'" & DECODE_Str2(rd("FinishedPlan")) & "',"
                 strSQL = strSQL & "'" & DECODE_Str2(rd("Dwg_No1")) & "',"
                 strSQL = strSQL & "'" & DECODE_Str2(rd("Dwg_No2")) & "',"
-                strSQL = strSQL & rd("Category_ID").ToString & ","
-                strSQL = strSQL & rd("Category_ID2").ToString & ","
-                strSQL = strSQL & rd("Category_ID3").ToString & ","
+                strSQL = strSQL & IIf(IsDBNull(rd("Category_ID")), "Null", rd("Category_ID")) & ","
+                strSQL = strSQL & IIf(IsDBNull(rd("Category_ID2")), "Null", rd("Category_ID2")) & ","
+                strSQL = strSQL & IIf(IsDBNull(rd("Category_ID3")), "Null", rd("Category_ID3")) & ","
                 strSQL = strSQL & "'" & DECODE_Str2(rd("Item_Code")) & "',"
                 strSQL = strSQL & "'" & DECODE_Str2(rd("Unit")) & "',"
                 strSQL = strSQL & rd("STD").ToString & ","
@@ -1086,9 +1088,6 @@ Module mdlCSMDTab
                     strSQL = strSQL & NULLToZERO(rd("csmd")).ToString & ","
                 End If
 
-                Call updatePARTSMasterONHND(rd("PARTS_Master_ID"), -1 * NULLToZERO(rd("csmd")), False)
-                Call updateREQD(rd("PARTS_Master_ID"), Nothing)
-
                 itmRemarks = DECODE_Str(rd("Remarks"))
                 If itmRemarks.Length > LMT_128 Then
                     strSQL = strSQL & "'" & DECODE_Str2(itmRemarks.Substring(0, LMT_128)) & "',"
@@ -1103,6 +1102,9 @@ Module mdlCSMDTab
                     log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
                     ' SQL実行
                     cmd1.ExecuteNonQuery()
+
+                    Call updatePARTSMasterONHND(rd("PARTS_Master_ID"), -1 * NULLToZERO(rd("csmd")), False)
+                    Call updateREQD(rd("PARTS_Master_ID"), Nothing)
                 Catch ex As Exception
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
                     log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
@@ -1513,7 +1515,7 @@ Module mdlCSMDTab
         If Not frmMain_DALTETEC.sprCSMD.Sheets(0).GetValue(p_Row, CSMDClm.TOP) Then
             '選択されていない場合：選択する
             'CSMD_Historyストックのチェック　0なら選択できない
-            If frmMain_DALTETEC.sprCSMD.Sheets(0).GetValue(p_Row, CSMDClm.ONHND) = 0 Then
+            If frmMain_DALTETEC.sprCSMD.Sheets(0).GetValue(p_Row, CSMDClm.ONHND) <= 0 Then
 
 
                 glbMSG = setIfLangText( _
@@ -1526,9 +1528,12 @@ Module mdlCSMDTab
                 Return
             Else
                 'チェックボックス'
-                frmMain_DALTETEC.sprCSMD.Sheets(0).SetValue(p_Row, 0, True)
+                glbCSMDHistoryId = 0
                 Call appendCSMDHistory(glbCSMDHistoryId, pid)
-                frmMain_DALTETEC.sprCSMD.Sheets(0).SetValue(p_Row, CSMDClm.CSMD_History_ID, glbCSMDHistoryId)
+                If glbCSMDHistoryId <> 0 Then
+                    frmMain_DALTETEC.sprCSMD.Sheets(0).SetValue(p_Row, 0, True)
+                    frmMain_DALTETEC.sprCSMD.Sheets(0).SetValue(p_Row, CSMDClm.CSMD_History_ID, glbCSMDHistoryId)
+                End If
             End If
         Else
             '選択されている場合：選択を解除する
@@ -1832,9 +1837,9 @@ Module mdlCSMDTab
             strSQL = strSQL & "'" & DECODE_Str2(rd("FinishedPlan")) & "',"
             strSQL = strSQL & "'" & DECODE_Str2(rd("Dwg_No1")) & "',"
             strSQL = strSQL & "'" & DECODE_Str2(rd("Dwg_No2")) & "',"
-            strSQL = strSQL & rd("Category_ID") & ","
-            strSQL = strSQL & rd("Category_ID2") & ","
-            strSQL = strSQL & rd("Category_ID3") & ","
+            strSQL = strSQL & IIf(IsDBNull(rd("Category_ID")), "Null", rd("Category_ID")) & ","
+            strSQL = strSQL & IIf(IsDBNull(rd("Category_ID2")), "Null", rd("Category_ID2")) & ","
+            strSQL = strSQL & IIf(IsDBNull(rd("Category_ID3")), "Null", rd("Category_ID3")) & ","
             strSQL = strSQL & "'" & DECODE_Str2(rd("Item_Code")) & "',"
             strSQL = strSQL & "'" & DECODE_Str2(rd("Unit")) & "',"
             strSQL = strSQL & rd("STD") & ","
@@ -1928,6 +1933,7 @@ Module mdlCSMDTab
         'オブジェクトの開放
         Call subDispose(rd)
         Call subDispose(cmd)
+        Call subDispose(cmd1)
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
