@@ -220,7 +220,7 @@ Module mdlCustomCode
         For Each dic In dicCustomCode
             ' Only pair entries carry a comma, so plain equipment entries match here only if their
             ' custom code itself contains one.
-            If dic.Value.Contains(ctmEquipCode & "," & ctmPartsCode) Then
+            If dic.Value = ctmEquipCode & "," & ctmPartsCode Then
                 log.DebugFormat("[TRACE] Return {0} : {1}", 1, MethodBase.GetCurrentMethod().Name)
                 Return True
             End If
@@ -374,7 +374,7 @@ Module mdlCustomCode
         Dim i As Integer
 
         For Each dic In dicCustomCode
-            If dic.Value.Contains(ctmEquipCode) Then
+            If dic.Value.LastIndexOf(",") <> -1 AndAlso dic.Value.Substring(0, dic.Value.LastIndexOf(",")) = ctmEquipCode Then
                 i = dic.Value.LastIndexOf(",")
                 If i <> -1 Then
                     ' Integer.Parse throws FormatException if the text after the last comma is not
@@ -424,7 +424,7 @@ Module mdlCustomCode
 
                 '変換されている全部品コードを変更
                 For Each dickey In New List(Of String)(dicCustomCode.Keys)
-                    If dickey.Contains(orgEquipCode) Then
+                    If dickey.LastIndexOf(",") <> -1 AndAlso dickey.Substring(0, dickey.LastIndexOf(",")) = orgEquipCode Then
                         Dim value As String = dicCustomCode(dickey)
                         Dim i As Integer = value.LastIndexOf(",")
                         If i <> -1 Then
@@ -432,7 +432,7 @@ Module mdlCustomCode
                             ' The custom equip part of each matching pair value is swapped for the
                             ' new code, for example "X1,005" becomes "X2,005". This changes only
                             ' the in-memory map; nothing is written to CODE_CONV here.
-                            str = str.Replace(value.Substring(0, i), ctmEquipCode)
+                            str = ctmEquipCode & value.Substring(i)
                             dicCustomCode(dickey) = str
                         End If
                     End If
@@ -542,6 +542,7 @@ Module mdlCustomCode
                 setCommandObj(pCmdS, , strSql)
                 log.InfoFormat("[DB] SQL Write Command : {0}", strSql)
                 pCmdS.ExecuteNonQuery()
+                dicCustomCode.Add(orgEquipCode & "," & orgPartsCode, ctmEquipCode & "," & ctmPartsCode)
 
                 ' A new pair needs a matching equipment row: it is inserted if the equipment has
                 ' no plain entry, or else set back to SPICS_USE=TRUE.
@@ -574,9 +575,8 @@ Module mdlCustomCode
                     pCmdC.ExecuteNonQuery()
                 End If
 
-                ' The map is updated only after both writes succeed. If the M_EQUIP_CONV write
-                ' throws, the CODE_CONV row stays written but the map gets neither entry.
-                dicCustomCode.Add(orgEquipCode & "," & orgPartsCode, ctmEquipCode & "," & ctmPartsCode)
+                ' The plain entry is added only after the M_EQUIP_CONV write succeeds. If that
+                ' write throws, the map keeps the pair entry but gets no plain entry.
                 If Not dicCustomCode.ContainsKey(orgEquipCode) Then
                     dicCustomCode.Add(orgEquipCode, ctmEquipCode)
                 End If
@@ -714,8 +714,8 @@ Module mdlCustomCode
                     strSql = strSql & "WHERE COMPANY_ID=" & glbCompanyID & " And SHIP_ID = " & glbAppInfo.SHIP_ID & " "
                     ' DEPT_CODE comes from the joined row, so each update targets the department
                     ' that row belongs to.
-                    strSql &= "AND DEPT_CODE='" & drC.item("DEPT_CODE") & "' "
-                    strSql &= "AND Equip_Code='" & drC.item("EQUIP_CODE") & "';"
+                    strSql &= "AND DEPT_CODE='" & EscapeSql(drC.item("DEPT_CODE")) & "' "
+                    strSql &= "AND Equip_Code='" & EscapeSql(drC.item("EQUIP_CODE")) & "';"
                     setCommandObj(pCmdC, , strSql)
                     log.InfoFormat("[DB] SQL Write Command : {0}", strSql)
                     pCmdC.ExecuteNonQuery()
