@@ -480,8 +480,8 @@ Module mdlDBCtl
         objJRO = Nothing
 
         'MDBの名前を元に戻す
-        If (IO.File.Exists(TempTargetMDB) = True) Then
-            ' This runs outside the Try, whether or not compaction raised, whenever the temp file
+        If (MDBOptimize = True AndAlso IO.File.Exists(TempTargetMDB) = True) Then
+            ' This runs outside the Try, only when compaction succeeded and the temp file
             ' exists. It overwrites the original in place, and a copy or delete failure propagates
             ' to the caller.
             IO.File.Copy(TempTargetMDB, TargetMDB, True)
@@ -527,7 +527,7 @@ Module mdlDBCtl
             bln = False
         End Try
         'MDBを閉じる
-        closeDatabase(Conn)
+        closeDatabaseOLEDB(Conn)
         subDispose(OleDbCmd)
 
         Return bln
@@ -585,6 +585,7 @@ Module mdlDBCtl
 
         Conn = openDatabaseOLEDB("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & p_DBF & ";Jet OLEDB:Database Password=YOUR_MDB_PASSWORD;")
 
+        Try
         Cmd = New OleDbCommand
         Cmd.Connection = Conn
         ' The table name is concatenated unquoted, so names with spaces or reserved words need
@@ -593,8 +594,10 @@ Module mdlDBCtl
         log.InfoFormat("[DB] SQL Write Command : {0}", Cmd.CommandText)
         Cmd.ExecuteNonQuery()
 
+        Finally
         closeDatabaseOLEDB(Conn)
         subDispose(Cmd)
+        End Try
 
     End Sub
     ''' <summary>
@@ -663,7 +666,7 @@ Module mdlDBCtl
                 ' streams -d deletes the alternate data streams of every file in the folder, which
                 ' removes download marks. Run does not wait, so the call returns before streams
                 ' finishes.
-                oShell.Run("cmd.exe /c start /NORMAL streams -d """ & p_Path & "*.*""", ProcessWindowStyle.Hidden)
+                oShell.Run("cmd.exe /c start /NORMAL streams -d """ & p_Path & "*.*""", 0)
 
             Catch ex As Exception
                 ' Errors here go to the log and the console, not to WriteTraceLog.
