@@ -20,6 +20,7 @@ Partial Friend Module mdlDELIVTab
         strREQSNo = ""
 
         cnSHPDB = openDatabase(glbCNN_SHPDB)
+        Try
         Call setCommandObj(Cmd1, cnSHPDB, "")
         Call setCommandObj(Cmd2, cnSHPDB, "")
 
@@ -92,9 +93,9 @@ Partial Friend Module mdlDELIVTab
                 SelectSQL = SelectSQL & "'" & DECODE_Str2(RS1.Item("FinishedPlan")) & "',"
                 SelectSQL = SelectSQL & "'" & DECODE_Str2(RS1.Item("Dwg_No1")) & "',"
                 SelectSQL = SelectSQL & "'" & DECODE_Str2(RS1.Item("Dwg_No2")) & "',"
-                SelectSQL = SelectSQL & RS1.Item("Category_id") & ","
-                SelectSQL = SelectSQL & RS1.Item("Category_id2") & ","
-                SelectSQL = SelectSQL & RS1.Item("Category_id3") & ","
+                SelectSQL = SelectSQL & IIf(IsDBNull(RS1.Item("Category_id")), "Null", RS1.Item("Category_id")) & ","
+                SelectSQL = SelectSQL & IIf(IsDBNull(RS1.Item("Category_id2")), "Null", RS1.Item("Category_id2")) & ","
+                SelectSQL = SelectSQL & IIf(IsDBNull(RS1.Item("Category_id3")), "Null", RS1.Item("Category_id3")) & ","
                 SelectSQL = SelectSQL & "'" & DECODE_Str2(RS1.Item("Item_Code")) & "',"
                 SelectSQL = SelectSQL & "'" & DECODE_Str2(RS1.Item("UNIT")) & "',"
                 SelectSQL = SelectSQL & NULLToZERO(RS1.Item("STD")) & ","
@@ -126,12 +127,14 @@ Partial Friend Module mdlDELIVTab
                 Cmd2.ExecuteNonQuery()
             Loop
         End If
-        Call closeDataReader(RS1)
+        Finally
+        If RS1 IsNot Nothing Then Call closeDataReader(RS1)
 
         Call closeDatabase(cnSHPDB)
         Call subDispose(RS1)
         Call subDispose(Cmd1)
         Call subDispose(Cmd2)
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
