@@ -140,7 +140,7 @@ Proc_End:
                             ' 発注済数
                             ONOD = getORDERONORD(ORDER_List_ID, PARTS_Master_ID)
                             ' 所要数再計算
-                            REQD = ASSES - (ORDR + ASSES)
+                            REQD = STD - (ONOD + ASSES)
                             If REQD < 0 Then REQD = 0
                             ' すでに納品されていた、納品数
                             strSQL = "SELECT Sum(DELIV) FROM DELIV_List "
@@ -164,6 +164,7 @@ Proc_End:
                             strSQL = "SELECT ASSES FROM DELIV_History "
                             strSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                             strSQL &= "AND DELIV_History_ID=" & DELIV_History_ID & ";"
+                            If glbAppInfo.INIT_DEPT = 0 Then strSQL = Replace(strSQL, "='E'", "<>'E'")
                             ' ASSES must be read before the UPDATE below overwrites it; otherwise
                             ' PREV_ASSES would equal ASSES and the on-order change would always be
                             ' 0.
@@ -231,6 +232,7 @@ Proc_End:
                                 strSQL = "SELECT DELIV FROM DELIV_History "
                                 strSQL &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
                                 strSQL &= "AND DELIV_List_ID=" & rd.Item("DELIV_List_ID") & " AND Parts_Master_ID=" & PARTS_Master_ID & ";"
+                                If glbAppInfo.INIT_DEPT = 0 Then strSQL = Replace(strSQL, "='E'", "<>'E'")
                                 Call setCommandObj(cmd, Nothing, strSQL)
                                 ' INPUT_ASSES is reused here as this list's delivered count; the
                                 ' row's remaining quantity was already written to the grid and
