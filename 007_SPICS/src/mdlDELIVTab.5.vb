@@ -335,9 +335,11 @@ Partial Module mdlDELIVTab
 
         ' REQSNoCombohaba must already hold at least two elements. Column 0 gets zero width so
         ' that only the requisition column shows. Column 1 is sized for 40 "#" characters plus 4.
-        REQSNoCombohaba(0) = frmMain_HQS.CreateGraphics.MeasureString(StrDup(1, "#"), frmMain_HQS.cmbDELIVREQSNo.Font)
-        REQSNoCombohaba(0).Width = 0
-        REQSNoCombohaba(1) = frmMain_HQS.CreateGraphics.MeasureString(StrDup(40, "#"), frmMain_HQS.cmbDELIVREQSNo.Font)
+        Using g As System.Drawing.Graphics = frmMain_HQS.CreateGraphics()
+            REQSNoCombohaba(0) = g.MeasureString(StrDup(1, "#"), frmMain_HQS.cmbDELIVREQSNo.Font)
+            REQSNoCombohaba(0).Width = 0
+            REQSNoCombohaba(1) = g.MeasureString(StrDup(40, "#"), frmMain_HQS.cmbDELIVREQSNo.Font)
+        End Using
         REQSNoCombohaba(1).Width += 4
         frmMain_HQS.cmbDELIVREQSNo.DropDownWidth = upGetHabaTotal(2, REQSNoCombohaba)
 
