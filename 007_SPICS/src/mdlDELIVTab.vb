@@ -229,8 +229,8 @@ Partial Module mdlDELIVTab
 
                         Call getStoreItemFromPartsMaster(cnn, rs.Item("PARTS_Master_ID"), strStoreItem1, strStoreItem2)
 
-                        blkData(rowCnt, TAB_DELIV_C_ITEM_LOCATION2) = strStoreItem1
-                        blkData(rowCnt, TAB_DELIV_C_ITEM_LOCATION1) = strStoreItem2
+                        blkData(rowCnt, TAB_DELIV_C_ITEM_LOCATION1) = strStoreItem1
+                        blkData(rowCnt, TAB_DELIV_C_ITEM_LOCATION2) = strStoreItem2
 
                         blkData(rowCnt, TAB_DELIV_C_DWG_NO1) = DECODE_Str(rs.Item("Dwg_No1"))
                         blkData(rowCnt, TAB_DELIV_C_DWG_NO2) = DECODE_Str(rs.Item("Dwg_No2"))
