@@ -200,6 +200,12 @@ Partial Module mdlExcelFunction
                     Try
                         System.IO.File.Delete(sXLSOutputFileName)
                     Catch Exp As Exception
+                        glbMSG = setIfLangText("Failed to overwrite the file." & vbCrLf & Exp.Message, "ファイルを上書きできませんでした。" & vbCrLf & Exp.Message)
+                        log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+                        gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+                        log.DebugFormat("[TRACE] Return {0} : {1}", 6, System.Reflection.MethodBase.GetCurrentMethod().Name)
+                        ExportExcelFunction_1 = 2
+                        Exit Function
                     End Try
                 Else
                     log.WarnFormat("[UI] Click No")
