@@ -193,6 +193,9 @@ Partial Module mdlExcelFunction
                 Dim arcnn As Object = Nothing
                 Dim arcmd As Object = Nothing
 
+                cnn = Nothing
+                cmd = Nothing
+                Try
                 ' An empty name in the sheet skips the master update, but the order and parts are
                 ' still written.
                 If supName <> "" Then
@@ -283,6 +286,30 @@ Partial Module mdlExcelFunction
 
                 closeDatabase(cnn)
                 subDispose(cmd)
+                Catch ex As Exception
+                    log.WarnFormat("[DB] Import failed : {0}", ex.Message)
+                    If cnn IsNot Nothing Then closeDatabase(cnn)
+                    If cmd IsNot Nothing Then subDispose(cmd)
+                    closeDatabase(arcnn)
+                    subDispose(arcmd)
+                    glbMSG = setIfLangText("An error occurred while importing data.", "インポート中にエラーが発生しました。")
+                    log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+                    Call gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE _
+                            , System.Windows.Forms.MessageBoxButtons.OK _
+                            , System.Windows.Forms.MessageBoxIcon.Exclamation _
+                            , CType(-1, System.Windows.Forms.MessageBoxDefaultButton))
+                    If (aAutoMode = True) Then
+                        RegistOrderImportResult(data.ID, False)
+                    End If
+                    clsProgress.dlgProgress_End()
+                    frmMain_HQS.Cursor = Cursors.Default
+                    frmMain_HQS.Enabled = True
+                    frmMain_HQS.Activate()
+                    subDispose(tmpspr)
+                    subDispose(tmpctrl)
+                    log.DebugFormat("[TRACE] Return {0} : {1}", 7, System.Reflection.MethodBase.GetCurrentMethod().Name)
+                    Return 2
+                End Try
 
                 subDispose(tmpspr)
                 subDispose(tmpctrl)
