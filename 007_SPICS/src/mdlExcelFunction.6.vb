@@ -28,7 +28,7 @@ Partial Module mdlExcelFunction
         Dim sqlCmn As String
         Dim tmpExpTemplate As String
         Dim tmpExportData As String
-        Dim fsRead As FileStream
+        Dim fsRead As FileStream = Nothing
         Dim cnnDB As Object = Nothing
         Dim cmdDB As Object = Nothing
         Dim daDB As Object = Nothing
@@ -169,15 +169,23 @@ Partial Module mdlExcelFunction
 
         ' The spread is filled from the original template, not from the copy. The stream is closed
         ' on both paths after OpenExcel.
-        fsRead = New FileStream(tmpExpTemplate, FileMode.Open, FileAccess.Read)
-        If sprREQ.OpenExcel(fsRead, ExcelOpenFlags.NoFlagsSet) = False Then
-            fsRead.Close()
-            fsRead.Dispose()
-            dlgProgress.dlgProgress_End()
-            Cursor.Current = Cursors.Default
-            log.DebugFormat("[TRACE] Return {0} : {1}", 6, MethodBase.GetCurrentMethod().Name)
-            Return 0
-        End If
+        Try
+            fsRead = New FileStream(tmpExpTemplate, FileMode.Open, FileAccess.Read)
+            If sprREQ.OpenExcel(fsRead, ExcelOpenFlags.NoFlagsSet) = False Then
+                fsRead.Close()
+                fsRead.Dispose()
+                dlgProgress.dlgProgress_End()
+                Cursor.Current = Cursors.Default
+                If File.Exists(tmpExportData) Then File.Delete(tmpExportData)
+                log.DebugFormat("[TRACE] Return {0} : {1}", 6, MethodBase.GetCurrentMethod().Name)
+                Return 2
+            End If
+        Catch ex As Exception
+            log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
+            log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
+            If fsRead IsNot Nothing Then fsRead.Dispose()
+            GoTo ErrorHandler
+        End Try
         fsRead.Close()
         fsRead.Dispose()
         sheet1 = sprREQ.Sheets(0)
@@ -515,6 +523,7 @@ ErrorHandler:
         Do While drDB.Read()
             txt = DECODE_Str(drDB.Item("Requisition_No"))
         Loop
+        drDB.Close()
 
         closeDatabase(cnnDB)
 
