@@ -20,9 +20,6 @@ Partial Module mdlExcelFunction
         Dim aryStr As String
 
         Dim requisNo As String = frmMain_DALTETEC.txtREQSNo.Text
-        ' The file name is "POa" plus the last 9 characters of the requisition number, for example
-        ' "ABC123456789" gives "POa123456789".
-        Dim filename As String = "POa" + requisNo.Substring(requisNo.Length - 9)
 
         ' A requisition number must be exactly 12 characters long.
         If (frmMain_DALTETEC.txtREQSNo.Text.Length <> 12) Then
@@ -31,6 +28,10 @@ Partial Module mdlExcelFunction
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             Return 2  'Failure
         End If
+
+        ' The file name is "POa" plus the last 9 characters of the requisition number, for example
+        ' "ABC123456789" gives "POa123456789".
+        Dim filename As String = "POa" + requisNo.Substring(requisNo.Length - 9)
 
         Dim dlg As New SaveFileDialog
         dlg.Filter = "CSV Files|*.csv"
@@ -82,6 +83,8 @@ Partial Module mdlExcelFunction
 
         '検索データの有無確認
         If cmd.ExecuteScalar <> frmMain_DALTETEC.sprREQS.Sheets(0).RowCount Then
+            FileClose(writer)
+            closeDatabase(DatabaseObj)
             subDispose(cmd)
             glbMSG = setIfLangText("Displayed data count does not match DB.", "表示データとDBデータの件数が異なります。")
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
@@ -101,6 +104,7 @@ Partial Module mdlExcelFunction
         reader = setDataReader(cmd)
         If Not reader.HasRows Then
             closeDataReader(reader)
+            FileClose(writer)
             closeDatabase(DatabaseObj)
             subDispose(reader)
             subDispose(cmd)
@@ -131,6 +135,7 @@ Partial Module mdlExcelFunction
 
         If Not reader.HasRows Then
             closeDataReader(reader)
+            FileClose(writer)
             closeDatabase(DatabaseObj)
             subDispose(reader)
             subDispose(cmd)
