@@ -84,6 +84,10 @@ Partial Module mdlExcelFunction
         ' The timestamp down to the second gives each export its own default name.
         sfd.FileName = "SPICS Master " & filterFileName(ship_name) & "_" & today.ToString("yyyyMMddHHmmss")
         If sfd.ShowDialog() = DialogResult.Cancel Then
+            closeDataReader(rcdReadShip)
+            closeDatabase(cnShip)
+            subDispose(rcdReadShip)
+            subDispose(cmdShip)
             CSVDataTransfer_Master = 1
             Exit Function
         End If
@@ -97,6 +101,10 @@ Partial Module mdlExcelFunction
             log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
             gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning, CType(-1, MessageBoxDefaultButton))
             log.DebugFormat("[TRACE] Return {0} : {1}", 1, System.Reflection.MethodBase.GetCurrentMethod().Name)
+            closeDataReader(rcdReadShip)
+            closeDatabase(cnShip)
+            subDispose(rcdReadShip)
+            subDispose(cmdShip)
             CSVDataTransfer_Master = 2
             '開かれる船がある場合、処理を終了する
             Exit Function
@@ -426,7 +434,7 @@ Partial Module mdlExcelFunction
 
         strSql = "SELECT COUNT (Consumed_Date) AS COUNT_CD FROM CSMD_List "
         strSql = strSql & "WHERE COMPANY_ID=" & glbCompanyID & " And SHIP_ID=" & glbAppInfo.SHIP_ID & " And DEPT_CODE='E' "
-        strSql = strSql & "AND Consumed_Date =#" & consumed_date & "#;"
+        strSql = strSql & "AND Consumed_Date =#" & consumed_date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#;"
         If glbAppInfo.INIT_DEPT = 0 Then
             strSql = Replace(strSql, "='E'", "<>'E'")
         End If
