@@ -85,6 +85,11 @@ Partial Module mdlExcelFunction
             'ダイアログを表示する
             If frm.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 'キャンセルされたとき
+                Call closeDataReader(objReader)
+                Call closeDatabase(objCNN)
+
+                Call subDispose(objReader)
+                Call subDispose(objCmd)
                 Return 1
             End If
 
@@ -100,6 +105,12 @@ Partial Module mdlExcelFunction
 
                 log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
                 Call gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+
+                Call closeDataReader(objReader)
+                Call closeDatabase(objCNN)
+
+                Call subDispose(objReader)
+                Call subDispose(objCmd)
 
                 log.DebugFormat("[TRACE] Return {0} : {1}", 1, System.Reflection.MethodBase.GetCurrentMethod().Name)
                 Return 2
