@@ -457,7 +457,14 @@ Module mdlExpImpFunc
                         End If
                     End While
                 Catch ex As Exception
-
+                    log.Error(ex)
+                    closeDataReader(rsMstr)
+                    subDispose(rsMstr)
+                    closeDatabase(cnnCmnDb)
+                    subDispose(cmdCMNDB)
+                    closeDatabaseOLEDB(cnnImpDb)
+                    subDispose(cmdImport)
+                    Throw
                 End Try
                 closeDataReader(rsMstr)
                 subDispose(rsMstr)
@@ -541,10 +548,9 @@ Module mdlExpImpFunc
         shipDbVer = getDBVER(aShipDB)
 
         ' PATCH_NO values compare as strings, not numbers, so "9" >= "10" is true. The import is
-        ' also accepted when the first four characters match, e.g. "1.02.3" against "1.02.5". Or
-        ' does not short-circuit, so both versions need at least four characters or Substring
-        ' throws.
-        If importDbVer >= shipDbVer Or importDbVer.Substring(0, 4) = shipDbVer.Substring(0, 4) Then
+        ' also accepted when the first four characters match, e.g. "1.02.3" against "1.02.5". The
+        ' prefix test is skipped when either version is shorter than four characters.
+        If importDbVer >= shipDbVer OrElse (importDbVer.Length >= 4 AndAlso shipDbVer.Length >= 4 AndAlso importDbVer.Substring(0, 4) = shipDbVer.Substring(0, 4)) Then
             flgOK = True
         End If
 
