@@ -2080,6 +2080,8 @@ Partial Public Class frmMain_HQS
         Me.sprHISTORY_Sheet1.Columns.Get(12).CellType = GeneralCellType62
         Dim GeneralCellType63 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Me.sprHISTORY_Sheet1.Columns.Get(19).CellType = GeneralCellType63
+        Dim GeneralCellType66 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
+        Me.sprHISTORY_Sheet1.Columns.Get(20).CellType = GeneralCellType66
         Dim GeneralCellType64 As FarPoint.Win.Spread.CellType.GeneralCellType = New FarPoint.Win.Spread.CellType.GeneralCellType()
         Me.sprHISTORY_Sheet1.Columns.Get(21).CellType = GeneralCellType64
         Me.sprHISTORY_Sheet1.Columns.Get(24).Visible = False

@@ -655,7 +655,7 @@ Module mdlHistoryTab
         With sprCrnt
             ' Column 12 is the date column in every view: consumed, ordered or delivered date.
             CType(SheetView.Columns(HCSMDClm.CSMDDate).CellType, GeneralCellType).FormatString = glbAppOpt.strDATE_FMT
-            CType(SheetView.Columns(HDELIVClm.Port).CellType, GeneralCellType).FormatString = chgCurrencyFmtStr(GetCurrencyFmt())
+            CType(SheetView.Columns(HDELIVClm.UnitPrice).CellType, GeneralCellType).FormatString = chgCurrencyFmtStr(GetCurrencyFmt())
             ' Column 21 holds ASSESS in order view and DELIVPrice in delivery view, so both
             ' amounts share this currency format.
             CType(SheetView.Columns(HDELIVClm.DELIVPrice).CellType, GeneralCellType).FormatString = chgCurrencyFmtStr(GetCurrencyFmt())
