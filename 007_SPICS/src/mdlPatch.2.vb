@@ -62,6 +62,7 @@ Partial Module mdlPatch
             End If
 
             ' Row ITEM_NO=2 holds the version recorded by this step.
+            Try
             strSQL(0) = "SELECT PATCH_NO FROM DBVER_SPICS WHERE ITEM_NO=2;"
             Call mdlDBCtl.setCommandObj(objCmnCmd, Nothing, strSQL(0))
             ' PATCH_NO is compared with DB_VER as text, character by character, so a stored
@@ -84,6 +85,11 @@ Partial Module mdlPatch
             Call mdlDBCtl.setCommandObj(objCmnCmd, Nothing, strSQL(0))
             log.InfoFormat("[DB] SQL Write Command : {0}", strSQL(0))
             objCmnCmd.ExecuteNonQuery()
+            Catch
+                Call mdlDBCtl.closeDatabase(objCmnCon)
+                Call mdlCommon.subDispose(objCmnCmd)
+                Throw
+            End Try
 
             strSQL(0) = ""
 
