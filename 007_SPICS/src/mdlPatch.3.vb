@@ -127,6 +127,7 @@ Partial Module mdlPatch
         Dim objSHPRead As Object = Nothing
 
         objSHPCNN = openDatabase(glbCNN_SHPDB)
+        Try
         setCommandObj(objSHPCMD, objSHPCNN, "")
         '   現在登録されているPo_Masterのレコード数をチェックする。
         SQLArray(0) = "SELECT Count(*) FROM PO_Master WHERE Company_ID=" & glbCompanyID & ";"
@@ -168,10 +169,13 @@ Partial Module mdlPatch
         log.InfoFormat("[DB] SQL Write Command : {0}", SQLArray(0))
         objCMD.ExecuteNonQuery()
 
-        closeDatabase(objSHPCNN)
-        closeDatabase(objCNN)
-        subDispose(objSHPCMD)
-        subDispose(objCMD)
+        Finally
+            If objSHPRead IsNot Nothing AndAlso Not objSHPRead.IsClosed Then closeDataReader(objSHPRead)
+            closeDatabase(objSHPCNN)
+            closeDatabase(objCNN)
+            subDispose(objSHPCMD)
+            subDispose(objCMD)
+        End Try
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 
@@ -182,7 +186,7 @@ Partial Module mdlPatch
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim objCNN As Object = Nothing
         Dim objCMD As Object = Nothing
-        ' The buffer has indices 0 to 49, and every category row queued below takes one entry.
+        ' The buffer starts with indices 0 to 49, and every category row queued below takes one entry.
         Dim SQLArray() As String = {"", "", "", "", "", "", "", "", "", "",
             "", "", "", "", "", "", "", "", "", "",
             "", "", "", "", "", "", "", "", "", "",
@@ -191,6 +195,7 @@ Partial Module mdlPatch
         Dim KeyIndex As Short = 0 'SQL文のキー
 
         objCNN = openDatabase(glbCNN_CMNDB)
+        Try
         'SQL文の設定
         setCommandObj(objCMD, objCNN, "")
         '## テーブルが存在しない場合、作成する。
@@ -308,13 +313,14 @@ Partial Module mdlPatch
                 setDataAdapter(objCMD, dt_Category)
                 For I As Int16 = 0 To dt_Category.Rows.Count - 1
                     KeyIndex += 1
+                    If KeyIndex > SQLArray.GetUpperBound(0) Then ReDim Preserve SQLArray(KeyIndex)
                     ' Rows with no company are copied as new rows for this company, keeping the
                     ' old CATEGORY_ID as CATEGORY_NO. The original rows stay in place.
                     SQLArray(KeyIndex) = "INSERT INTO M_CATEGORY (COMPANY_ID, CATEGORY_NO, CATEGORY_CODE, CATEGORY_NAME_E, CATEGORY_NAME_J) "
                     SQLArray(KeyIndex) &= "VALUES ("
                     SQLArray(KeyIndex) &= glbCompanyID & ","
                     SQLArray(KeyIndex) &= dt_Category.Rows(I)("CATEGORY_ID") & ","
-                    SQLArray(KeyIndex) &= "'" & dt_Category.Rows(I)("CATEGORY_CODE") & "',"
+                    SQLArray(KeyIndex) &= "'" & dt_Category.Rows(I)("CATEGORY_CODE").ToString().Replace("'", "''") & "',"
                     SQLArray(KeyIndex) &= "'" & DECODE_Str2(dt_Category.Rows(I)("CATEGORY_NAME_E")) & "',"
                     SQLArray(KeyIndex) &= "'" & DECODE_Str2(dt_Category.Rows(I)("CATEGORY_NAME_J")) & "');"
                 Next
@@ -348,7 +354,7 @@ Partial Module mdlPatch
                         ' is renumbered, not only those with no CATEGORY_NO. Rows sharing a code
                         ' end with the number of the last match.
                         SQLArray(KeyIndex) &= "SET CATEGORY_NO=" & I + 1 & " "
-                        SQLArray(KeyIndex) &= "WHERE CATEGORY_CODE='" & dt_Category.Rows(I)("CATEGORY_CODE") & "' "
+                        SQLArray(KeyIndex) &= "WHERE CATEGORY_CODE='" & dt_Category.Rows(I)("CATEGORY_CODE").ToString().Replace("'", "''") & "' "
                         SQLArray(KeyIndex) &= "AND COMPANY_ID=" & glbCompanyID & ";"
                     Next
                 End If
@@ -373,8 +379,10 @@ Partial Module mdlPatch
             End If
         Next
 
-        closeDatabase(objCNN)
-        subDispose(objCMD)
+        Finally
+            closeDatabase(objCNN)
+            subDispose(objCMD)
+        End Try
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 End Module
