@@ -63,6 +63,7 @@ Partial Module mdlPatch
         setCommandObj(objCmd, Nothing, strSQLW(0))
         ' At or above DB_VER nothing is changed; the connection and command are released on this
         ' exit as well as at the end.
+        Try
         If DECODE_Str(objCmd.ExecuteScalar) >= DB_VER Then
             closeDatabase(CMNDB)
             subDispose(objCmd)
@@ -82,6 +83,11 @@ Partial Module mdlPatch
         log.InfoFormat("[DB] SQL Write Command : {0}", strSQLW(0))
 
         objCmd.ExecuteNonQuery()
+        Catch
+            closeDatabase(CMNDB)
+            subDispose(objCmd)
+            Throw
+        End Try
 
 
         ' Slot 0 is reused for the queue; starting ptr at -1 makes the first ptr + 1 land on index
