@@ -19,16 +19,17 @@ Partial Module mdlPatch
         Dim CN As Object = Nothing
         Dim CM As Object = Nothing
 
-        ' Holds indices 0 to 131, so a batch can hold at most 132 statements. Writing past index
-        ' 131 throws outside any Try, which ends the upgrade before any statement of that batch
-        ' runs.
-        Dim strSQL(131) As String
+        ' Holds indices 0 to 150, so a batch can hold at most 151 statements, which is the most
+        ' the first batch can queue.
+        Dim strSQL(150) As String
 
         'SQL TEXT 定義
         Dim intMaxSQL As Integer = -1
 
-        ' This one connection serves both batches and is closed only after the second batch.
+        ' This one connection serves both batches and is closed after the second batch, or when an
+        ' exception ends the upgrade early.
         CN = openDatabaseOLEDB("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & p_DB & ";Jet OLEDB:Database Password=<DB_PASSWORD>;")
+        Try
 
         ' Every statement below runs through this one command object.
         setCommandObjOLEDB(CM, CN, "")
@@ -589,7 +590,7 @@ Partial Module mdlPatch
         intMaxSQL += 1
 
         Dim ix3 As Int16
-        ' Walks all 132 slots. Unused slots hold Nothing, which VB string comparison treats as
+        ' Walks all 151 slots. Unused slots hold Nothing, which VB string comparison treats as
         ' equal to "", so the check below skips them as well.
         For ix3 = 0 To strSQL.Length - 1
             '空のコマンドは実行しない
@@ -668,9 +669,11 @@ Partial Module mdlPatch
             End Try
         Next
 
+        Finally
         '部品表DB クローズ
         closeDatabaseOLEDB(CN)
         subDispose(CM)
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
