@@ -54,8 +54,6 @@ Partial Module mdlREQSTab
         Dim ADOR As Object
         Dim strSQL As String
 
-        appendDELIVList()
-
         cmDB = Nothing
         cmDB2 = Nothing
         cmDB_1 = Nothing
@@ -63,6 +61,9 @@ Partial Module mdlREQSTab
 
         appendDELIVList()
 
+        cnDB = Nothing
+        cnDB1 = Nothing
+        Try
         cnDB = openDatabase(glbCNN_SHPDB)                                           '船サーバーに交信権を取得する
         setCommandObj(cmDB, cnDB)                                                   'デフォルト値を設定する
         setCommandObj(cmDB2, cnDB)
@@ -132,9 +133,9 @@ Partial Module mdlREQSTab
                 strSQL = strSQL & "'" & DECODE_Str2(.Item("FinishedPlan")) & "',"
                 strSQL = strSQL & "'" & DECODE_Str2(.Item("Dwg_No1")) & "',"
                 strSQL = strSQL & "'" & DECODE_Str2(.Item("Dwg_No2")) & "',"
-                strSQL = strSQL & .Item("Category_ID") & ","
-                strSQL = strSQL & .Item("Category_ID2") & ","
-                strSQL = strSQL & .Item("Category_ID3") & ","
+                strSQL = strSQL & IIf(IsDBNull(.Item("Category_ID")), "Null", .Item("Category_ID")) & ","
+                strSQL = strSQL & IIf(IsDBNull(.Item("Category_ID2")), "Null", .Item("Category_ID2")) & ","
+                strSQL = strSQL & IIf(IsDBNull(.Item("Category_ID3")), "Null", .Item("Category_ID3")) & ","
                 strSQL = strSQL & "'" & DECODE_Str2(.Item("Item_Code")) & "',"
                 strSQL = strSQL & "'" & DECODE_Str2(.Item("Unit")) & "',"
                 strSQL = strSQL & NULLToZERO(.Item("STD")) & ","
@@ -145,7 +146,7 @@ Partial Module mdlREQSTab
                 strSQL = strSQL & " 0,"
                 strSQL = strSQL & NULLToZERO(.Item("Working")) & ","
                 strSQL = strSQL & "'" & DECODE_Str2(.Item("Remarks")) & "',"
-                strSQL = strSQL & .Item("Unit_Price") & ","
+                strSQL = strSQL & IIf(IsDBNull(.Item("Unit_Price")), "Null", .Item("Unit_Price")) & ","
                 strSQL = strSQL & "False);"
                 If glbAppInfo.INIT_DEPT = 0 Then                                                                              'エンジン部の場合
                     strSQL = Replace(strSQL, "'E'", "'D'")
@@ -159,6 +160,7 @@ Partial Module mdlREQSTab
                     log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
                     log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
                     Console.WriteLine("mdlREQSTab crateDelivList() : " & ex.Message)
+                    Throw
                 End Try
 
                 strSQL = "SELECT DELIV_H_ID FROM DELIV_History "
@@ -202,14 +204,16 @@ Partial Module mdlREQSTab
             Loop
         End With
 
-        closeDataReader(ADOR)
-        closeDatabase(cnDB1)
-        closeDatabase(cnDB)
+        Finally
+        If Not ADOR Is Nothing Then closeDataReader(ADOR)
+        If Not cnDB1 Is Nothing Then closeDatabase(cnDB1)
+        If Not cnDB Is Nothing Then closeDatabase(cnDB)
 
         subDispose(ADOR)
         subDispose(cmDB)
         subDispose(cmDB2)
         subDispose(cmDB_1)
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
