@@ -73,12 +73,14 @@ Partial Module mdlREQSTab
             'ドロップダウンリストの各列幅を設定
             cmbreqs.DrawMode = DrawMode.OwnerDrawFixed
 
-            poCombohaba(0) = fm.CreateGraphics.MeasureString(StrDup(1, "#"), cmbreqs.Font)
-            poCombohaba(0).Width = 0
-            poCombohaba(1) = fm.CreateGraphics.MeasureString(StrDup(5, "#"), cmbreqs.Font)
-            poCombohaba(1).Width += 4
-            poCombohaba(2) = fm.CreateGraphics.MeasureString(StrDup(50, "#"), cmbreqs.Font)
-            poCombohaba(2).Width += 4
+            Using g As System.Drawing.Graphics = fm.CreateGraphics()
+                poCombohaba(0) = g.MeasureString(StrDup(1, "#"), cmbreqs.Font)
+                poCombohaba(0).Width = 0
+                poCombohaba(1) = g.MeasureString(StrDup(5, "#"), cmbreqs.Font)
+                poCombohaba(1).Width += 4
+                poCombohaba(2) = g.MeasureString(StrDup(50, "#"), cmbreqs.Font)
+                poCombohaba(2).Width += 4
+            End Using
 
             'ドロップダウンリスト全体幅を設定
             cmbreqs.DropDownWidth = upGetHabaTotal(3, poCombohaba)
@@ -153,6 +155,7 @@ Partial Module mdlREQSTab
         'データリーダーオブジェクトの取得
         dtr_work = setDataReader(cmd_db)
 
+        Try
         Do While dtr_work.Read
             '"ORDER_History"記録の追加
             sqlstr = "INSERT INTO ORDER_History "
@@ -177,9 +180,9 @@ Partial Module mdlREQSTab
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("FinishedPlan")) & "',"
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("Dwg_No1")) & "',"
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("Dwg_No2")) & "',"
-            sqlstr = sqlstr & dtr_work.Item("category_id") & ","
-            sqlstr = sqlstr & dtr_work.Item("category_id2") & ","
-            sqlstr = sqlstr & dtr_work.Item("category_id3") & ","
+            sqlstr = sqlstr & IIf(IsDBNull(dtr_work.Item("category_id")), "Null", dtr_work.Item("category_id")) & ","
+            sqlstr = sqlstr & IIf(IsDBNull(dtr_work.Item("category_id2")), "Null", dtr_work.Item("category_id2")) & ","
+            sqlstr = sqlstr & IIf(IsDBNull(dtr_work.Item("category_id3")), "Null", dtr_work.Item("category_id3")) & ","
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("Item_Code")) & "',"
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("UNIT")) & "',"
             sqlstr = sqlstr & dtr_work.Item("STD") & ","
@@ -214,6 +217,7 @@ Partial Module mdlREQSTab
             cmd1_db.ExecuteNonQuery()
         Loop
 
+        Finally
         '取得したレコードセットを閉じる
         closeDataReader(dtr_work)
 
@@ -229,6 +233,7 @@ Partial Module mdlREQSTab
 
         'ADO オブジェクト破棄
         subDispose(cmd1_db)
+        End Try
 
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
