@@ -230,13 +230,16 @@ Partial Module mdlREQSTab
 
 		Call setCommandObj(objCmd, pobjHistoryCN, strSQL)
 
-		' A failed insert is logged and not rethrown, so the ID lookup and UPDATE below still run.
+		' A failed insert is logged and rethrown, so the ID lookup and UPDATE below do not run.
 		Try
 			log.InfoFormat("[DB] SQL Write Command : {0}", strSQL)
 			objCmd.ExecuteNonQuery()
 		Catch ex As Exception
 			log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
 			log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
+			Call closeDatabase(pobjHistoryCN)
+			Call subDispose(objCmd)
+			Throw
 		End Try
 
 		Dim orderLId As Long
