@@ -53,6 +53,9 @@ Partial Module mdlREQSTab
         Catch ex As Exception
             log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
             log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
+            closeDatabase(sqlcn)
+            subDispose(cmd)
+            Throw
         End Try
 
         'Seq取得
@@ -149,9 +152,9 @@ Partial Module mdlREQSTab
                     SQLcmd = SQLcmd & "'" & DECODE_Str2(dd.Rows(0)("FinishedPlan")) & "',"
                     SQLcmd = SQLcmd & "'" & DECODE_Str2(dd.Rows(0)("Dwg_No1")) & "',"
                     SQLcmd = SQLcmd & "'" & DECODE_Str2(dd.Rows(0)("Dwg_No2")) & "',"
-                    SQLcmd = SQLcmd & dd.Rows(0)("Category_ID") & ","
-                    SQLcmd = SQLcmd & dd.Rows(0)("Category_ID2") & ","
-                    SQLcmd = SQLcmd & dd.Rows(0)("Category_ID3") & ","
+                    SQLcmd = SQLcmd & IIf(IsDBNull(dd.Rows(0)("Category_ID")), "Null", dd.Rows(0)("Category_ID")) & ","
+                    SQLcmd = SQLcmd & IIf(IsDBNull(dd.Rows(0)("Category_ID2")), "Null", dd.Rows(0)("Category_ID2")) & ","
+                    SQLcmd = SQLcmd & IIf(IsDBNull(dd.Rows(0)("Category_ID3")), "Null", dd.Rows(0)("Category_ID3")) & ","
                     SQLcmd = SQLcmd & "'" & DECODE_Str2(dd.Rows(0)("Item_Code")) & "',"
                     SQLcmd = SQLcmd & "'" & DECODE_Str2(dd.Rows(0)("Unit")) & "',"
                     SQLcmd = SQLcmd & NULLToZERO(dd.Rows(0)("STD")) & ","
@@ -169,7 +172,7 @@ Partial Module mdlREQSTab
                     Else
                         SQLcmd = SQLcmd & "'" & DECODE_Str2(strRemarks) & "',"
                     End If
-                    SQLcmd = SQLcmd & dd.Rows(0)("Unit_Price") & ");"
+                    SQLcmd = SQLcmd & IIf(IsDBNull(dd.Rows(0)("Unit_Price")), "Null", dd.Rows(0)("Unit_Price")) & ");"
 
                     setCommandObj(cmd, Nothing, SQLcmd)
                     Dim historySeqNo As Long
@@ -180,6 +183,9 @@ Partial Module mdlREQSTab
                         log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
                         log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
                         WriteTraceLog("mdlREQSTab : copyORDERList()", ex)
+                        closeDatabase(sqlcn)
+                        subDispose(cmd)
+                        Throw
                     End Try
 
                     'Seq取得
