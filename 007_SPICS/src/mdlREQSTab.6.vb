@@ -61,6 +61,7 @@ Partial Module mdlREQSTab
         End If
 
         conn = openDatabase(glbCNN_SHPDB)
+        Try
         Call setCommandObj(comm, conn, w_SqlStr)
         log.InfoFormat("[DB] SQL Write Command : {0}", w_SqlStr)
         comm.ExecuteNonQuery()
@@ -122,10 +123,12 @@ Partial Module mdlREQSTab
             Case Else
         End Select
 
-        ' The connection opened above stays open for the whole loop and is closed only after all
-        ' rows are written.
-        Call closeDatabase(conn)
-        Call subDispose(comm)
+        ' The connection opened above stays open for the whole loop and is closed after all
+        ' rows are written, or when a statement fails.
+        Finally
+            Call closeDatabase(conn)
+            Call subDispose(comm)
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", MethodBase.GetCurrentMethod().Name)
     End Sub
