@@ -49,6 +49,7 @@ Partial Module mdlREQSTab
         Dim strMaxReqNo As String = Nothing
 
         cnn = openDatabase(glbCNN_SHPDB)
+        Try
 
         Call setCommandObj(cmd, cnn, "")
 
@@ -77,6 +78,13 @@ Partial Module mdlREQSTab
         log.DebugFormat("[TRACE] END : {0}", Reflection.MethodBase.GetCurrentMethod().Name)
         
         Return lastid.ToString("0000")
+
+        Finally
+            If rs IsNot Nothing Then Call closeDataReader(rs)
+            Call closeDatabase(cnn)
+            Call subDispose(rs)
+            Call subDispose(cmd)
+        End Try
 
     End Function
 
@@ -168,7 +176,8 @@ Partial Module mdlREQSTab
 
         Call setCommandObj(cmd, cnn, strSQL)
 
-        strREQSNo = cmd.ExecuteScalar()
+        Dim objREQSNo As Object = cmd.ExecuteScalar()
+        If Not IsDBNull(objREQSNo) Then strREQSNo = objREQSNo
 
         Call closeDatabase(cnn)
         Call subDispose(cmd)
