@@ -19,6 +19,7 @@ Partial Module mdlREQSTab
         Dim objRec2 As Object = Nothing
 
         objCN = openDatabase(glbCNN_SHPDB)
+        Try
 
         setCommandObj(objCmd2, objCN, "")
         Dim sSQL As String
@@ -59,9 +60,9 @@ Partial Module mdlREQSTab
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("FinishedPlan")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Dwg_No1")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Dwg_No2")) & "',"
-            sSQL = sSQL & objRec2("Category_ID") & ","
-            sSQL = sSQL & objRec2("Category_ID2") & ","
-            sSQL = sSQL & objRec2("Category_ID3") & ","
+            sSQL = sSQL & IIf(IsDBNull(objRec2("Category_ID")), "Null", objRec2("Category_ID")) & ","
+            sSQL = sSQL & IIf(IsDBNull(objRec2("Category_ID2")), "Null", objRec2("Category_ID2")) & ","
+            sSQL = sSQL & IIf(IsDBNull(objRec2("Category_ID3")), "Null", objRec2("Category_ID3")) & ","
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Item_Code")) & "',"
             sSQL = sSQL & "'" & DECODE_Str2(objRec2("Unit")) & "',"
             sSQL = sSQL & NULLToZERO(objRec2("STD")) & ","
@@ -90,7 +91,7 @@ Partial Module mdlREQSTab
             Else
                 sSQL = sSQL & "'" & DECODE_Str2(sREMARKS) & "',"
             End If
-            sSQL = sSQL & objRec2("Unit_Price") & "," 'PARTS_NO
+            sSQL = sSQL & IIf(IsDBNull(objRec2("Unit_Price")), "Null", objRec2("Unit_Price")) & "," 'PARTS_NO
             'Insert ORDER_History on File Server
             Dim sFn As String = ""
             If glbAppInfo.INIT_DEPT = DepartCode.Dept_D Then
@@ -116,17 +117,21 @@ Partial Module mdlREQSTab
                 End If
             Next
             If chk = True Then
-                For i As Integer = 0 To htList.Keys.Count - 1
-                    If CBool(htList.Values(i)) Then
+                Dim aKeys(htList.Count - 1) As Object
+                Dim aValues(htList.Count - 1) As Object
+                htList.Keys.CopyTo(aKeys, 0)
+                htList.Values.CopyTo(aValues, 0)
+                For i As Integer = 0 To aKeys.Length - 1
+                    If CBool(aValues(i)) Then
                         ' For a marked file "a.pdf" and folder F, the copy is named "a_F.pdf".
-                        Dim sAttachFilex As Object = Path.GetFileNameWithoutExtension(CType(htList.Keys(i), String)) & "_" & sFolder & Path.GetExtension(CType(htList.Keys(i), String))
+                        Dim sAttachFilex As Object = Path.GetFileNameWithoutExtension(CType(aKeys(i), String)) & "_" & sFolder & Path.GetExtension(CType(aKeys(i), String))
+                        If sAttachList <> "" Then
+                            sAttachList = sAttachList & ","
+                        End If
                         sAttachList = sAttachList & sAttachFilex
                         ' This overwrites an existing copy. A copy failure raises out of this
                         ' method before the insert runs.
-                        File.Copy(sImagePath & "\" & htList.Keys(i), glbAttachPATH & "\" & sAttachFilex, True)
-                        If i <> htList.Keys.Count - 1 Then
-                            sAttachList = sAttachList & ","
-                        End If
+                        File.Copy(sImagePath & "\" & aKeys(i), glbAttachPATH & "\" & sAttachFilex, True)
                     End If
                 Next
             End If
@@ -136,7 +141,7 @@ Partial Module mdlREQSTab
 
             setCommandObj(objCmd2, Nothing, sSQL)
 
-            ' An insert failure is only logged, and the numbering steps below still run.
+            ' An insert failure is logged and raised out of this method, so the numbering steps below do not run.
             Try
                 log.InfoFormat("[DB] SQL Write Command : {0}", sSQL)
                 objCmd2.ExecuteNonQuery()
@@ -144,6 +149,7 @@ Partial Module mdlREQSTab
                 log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
                 log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
                 WriteTraceLog("mdlREQSTab : appendORDERHistory()", ex)
+                Throw
             End Try
 
 
@@ -192,13 +198,15 @@ Partial Module mdlREQSTab
             p_HID = nID
 
         End If
+        Finally
         ' This also covers the path where no part row was found.
-        closeDataReader(objRec2)
+        If objRec2 IsNot Nothing Then closeDataReader(objRec2)
         closeDatabase(objCN)
 
         subDispose(objRec2)
         subDispose(objCmd)
         subDispose(objCmd2)
+        End Try
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodInfo.GetCurrentMethod.Name)
     End Sub
 
