@@ -39,6 +39,7 @@ Partial Module mdlREQSTab
 
         'データベースオープン
         cnnDB = openDatabase(glbCNN_SHPDB)
+        Try
 
         'ORDER_Historyテーブルから現在の並び順を取得する
         strSQL = "SELECT * FROM ORDER_History "
@@ -90,12 +91,14 @@ Partial Module mdlREQSTab
             cmdWrite.ExecuteNonQuery()
         End If
 
+        Finally
         'データベースクローズ
         closeDatabase(cnnDB)
 
         Call subDispose(rcdDB)
         Call subDispose(cmdDB)
         Call subDispose(cmdWrite)
+        End Try
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
