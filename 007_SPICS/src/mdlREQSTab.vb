@@ -84,6 +84,11 @@ Partial Module mdlREQSTab
                 strSQL = strSQL & "AND (CSMD_List.Consumed_Date BETWEEN " & mdlCommon.DECODE_Date(g_csmdDT(0), 8) & " AND " & mdlCommon.DECODE_Date(g_csmdDT(1), 8) & ") "
                 strSQL = strSQL & "AND Parts_Master.EQUIP_CODE<>'" & glbTempEquipCode & "' "
 
+                If glbAppInfo.INIT_DEPT = 0 Then
+                    'Filter Dept
+                    strSQL = Replace(strSQL, "='E'", "<>'E'") '2024/02/20 LANMERIX INSERT
+                End If
+
                 '2021/02/08 LANMERIX INSERT START
                 ' Filter条件設定あれば、それでも絞り込む
                 If glbFilter.Enable Then
@@ -91,11 +96,6 @@ Partial Module mdlREQSTab
                     strSQL = strSQL + Replace(strCustomWhere, "%.", "CSMD_History.") + " "
                 End If
                 '2021/02/08 LANMERIX INSERT END
-
-                If glbAppInfo.INIT_DEPT = 0 Then
-                    'Filter Dept
-                    strSQL = Replace(strSQL, "='E'", "<>'E'") '2024/02/20 LANMERIX INSERT
-                End If
 
                 Call setCommandObj(objCMD, Nothing, strSQL)
                 If objCMD.ExecuteScalar <= 0 Then
