@@ -87,6 +87,7 @@ Module mdlfuncSPICS
 
             Catch ex As Exception
                 WriteTraceLog("mdlfuncSPICS -> backupMySQL_SPICS() " & ex.ToString, Nothing)
+                Throw
             Finally
                 closeDataReader(iDr1)
 
@@ -131,6 +132,7 @@ Module mdlfuncSPICS
                     Console.WriteLine("backupMySQL_SPICS-2 " & DBINFO_NAME_SPICS(k))
                 Catch ex As Exception
                     Console.WriteLine("backupMySQL_SPICS-2 " & ex.Message)
+                    Throw
                 Finally
                     closeDataReader(iDr2)
 
@@ -351,7 +353,19 @@ Module mdlfuncSPICS
                 iSql = "INSERT INTO M_EQUIP_CONV(COMPANY_ID, SHIP_ID, DEPT_CODE, EQUIP_CODE, CUSTOM_EQUIP_CODE, " & _
                                "PMS_USE, SPICS_USE, APPLICATION_FLAG) VALUES("
                 iSql = iSql & glbCompanyID & ", "
-                iSql = iSql & iDr1.Item("SHIP_ID") & ", "
+                Dim iConvShipID As Object = iDr1.Item("SHIP_ID")
+                setCommandObjOLEDB(iCmdO, Nothing, "SELECT SHIP_CODE FROM M_SHIP WHERE SHIP_ID=@SHIP_ID;")
+                iCmdO.Parameters.AddWithValue("@SHIP_ID", iConvShipID)
+                Dim iConvShipCode As Object = iCmdO.ExecuteScalar()
+                iCmdO.Parameters.Clear()
+                If iConvShipCode IsNot Nothing AndAlso Not IsDBNull(iConvShipCode) Then
+                    setCommandObj(iCmd2, Nothing, "SELECT SHIP_ID FROM M_SHIP WHERE COMPANY_ID=@COMPANY_ID AND SHIP_CODE=@SHIP_CODE;")
+                    iCmd2.Parameters.AddWithValue("@COMPANY_ID", glbCompanyID)
+                    iCmd2.Parameters.AddWithValue("@SHIP_CODE", iConvShipCode.ToString())
+                    iConvShipID = iCmd2.ExecuteScalar()
+                    iCmd2.Parameters.Clear()
+                End If
+                iSql = iSql & iConvShipID & ", "
                 iSql = iSql & "'" & DECODE_Str(iDr1.Item("DEPT_CODE")) & "', "
                 iSql = iSql & "'" & DECODE_Str(iDr1.Item("EQUIP_CODE")) & "', "
                 iSql = iSql & "'" & DECODE_Str(iDr1.Item("CUSTOM_EQUIP_CODE")) & "', "
@@ -521,13 +535,6 @@ Module mdlfuncSPICS
 
                 ''-- 差異がないかチェック ---------------------
 
-                iSqlupd = "DELETE FROM M_EQUIPMENT "
-                iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iDr1.Item("SHIP_ID") & " "
-                iSqlupd = iSqlupd & "AND PMS_USE=FALSE AND SPICS_USE=TRUE;"
-
-                setCommandObj(iCmd2, Nothing, iSqlupd)
-                iCmd2.ExecuteNonQuery()
-
                 iSqlupd = "SELECT SHIP_ID FROM M_SHIP "
                 iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_CODE='" & chkEscapeString(iDr1.Item("SHIP_CODE").ToString, CShort(glbDBTYPE)) & "';"
 
@@ -535,6 +542,13 @@ Module mdlfuncSPICS
                 iCmd2.ExecuteNonQuery()
                 Dim iShipID As Integer
                 iShipID = iCmd2.ExecuteScalar
+
+                iSqlupd = "DELETE FROM M_EQUIPMENT "
+                iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iShipID & " "
+                iSqlupd = iSqlupd & "AND PMS_USE=FALSE AND SPICS_USE=TRUE;"
+
+                setCommandObj(iCmd2, Nothing, iSqlupd)
+                iCmd2.ExecuteNonQuery()
 
                 iSqlupd = "SELECT * FROM M_EQUIPMENT "
                 iSqlupd = iSqlupd & "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & iDr1.Item("SHIP_ID") & ";"
@@ -824,8 +838,7 @@ Module mdlfuncSPICS
                         glbDlg.lblCountR.Refresh()
 
                         'バックアップのデータを読込
-                        iSqlupd = "SELECT * FROM " & DBINFO_NAME_SPICS(j) & " "
-                        iSqlupd = iSqlupd & "WHERE Company_ID=" & glbCompanyID & " AND SHIP_ID=" & iDr1.Rows(i).Item("SHIP_ID") & ";"
+                        iSqlupd = "SELECT * FROM " & DBINFO_NAME_SPICS(j) & ";"
 
                         setCommandObjOLEDB(iCmdO, Nothing, iSqlupd)
                         iDrO = setDataReaderOLEDB(iCmdO)
@@ -837,8 +850,8 @@ Module mdlfuncSPICS
                             For k = 0 To iDrO.FieldCount - 1
                                 Select Case iDrO.GetName(k).ToString.ToUpper
 
-                                    Case "COMPANY_ID", "SHIP_ID", "Annual_L_ID", "CSMD_H_ID", "CSMD_L_ID", "DELIV_H_ID", _
-                                                    "DELIV_L_ID", "ImpExp_ID", "ORDER_H_ID", "ORDER_L_ID", "PARTS_ID", "STORES_ID"
+                                    Case "COMPANY_ID", "SHIP_ID", "ANNUAL_L_ID", "CSMD_H_ID", "CSMD_L_ID", "DELIV_H_ID", _
+                                                    "DELIV_L_ID", "IMPEXP_ID", "ORDER_H_ID", "ORDER_L_ID", "PARTS_ID", "STORES_ID"
 
                                     Case Else
                                         iSqlupd = iSqlupd & ","
@@ -851,8 +864,8 @@ Module mdlfuncSPICS
 
                             For k = 0 To iDrO.FieldCount - 1
                                 Select Case iDrO.GetName(k).ToString.ToUpper
-                                    Case "COMPANY_ID", "SHIP_ID", "Annual_L_ID", "CSMD_H_ID", "CSMD_L_ID", "DELIV_H_ID", _
-                                            "DELIV_L_ID", "ImpExp_ID", "ORDER_H_ID", "ORDER_L_ID", "PARTS_ID", "STORES_ID"
+                                    Case "COMPANY_ID", "SHIP_ID", "ANNUAL_L_ID", "CSMD_H_ID", "CSMD_L_ID", "DELIV_H_ID", _
+                                            "DELIV_L_ID", "IMPEXP_ID", "ORDER_H_ID", "ORDER_L_ID", "PARTS_ID", "STORES_ID"
 
                                     Case Else
                                         If n > 0 Then
