@@ -65,6 +65,23 @@ Namespace BackupLibTests
         End Sub
 
         <Fact>
+        Public Sub MySqlRestoreBringsBackTheRowsOfAShipWhoseIdChangedSinceTheBackup()
+            Using site As New BackupSite(1)
+                Dim zip As String = site.Backup()
+                ' The ship is registered again under another SHIP_ID; its rows in the backup keep the old one.
+                site.MariaDb("UPDATE admax_db.M_SHIP SET SHIP_ID=9090 WHERE COMPANY_ID=90; DELETE FROM spics_db.PARTS_Master WHERE COMPANY_ID=90;")
+
+                Dim temp As String = site.IniPath & "\Temp"
+                Dim restored As Boolean
+                site.Open(Sub() restored = BackupLib.GetZip(zip, temp) AndAlso BackupLib.restore_ADMAXC_DB_SPICS(temp & "\") AndAlso BackupLib.restoreMySQL_SPICSC_DB_SPICS(temp & "\"))
+                Assert.Equal({"Database backup has completed."}, site.Messages)
+                Assert.True(restored)
+
+                Assert.Equal("Fuel Injection Valve", site.MariaDb("SELECT Parts_Name FROM spics_db.PARTS_Master WHERE COMPANY_ID=90 AND SHIP_ID=9090 AND Parts_Master_ID=1;"))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub RestoreRefusesTheZipOfAnotherCompany()
             Using site As New BackupSite(1)
                 Dim zip As String = site.Backup()
