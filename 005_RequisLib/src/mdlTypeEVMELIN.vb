@@ -38,6 +38,7 @@ Module mdlTypeEVMELIN
         ' The file's creation time, not its contents, supplies the date written to (4,12).
         t_Cdate = Format(System.IO.File.GetCreationTime(p_Fname), p_DateFmt)
         stream = New FileStream(p_Fname, FileMode.Open, FileAccess.Read)
+        Try
         'Open for Dest File
         If Not oExlBook.OpenExcel(stream, FarPoint.Excel.ExcelOpenFlags.NoFlagsSet) Then
             stream.Close()
@@ -46,8 +47,10 @@ Module mdlTypeEVMELIN
             Return False
         End If
         ' The workbook is already loaded, so the file is released here.
+        Finally
         stream.Close()
         stream.Dispose()
+        End Try
 
         oTgSheet = p_Book.Sheets.Item(0)
         oSrcSheet = oExlBook.Sheets.Item(0)
@@ -82,6 +85,7 @@ Module mdlTypeEVMELIN
             End If
             i = 16 : h = 7
             Do While True
+                If i >= oSrcSheet.RowCount Then Exit Do
                 ' Both columns must be non-empty for a row to count as an item. Export3 writes
                 ' them from grid columns 6 and 10.
                 If (DECODE_Str(oSrcSheet.Cells(i, 25).Value) <> "" And DECODE_Str(oSrcSheet.Cells(i, 26).Value) <> "") _
