@@ -40,14 +40,17 @@ Module mdlTypeStd
         sFdate = Format(System.IO.File.GetCreationTime(p_Fname), p_DateFmt)
 
         Dim fs As New System.IO.FileStream(p_Fname, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+        Try
         If XLS.OpenExcel(fs, ExcelOpenFlags.NoFlagsSet) = False Then
             fs.Close()
             fs.Dispose()
             log.DebugFormat("[TRACE] Return {0} : {1}", 2, CStr(MethodBase.GetCurrentMethod().Name))
             Return False
         End If
+        Finally
         fs.Close()
         fs.Dispose()
+        End Try
 
         Ssht = p_Book.Sheets(0)
         Dsht = XLS.Sheets(0)
@@ -68,6 +71,7 @@ Module mdlTypeStd
             p = 9 : q = 7
 
             While True
+                If p >= Dsht.RowCount Then Exit While
                 ' This test comes first, so a row with "E" in column 9 and a value in column 10 is
                 ' read as an item. Option Compare Text makes the "E" and "S" markers
                 ' case-insensitive.
@@ -90,8 +94,8 @@ Module mdlTypeStd
                     q = q + 1
                 ElseIf DECODE_Str(Dsht.Cells(p, 9).Value) = "E" Then
                     ' After an "E" row, look up to five rows ahead for an "S" row. If one is
-                    ' found, scanning resumes after it. If none is found, the loop ends here, and
-                    ' this is its only exit.
+                    ' found, scanning resumes after it. If none is found, the loop ends here; it
+                    ' also ends at the end of the sheet.
                     For I As Short = 1 To 5
                         p = p + 1
                         If DECODE_Str(Dsht.Cells(p, 9).Value) = "S" Then
