@@ -109,6 +109,27 @@ Namespace RequisLib
             Assert.Null(sheet.GetValue(7 + items, 0))
         End Sub
 
+        ''' <summary>
+        ''' The L row of a returned Teldara file keeps its ORDER_List_ID in column 2, which SPICS reads to
+        ''' find the requisition (mdlExcelFunction.4).
+        ''' </summary>
+        <Fact>
+        Public Sub TeldaraImportKeepsTheOrderListId()
+            Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(dir)
+            Dim ctrl As New Global.RequisLib.clsRequisCtrl
+            ctrl.p_Company = "SAMPLE SHIPPING"
+            ctrl.p_AttachPath = dir
+            ctrl.setType("ExportTemplate6.xls")
+            Dim book As FpSpread = OpenTemplate("ExportTemplate6.xls")
+            FillWorkSheet(book.Sheets(0), 3)
+            Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
+
+            Dim back As FpSpread = OpenTemplate("ExportTemplate6.xls")
+            Assert.True(ctrl.Import(back, Path.Combine(dir, "R-0042-1.xls"), DateFmt))
+            Assert.Equal("42", CStr(back.Sheets(0).GetValue(4, 2)))
+        End Sub
+
         ''' <summary>The numbered file SPICS falls back on when the named template is missing.</summary>
         Private Shared Function TemplateFile(ByVal template As String) As String
             If template = "ExportTemplate_UNIX.xls" Then Return "ExportTemplate2.xls"
