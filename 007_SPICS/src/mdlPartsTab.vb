@@ -141,7 +141,7 @@ Module mdlPartsTab
             strSQL = strSQL & "AND ONODR>0 "
         End If
         If glbFilter.Enable AndAlso glbFilter.StrWhere <> "" Then
-            strSQL = strSQL & " AND " & Replace(Replace(glbFilter.StrWhere, "?.", "PARTS_Master."), "%.", "PARTS_Master.") & " "
+            strSQL = strSQL & " AND " & dlgFilter.ReplacePlaceholder(Replace(glbFilter.StrWhere, "?.", "PARTS_Master."), "PARTS_Master.") & " "
         End If
         If glbAppInfo.INIT_DEPT = 0 Then
             strSQL = Replace(strSQL, "='E'", "<>'E'")
