@@ -76,7 +76,7 @@ Module mdlIHMTab
             strSQL = strSQL & "AND IHM_PART_ID=" & partID & " "
         End If
         If glbFilter.Enable AndAlso glbFilter.StrWhere <> "" Then
-            strSQL = strSQL & " AND " & Replace(Replace(glbFilter.StrWhere, "?.", "IHM_Master."), "%.", "IHM_Master.") & " "
+            strSQL = strSQL & " AND " & dlgFilter.ReplacePlaceholder(Replace(glbFilter.StrWhere, "?.", "IHM_Master."), "IHM_Master.") & " "
         End If
         If glbAppInfo.INIT_DEPT = 0 Then
             strSQL = Replace(strSQL, "='E'", "<>'E'")
