@@ -348,6 +348,7 @@ Public Class frmIHMPartsDetail
         Dim da1 As Object = Nothing
         Dim readBuff As String
         Dim newrow As DataRow = Nothing
+        Dim habaGraphics As System.Drawing.Graphics = Me.CreateGraphics
 
         cn1 = openDatabase(glbCNN_CMNDB)
         setCommandObj(cm1, cn1, "")
@@ -367,9 +368,9 @@ Public Class frmIHMPartsDetail
         cmbEquipCode.ValueMember = "Equip_Code"
         cmbEquipCode.DataSource = cmbDT1
         cmbEquipCode.DrawMode = DrawMode.OwnerDrawFixed
-        haba1(0) = Me.CreateGraphics().MeasureString(StrDup(glbEquipLen, "W"), cmbEquipCode.Font)
+        haba1(0) = habaGraphics.MeasureString(StrDup(glbEquipLen, "W"), cmbEquipCode.Font)
         haba1(0).Width += 4
-        haba1(1) = Me.CreateGraphics().MeasureString(StrDup(50, "#"), cmbEquipCode.Font)
+        haba1(1) = habaGraphics.MeasureString(StrDup(50, "#"), cmbEquipCode.Font)
         haba1(1).Width += 4
         cmbEquipCode.DropDownWidth = upGetHabaTotal(2, haba1)
 
@@ -377,6 +378,7 @@ Public Class frmIHMPartsDetail
         readBuff &= "ORDER BY CRITICAL_CODE;"
 
         setCommandObj(cm1, Nothing, readBuff)
+        subDispose(da1)
         da1 = setDataAdapter(cm1, cmbDT2)
 
         cmbTMSA1.DisplayMember = "CRITICAL_CODE"
@@ -390,11 +392,11 @@ Public Class frmIHMPartsDetail
         cmbDT2.Rows.InsertAt(newrow, 0)
 
         cmbTMSA1.DrawMode = DrawMode.OwnerDrawFixed
-        haba2(0) = Me.CreateGraphics().MeasureString(StrDup(1, "#"), cmbTMSA1.Font)
+        haba2(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbTMSA1.Font)
         haba2(0).Width = 0
-        haba2(1) = Me.CreateGraphics().MeasureString(StrDup(2, "#"), cmbTMSA1.Font)
+        haba2(1) = habaGraphics.MeasureString(StrDup(2, "#"), cmbTMSA1.Font)
         haba2(1).Width += 4
-        haba2(2) = Me.CreateGraphics().MeasureString(StrDup(50, "#"), cmbTMSA1.Font)
+        haba2(2) = habaGraphics.MeasureString(StrDup(50, "#"), cmbTMSA1.Font)
         haba2(2).Width += 4
         cmbTMSA1.DropDownWidth = upGetHabaTotal(3, haba2)
 
@@ -403,6 +405,7 @@ Public Class frmIHMPartsDetail
         readBuff &= "ORDER BY CATEGORY_CODE;"
 
         setCommandObj(cm1, Nothing, readBuff)
+        subDispose(da1)
         da1 = setDataAdapter(cm1, cmbDT4)
 
         cmbTMSA2.DisplayMember = "CATEGORY_CODE"
@@ -416,11 +419,11 @@ Public Class frmIHMPartsDetail
         cmbDT4.Rows.InsertAt(newrow, 0)
 
         cmbTMSA2.DrawMode = DrawMode.OwnerDrawFixed
-        haba4(0) = Me.CreateGraphics().MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
+        haba4(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
         haba4(0).Width = 0
-        haba4(1) = Me.CreateGraphics().MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
+        haba4(1) = habaGraphics.MeasureString(StrDup(1, "#"), cmbTMSA2.Font)
         haba4(1).Width += 4
-        haba4(2) = Me.CreateGraphics().MeasureString(StrDup(50, "#"), cmbTMSA2.Font)
+        haba4(2) = habaGraphics.MeasureString(StrDup(50, "#"), cmbTMSA2.Font)
         haba4(2).Width += 4
         cmbTMSA2.DropDownWidth = upGetHabaTotal(3, haba4)
 
@@ -430,6 +433,7 @@ Public Class frmIHMPartsDetail
         readBuff &= "ORDER BY IHM_PART_ID;"
 
         setCommandObj(cm1, Nothing, readBuff)
+        subDispose(da1)
         da1 = setDataAdapter(cm1, cmbDT5)
 
         cmbIHMPart.DisplayMember = "PART_TYPE"
@@ -437,11 +441,11 @@ Public Class frmIHMPartsDetail
         cmbIHMPart.DataSource = cmbDT5
 
         cmbIHMPart.DrawMode = DrawMode.OwnerDrawFixed
-        haba5(0) = Me.CreateGraphics().MeasureString(StrDup(1, "W"), cmbIHMPart.Font)
+        haba5(0) = habaGraphics.MeasureString(StrDup(1, "W"), cmbIHMPart.Font)
         haba5(0).Width = 0
-        haba5(1) = Me.CreateGraphics().MeasureString(StrDup(3, "W"), cmbIHMPart.Font)
+        haba5(1) = habaGraphics.MeasureString(StrDup(3, "W"), cmbIHMPart.Font)
         haba5(1).Width += 4
-        haba5(2) = Me.CreateGraphics().MeasureString(StrDup(35, "W"), cmbIHMPart.Font)
+        haba5(2) = habaGraphics.MeasureString(StrDup(35, "W"), cmbIHMPart.Font)
         haba5(2).Width += 4
         cmbIHMPart.DropDownWidth = upGetHabaTotal(3, haba5)
 
@@ -449,6 +453,7 @@ Public Class frmIHMPartsDetail
         readBuff &= "ORDER BY IHM_TABLE_ID;"
 
         setCommandObj(cm1, Nothing, readBuff)
+        subDispose(da1)
         da1 = setDataAdapter(cm1, cmbDT6)
 
         cmbIHMTable.DisplayMember = "TABLE_TYPE"
@@ -462,11 +467,11 @@ Public Class frmIHMPartsDetail
         cmbDT6.Rows.InsertAt(newrow, 0)
 
         cmbIHMTable.DrawMode = DrawMode.OwnerDrawFixed
-        haba6(0) = Me.CreateGraphics().MeasureString(StrDup(1, "#"), cmbIHMTable.Font)
+        haba6(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbIHMTable.Font)
         haba6(0).Width = 0
-        haba6(1) = Me.CreateGraphics().MeasureString(StrDup(3, "#"), cmbIHMTable.Font)
+        haba6(1) = habaGraphics.MeasureString(StrDup(3, "#"), cmbIHMTable.Font)
         haba6(1).Width += 4
-        haba6(2) = Me.CreateGraphics().MeasureString(StrDup(35, "W"), cmbIHMTable.Font)
+        haba6(2) = habaGraphics.MeasureString(StrDup(35, "W"), cmbIHMTable.Font)
         haba6(2).Width += 4
         cmbIHMTable.DropDownWidth = upGetHabaTotal(3, haba6)
 
@@ -485,6 +490,7 @@ Public Class frmIHMPartsDetail
         End If
 
         setCommandObj(cm1, Nothing, readBuff)
+        subDispose(da1)
         da1 = setDataAdapter(cm1, cmbDT3)
 
         cmbStore.DisplayMember = "Stores_Code"
@@ -492,17 +498,18 @@ Public Class frmIHMPartsDetail
         cmbStore.DataSource = cmbDT3
 
         cmbStore.DrawMode = DrawMode.OwnerDrawFixed
-        haba3(0) = Me.CreateGraphics().MeasureString(StrDup(1, "#"), cmbStore.Font)
+        haba3(0) = habaGraphics.MeasureString(StrDup(1, "#"), cmbStore.Font)
         haba3(0).Width = 0
-        haba3(1) = Me.CreateGraphics().MeasureString(StrDup(5, "#"), cmbStore.Font)
+        haba3(1) = habaGraphics.MeasureString(StrDup(5, "#"), cmbStore.Font)
         haba3(1).Width += 4
-        haba3(2) = Me.CreateGraphics().MeasureString(StrDup(50, "#"), cmbStore.Font)
+        haba3(2) = habaGraphics.MeasureString(StrDup(50, "#"), cmbStore.Font)
         haba3(2).Width += 4
         cmbStore.DropDownWidth = upGetHabaTotal(3, haba3)
 
         closeDatabase(cn1)
         subDispose(da1)
         subDispose(cm1)
+        habaGraphics.Dispose()
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
 
