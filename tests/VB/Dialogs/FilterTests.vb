@@ -46,6 +46,17 @@ Namespace DialogTests
             Assert.Equal("%.Maker_Name Like '%O''Hara%' AND %.Remarks Like '%spare%'", Global.SPICS.glbFilter.StrWhere2)
         End Sub
 
+        <Fact>
+        Public Sub LeavingARangeWhoseOtherBoundIsEmptyKeepsTheTypedValue()
+            Using dlg As New Global.SPICS.dlgFilter
+                dlg.txtWorkT.Text = ""
+                dlg.txtWorkF.Text = "5"
+                ' the user tabs from From to the still empty To box
+                HqsSite.Invoke(dlg, "txtWork_Leave", dlg.txtWorkF, EventArgs.Empty)
+                Assert.Equal("5", dlg.txtWorkF.Text)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

@@ -193,6 +193,27 @@ Namespace ExchangeTests
         End Sub
 
         <SpicsFact>
+        Public Sub DeletingThePreselectedMailTemplateMovesTheEditToTheNextOne()
+            Dim messages As New List(Of String)
+            For Each id As Integer In {21, 22}
+                Store().UpdateOrderMailTemplate(New OrderMailTemplate With {.ID = id, .COMPANY_CODE = "TPL2", .TEMPLATE_NAME = "T" & id,
+                    .BODY = "Body " & id, .TO_ADDRESS = New List(Of String) From {"s@example.com"}, .CC_ADDRESS = New List(Of String)})
+            Next
+            Using dlg As Form = CType(Activator.CreateInstance(SpicsSite.Asm.GetType("SPICS.dlgEditMailTemplate", True)), Form)
+                dlg.GetType().GetProperty("CompanyCode").SetValue(dlg, "TPL2")
+                dlg.GetType().GetProperty("SelectedTemplateID").SetValue(dlg, 21)
+                dlg.Show()
+                Click(dlg, "btnDelete", messages)
+                Assert.Equal("Body 22", CType(SpicsSite.Member(dlg, "txtBody"), TextBox).Text)
+                CType(SpicsSite.Member(dlg, "txtBody"), TextBox).Text = "Body 22 changed"
+                Click(dlg, "btnSave", messages)
+            End Using
+            Dim left As OrderMailTemplate = Assert.Single(Store().GetOrderMailTemplate("TPL2"))
+            Assert.Equal(22, left.ID)
+            Assert.Equal("Body 22 changed", left.BODY)
+        End Sub
+
+        <SpicsFact>
         Public Sub ImportOfAnOlderDatabaseVersionIsRefused()
             Dim imp As String = Path.Combine(SpicsSite.Root, "SPICSC_DB_OLD.mdb")
             File.Copy(SpicsSite.ShipDb, imp, True)
