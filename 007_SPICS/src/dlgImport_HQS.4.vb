@@ -111,7 +111,7 @@ Partial Public Class dlgImport_HQS
             v = v & " WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E'"
             v = v & " AND " & p_idxF & "=" & p_drS.Item(p_idxF) & ";"
             If glbAppInfo.INIT_DEPT = 0 Then
-                v = Replace(v, "='E'", "<>'E'")
+                v = Replace(v, " AND DEPT_CODE='E'", " AND DEPT_CODE<>'E'")
             End If
         End If
 
