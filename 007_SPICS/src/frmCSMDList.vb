@@ -88,6 +88,7 @@ Public Class frmCSMDList
         dlgRep.p_targetReport = New arCSMDList
         dlgRep.p_preview = CType(sender, Button).Equals(btnPreview)
         dlgRep.ShowDialog(Me)
+        dlgRep.Dispose()
     End Sub
 
     Private Sub sprCSMDList_CellDoubleClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles sprCSMDList.CellDoubleClick
