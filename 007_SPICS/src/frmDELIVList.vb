@@ -283,6 +283,7 @@ Public Class frmDELIVList
         dlgRep.p_targetReport = New arDELIVList
         dlgRep.p_preview = frm.Equals(btnPreview)
         dlgRep.ShowDialog(Me)
+        dlgRep.Dispose()
     End Sub
 
 
