@@ -95,6 +95,7 @@ Public Class frmREQSList
         dlgRep.p_targetReport = New arREQSList
         dlgRep.p_preview = CType(sender, Button).Equals(btnPreview)
         dlgRep.ShowDialog(Me)
+        dlgRep.Dispose()
     End Sub
 
     Private Sub sprREQSList_CellDoubleClick(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles sprREQSList.CellDoubleClick
