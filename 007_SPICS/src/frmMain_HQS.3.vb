@@ -364,6 +364,7 @@ Partial Public Class frmMain_HQS
         dlg.p_preview = bPreivew
 
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     Private Sub cmbDELIVREQSNo_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbDELIVREQSNo.DrawItem
@@ -486,6 +487,7 @@ Partial Public Class frmMain_HQS
         dlg.p_preview = bPreivew
 
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     Private Sub opt_ViewCheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optPartsAll.CheckedChanged, optPartsUndlv.CheckedChanged, optPartsST.CheckedChanged
@@ -605,6 +607,7 @@ Partial Public Class frmMain_HQS
         dlg.p_preview = bPreivew
 
         dlg.ShowDialog(Me)
+        dlg.Dispose()
 
     End Sub
 
@@ -650,6 +653,7 @@ Partial Public Class frmMain_HQS
         dlg.p_preview = bPreivew
 
         dlg.ShowDialog(Me)
+        dlg.Dispose()
 
     End Sub
 
@@ -758,6 +762,7 @@ Partial Public Class frmMain_HQS
         dlg.p_preview = bPreivew
 
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     ''' <summary>
@@ -932,6 +937,7 @@ Partial Public Class frmMain_HQS
         dlg.p_preview = bPreivew
 
         dlg.ShowDialog(Me)
+        dlg.Dispose()
 
     End Sub
 
