@@ -330,6 +330,7 @@ Partial Public Class frmMain_HQS
         viewer.p_targetReport = New arImpExpHistory()
         viewer.p_preview = sender.Equals(Me.btnMenuPrv)
         viewer.ShowDialog(Me)
+        viewer.Dispose()
     End Sub
 #End Region
 
@@ -518,6 +519,7 @@ Partial Public Class frmMain_HQS
         End Select
         dlg.p_preview = sender.Equals(btnREQSPreview)
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     ''' <summary>仕入先への書出：自動（交換ストアからメール）か手動（ファイル）かを選ぶ</summary>
@@ -616,7 +618,7 @@ Partial Public Class frmMain_HQS
     Private Sub dtptREQSDelvDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dtptREQSDelvDateFrom.KeyPress, dtptREQSDelvDateTo.KeyPress
         Dim dtpt As MaskedTextBox = CType(sender, MaskedTextBox)
         Select Case Asc(e.KeyChar)
-            Case 48 To 57, 27, 32, 37, 39, 8, 111 '0~9, ESC, SPACE, BackSpace
+            Case 48 To 57, 27, 32, 8, 47 '0~9, ESC, SPACE, BackSpace, "/"
             Case 13 '「Enter」押下
                 e.Handled = True
                 If IsDate(dtpt.Text) Then
