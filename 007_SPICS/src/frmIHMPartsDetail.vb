@@ -1061,7 +1061,7 @@ UpdateErr:
 
         Select Case keyAsc
             Case 48 To 57                       '=== 0～9
-            Case Keys.Left, Keys.Escape, Keys.Right, Keys.Space, Keys.Enter, Keys.Back
+            Case Keys.Escape, Keys.Space, Keys.Enter, Keys.Back
                 If keyAsc = 13 Then
                     e.Handled = True
                     If sender.Equals(txtSTD) Then
