@@ -74,6 +74,14 @@ Namespace ExchangeTests
                 End Sub)
         End Sub
 
+        ' 明細のない要求も取り込まれる（進捗バーが最大値を超えない）
+        <Fact>
+        Public Sub RequisitionWithoutLinesIsTakenIn()
+            ShipToOffice("INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Made_On,Made_By,Status,Asses,Linking_ID) VALUES (1,1,'E',75,'R-75','2026-12-01','ship',-1,0,'');",
+                "chkREQS", "btnImportREQS",
+                Sub(office, frm) Assert.Equal("R-75", office.Sql(Ship, "SELECT Requisition_No FROM ORDER_List WHERE ORDER_List_ID=75;")))
+        End Sub
+
         ' 受領データのインポート：受領リストが入り、納入リストの確認でヘッダー（受領日・受領港・作成日・作成者）が出る
         <Fact>
         Public Sub DeliveryImportButtonTakesInTheShipsDeliveryShownWithItsHeader()
