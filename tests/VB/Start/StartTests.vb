@@ -135,6 +135,15 @@ Namespace Start
             Assert.Contains("The password is different.", shown(0))
         End Sub
 
+        ' A first start has no INIT_GUIDE in the ini: the guide opens with its box unticked.
+        <Fact>
+        Public Sub GuideOpensWithoutTheGuideSettingInTheIni()
+            Using frm As New SPICS.frmGuide()
+                GetType(SPICS.frmGuide).GetMethod("frmGuide_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm, EventArgs.Empty})
+                Assert.Equal(CByte(0), SPICS.glbAppOpt.valGUID_VIEW)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
