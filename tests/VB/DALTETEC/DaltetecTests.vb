@@ -111,6 +111,28 @@ Namespace DALTETEC
             Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM CSMD_List WHERE DEPT_CODE='E'")))
         End Sub
 
+        ' 消耗部品（PMS 連携）：履歴を写して新しい消費リストを作ると、写した履歴は新しいリストに載る
+        <Fact>
+        Public Sub ALinkedNewListTakesTheCopiedHistory()
+            DaltetecSite.Invoke(_frm, "btnInputCSMDPartsQTY_Click", Nothing, EventArgs.Empty)
+            Global.SPICS.glbCallFromWorkFlow = Global.SPICS.UiCntrl.RelUICall.START
+            Global.SPICS.mdlCSMDTab.setCSMDDisp()
+            Dim sheet As SheetView = _frm.sprCSMD.Sheets(0)
+            Global.SPICS.mdlCSMDTab.selectCSMD(Enumerable.Range(0, sheet.RowCount).First(Function(r) CLng(sheet.GetValue(r, Global.SPICS.mdlCSMDTab.CSMDClm.PARTS_Master_ID)) = 3))
+            Dim oldId As Long = Global.SPICS.glbCSMDListId
+
+            Global.SPICS.glbPmsToSpics.Mode = "1"
+            Global.SPICS.glbPmsToSpics.initial = "0"
+            Global.SPICS.glbPmsToSpics.csmd_new = "1"
+            Global.SPICS.glbPmsToSpics.csmd_list_id = CStr(oldId)
+            Global.SPICS.glbPmsToSpics.wkdate = "2024/05/01"
+            Global.SPICS.mdlCSMDTab.setCSMDDisp()
+
+            Dim newId As Long = CLng(Global.SPICS.glbPmsToSpics.csmd_list_id)
+            Assert.NotEqual(oldId, newId)
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM CSMD_History WHERE PARTS_Master_ID=3 AND CSMD_List_ID=" & newId)))
+        End Sub
+
         ' 発注：要求数を入れて完了すると発注数が部品マスターに載る
         <Fact>
         Public Sub RequisitionQuantitiesAreSavedAndCompleteCountsThemOnOrder()
