@@ -418,9 +418,9 @@ Public Class frmDELIVReqNo
 			sql &= "'" & DECODE_Str2(odrData.Item("FinishedPlan")) & "', "
 			sql &= "'" & DECODE_Str2(odrData.Item("Dwg_No1")) & "', "
 			sql &= "'" & DECODE_Str2(odrData.Item("Dwg_No2")) & "', "
-			sql &= odrData.Item("Category_ID") & ", "
-			sql &= odrData.Item("Category_ID2") & ", "
-			sql &= odrData.Item("Category_ID3") & ", "
+			sql &= IIf(IsDBNull(odrData.Item("Category_ID")), "Null", odrData.Item("Category_ID")) & ", "
+			sql &= IIf(IsDBNull(odrData.Item("Category_ID2")), "Null", odrData.Item("Category_ID2")) & ", "
+			sql &= IIf(IsDBNull(odrData.Item("Category_ID3")), "Null", odrData.Item("Category_ID3")) & ", "
 			sql &= "'" & DECODE_Str2(odrData.Item("Item_Code")) & "', "
 			sql &= "'" & DECODE_Str2(odrData.Item("Unit")) & "', "
 			sql &= NULLToZERO(odrData.Item("STD")) & ", "
@@ -438,7 +438,7 @@ Public Class frmDELIVReqNo
 			sql &= "0, "
 			sql &= NULLToZERO(odrData.Item("Working")) & ", "
 			sql &= "'" & DECODE_Str2(odrData.Item("Remarks")) & "', "
-			sql &= odrData.Item("Unit_Price") & ","
+			sql &= IIf(IsDBNull(odrData.Item("Unit_Price")), "Null", odrData.Item("Unit_Price")) & ","
 			sql &= "False);"
 			If glbAppInfo.INIT_DEPT = 0 Then
 				sql = Replace(sql, "'E'", "'D'")
