@@ -82,6 +82,19 @@ Namespace DALTETEC
             Assert.Equal(0L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM ORDER_History WHERE ORDER_List_ID=" & lid)))
         End Sub
 
+        ' 発注：分類・単価の無い部品も要求に加わる
+        <Fact>
+        Public Sub PartWithoutCategoryOrUnitPriceJoinsTheRequisition()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "UPDATE PARTS_Master SET Category_ID=NULL, Unit_Price=NULL;")
+            DaltetecSite.Invoke(_frm, "btnMakeRequisition_Click", Nothing, EventArgs.Empty)
+            DaltetecSite.Invoke(_frm, "btnREQSSelREQD_Click", Nothing, EventArgs.Empty)
+            Dim pid As Long = CLng(_frm.sprREQS.Sheets(0).GetValue(0, Global.SPICS.mdlREQSTab.REQSClm.PARTS_Master_ID))
+
+            Global.SPICS.mdlREQSTab.selectREQS(0)
+
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM ORDER_History WHERE ORDER_List_ID=" & Global.SPICS.glbORDERListId & " AND PARTS_Master_ID=" & pid)))
+        End Sub
+
         ' 消耗部品：メニューから消費データを作成する
         <Fact>
         Public Sub ConsumedPartsFromTheMenuOpensAConsumptionList()
