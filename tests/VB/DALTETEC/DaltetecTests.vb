@@ -124,6 +124,19 @@ Namespace DALTETEC
             Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM CSMD_List WHERE DEPT_CODE='E'")))
         End Sub
 
+        ' 消耗部品：分類のない部品も選ぶと消費履歴に載る
+        <Fact>
+        Public Sub PartWithoutCategoryIsTakenIntoTheConsumptionList()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "UPDATE PARTS_Master SET Category_ID=NULL;")
+            DaltetecSite.Invoke(_frm, "btnInputCSMDPartsQTY_Click", Nothing, EventArgs.Empty)
+            Global.SPICS.glbCallFromWorkFlow = Global.SPICS.UiCntrl.RelUICall.START
+            Global.SPICS.mdlCSMDTab.setCSMDDisp()
+            Dim sheet As SheetView = _frm.sprCSMD.Sheets(0)
+            Global.SPICS.mdlCSMDTab.selectCSMD(Enumerable.Range(0, sheet.RowCount).First(Function(r) CLng(sheet.GetValue(r, Global.SPICS.mdlCSMDTab.CSMDClm.PARTS_Master_ID)) = 3))
+
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM CSMD_History WHERE PARTS_Master_ID=3")))
+        End Sub
+
         ' 消耗部品（PMS 連携）：履歴を写して新しい消費リストを作ると、写した履歴は新しいリストに載る
         <Fact>
         Public Sub ALinkedNewListTakesTheCopiedHistory()
