@@ -316,17 +316,20 @@ Partial Public Class dlgImport_HQS
                     strMaxDate = CDate(rdMDB.Item("Max_Date"))
                 Else
 
-                    Datasql = "SELECT MIN(Made_On) As Min_Date, MAX(Made_On) As Max_Date FROM ORDER_List WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E';"
+                    Datasql = "SELECT MIN(Made_On) As Min_Date, MAX(Made_On) As Max_Date FROM ORDER_List WHERE COMPANY_ID=@COMPANY_ID AND SHIP_ID=@SHIP_ID AND DEPT_CODE='E';"
                     If glbAppInfo.INIT_DEPT = 0 Then
                         Datasql = Replace(Datasql, "='E'", "<>'E'")
                     End If
                     setCommandObj(cmCMN, Nothing, Datasql)
+                    cmCMN.Parameters.AddWithValue("@COMPANY_ID", glbCompanyID)
+                    cmCMN.Parameters.AddWithValue("@SHIP_ID", glbAppInfo.SHIP_ID)
                     rdCMN = setDataReader(cmCMN)
                     If rdCMN.Read() AndAlso IsDBNull(rdCMN.Item("Min_Date")) = False Then
                         strMinDate = CDate(rdCMN.Item("Min_Date"))
                         strMaxDate = CDate(rdCMN.Item("Max_Date"))
                     End If
                     closeDataReader(rdCMN)
+                    cmCMN.Parameters.Clear()
 
                 End If
             End If
