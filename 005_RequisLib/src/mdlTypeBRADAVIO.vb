@@ -53,10 +53,9 @@ Module mdlTypeBRADAVIO
             Return False
         End If
         Finally
-            fs.Dispose()
-        End Try
         fs.Close()
         fs.Dispose()
+        End Try
         P_sheet = p_Book.Sheets(0)
         C_sheet = readfp.Sheets(0)
         P_sheet.SetValue(1, 3, C_sheet.GetValue(1, 15))

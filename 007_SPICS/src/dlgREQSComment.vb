@@ -193,7 +193,9 @@ Public Class dlgREQSComment
                     WriteTraceLog(Me.Name & " : btnClose_Click()", ex)
                     st.Rollback()
                     blnFailed = True
-                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                    glbMSG = setIfLangText("Save failed.", "保存に失敗しました。")
+                    log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+                    gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error, CType(-1, MessageBoxDefaultButton))
                 End Try
 
                 ' DataBase Close

@@ -666,7 +666,7 @@ Module mdlDBCtl
                 ' streams -d deletes the alternate data streams of every file in the folder, which
                 ' removes download marks. Run does not wait, so the call returns before streams
                 ' finishes.
-                oShell.Run("cmd.exe /c start /NORMAL streams -d """ & p_Path & "*.*""", 0)
+                oShell.Run("cmd.exe /c start /NORMAL streams -d """ & p_Path & "*.*""", AppWinStyle.Hide)
 
             Catch ex As Exception
                 ' Errors here go to the log and the console, not to WriteTraceLog.

@@ -457,7 +457,8 @@ Module mdlExpImpFunc
                         End If
                     End While
                 Catch ex As Exception
-                    log.Error(ex)
+                    log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
+                    log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
                     closeDataReader(rsMstr)
                     subDispose(rsMstr)
                     closeDatabase(cnnCmnDb)
