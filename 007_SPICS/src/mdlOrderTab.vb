@@ -1430,8 +1430,7 @@ Module mdlOrderTab
                 iCol = (pCol - 10) / 2 + 1
 
                 i = frmMain_HQS.sprORDEROrder.Sheets(0).ColumnHeader.Cells(0, pCol + 1).Value
-                strSupplierCode = dicSupp(i)
-                If i = 0 Or Left(strSupplierCode, 2) = "--" Then GoTo ENDLINE
+                If i = 0 OrElse Not dicSupp.TryGetValue(i, strSupplierCode) OrElse Left(strSupplierCode, 2) = "--" Then GoTo ENDLINE
                 strSQL = "UPDATE ORDER_History SET "
                 If frmMain_HQS.sprORDEROrder.Sheets(0).GetValue(pRow, pCol) Then
                     strSQL = strSQL & "ORDER_Supplier_No=" & i & ","

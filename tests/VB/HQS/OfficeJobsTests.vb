@@ -402,6 +402,19 @@ Namespace HQS
             Assert.Equal(40L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT ORDER_STATUS FROM ORDER_List WHERE ORDER_List_ID=901;")))
         End Sub
 
+        ' 注文ページ：仕入先のない枠（見出しの仕入先 0）のチェックは何も保存しない
+        <Fact>
+        Public Sub OrderPageTickInASlotWithoutSupplierSavesNothing()
+            QuotationWithSupplier2()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "UPDATE ORDER_List SET Asses=-1, ORDER_STATUS=30 WHERE ORDER_List_ID=901;")
+            HqsSite.Invoke(_frm, "btnMakeOrderSheet_Click", Nothing, EventArgs.Empty)
+            Dim spr As FarPoint.Win.Spread.FpSpread = CType(HqsSite.Ctl(_frm, "sprORDEROrder"), FarPoint.Win.Spread.FpSpread)
+
+            HqsSite.ClickCell(spr, 0, 10)
+
+            Assert.Equal(0L, CLng(Scalar("SPICSC_DB_SMP1.mdb", "SELECT IFNULL(ORDER_Supplier_No,0) FROM ORDER_History WHERE ORDER_History_ID=9011;")))
+        End Sub
+
         ' バックアップ・復元（本社）：BackupLib の画面が本社画面の上に開く
         <Fact>
         Public Sub BackupRestoreOpensTheBackupDialogOverTheOfficeWindow()
