@@ -224,7 +224,9 @@ Partial Module mdlExcelFunction
 
         '発注のリストの取得
         strSQL = "SELECT ORDER_List_ID, Ship_ID, Requisition_No, Delivered_Date_From, Delivered_Date_To, Port, "
-        strSQL = strSQL & "Made_On, Made_By, Status, Asses, Assessed_On, Assessed_By, remarks, po_master_id, dock_use, urgent "
+        strSQL = strSQL & "Made_On, Made_By, Status, Asses, Assessed_On, Assessed_By, remarks, po_master_id, dock_use, urgent, "
+        strSQL = strSQL & "Supplier_01_Fee, Supplier_02_Fee, Supplier_03_Fee, Supplier_04_Fee, Supplier_05_Fee, "
+        strSQL = strSQL & "Supplier_06_Fee, Supplier_07_Fee, Supplier_08_Fee, Supplier_09_Fee, Supplier_10_Fee "
         strSQL = strSQL & "FROM ORDER_list "
         ' The literal "='E'" is the department filter. When INIT_DEPT is 0 it is rewritten to
         ' "<>'E'", which matches the "Deck"/"Engine" label written to the header.
@@ -246,10 +248,11 @@ Partial Module mdlExcelFunction
             For lngCnt = 0 To dtREQS.Rows.Count - 1 Step 1
                 ' Column 0 holds the record type ("L" list, "H" history, "E" export header).
                 ' Column 1 holds "0" for a column-name row and "1" for a data row. Query column i
-                ' lands in sheet column i + 2.
+                ' lands in sheet column i + 2; the ten fee columns at the end of the select list are
+                ' left out here and go to columns 49 to 58 below.
                 sheet.SetValue(lngRowCnt, 0, "L")
                 sheet.SetValue(lngRowCnt, 1, "0")
-                intColCnt = dtREQS.Columns.Count - 1
+                intColCnt = dtREQS.Columns.Count - 11
                 For intCNT = 0 To intColCnt
                     dcCol = dtREQS.Columns(intCNT)
                     ' po_master_id is exported as po_code and its value is replaced by the PO
@@ -265,7 +268,7 @@ Partial Module mdlExcelFunction
                 ' data rows. The fee block uses columns 49 to 58.
                 If getOptionValue("OPTION_FLAG8") = "1" Or getOptionValue("OPTION_STR1") = "ExportTemplate8.xls" Then
                     For intCNT2 = 0 To 9 Step 1
-                        sheet.SetValue(3, 49 + intCNT2, "Supplier_" + Format(lngCnt + 1, "00") + "_Fee")
+                        sheet.SetValue(3, 49 + intCNT2, "Supplier_" + Format(intCNT2 + 1, "00") + "_Fee")
                     Next
                 End If
 
@@ -292,7 +295,7 @@ Partial Module mdlExcelFunction
                 Next intCNT
                 If getOptionValue("OPTION_FLAG8") = "1" Or getOptionValue("OPTION_STR1") = "ExportTemplate8.xls" Then
                     For intCNT = 0 To 9 Step 1
-                        sheet.SetValue(4, 49 + intCNT, dtREQS.Rows(0).Item("Supplier_" + Format(lngCnt + 1, "00") + "_Fee"))
+                        sheet.SetValue(4, 49 + intCNT, dtREQS.Rows(0).Item("Supplier_" + Format(intCNT + 1, "00") + "_Fee"))
                     Next
                 End If
 
@@ -497,7 +500,7 @@ Partial Module mdlExcelFunction
         objRequisCtrl.p_TelFax = getCompanyTelFax()
 
         'Excelファイルにエクスポート               2010/11/22 ''EXPORT_DATE必須項目'
-        If objRequisCtrl.Export(sprINPUT_TMP, strTrgExcelFile, glbAppOpt.strDATE_FMT, intPERSON_ID) Then
+        If objRequisCtrl.Export(sprINPUT_TMP, strTrgExcelFile, glbAppOpt.strDATE_FMT, intPERSON_ID) = False Then
             'エラーメッセージ(An error occurred while creating Excel file.)を表示する
             frmMain_HQS.Cursor = Cursors.Default
             glbMSG = setIfLangText("An error occurred while creating Excel file.", "エクセルファイルの作成中にエラーが発生しました。")

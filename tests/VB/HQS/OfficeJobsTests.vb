@@ -241,12 +241,23 @@ Namespace HQS
             Assert.True(New FileInfo(Path.Combine(_site.Root, "order-1.xls")).Length > 0)
         End Sub
 
+        ' 発注の Excel 書出（OPTION_FLAG5=0：TS、送料あり OPTION_FLAG8=1）：仕入先の Excel を保存先に書く
+        <Fact>
+        Public Sub OrderExcelExportOfTheTsModuleWithFeesWritesTheWorkbook()
+            FlaggedQuotationForSupplier2()
+            _site.Sql("ADMAXC_DB.mdb", "UPDATE M_OPTION SET OPTION_FLAG5=0, OPTION_FLAG8=1 WHERE COMPANY_ID=1;")
+            Dim seen As List(Of String) = ExportOrderToFile("H9-REQ-")
+
+            Assert.Equal({"DialogForm", "Form: Data export has been completed."}, seen)
+            Assert.True(File.Exists(Path.Combine(_site.Root, "order-1.xls")))
+        End Sub
+
         ' Excel File → Export（手動）：保存ダイアログで order.xls を選んで保存する
-        Private Function ExportOrderToFile() As List(Of String)
+        Private Function ExportOrderToFile(Optional ByVal proposed As String = "SMP1_H9-REQ_") As List(Of String)
             Dim xls As String = Path.Combine(_site.Root, "order.xls")
             Return Driving("btnExportXls_Click", "DialogForm",
                 Sub(d)
-                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith("SMP1_H9-REQ_")).Text = xls
+                    ControlsOf(d).OfType(Of ComboBox).First(Function(c) c.Text.StartsWith(proposed)).Text = xls
                     ControlsOf(d).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
                 End Sub)
         End Function
