@@ -584,8 +584,8 @@ Public Class dlgBackupRestore
                     If restoreMySQL_MVRBMC_DB_MVRBM(save_path & "\") = False Then GoTo ERROR_END
 
                 Case SystemID.StrandedContractSystem
-                    If restore_ADMAXC_DB_SPICS(save_path & "\") = False Then GoTo ERROR_END
-                    If restoreMySQL_SPICSC_DB_SPICS(save_path & "\") = False Then GoTo ERROR_END
+                    If restore_ADMAXC_DB_SCS(save_path & "\") = False Then GoTo ERROR_END
+                    If restoreMySQL_SCSC_DB_SCS(save_path & "\") = False Then GoTo ERROR_END
 
                 Case SystemID.ApplicationBookLogMailDB
                     If restore_ADMAXC_DB_ABLOG(save_path & "\") = False Then GoTo ERROR_END
