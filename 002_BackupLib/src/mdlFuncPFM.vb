@@ -107,6 +107,7 @@ Module mdlfuncPFM
                 Call insertDataMDB_PFM(tblNames(i), objDR, objCmdADM)
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+                Throw
             Finally
                 Call closeDataReader(objDR)
             End Try
@@ -145,6 +146,7 @@ Module mdlfuncPFM
                     Call insertDataMDB_PFM(dbNames(i), objDrPFM, objCmdCDB)
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                    Throw
                 Finally
                     Call closeDataReader(objDrPFM)
                 End Try
@@ -179,6 +181,7 @@ Module mdlfuncPFM
 
         Dim objCn As Object = Nothing
         Dim objCmd As Object = Nothing
+        Dim objTrans As Object = Nothing
 
         Dim SQLStr As String = ""
         Dim strWork As String
@@ -198,7 +201,7 @@ Module mdlfuncPFM
         objCn = openDatabase(stDBNAME)
 
         Call setCommandObj(objCmd, objCn, "")
-        setTransaction(objCn, objCmd)
+        objTrans = setTransaction(objCn, objCmd)
 
         With glbDlg.ProgressBarR
             .Value = 0
@@ -481,6 +484,7 @@ Module mdlfuncPFM
             '   ADMAXC_DBからM_PERSONへ insert(delete) End
             '----------------------------------------------------------------------
 
+            objTrans.Commit()
             Restore_ADMAXC_DB_PFM = True
 
         Catch ex As Exception
@@ -1082,7 +1086,7 @@ Module mdlfuncPFM
                                 If IsDBNull(p_in_dr.GetValue(k)) = True Then
                                     SqlStr &= "NULL"
                                 Else
-                                    SqlStr &= "#" & Format(p_in_dr.GetValue(k), "yyyy/MM/dd HH:mm") & "#"
+                                    SqlStr &= "#" & Format(p_in_dr.GetValue(k), "yyyy/MM/dd HH:mm:ss") & "#"
                                 End If
 
                             Case Else
@@ -1102,6 +1106,7 @@ Module mdlfuncPFM
                 p_out_cmd.ExecuteNonQuery()
             Catch ex As Exception
                 Console.WriteLine("insertDataMDB_PFM " & ex.Message & " " & SqlStr)
+                Throw
             End Try
 
             glbDlg.lblCount.Text += 1
