@@ -106,15 +106,15 @@ Module mdlfuncABLOG
             End Select
             'コマンドオブジェクト設定
             setCommandObj(l_cmdADMAX, Nothing, l_strSQL)
-            ' A table that fails is only written to the console. The loop goes on and the progress
-            ' step is still counted, so the table is left as the template had it, or partly
-            ' filled.
+            ' A table that fails is written to the console and thrown again, so the backup stops
+            ' instead of finishing without that table's rows.
             Try
                 'データリーダーセット
                 l_drADMAX = setDataReader(l_cmdADMAX)
                 insertDataMDB(CTBL_MASTER(l_shtCnt), l_drADMAX, l_cmdSetting)
             Catch exp As Exception
                 Console.WriteLine(exp.Message)
+                Throw
             Finally
                 'データリーダークローズ
                 closeDataReader(l_drADMAX)
@@ -172,6 +172,7 @@ Module mdlfuncABLOG
                     insertDataMDB(CTBL_SETTING(l_shtCnt), l_drABLOG, l_cmdSetting)
                 Catch exp As Exception
                     Console.WriteLine(exp.Message)
+                    Throw
                 Finally
                     'データリーダークローズ
                     closeDataReader(l_drABLOG)
@@ -210,6 +211,7 @@ Module mdlfuncABLOG
         Dim l_objABLOGIMPDR As Object
         Dim l_objMasterDBCN As Object = Nothing
         Dim l_objMasterDBCMD As Object = Nothing
+        Dim l_objTransaction As Object = Nothing
         Dim l_strSQL As String
         Dim l_strCONN_ADMAX As String
         Dim l_shtFieldIdx As Short
@@ -236,7 +238,7 @@ Module mdlfuncABLOG
         setCommandObj(l_objMasterDBCMD, l_objMasterDBCN, "")
 
         'トランザクションの開始
-        setTransaction(l_objMasterDBCN, l_objMasterDBCMD)
+        l_objTransaction = setTransaction(l_objMasterDBCN, l_objMasterDBCMD)
 
         glbDlg.ProgressBarR.Value = 0
         glbDlg.ProgressBarR.Minimum = 0
@@ -492,6 +494,7 @@ Module mdlfuncABLOG
 
             glbDlg.ProgressBarR.Value += 1
 
+            l_objTransaction.Commit()
             l_blnRet = True
         Catch exp As Exception
             WriteTraceLog("mdlfuncABLOG -> restore_ADMAXC_DB_ABLOG() " & exp.ToString(), Nothing)
@@ -1217,7 +1220,7 @@ Module mdlfuncABLOG
     ''' <summary>
     ''' Copies every row of p_in_dr into p_TblNam in the Access file behind p_out_cmd. The table is
     ''' emptied first, so an empty reader leaves it empty. The column list is taken from the first
-    ''' row. A row that fails is written to the console and skipped, and the other rows still go in.
+    ''' row. A row that fails is written to the console and thrown again, so the copy stops there.
     ''' </summary>
     Private Sub insertDataMDB(ByVal p_TblNam As String, ByRef p_in_dr As Object, ByRef p_out_cmd As Object)
         Dim l_strHead As String = "INSERT INTO " & p_TblNam & " ("
@@ -1332,9 +1335,7 @@ Module mdlfuncABLOG
                         If IsDBNull(p_in_dr.GetValue(l_shtIdx)) Then
                             l_strqSQL &= "NULL"
                         Else
-                            ' Only minutes are kept, so seconds are dropped in the backup, e.g.
-                            ' 12:34:56 becomes 12:34.
-                            l_strqSQL &= "#" & Format(p_in_dr.GetValue(l_shtIdx), "yyyy/MM/dd HH:mm") & "#"
+                            l_strqSQL &= "#" & Format(p_in_dr.GetValue(l_shtIdx), "yyyy/MM/dd HH:mm:ss") & "#"
                         End If
                     Case Else
                         If IsDBNull(p_in_dr.GetValue(l_shtIdx)) Then
@@ -1352,6 +1353,7 @@ Module mdlfuncABLOG
                 p_out_cmd.ExecuteNonQuery()
             Catch ex As Exception
                 Console.WriteLine("insertDataMDB " & ex.Message & " " & l_strqSQL)
+                Throw
             End Try
             glbDlg.lblCount.Text += 1
             glbDlg.lblCount.Refresh()

@@ -81,6 +81,26 @@ Namespace BackupLibTests
             End Using
         End Sub
 
+        <Theory>
+        <InlineData(3, "M_PFMIMPEXP (COMPANY_ID INT, SHIP_CODE TEXT, IMP_DATE DATETIME, IMP_FROM DATETIME, IMP_TO DATETIME, EXP_DATE DATETIME, EXP_FROM DATETIME, EXP_TO DATETIME)")>
+        <InlineData(4, "M_ABLOGIMP (COMPANY_ID INT, SHIP_CODE TEXT, LastImpDate DATETIME)")>
+        Public Sub JetRestoreOfTheCompanyTablesOfAnotherSystemIsKept(ByVal systemNo As Integer, ByVal importTable As String)
+            Using site As New BackupSite(0)
+                Dim temp As String = site.IniPath & "\Temp\"
+                Directory.CreateDirectory(site.IniPath & "/Temp")
+                File.Copy(site.DbPath & "ADMAXC_DB.mdb", site.IniPath & "/Temp/ADMAXC_DB.mdb")
+                For Each db As String In {site.DbPath & "ADMAXC_DB.mdb", site.IniPath & "/Temp/ADMAXC_DB.mdb"}
+                    site.Sqlite(db, "CREATE TABLE " & importTable & ";")
+                Next
+
+                Dim restored As Boolean
+                site.Open(Sub() restored = If(systemNo = 3, BackupLib.restore_ADMAXC_DB_PFM(temp), BackupLib.restore_ADMAXC_DB_ABLOG(temp)))
+
+                Assert.True(restored)
+                Assert.Equal("-1", site.Sqlite(site.DbPath & "ADMAXC_DB.mdb", "SELECT SYSTEM_FLAG" & systemNo & " FROM M_SHIP WHERE SHIP_CODE='SMP1';"))
+            End Using
+        End Sub
+
         <Fact>
         Public Sub RestoreRefusesTheZipOfAnotherCompany()
             Using site As New BackupSite(1)
