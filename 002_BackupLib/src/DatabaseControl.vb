@@ -559,9 +559,10 @@ Module DatabaseControl
                 p_out_cmd.ExecuteNonQuery()
             Catch ex As Exception
 
-                ' A row that fails is written to the console and the copy goes on. The counter
-                ' below still counts that row.
+                ' A row that fails is written to the console and thrown again, so the copy stops
+                ' there instead of finishing without that row.
                 Console.WriteLine("insertDataMDB " & ex.Message & " " & l_sql)
+                Throw
             End Try
 
             ' Text holds a number string. VB adds 1 as a number, so "4" becomes "5", giving the

@@ -102,6 +102,26 @@ Namespace BackupLibTests
         End Sub
 
         <Fact>
+        Public Sub BackupCopyStopsAtARowThatCannotBeWritten()
+            Using site As New BackupSite(0)
+                Dim rows As New DataTable()
+                rows.Columns.Add("COMPANY_ID", GetType(Integer)) : rows.Columns.Add("SUPPLIER_ID", GetType(Integer)) : rows.Columns.Add("SUPPLIER_CODE", GetType(String))
+                rows.Rows.Add(1, 1, "BKS1") : rows.Rows.Add(1, DBNull.Value, "BKS2")
+
+                Dim thrown As Exception = Nothing
+                site.Open(Sub()
+                              Dim cn As Object = BackupLib.openDatabaseOLEDB(BackupLib.setStrConn(site.DbPath & "ADMAXC_DB.mdb", 0))
+                              Dim cmd As Object = Nothing
+                              BackupLib.setCommandObjOLEDB(cmd, cn, "")
+                              thrown = Record.Exception(Sub() BackupLib.insertDataMDB("SUPPLIER_Master", rows.CreateDataReader(), cmd))
+                              BackupLib.closeDatabaseOLEDB(cn)
+                          End Sub)
+
+                Assert.NotNull(thrown)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub RestoreRefusesTheZipOfAnotherCompany()
             Using site As New BackupSite(1)
                 Dim zip As String = site.Backup()
