@@ -715,9 +715,7 @@ Module mdlfuncPFM
 
                         '---PFMC_DB_Temp.mdb ---
 
-                        SqlStr = "SELECT * FROM " & dbNames(j) & " "
-                        SqlStr &= "WHERE Company_ID=" & glbCompanyID & " AND SHIP_ID="
-                        SqlStr &= objDT.Rows(i).Item("SHIP_ID") & ";"
+                        SqlStr = "SELECT * FROM " & dbNames(j) & ";"
 
                         Call setCommandObjOLEDB(objCmdTemp, Nothing, SqlStr)
                         objDRTemp = setDataReaderOLEDB(objCmdTemp)
