@@ -770,15 +770,9 @@ Module mdlfuncABLOG
                     'デフォルトのデータをデータリーダーで取得する
                     glbDlg.lblCountR.Text = "0"
                     glbDlg.lblCountR.Refresh()
-                    ' Only rows carrying this ship's target Company_ID and SHIP_ID are read from
-                    ' the file; rows keyed with other ids are skipped. restore_ABLOGC_DB_ABLOG
-                    ' rewrites these ids in the files it moves into glbDBPATH.
-                    l_strSQL = "SELECT * FROM " & CTBL_SETTING_REG(l_shtCnt) & " "
-
-                    With l_objMasterDataTable
-                        l_strSQL &= "WHERE Company_ID=" & glbCompanyID & " AND SHIP_ID="
-                        l_strSQL &= .Rows(intCnt).Item("SHIP_ID") & ";"
-                    End With
+                    ' The file holds only this ship's rows, so every row is read, whatever ids it
+                    ' carried when it was backed up; the insert below writes the target's ids.
+                    l_strSQL = "SELECT * FROM " & CTBL_SETTING_REG(l_shtCnt) & ";"
 
                     'コマンドオブジェクト設定
                     setCommandObjOLEDB(l_objOpenshipDBCMD, Nothing, l_strSQL)
@@ -904,7 +898,7 @@ Module mdlfuncABLOG
                 glbDlg.lblCountR.Text = "0"
                 glbDlg.lblCountR.Refresh()
 
-                ' Unlike the tables above, PFM_Report_1 is read in full with no Company_ID or
+                ' Like the tables above, PFM_Report_1 is read in full with no Company_ID or
                 ' SHIP_ID filter, so every row in the file is attached to this ship. The rows are
                 ' inserted in IP_Date order, so the new keys follow date order.
                 l_strSQL = "SELECT * FROM PFM_Report_1 ORDER BY IP_Date;"
