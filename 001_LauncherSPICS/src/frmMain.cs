@@ -216,7 +216,7 @@ internal partial class frmMain
             try
             {
                 var fileSecurity = fileInfo.GetAccessControl();
-                var rule = new System.Security.AccessControl.FileSystemAccessRule("Everyone", System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow);
+                var rule = new System.Security.AccessControl.FileSystemAccessRule(System.Security.Principal.WindowsIdentity.GetCurrent().User, System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow);
                 fileSecurity.AddAccessRule(rule);
                 fileInfo.SetAccessControl(fileSecurity);
             }
