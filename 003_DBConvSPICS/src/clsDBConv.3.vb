@@ -51,7 +51,6 @@ Partial Public Class clsDBConv
         Else
             strConn = mdlDBCtl.setStrConn("ADMAX_DB", 1)
         End If
-        strConn = mdlDBCtl.setStrConn(outDB, 0)
 
         newDB = mdlDBCtl.openDatabase(strConn)       '新DBオープン
         mdlDBCtl.setCommandObj(newDBCmd, newDB, "")
@@ -493,7 +492,7 @@ Partial Public Class clsDBConv
                 newDBCmd.ExecuteNonQuery()
             Else
                 strSQL = "SELECT SPICS_USE FROM M_EQUIPMENT "
-                strSQL &= "WHERE COMPANY_ID=" & m_COMPANYID & " AND SHIP_ID=" & SHIP_ID & " AND DEPT_CODE='"
+                strSQL &= "WHERE COMPANY_ID=" & oldRS.Item("COMPANY_ID") & " AND SHIP_ID=" & oldRS.Item("SHIP_ID") & " AND DEPT_CODE='"
                 strSQL &= chkEscapeString(oldRS.Item("DEPT_CODE").ToString) & "' "
                 strSQL &= "AND EQUIP_CODE='" & chkEscapeString(oldRS.Item("EQUIP_CODE").ToString) & "';"
                 ' The second old-database command is used here because oldDBCmd still holds the

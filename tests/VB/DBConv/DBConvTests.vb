@@ -41,6 +41,20 @@ Namespace DBConvTests
             End Using
         End Sub
 
+        ''' <summary>A second merge finds the ship's equipment already there and keeps it in use, as in the media's database.</summary>
+        <Fact>
+        Public Sub NewDbMergedAgainKeepsTheEquipmentInUse()
+            Using site As New DBConvSite()
+                Directory.CreateDirectory(site.Out)
+                File.Copy(site.Media & "/Template/ADMAXC_DB.mdb", site.Out & "/ADMAXC_DB.mdb")
+                site.Sqlite(site.Out & "/ADMAXC_DB.mdb", "INSERT INTO M_COMPANY (COMPANY_ID, COMPANY_CODE, COMPANY_NAME) VALUES (7, 'SMPL', 'Sample Shipping Co., Ltd.');")
+                site.Start("NEW")
+                site.Start("NEW")
+
+                Assert.Equal("ME000001|1,GE000001|1,MW000001|1", site.Sqlite(site.Out & "/ADMAXC_DB.mdb", "SELECT GROUP_CONCAT(EQUIP_CODE || '|' || (SPICS_USE<>0)) FROM M_EQUIPMENT WHERE COMPANY_ID=7;"))
+            End Using
+        End Sub
+
         <Fact>
         Public Sub ConvertMakesTheCompanyAndShipDatabasesFromTheOldOnes()
             Using site As New DBConvSite()
