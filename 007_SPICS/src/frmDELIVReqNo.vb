@@ -129,6 +129,9 @@ Public Class frmDELIVReqNo
 			sql &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
 			sql &= "AND Requisition_No='" & DECODE_Str2(reqNo) & "' "
 			sql &= "AND Status=FALSE;"
+			If glbAppInfo.INIT_DEPT = 0 Then
+				sql = Replace(sql, "='E'", "<>'E'")
+			End If
 			cnn = openDatabase(glbCNN_SHPDB)
 			setCommandObj(odrList, cnn, sql)
 			If NULLToZERO(odrList.ExecuteScalar) > 0 Then
@@ -268,7 +271,7 @@ Public Class frmDELIVReqNo
 			End If
 			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.ReqsNo, DECODE_Str(odrData.Item("Requisition_No")))
 			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.DelivDate_F, DECODE_Date(odrData.Item("Delivered_Date_From"), 9))
-			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.DelivDate_T, DECODE_Date(odrData.Item("Delivered_Date_From"), 9))
+			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.DelivDate_T, DECODE_Date(odrData.Item("Delivered_Date_To"), 9))
 			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.Port, DECODE_Str(odrData.Item("Port")))
 			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.MadeOn, DECODE_Date(odrData.Item("Made_On"), 1))
 			sprDELIVReqsNoList.Sheets(0).SetValue(rowCount, DELIVLClm.Status, odrData.Item("Status"))
@@ -346,6 +349,9 @@ Public Class frmDELIVReqNo
 		sql = "SELECT Count(*) FROM DELIV_List "
 		sql &= "WHERE COMPANY_ID=" & glbCompanyID & " AND SHIP_ID=" & glbAppInfo.SHIP_ID & " AND DEPT_CODE='E' "
 		sql &= "AND Requisition_No='" & DECODE_Str2(p_ReqNo) & "';"
+		If glbAppInfo.INIT_DEPT = 0 Then
+			sql = Replace(sql, "='E'", "<>'E'")
+		End If
 		setCommandObj(odrList, cnn, sql)
 		' Counted before the UPDATE below stamps the new row with this requisition number. A
 		' result of 0 therefore means no earlier delivery record for it.

@@ -200,6 +200,38 @@ Namespace DALTETEC
             Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM DELIV_List WHERE DELIV_List_ID=801")))
         End Sub
 
+        ' 受領：要求番号の一覧は受領期間の終了月を示す
+        <Fact>
+        Public Sub RequisitionPickListShowsTheEndOfTheDeliveryPeriod()
+            _site.Sql("SPICSC_DB_SMP1.mdb", "INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Status,Asses,Delivered_Date_From,Delivered_Date_To) VALUES (1,1,'E',701,'R-701',-1,-1,'2026-11-15','2026-12-20');")
+            Using dlg As New Global.SPICS.frmDELIVReqNo
+                dlg.Show()
+                Assert.Equal("2026/12", CStr(dlg.sprDELIVReqsNoList.Sheets(0).GetValue(0, 2)))
+            End Using
+        End Sub
+
+        ' 受領（甲板部）：要求番号の二度目の受領データは、未完了のものがあれば作らず、作るときは発注残を写す
+        <Fact>
+        Public Sub DeckDeliveryAgainstARequisitionHeedsTheEarlierDeliveries()
+            Global.SPICS.glbAppInfo.INIT_DEPT = 0
+            Global.SPICS.glbDELIVReqsMode = Global.SPICS.EditMode.DELIV_Change
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Status,Asses) VALUES (1,1,'D',701,'R-701',-1,-1);" &
+                "INSERT INTO ORDER_History (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,ORDER_History_ID,Equip_Code,Parts_Master_ID,Asses,ONODR) VALUES (1,1,'D',701,7011,'GE000001',3,4,1);" &
+                "INSERT INTO DELIV_List (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,Requisition_No,Status) VALUES (1,1,'D',800,'R-701',0);")
+            Dim messages As New List(Of String)
+            For Each done As Integer In {0, -1}
+                _site.Sql("SPICSC_DB_SMP1.mdb", "UPDATE DELIV_List SET Status=" & done & " WHERE DELIV_List_ID=800;")
+                Using dlg As New Global.SPICS.frmDELIVReqNo
+                    dlg.Show()
+                    Answering(messages, Function() DaltetecSite.Invoke(dlg, "btnOK_Click", dlg.btnOK, EventArgs.Empty))
+                End Using
+            Next
+
+            Assert.Equal(1, messages.Count)
+            Assert.Equal(1.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT H.ONODR FROM DELIV_History H JOIN DELIV_List L ON L.DELIV_List_ID=H.DELIV_List_ID WHERE L.DELIV_List_ID<>800")))
+        End Sub
+
         ' PMS 連携（Timer2）：pms2spics.ini の消耗部品の依頼で消耗部品タブが開き、消費データができる
         <Fact>
         Public Sub PmsHandOffOpensTheConsumptionOfTheMaintenanceJob()
