@@ -47,8 +47,8 @@ Partial Module mdlDELIVTab
             SQLStr = Replace(SQLStr, "='E'", "<>'E'")
         End If
         setCommandObj(cmdSHPDBWRK, Nothing, SQLStr)
-        ' A failure here is only logged. The history loop below still runs, so stock can be
-        ' updated while the list stays without Status=True.
+        ' A failure here is logged and passed on to the caller. The history loop below is not
+        ' run, so stock is not updated for a list that is not marked done.
         Try
             log.InfoFormat("[DB] SQL Write Command : {0}", SQLStr)
             cmdSHPDBWRK.ExecuteNonQuery()
@@ -56,6 +56,8 @@ Partial Module mdlDELIVTab
             log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
             log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
             Console.WriteLine("mdlDELIVTab updateDelivList() : " & ex.Message)
+            Call closeDatabase(cnSHPDB)
+            Throw
         End Try
 
         'DELIV_Historyの取得

@@ -200,6 +200,21 @@ Namespace DALTETEC
             Assert.Equal(-1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Status FROM DELIV_List WHERE DELIV_List_ID=801")))
         End Sub
 
+        ' 受領：完了の記録に失敗すると在庫は増えない
+        <Fact>
+        Public Sub DeliveryCompleteLeavesStockAloneWhenTheListCannotBeMarkedDone()
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO DELIV_List (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,Requisition_No,Status) VALUES (1,1,'E',801,'R-701',0);" &
+                "INSERT INTO DELIV_History (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,DELIV_History_ID,Equip_Code,Parts_Master_ID,DELIV,ONODR,cbox) VALUES (1,1,'E',801,8011,'GE000001',3,4,4,-1);" &
+                "CREATE TRIGGER busy BEFORE UPDATE OF Status ON DELIV_List BEGIN SELECT RAISE(ABORT,'busy'); END;")
+            Global.SPICS.glbDELIVListId = 801
+            _frm.txtlDELIVMadeOn.Text = "2026/12/10"
+
+            Assert.ThrowsAny(Of Exception)(Sub() Global.SPICS.mdlDELIVTab.updateDelivList())
+
+            Assert.Equal(8.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT ONHND FROM PARTS_Master WHERE PARTS_Master_ID=3")))
+        End Sub
+
         ' 受領：要求番号の一覧は受領期間の終了月を示す
         <Fact>
         Public Sub RequisitionPickListShowsTheEndOfTheDeliveryPeriod()
