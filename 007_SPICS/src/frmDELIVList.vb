@@ -129,17 +129,18 @@ Public Class frmDELIVList
         prvEditMode = 1 : prvEditChange = True
 
         Call setDELIVHistory()
-        Dim icnt As Integer
+        Dim icnt As Integer, vNewRow As Integer = 0
 
-        ' Only row 0 is unlocked, so this relies on the new record sorting first in the reloaded
-        ' list.
+        ' Only the new record's row is unlocked. frmDELIVReqNo leaves its id in glbDELIVListId;
+        ' the record need not sort first in the reloaded list.
         For icnt = 0 To Me.sprDELIVList.Sheets(0).RowCount - 1
-            If icnt <> 0 Then
+            If Me.sprDELIVList.Sheets(0).GetValue(icnt, DELIVLClm.Deliv_List_ID) <> glbDELIVListId Then
                 Me.sprDELIVList.Sheets(0).Cells(icnt, DELIVLClm.DelivDate).Locked = True
                 Me.sprDELIVList.Sheets(0).Cells(icnt, DELIVLClm.Port).Locked = True
             Else
                 Me.sprDELIVList.Sheets(0).Cells(icnt, DELIVLClm.DelivDate).Locked = False
                 Me.sprDELIVList.Sheets(0).Cells(icnt, DELIVLClm.Port).Locked = False
+                vNewRow = icnt
             End If
         Next
 
@@ -149,8 +150,8 @@ Public Class frmDELIVList
         btnPrint.Enabled = False : btnPreview.Enabled = False
         ' setOperationMode is given 0 while editing and 2 while browsing.
         setOperationMode(Me.sprDELIVList.Sheets(0), 0)
-        Me.sprDELIVList.Sheets(0).ActiveRowIndex = 0
-        Me.sprDELIVList.Sheets(0).AddSelection(0, 0, 1, 1)
+        Me.sprDELIVList.Sheets(0).ActiveRowIndex = vNewRow
+        Me.sprDELIVList.Sheets(0).AddSelection(vNewRow, 0, 1, 1)
         Me.sprDELIVList.Focus()
         Me.sprDELIVList.StartCellEditing(e, False)
     End Sub
@@ -215,7 +216,8 @@ Public Class frmDELIVList
         If (Not chkDELIVList()) Then Exit Sub
 
         Me.Cursor = Cursors.WaitCursor
-        Call updateDELIVList()
+        ' A failed update keeps the form in edit mode with the edits still in the grid.
+        If Not updateDELIVList() Then Me.Cursor = Cursors.Default : Exit Sub
 
         btnNew.Enabled = True : btnModify.Enabled = True : btnDelete.Enabled = True
         btnOK.Enabled = True : btnClose.Enabled = True
@@ -252,9 +254,15 @@ Public Class frmDELIVList
         setOperationMode(Me.sprDELIVList.Sheets(0), 2)
         Me.sprDELIVList.Sheets(0).AddSelection(Me.sprDELIVList.Sheets(0).ActiveRowIndex, 0, 1, Me.sprDELIVList.Sheets(0).Columns.Count - 1)
 
-        ' For a new record, Cancel goes through deleteDELIVList, which asks for confirmation again
-        ' and refuses rows with Status on. Answering No there keeps the record.
-        If prvEditMode = 1 Then Call deleteDELIVList()
+        ' For a new record, Cancel selects only its row, whichever row is active, and goes through
+        ' deleteDELIVList, which asks for confirmation again. Answering No there keeps the record.
+        If prvEditMode = 1 Then
+            Me.sprDELIVList.Sheets(0).ClearSelection()
+            For vRow As Integer = 0 To Me.sprDELIVList.Sheets(0).RowCount - 1
+                If Me.sprDELIVList.Sheets(0).GetValue(vRow, DELIVLClm.Deliv_List_ID) = glbDELIVListId Then Me.sprDELIVList.Sheets(0).AddSelection(vRow, 0, 1, Me.sprDELIVList.Sheets(0).Columns.Count - 1)
+            Next
+            Call deleteDELIVList()
+        End If
         prvEditMode = 0
         ' Reloading discards any unsaved grid edits.
         Call setDELIVHistory()
@@ -657,9 +665,10 @@ CloseDB:
 
     ''' <summary>
     ''' Writes the date and port of every row whose Status is off, in one transaction. Any failure
-    ''' rolls back all rows and is only logged; the caller still leaves edit mode.
+    ''' rolls back all rows, is reported, puts the stored values back on the main screen and
+    ''' returns False, so the caller stays in edit mode.
     ''' </summary>
-    Private Sub updateDELIVList()
+    Private Function updateDELIVList() As Boolean
         log.DebugFormat("[TRACE] BEGIN : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
 
         Dim pConnection As Object
@@ -687,8 +696,9 @@ CloseDB:
                     pCommand.ExecuteNonQuery()
 
                     ' The record open on the main screen gets its date and port copied there at
-                    ' once, before the commit. If a later row then fails and rolls back, those
-                    ' values stay on screen. glbSkipEvnt is True only during these assignments.
+                    ' once, before the commit. If a later row then fails and rolls back, the
+                    ' stored values are put back there. glbSkipEvnt is True only during these
+                    ' assignments.
                     If sprDELIVList.Sheets(0).GetValue(icnt, DELIVLClm.Deliv_List_ID) = glbDELIVListId Then
                         glbSkipEvnt = True
                         frmMain_DALTETEC.dtpDELIVDate.Value = DECODE_Date(sprDELIVList.Sheets(0).GetValue(icnt, DELIVLClm.DelivDate), 4)
@@ -699,18 +709,23 @@ CloseDB:
                 End If
             Next
             pTransaction.Commit()
+            updateDELIVList = True
         Catch ex As Exception
             log.ErrorFormat("[MESSAGE] Exception occurred. Message :{0}", ex.Message)
             log.ErrorFormat("[TRACE] Exception occurred. StackTrace :{0}", ex.StackTrace)
             Call WriteTraceLog(Me.Name & " : updateCSMDList()", ex)
             pTransaction.Rollback()
+            setDELIVList(1)
+            glbMSG = setIfLangText("Save failed.", "保存に失敗しました。")
+            log.WarnFormat("[MESSAGE] MessageBoxShow : {0}", glbMSG)
+            gclsMessageBox.Show(glbMSG, glbAppInfo.TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error, CType(-1, MessageBoxDefaultButton))
         End Try
 
         closeDatabase(pConnection)
         Call subDispose(pCommand)
 
         log.DebugFormat("[TRACE] END : {0}", System.Reflection.MethodBase.GetCurrentMethod().Name)
-    End Sub
+    End Function
     ''' <summary>
     ''' Deletes every row in the current selection. All selected rows are checked first, so a single
     ''' row with Status on aborts the whole delete before the confirmation. One confirmation covers

@@ -247,6 +247,46 @@ Namespace DALTETEC
             Assert.Equal(1.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT H.ONODR FROM DELIV_History H JOIN DELIV_List L ON L.DELIV_List_ID=H.DELIV_List_ID WHERE L.DELIV_List_ID<>800")))
         End Sub
 
+        ' 受領リスト：新規作成を取り消すと、別の行へ移っていても新しい受領データだけが消える
+        <Fact>
+        Public Sub CancelOfANewDeliveryListRemovesOnlyThatList()
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO ORDER_List (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,Requisition_No,Status,Asses) VALUES (1,1,'E',701,'R-701',-1,-1);" &
+                "INSERT INTO ORDER_History (COMPANY_ID,SHIP_ID,DEPT_CODE,ORDER_List_ID,ORDER_History_ID,Equip_Code,Parts_Master_ID,Asses,ONODR) VALUES (1,1,'E',701,7011,'GE000001',3,4,4);" &
+                "INSERT INTO DELIV_List (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,Requisition_No,Status,Delivered_Date,Port) VALUES (1,1,'E',800,'R-700',0,'2026-12-10','KOBE');")
+            Dim messages As New List(Of String)
+            Using frm As New Global.SPICS.frmDELIVList
+                frm.Show()
+                Answering(messages, Function() DaltetecSite.Invoke(frm, "btnNew_Click", frm.btnNew, EventArgs.Empty))
+                HQS.HqsSite.ClickCell(frm.sprDELIVList, 1, 1)
+                Answering(messages, Function() DaltetecSite.Invoke(frm, "btnCancel_Click", frm.btnCancel, EventArgs.Empty))
+            End Using
+
+            Assert.Equal(0L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM DELIV_List WHERE Requisition_No='R-701'")))
+            Assert.Equal(1L, CLng(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Count(*) FROM DELIV_List WHERE DELIV_List_ID=800")))
+        End Sub
+
+        ' 受領リスト：保存に失敗すると知らせて編集を続け、本画面は保存済みの値に戻る
+        <Fact>
+        Public Sub FailedSaveOfTheDeliveryListIsToldAndKeepsEditing()
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO DELIV_List (COMPANY_ID,SHIP_ID,DEPT_CODE,DELIV_List_ID,Requisition_No,Status,Delivered_Date,Port) VALUES (1,1,'E',802,'R-702',0,'2026-12-10','MOJI'),(1,1,'E',801,'R-701',0,'2026-12-10','KOBE');" &
+                "CREATE TRIGGER busy BEFORE UPDATE ON DELIV_List WHEN NEW.DELIV_List_ID=802 BEGIN SELECT RAISE(ABORT,'busy'); END;")
+            _frm.tabMain.SelectedTab = _frm.tabDELIV
+            Assert.Equal(801L, Global.SPICS.glbDELIVListId)
+            Dim messages As New List(Of String)
+            Using frm As New Global.SPICS.frmDELIVList
+                frm.Show()
+                DaltetecSite.Invoke(frm, "btnModify_Click", frm.btnModify, EventArgs.Empty)
+                frm.sprDELIVList.Sheets(0).SetValue(0, 1, "OSAKA")
+                Answering(messages, Function() DaltetecSite.Invoke(frm, "btnSave_Click", frm.btnSave, EventArgs.Empty))
+
+                Assert.Equal({"Save failed."}, messages)
+                Assert.True(frm.btnSave.Visible)
+            End Using
+            Assert.Equal("KOBE", _frm.txtDELIVPort.Text)
+        End Sub
+
         ' PMS 連携（Timer2）：pms2spics.ini の消耗部品の依頼で消耗部品タブが開き、消費データができる
         <Fact>
         Public Sub PmsHandOffOpensTheConsumptionOfTheMaintenanceJob()
