@@ -593,7 +593,7 @@ Public Class clsShipsRequisCtrl
                 Call closeDataReader(w_DR2)
 
                 If DELIV_List_id = 0 Then
-                    strSQL = "INSERT INTO DELIV_List (COMPANY_ID, Ship_ID, DEPT_CODE, Delivered_Date, Port, Made_on, Made_By, Status, Requisition_No, PO_master_id, Dock_Use, urgent, Deliv_No) "
+                    strSQL = "INSERT INTO DELIV_List (COMPANY_ID, Ship_ID, DEPT_CODE, Delivered_Date, Port, Made_on, Made_By, Status, Requisition_No, PO_master_id, Dock_Use, urgent, Delivery_No) "
                     strSQL = strSQL & " VALUES ("
                     strSQL = strSQL & p_CompanyID & ", "
                     strSQL = strSQL & p_ShipID & ", "

@@ -178,21 +178,7 @@ Namespace ShipsRequisLib
         ''' </summary>
         <Fact>
         Public Sub ImportRecordsTheAssessedDelivery()
-            Dim returned As String = Path.Combine(dir, "returned.xls")
-            Dim book As New FpSpread
-            book.Sheets.Count = 2
-            Dim sh As SheetView = book.Sheets(1)
-            sh.RowCount = 20 : sh.ColumnCount = 10
-            sh.SetValue(2, 8, "MV SAMPLE")
-            sh.SetValue(3, 2, "R-0005")
-            sh.SetValue(5, 2, "D-0001")
-            sh.SetValue(7, 7, "2026/01/10")
-            sh.SetValue(8, 7, "2026/01/20")
-            sh.SetValue(8, 8, "KOBE")
-            sh.SetValue(12, 3, "E011001/M-1001") : sh.SetValue(12, 7, 2) : sh.SetValue(12, 9, "two sets")
-            sh.SetValue(13, 3, "D012001/M-2001") : sh.SetValue(13, 7, 1)
-            Assert.True(book.SaveExcel(returned))
-
+            Dim returned As String = ReturnedFile()
             Dim ctrl = NewCtrl()
             Assert.True(ctrl.Import(Jet(shpDb), 1, 1, 1, returned))
 
@@ -208,6 +194,37 @@ Namespace ShipsRequisLib
             Assert.Equal("two sets", CStr(items.Rows(0)("Deliv_Comment")))
             Assert.Equal(2001L, CLng(items.Rows(1)("Parts_Code")))
         End Sub
+
+        ''' <summary>The same returned file imported again finds its delivery by its number and rewrites it.</summary>
+        <Fact>
+        Public Sub ImportAgainRewritesTheSameDelivery()
+            Dim returned As String = ReturnedFile()
+            Assert.True(NewCtrl().Import(Jet(shpDb), 1, 1, 1, returned))
+            Assert.True(NewCtrl().Import(Jet(shpDb), 1, 1, 1, returned))
+
+            Dim deliv As DataTable = Query(shpDb, "SELECT Delivery_No, DELIV_List_ID FROM DELIV_List")
+            Assert.Equal(1, deliv.Rows.Count)
+            Assert.Equal("D-0001", CStr(deliv.Rows(0)("Delivery_No")))
+            Assert.Equal(2L, CLng(Query(shpDb, "SELECT COUNT(*) FROM DELIV_History WHERE DELIV_List_ID=" & CLng(deliv.Rows(0)("DELIV_List_ID"))).Rows(0)(0)))
+        End Sub
+
+        Private Function ReturnedFile() As String
+            Dim returned As String = Path.Combine(dir, "returned.xls")
+            Dim book As New FpSpread
+            book.Sheets.Count = 2
+            Dim sh As SheetView = book.Sheets(1)
+            sh.RowCount = 20 : sh.ColumnCount = 10
+            sh.SetValue(2, 8, "MV SAMPLE")
+            sh.SetValue(3, 2, "R-0005")
+            sh.SetValue(5, 2, "D-0001")
+            sh.SetValue(7, 7, "2026/01/10")
+            sh.SetValue(8, 7, "2026/01/20")
+            sh.SetValue(8, 8, "KOBE")
+            sh.SetValue(12, 3, "E011001/M-1001") : sh.SetValue(12, 7, 2) : sh.SetValue(12, 9, "two sets")
+            sh.SetValue(13, 3, "D012001/M-2001") : sh.SetValue(13, 7, 1)
+            Assert.True(book.SaveExcel(returned))
+            Return returned
+        End Function
 
     End Class
 
