@@ -146,6 +146,12 @@ Public Class frmSREQS
                 & DECODE_Str(HfltSheet.GetValue(i, xclm.S)) & "/" _
                 & DECODE_Str(HfltSheet.GetValue(i, xclm.R)) & ")"
 
+              ' Items past the template's item area get new rows typed like its first item row.
+              If m_SitemC(j) + 11 >= b_sheet.RowCount Then
+                b_sheet.RowCount = m_SitemC(j) + 13
+                b_sheet.Cells(m_SitemC(j) + 11, 1).CellType = b_sheet.Cells(11, 1).CellType
+                b_sheet.Cells(m_SitemC(j) + 11, 3).CellType = b_sheet.Cells(11, 3).CellType
+              End If
               ' The template cell must be a TextCellType or the cast throws.
               CType(b_sheet.Cells(m_SitemC(j) + 11, 1).CellType, TextCellType).MaxLength = 1024
               b_sheet.SetValue(m_SitemC(j) + 11, 1, strEquip)
@@ -179,7 +185,7 @@ Public Class frmSREQS
               b_sheet.SetValue(m_SitemC(j) + 11, 8, strCOMMENT)
 
               b_sheet.Rows(m_SitemC(j) + 11).Height = b_sheet.GetPreferredRowHeight(m_SitemC(j) + 11)
-              ' Each item takes two rows (11, 13, 15 …), so 50 items fit before row 110.
+              ' Each item takes two rows (11, 13, 15 …); the template's rows hold 50 items before row 110.
               m_SitemC(j) += 2
               Exit For
             End If

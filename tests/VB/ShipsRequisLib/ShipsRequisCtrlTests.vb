@@ -139,6 +139,37 @@ Namespace ShipsRequisLib
                 src.SetValue(r, 15, rows(r)(3)) : src.SetValue(r, 22, rows(r)(4))
             Next
 
+            Dim shown As FpSpread = ShowPreview(ctrl, grid)
+            Assert.NotNull(shown)
+            Assert.Equal("R-0005", CStr(shown.Sheets(0).GetValue(3, 8)))
+            Assert.Equal("PISTON RING", CStr(shown.Sheets(0).GetValue(11, 2)))
+            Assert.Equal("spare set", CStr(shown.Sheets(0).GetValue(11, 8)))
+            Assert.Equal("GASKET", CStr(shown.Sheets(0).GetValue(13, 2)))
+            Assert.Equal("BRAKE LINING", CStr(shown.Sheets(1).GetValue(11, 2)))
+        End Sub
+
+        ''' <summary>An equipment group with more items than the template's 50 item rows lists them all.</summary>
+        <Fact>
+        Public Sub PreviewListsEveryItemOfALongGroup()
+            Dim ctrl = NewCtrl()
+            Assert.True(ctrl.setEquipToSheetData(Jet(cmnDb), 1))
+            Dim grid As New FpSpread
+            grid.Sheets.Count = 1
+            Dim src As SheetView = grid.Sheets(0)
+            src.RowCount = 52 : src.ColumnCount = 26
+            For r = 0 To 51
+                src.SetValue(r, 1, "E01" & (3000 + r)) : src.SetValue(r, 3, "MAIN ENGINE") : src.SetValue(r, 4, "PART " & (r + 1))
+                src.SetValue(r, 15, "1") : src.SetValue(r, 22, "1")
+            Next
+
+            Dim shown As FpSpread = ShowPreview(ctrl, grid)
+            Assert.NotNull(shown)
+            Assert.Equal("PART 50", CStr(shown.Sheets(0).GetValue(109, 2)))
+            Assert.Equal("PART 52", CStr(shown.Sheets(0).GetValue(113, 2)))
+        End Sub
+
+        ''' <summary>Runs Preview and returns the grid of the frmSREQS it shows, closing it.</summary>
+        Private Function ShowPreview(ByVal ctrl As Global.ShipsRequisLib.clsShipsRequisCtrl, ByVal grid As FpSpread) As FpSpread
             Dim shown As FpSpread = Nothing
             Dim owner As New Form
             Dim timer As New Timer With {.Interval = 300}
@@ -153,14 +184,8 @@ Namespace ShipsRequisLib
                                    End Sub
             timer.Start()
             Assert.True(ctrl.Preview(owner, grid, TemplatePath(), Jet(shpDb), 1, 1, 1))
-
-            Assert.NotNull(shown)
-            Assert.Equal("R-0005", CStr(shown.Sheets(0).GetValue(3, 8)))
-            Assert.Equal("PISTON RING", CStr(shown.Sheets(0).GetValue(11, 2)))
-            Assert.Equal("spare set", CStr(shown.Sheets(0).GetValue(11, 8)))
-            Assert.Equal("GASKET", CStr(shown.Sheets(0).GetValue(13, 2)))
-            Assert.Equal("BRAKE LINING", CStr(shown.Sheets(1).GetValue(11, 2)))
-        End Sub
+            Return shown
+        End Function
 
         Private Shared Function FindSpread(ByVal parent As Control) As FpSpread
             For Each c As Control In parent.Controls
