@@ -87,7 +87,12 @@ Public Class dlgCodeSearch
 
         ' Root nodes hold equipment codes and child nodes hold item codes. The code is read back
         ' from the start of the node text built in SetTreeView. Substring throws if that text is
-        ' shorter than glbEquipLen.
+        ' shorter than glbEquipLen. With no node picked (an empty list) there is no item to move to.
+        If trvSearch.SelectedNode Is Nothing Then
+            glbMSG = setIfLangText("A corresponding item did not exist.", "該当する項目がありません。")
+            MsgBox(glbMSG, MsgBoxStyle.Information, glbAppInfo.TITLE)
+            Exit Sub
+        End If
         If trvSearch.SelectedNode.Parent Is Nothing Then
             sEQCD = Trim(trvSearch.SelectedNode.Text.Substring(0, glbEquipLen))
         Else

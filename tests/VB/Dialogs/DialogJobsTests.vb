@@ -108,6 +108,23 @@ Namespace DialogTests
         End Sub
 
         <Fact>
+        Public Sub CodeSearchOnAnEmptyListTellsThatNoItemExists()
+            Dim frm As Form = ShipWindow("tabCSMD")
+            Assert.Equal(0, CType(HqsSite.Ctl(frm, "sprCSMD"), FarPoint.Win.Spread.FpSpread).Sheets(0).RowCount)
+            Dim messages As New List(Of String)
+            Answer("dlgCodeSearch", Sub(d)
+                                        Using Boxes(messages)
+                                            Click(d, "btnOK")
+                                        End Using
+                                        Click(d, "btnCancel")
+                                    End Sub)
+
+            HqsSite.Invoke(frm, "btnSerch_Click", frm, EventArgs.Empty)
+            Assert.Null(_failure)
+            Assert.Equal({"A corresponding item did not exist."}, messages)
+        End Sub
+
+        <Fact>
         Public Sub HistoryPeriodWritesTheRangeWithAReversedStartMovedToTheEnd()
             Dim frm As Form = ShipWindow("tabHistory")
             Answer("dlgPeriod", Sub(d)
