@@ -925,11 +925,11 @@ Module mdlCommon
                                           "AND STORES_Master.STORES_Master_ID=PARTS_Master.Stores_Master_ID;", prm))
     End Sub
 
-    '   機能      : 部品（PARTS_Master）の在庫数（SQL 用の数値）
-    '   パラメタ  : p_Kind (I/-) 0:ONHND 1:ONODR 2:REQD
+    '   機能      : 部品（PARTS_Master）の在庫数・単価（SQL 用の数値）
+    '   パラメタ  : p_Kind (I/-) 0:ONHND 1:ONODR 2:REQD 3:Unit_Price
     '               p_EquipCode, p_PartsCode (I/-) 機器コード・品番コード
     Public Function getPartsMasterRecord(ByVal p_Kind As Integer, ByVal p_EquipCode As String, ByVal p_PartsCode As String) As String
-        Dim fld() As String = {"ONHND", "ONODR", "REQD"}
+        Dim fld() As String = {"ONHND", "ONODR", "REQD", "Unit_Price"}
         Dim v As Object = getDBScalar(glbCNN_SHPDB, "SELECT " & fld(p_Kind) & " FROM PARTS_Master WHERE COMPANY_ID={0} AND SHIP_ID={1} AND Equip_Code={2} AND " & glbPartsCodeFieldName & "={3};",
                                       New Object() {glbCompanyID, glbAppInfo.SHIP_ID, p_EquipCode, If(glbPartsCodeType = PARTS_CODE_TYPE.NUMERIC, CObj(CLng(Val(p_PartsCode))), CObj(p_PartsCode))})
         Return CStr(Val(DECODE_Str(NULLToZERO(v))))

@@ -193,7 +193,7 @@ Partial Module mdlREQSTab
             sqlstr = sqlstr & dtr_work.Item("csmd") & ","
             sqlstr = sqlstr & "0,"
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("REMARKS")) & "',"
-            sqlstr = sqlstr & getPartsMasterRecord(2, CStr(dtr_work.Item("Equip_Code")), CStr(dtr_work.Item(glbPartsCodeFieldName))) & ","
+            sqlstr = sqlstr & getPartsMasterRecord(3, CStr(dtr_work.Item("Equip_Code")), CStr(dtr_work.Item(glbPartsCodeFieldName))) & ","
             sqlstr = sqlstr & dtr_work.Item("working") & ","
             sqlstr = sqlstr & "1);"
 

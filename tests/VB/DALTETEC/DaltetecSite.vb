@@ -80,6 +80,7 @@ Namespace DALTETEC
         Public Sub Dispose() Implements IDisposable.Dispose
             Global.SPICS.My.MyProject.Forms.frmMain_DALTETEC.Dispose()
             Global.SPICS.glbORDERListId = 0
+            Global.SPICS.glbPMS_ORDERListId = 0
             Global.SPICS.glbDELIVListId = 0
             Global.SPICS.glbCallFromWorkFlow = 0
             Global.SPICS.glbFilter.Enable = False

@@ -301,6 +301,24 @@ Namespace DALTETEC
             Assert.Equal("M-01", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT MAINTENANCE_CODE FROM CSMD_List WHERE DEPT_CODE='E'")))
         End Sub
 
+        ' PMS 連携（Timer2）：消費リストからの発注の依頼で発注タブが開き、発注履歴の要求数・単価は部品マスターのもの
+        <Fact>
+        Public Sub PmsOrderHandOffTakesRequiredAndUnitPriceFromThePartsMaster()
+            Global.SPICS.glbAppInfo.PASS = "admin"
+            _site.Sql("SPICSC_DB_SMP1.mdb",
+                "INSERT INTO CSMD_List (COMPANY_ID,SHIP_ID,DEPT_CODE,CSMD_List_ID,Maintenance_Code,Status) VALUES (1,1,'E',601,'M-601',-1);" &
+                "INSERT INTO CSMD_History (COMPANY_ID,SHIP_ID,DEPT_CODE,CSMD_List_ID,CSMD_History_ID,Equip_Code,Equip_Name,Parts_Master_ID,Parts_Code,Parts_Name,CSMD) VALUES (1,1,'E',601,6011,'GE000001','Generator Engine',3,1,'Oil Filter Element',2);")
+            IO.File.WriteAllText(IO.Path.Combine(_site.Root, "pms2spics.ini"),
+                "[PMS2SPICS]" & vbLf & "MODE=2" & vbLf & "PASSWORD=admin" & vbLf & "DEPARTMENT=1" & vbLf & "DATE=2026/12/10" & vbLf &
+                "DATEFORMAT=y/m/d" & vbLf & "CSMD_LIST_ID=601" & vbLf)
+
+            DaltetecSite.Invoke(_frm, "Timer2_Tick", Nothing, EventArgs.Empty)
+
+            Assert.Same(_frm.tabREQS, _frm.tabMain.SelectedTab)
+            Assert.Equal(2.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT REQD FROM ORDER_History WHERE PMS_CALL=1 AND PARTS_Master_ID=3")))
+            Assert.Equal(45.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT UNIT_PRICE FROM ORDER_History WHERE PMS_CALL=1 AND PARTS_Master_ID=3")))
+        End Sub
+
         ' 履歴：期間内の消費履歴と、発注履歴への切替
         <Fact>
         Public Sub HistoryListsTheConsumptionOfThePeriod()
