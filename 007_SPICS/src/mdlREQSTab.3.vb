@@ -171,7 +171,7 @@ Partial Module mdlREQSTab
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("Budget_Code")) & "',"
             sqlstr = sqlstr & "'" & Replace(dtr_work.Item("Equip_Code") & "", "'", "''") & "',"
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("equip_name")) & "',"
-            sqlstr = sqlstr & "'" & getEquipModel(dtr_work.Item("Equip_Code")) & "',"
+            sqlstr = sqlstr & "'" & DECODE_Str2(getEquipModel(dtr_work.Item("Equip_Code"))) & "',"
             sqlstr = sqlstr & "'" & DECODE_Str2(dtr_work.Item("Maker_Name")) & "',"
             sqlstr = sqlstr & dtr_work.Item("PARTS_Master_ID") & ","
             sqlstr = sqlstr & getPartsCodeValue(dtr_work.Item(glbPartsCodeFieldName), True) & ","

@@ -301,7 +301,7 @@ Namespace DALTETEC
             Assert.Equal("M-01", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT MAINTENANCE_CODE FROM CSMD_List WHERE DEPT_CODE='E'")))
         End Sub
 
-        ' PMS 連携（Timer2）：消費リストからの発注の依頼で発注タブが開き、発注履歴の要求数・単価は部品マスターのもの
+        ' PMS 連携（Timer2）：消費リストからの発注の依頼で発注タブが開き、発注履歴の要求数・単価は部品マスターのもの、機種モデルはそのまま
         <Fact>
         Public Sub PmsOrderHandOffTakesRequiredAndUnitPriceFromThePartsMaster()
             Global.SPICS.glbAppInfo.PASS = "admin"
@@ -311,12 +311,14 @@ Namespace DALTETEC
             IO.File.WriteAllText(IO.Path.Combine(_site.Root, "pms2spics.ini"),
                 "[PMS2SPICS]" & vbLf & "MODE=2" & vbLf & "PASSWORD=admin" & vbLf & "DEPARTMENT=1" & vbLf & "DATE=2026/12/10" & vbLf &
                 "DATEFORMAT=y/m/d" & vbLf & "CSMD_LIST_ID=601" & vbLf)
+            _site.Sql("ADMAXC_DB.mdb", "UPDATE M_EQUIPMENT SET EQUIP_MODEL='O''HARA 6L' WHERE EQUIP_CODE='GE000001';")
 
             DaltetecSite.Invoke(_frm, "Timer2_Tick", Nothing, EventArgs.Empty)
 
             Assert.Same(_frm.tabREQS, _frm.tabMain.SelectedTab)
             Assert.Equal(2.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT REQD FROM ORDER_History WHERE PMS_CALL=1 AND PARTS_Master_ID=3")))
             Assert.Equal(45.0, CDbl(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT UNIT_PRICE FROM ORDER_History WHERE PMS_CALL=1 AND PARTS_Master_ID=3")))
+            Assert.Equal("O'HARA 6L", CStr(_site.Sql("SPICSC_DB_SMP1.mdb", "SELECT Equip_Model FROM ORDER_History WHERE PMS_CALL=1 AND PARTS_Master_ID=3")))
         End Sub
 
         ' 履歴：期間内の消費履歴と、発注履歴への切替
