@@ -153,7 +153,7 @@ Public Class clsShipsRequisCtrl
         setCommandObj(w_CMD, w_CONN, strSQL)
         w_DR = setDataReader(w_CMD)
 
-        If w_DR.Read AndAlso w_DR.Item("OPTION_STR3") <> "" Then
+        If w_DR.Read AndAlso DECODE_Str(w_DR.Item("OPTION_STR3")) <> "" Then
             strARY = Split(w_DR.Item("OPTION_STR3"), "/")
             If strARY.Length >= 2 Then
                 m_EquipC = Split(strARY(0), ",")

@@ -120,6 +120,13 @@ Namespace ShipsRequisLib
             Assert.Null(deck.GetValue(13, 2))
         End Sub
 
+        ''' <summary>An option row without its sheet list (OPTION_STR3 NULL) reads as empty: no sheets, no crash.</summary>
+        <Fact>
+        Public Sub SetEquipToSheetDataRefusesANullSheetList()
+            Exec(cmnDb, "UPDATE M_OPTION SET OPTION_STR3=NULL")
+            Assert.False(NewCtrl().setEquipToSheetData(Jet(cmnDb), 1))
+        End Sub
+
         ''' <summary>
         ''' Preview (btnREQSShipsR_P) opens frmSREQS on the template and lists the rows of the REQS grid
         ''' (sprREQS: B equipment code, D equipment name, E parts name, P order, W history ID for the
