@@ -539,7 +539,7 @@ Public Class clsShipsRequisCtrl
                 Else
                     strSQL = strSQL & "Assessed_On='" & File.GetLastWriteTime(p_inFname).ToString("yyyy/MM/dd") & "', "
                 End If
-                strSQL = strSQL & "Assessed_By='" & m_MadeBy & "', "
+                strSQL = strSQL & "Assessed_By='" & chkEscapeString(m_MadeBy) & "', "
                 '-----------------------------------
                 xlsRange = xlsSheet2.Range("I9")
                 strSQL = strSQL & "Port='" & chkEscapeString(xlsRange.Value) & "', "
@@ -618,7 +618,7 @@ Public Class clsShipsRequisCtrl
                     Else
                         strSQL = strSQL & "'" & File.GetLastWriteTime(p_inFname).ToString("yyyy/MM/dd") & "', "
                     End If
-                    strSQL = strSQL & "'" & m_MadeBy & "', "
+                    strSQL = strSQL & "'" & chkEscapeString(m_MadeBy) & "', "
                     strSQL = strSQL & "True, "
                     strSQL = strSQL & "'" & csREQSNO & "', "
                     strSQL = strSQL & ciPOMID & ", "
@@ -691,7 +691,7 @@ Public Class clsShipsRequisCtrl
                     Else
                         strSQL = strSQL & "Made_On='" & File.GetLastWriteTime(p_inFname).ToString("yyyy/MM/dd") & "', "
                     End If
-                    strSQL = strSQL & "Made_By='" & m_MadeBy & "', "
+                    strSQL = strSQL & "Made_By='" & chkEscapeString(m_MadeBy) & "', "
                     strSQL = strSQL & "Status=True, "
                     strSQL = strSQL & "PO_master_id=" & ciPOMID & ", "
                     strSQL = strSQL & "Dock_Use=" & IIf(cbDockUse, "True", "False") & ", "
@@ -778,21 +778,21 @@ Public Class clsShipsRequisCtrl
                             strSQL = strSQL & p_ShipID & ", "
                             strSQL = strSQL & "'" & IIf(p_Dept = 0, "D", "E") & "', "
                             strSQL = strSQL & DELIV_List_id & ", "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Budget_Code")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Equip_Code")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Equip_Name")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Maker_Name")) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Budget_Code"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Equip_Code"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Equip_Name"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Maker_Name"))) & "', "
                             strSQL = strSQL & "" & w_DR.Item("Parts_Master_ID") & ", "
                             strSQL = strSQL & "" & DECODE_Str(w_DR.Item("Parts_Code")) & ", "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Parts_Name")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Mfg_Code")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Dwg_No1")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Dwg_No2")) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Parts_Name"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Mfg_Code"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Dwg_No1"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Dwg_No2"))) & "', "
                             strSQL = strSQL & "" & NULLToZERO(w_DR.Item("Category_Id")) & ", "
                             strSQL = strSQL & "" & NULLToZERO(w_DR.Item("Category_Id2")) & ", "
                             strSQL = strSQL & "" & NULLToZERO(w_DR.Item("Category_Id3")) & ", "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Item_Code")) & "', "
-                            strSQL = strSQL & "'" & DECODE_Str(w_DR.Item("Unit")) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Item_Code"))) & "', "
+                            strSQL = strSQL & "'" & chkEscapeString(DECODE_Str(w_DR.Item("Unit"))) & "', "
                             strSQL = strSQL & "" & NULLToZERO(w_DR.Item("STD")) & ", "
                             strSQL = strSQL & "" & NULLToZERO(w_DR.Item("MIN")) & ", "
                             strSQL = strSQL & "" & NULLToZERO(w_DR.Item("ONHND")) & ", "

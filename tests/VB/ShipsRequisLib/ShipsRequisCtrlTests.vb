@@ -240,6 +240,20 @@ Namespace ShipsRequisLib
             Assert.Equal(2L, CLng(Query(shpDb, "SELECT COUNT(*) FROM DELIV_History WHERE DELIV_List_ID=" & CLng(deliv.Rows(0)("DELIV_List_ID"))).Rows(0)(0)))
         End Sub
 
+        ''' <summary>Names and a maker with an apostrophe are recorded as they are, on the delivery and its items.</summary>
+        <Fact>
+        Public Sub ImportRecordsNamesWithAnApostrophe()
+            Exec(shpDb, "UPDATE ORDER_History SET Parts_Name='O''RING', Maker_Name='O''Neill Marine' WHERE ORDER_History_ID=1")
+            Dim ctrl = NewCtrl()
+            ctrl.p_MadeBy = "Engineer O'Brien"
+            Assert.True(ctrl.Import(Jet(shpDb), 1, 1, 1, ReturnedFile()))
+
+            Dim items As DataTable = Query(shpDb, "SELECT Parts_Name, Maker_Name FROM DELIV_History WHERE Parts_Code=1001")
+            Assert.Equal("O'RING", CStr(items.Rows(0)("Parts_Name")))
+            Assert.Equal("O'Neill Marine", CStr(items.Rows(0)("Maker_Name")))
+            Assert.Equal("Engineer O'Brien", CStr(Query(shpDb, "SELECT Made_By FROM DELIV_List").Rows(0)(0)))
+        End Sub
+
         Private Function ReturnedFile() As String
             Dim returned As String = Path.Combine(dir, "returned.xls")
             Dim book As New FpSpread
