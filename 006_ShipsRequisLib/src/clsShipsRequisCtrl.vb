@@ -491,7 +491,7 @@ Public Class clsShipsRequisCtrl
                         If w_DR.Read Then
                             ciORID = w_DR.Item("ORDER_History_ID")
                             ciADLB = w_DR.Item("PARTS_Master_ID")
-                            ciADLH = w_DR.Item("ORDR")
+                            ciADLH = NULLToZERO(w_DR.Item("ORDR"))
 
                             xlsRange = xlsSheet2.Range("H" & i)
                             ciORDR = xlsRange.Value
@@ -969,7 +969,7 @@ Public Class clsShipsRequisCtrl
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
             setCommandObj(w_CMD, Nothing, strSQL)
-            ciORDR = w_CMD.ExecuteScalar()
+            ciORDR = NULLToZERO(w_CMD.ExecuteScalar())
             If NULLToZERO(ciORDR) < 0 Then
                 ciORDR = 0
             End If
@@ -1008,7 +1008,7 @@ Public Class clsShipsRequisCtrl
                 strSQL = Replace(strSQL, "='E'", "<>'E'")
             End If
             setCommandObj(w_CMD, Nothing, strSQL)
-            ciORDR = w_CMD.ExecuteScalar()
+            ciORDR = NULLToZERO(w_CMD.ExecuteScalar())
             If NULLToZERO(ciORDR) < 0 Then
                 ciORDR = 0
             End If

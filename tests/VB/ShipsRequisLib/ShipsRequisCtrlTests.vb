@@ -254,7 +254,21 @@ Namespace ShipsRequisLib
             Assert.Equal("Engineer O'Brien", CStr(Query(shpDb, "SELECT Made_By FROM DELIV_List").Rows(0)(0)))
         End Sub
 
-        Private Function ReturnedFile() As String
+        ''' <summary>
+        ''' Order history rows without an ordered (ORDR) or assessed (ASSES) quantity count as 0: an item with a
+        ''' three-digit parts code (row 15, "E01100") is delivered without being assessed first.
+        ''' </summary>
+        <Fact>
+        Public Sub ImportTakesOrderRowsWithoutQuantities()
+            AddItem(4, "E01", 100, "MAIN ENGINE", "VALVE", 0, 1, "")
+            Exec(shpDb, "UPDATE ORDER_History SET ORDR=NULL WHERE ORDER_History_ID=1")
+            Exec(shpDb, "UPDATE ORDER_History SET ASSES=NULL WHERE ORDER_History_ID=4")
+            Assert.True(NewCtrl().Import(Jet(shpDb), 1, 1, 1, ReturnedFile("E01100/M-100")))
+
+            Assert.Equal(3L, CLng(Query(shpDb, "SELECT COUNT(*) FROM DELIV_History").Rows(0)(0)))
+        End Sub
+
+        Private Function ReturnedFile(Optional ByVal extraCode As String = Nothing) As String
             Dim returned As String = Path.Combine(dir, "returned.xls")
             Dim book As New FpSpread
             book.Sheets.Count = 2
@@ -268,6 +282,7 @@ Namespace ShipsRequisLib
             sh.SetValue(8, 8, "KOBE")
             sh.SetValue(12, 3, "E011001/M-1001") : sh.SetValue(12, 7, 2) : sh.SetValue(12, 9, "two sets")
             sh.SetValue(13, 3, "D012001/M-2001") : sh.SetValue(13, 7, 1)
+            If extraCode IsNot Nothing Then sh.SetValue(14, 3, extraCode) : sh.SetValue(14, 7, 1)
             Assert.True(book.SaveExcel(returned))
             Return returned
         End Function
