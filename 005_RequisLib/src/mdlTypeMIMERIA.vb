@@ -692,6 +692,7 @@ metc:
         Dim sR As Short
         Dim anum As Short
         Dim Grow As Integer, Erow As Integer
+        Dim l_Top As Integer    '要求書の先頭行（L列）
 
         Dim l_Formatter As New FarPoint.Win.Spread.CellType.GeneralCellType
         With l_Formatter
@@ -706,6 +707,7 @@ metc:
         l_Senban = 1 '枚数
         k = 0
         j = 0
+        l_Top = 3
 
         '種別（Main or Other）
         Dim s_Kind As Short
@@ -721,15 +723,15 @@ metc:
 
 
             If s_Kind = 1 Then
-                i = 3
+                i = l_Top
             Else
-                ' k is 2 here only when pass 1 wrote no SP-2 item, so pass 2 re-reads from the "L"
-                ' row at 3. Otherwise k is 1: pass 2 pastes a new page, and i=6 makes its item
-                ' loop start at row 7.
+                ' k is 2 here only when pass 1 wrote no SP-2 item, so pass 2 re-reads from the form's
+                ' "L" row at l_Top. Otherwise k is 1: pass 2 pastes a new page, and i=l_Top+3 (the
+                ' "H" row) makes its item loop start at the form's first item.
                 If k = 2 Then
-                    i = 3
+                    i = l_Top
                 Else
-                    i = 6
+                    i = l_Top + 3
                 End If
             End If
 
@@ -1072,7 +1074,9 @@ metc:
                                     Loop
 
                                     j = j + 3
-                                    k = 1
+                                    ' The form's items end here, so pass 1 ends with j at the next page,
+                                    ' where pass 2 starts, and reads no row of a following form.
+                                    k = 6
 
                                 End If
 
@@ -1170,15 +1174,17 @@ metc:
                             fs.Close()
                             fs.Dispose()
 
-                            ' A further form in this call starts while s_Kind is still 2. It
-                            ' therefore holds SP-3 items only, pass 1 is not rerun, and anum is
-                            ' not reset, so item numbers continue.
+                            ' A further form starts at row i in a new file: s_Kind = 0 makes the
+                            ' For run both passes again for it from l_Top.
                             If l_Sheet1.Cells(i + 1, 0).Value = "" Then
                                 Exit Do
                             Else
                                 'テンプレート書き込み
                                 k = 0
                                 l_Senban = l_Senban + 1
+                                l_Top = i
+                                s_Kind = 0
+                                Exit Do
 
                             End If
 

@@ -130,6 +130,45 @@ Namespace RequisLib
             Assert.Equal("42", CStr(back.Sheets(0).GetValue(4, 2)))
         End Sub
 
+        ''' <summary>Repeats the requisition of FillWorkSheet (rows 3 to 6 + items) after a blank row, as R-0043.</summary>
+        Private Shared Sub AddSecondRequisition(ByVal sheet As SheetView, ByVal items As Integer)
+            For r As Integer = 3 To 6 + items
+                For c As Integer = 0 To 40
+                    sheet.SetValue(r + items + 5, c, sheet.GetValue(r, c))
+                Next
+            Next
+            sheet.SetValue(items + 9, 4, "R-0043")
+        End Sub
+
+        ''' <summary>
+        ''' The MIMERIA engine export writes each requisition of the work sheet to a file of its own, its
+        ''' main-engine (SP-2) items first and numbered from 1, as for a single requisition.
+        ''' </summary>
+        <Fact>
+        Public Sub EngineExportWritesTheMainEngineItemsOfTheSecondRequisition()
+            Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(dir)
+            Dim ctrl As New Global.RequisLib.clsRequisCtrl
+            ctrl.p_Company = "SAMPLE SHIPPING"
+            ctrl.p_AttachPath = dir
+            ctrl.setType("ExportTemplate4.xls")
+            Dim book As FpSpread = OpenTemplate("ExportTemplate4.xls")
+            FillWorkSheet(book.Sheets(0), 4)                ' items E01, E01, E02, E02
+            AddSecondRequisition(book.Sheets(0), 4)
+            book.Sheets(0).SetValue(0, 22, "E01")           ' the main engine's equipment code
+            Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
+
+            Dim back As FpSpread = OpenTemplate("ExportTemplate4.xls")
+            Assert.True(ctrl.Import(back, Path.Combine(dir, "R-0042-2.xls"), DateFmt))
+            Assert.Equal("E01", CStr(back.Sheets(0).GetValue(7, 6)))
+            Assert.Equal("E01", CStr(back.Sheets(0).GetValue(8, 6)))
+            Dim written As New FpSpread
+            Using fs As New FileStream(Path.Combine(dir, "R-0042-2.xls"), FileMode.Open, FileAccess.Read)
+                Assert.True(written.OpenExcel(fs))
+            End Using
+            Assert.Equal("1", CStr(written.Sheets(0).GetValue(16, 0)))
+        End Sub
+
         ''' <summary>The numbered file SPICS falls back on when the named template is missing.</summary>
         Private Shared Function TemplateFile(ByVal template As String) As String
             If template = "ExportTemplate_UNIX.xls" Then Return "ExportTemplate2.xls"
