@@ -643,7 +643,9 @@ metc:
             fs.Dispose()
 
             ' An empty column 0 in row i+1 ends the export. Otherwise a new form file starts, and
-            ' its case 2 requires an "L" at row i.
+            ' its case 2 requires an "L" at row i. When the last page was full, i is still on the
+            ' blank row after the items, so it first steps to the next row.
+            If l_Sheet1.Cells(i, 0).Value = "" Then i = i + 1
             If l_Sheet1.Cells(i + 1, 0).Value = "" Then
                 Exit Do
             Else
@@ -1175,7 +1177,10 @@ metc:
                             fs.Dispose()
 
                             ' A further form starts at row i in a new file: s_Kind = 0 makes the
-                            ' For run both passes again for it from l_Top.
+                            ' For run both passes again for it from l_Top. When the last page was
+                            ' full, i is still on the blank row after the items, so it first steps
+                            ' to the next row.
+                            If l_Sheet1.Cells(i, 0).Value = "" Then i = i + 1
                             If l_Sheet1.Cells(i + 1, 0).Value = "" Then
                                 Exit Do
                             Else

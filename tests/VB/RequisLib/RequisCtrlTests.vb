@@ -169,6 +169,29 @@ Namespace RequisLib
             Assert.Equal("1", CStr(written.Sheets(0).GetValue(16, 0)))
         End Sub
 
+        ''' <summary>
+        ''' A requisition whose last page is full of items is followed by the next one's file: the export
+        ''' of both departments' MIMERIA forms finds the next requisition's "L" row after it.
+        ''' </summary>
+        <Theory>
+        <InlineData("Engine")>
+        <InlineData("DECK")>
+        Public Sub ExportWritesTheRequisitionAfterAFullPage(ByVal dept As String)
+            Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(dir)
+            Dim ctrl As New Global.RequisLib.clsRequisCtrl
+            ctrl.p_Company = "SAMPLE SHIPPING"
+            ctrl.p_AttachPath = dir
+            ctrl.setType("ExportTemplate4.xls")
+            Dim book As FpSpread = OpenTemplate("ExportTemplate4.xls")
+            FillWorkSheet(book.Sheets(0), 12)               ' six E01 items, then six E02 items
+            AddSecondRequisition(book.Sheets(0), 12)
+            book.Sheets(0).SetValue(0, 22, "E01")
+            book.Sheets(0).SetValue(1, 11, dept)
+            Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
+            Assert.True(System.IO.File.Exists(Path.Combine(dir, "R-0042-2.xls")))
+        End Sub
+
         ''' <summary>The numbered file SPICS falls back on when the named template is missing.</summary>
         Private Shared Function TemplateFile(ByVal template As String) As String
             If template = "ExportTemplate_UNIX.xls" Then Return "ExportTemplate2.xls"
