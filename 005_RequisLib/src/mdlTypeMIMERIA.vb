@@ -694,7 +694,7 @@ metc:
         Dim sR As Short
         Dim anum As Short
         Dim Grow As Integer, Erow As Integer
-        Dim l_Top As Integer    '要求書の先頭行（L列）
+        Dim l_Top As Integer    '要求書の先頭行（"L" の行）
 
         Dim l_Formatter As New FarPoint.Win.Spread.CellType.GeneralCellType
         With l_Formatter
