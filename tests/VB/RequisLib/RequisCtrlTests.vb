@@ -141,11 +141,10 @@ Namespace RequisLib
         End Sub
 
         ''' <summary>
-        ''' The MIMERIA engine export writes each requisition of the work sheet to a file of its own, its
-        ''' main-engine (SP-2) items first and numbered from 1, as for a single requisition.
+        ''' Exports two requisitions of the given item count (E01 items first, E01 the main engine) in the MIMERIA
+        ''' layout of the given department; the files are in the control's p_AttachPath.
         ''' </summary>
-        <Fact>
-        Public Sub EngineExportWritesTheMainEngineItemsOfTheSecondRequisition()
+        Private Shared Function ExportTwoRequisitions(ByVal items As Integer, ByVal dept As String) As Global.RequisLib.clsRequisCtrl
             Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
             Directory.CreateDirectory(dir)
             Dim ctrl As New Global.RequisLib.clsRequisCtrl
@@ -153,10 +152,22 @@ Namespace RequisLib
             ctrl.p_AttachPath = dir
             ctrl.setType("ExportTemplate4.xls")
             Dim book As FpSpread = OpenTemplate("ExportTemplate4.xls")
-            FillWorkSheet(book.Sheets(0), 4)                ' items E01, E01, E02, E02
-            AddSecondRequisition(book.Sheets(0), 4)
+            FillWorkSheet(book.Sheets(0), items)
+            AddSecondRequisition(book.Sheets(0), items)
             book.Sheets(0).SetValue(0, 22, "E01")           ' the main engine's equipment code
+            book.Sheets(0).SetValue(1, 11, dept)
             Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
+            Return ctrl
+        End Function
+
+        ''' <summary>
+        ''' The MIMERIA engine export writes each requisition of the work sheet to a file of its own, its
+        ''' main-engine (SP-2) items first and numbered from 1, as for a single requisition.
+        ''' </summary>
+        <Fact>
+        Public Sub EngineExportWritesTheMainEngineItemsOfTheSecondRequisition()
+            Dim ctrl As Global.RequisLib.clsRequisCtrl = ExportTwoRequisitions(4, "Engine")    ' items E01, E01, E02, E02
+            Dim dir As String = ctrl.p_AttachPath
 
             Dim back As FpSpread = OpenTemplate("ExportTemplate4.xls")
             Assert.True(ctrl.Import(back, Path.Combine(dir, "R-0042-2.xls"), DateFmt))
@@ -177,19 +188,8 @@ Namespace RequisLib
         <InlineData("Engine")>
         <InlineData("DECK")>
         Public Sub ExportWritesTheRequisitionAfterAFullPage(ByVal dept As String)
-            Dim dir As String = Path.Combine(Path.GetTempPath(), "spics-reqs-" & Guid.NewGuid().ToString("N"))
-            Directory.CreateDirectory(dir)
-            Dim ctrl As New Global.RequisLib.clsRequisCtrl
-            ctrl.p_Company = "SAMPLE SHIPPING"
-            ctrl.p_AttachPath = dir
-            ctrl.setType("ExportTemplate4.xls")
-            Dim book As FpSpread = OpenTemplate("ExportTemplate4.xls")
-            FillWorkSheet(book.Sheets(0), 12)               ' six E01 items, then six E02 items
-            AddSecondRequisition(book.Sheets(0), 12)
-            book.Sheets(0).SetValue(0, 22, "E01")
-            book.Sheets(0).SetValue(1, 11, dept)
-            Assert.True(ctrl.Export(book, Path.Combine(dir, "R-0042.xls"), DateFmt))
-            Assert.True(System.IO.File.Exists(Path.Combine(dir, "R-0042-2.xls")))
+            Dim ctrl As Global.RequisLib.clsRequisCtrl = ExportTwoRequisitions(12, dept)       ' six E01 items, then six E02 items
+            Assert.True(System.IO.File.Exists(Path.Combine(ctrl.p_AttachPath, "R-0042-2.xls")))
         End Sub
 
         ''' <summary>The numbered file SPICS falls back on when the named template is missing.</summary>
